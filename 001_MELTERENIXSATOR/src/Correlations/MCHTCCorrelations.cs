@@ -1,0 +1,6 @@
+using MELTEREN.HX;
+using MELTEREN.CEEEHXTFCommon.Correlations;
+
+namespace MELTEREN.IXSATOR.Correlations
+{
+}

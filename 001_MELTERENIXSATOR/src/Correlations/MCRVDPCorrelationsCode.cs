@@ -1,0 +1,18 @@
+using MELTEREN.HX;
+using MELTEREN.HX.InputOutput;
+
+namespace MELTEREN.IXSATOR.Correlations
+{
+     /// <summary>
+    /// Class for MCRVDP Correlations code
+    /// </summary>
+    public class MCRVDPCorrelationsCode
+    {
+        /// <summary> 
+        /// Constructor for MCRVDPCorrelationsCode   
+        /// </summary>   
+        public MCRVDPCorrelationsCode()
+        { }
+
+    }
+}

@@ -1,0 +1,2 @@
+Partial Public Class Fan_DataDataSet
+End Class

@@ -1,0 +1,63 @@
+Partial Class dlgConfigurator
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents UnitTypesTableAdapter As ConfigPrice.Unit_ConfiguratorDataSetTableAdapters.UnitTypesTableAdapter
+    Friend WithEvents Unit_ConfiguratorDataSet As Unit_ConfiguratorDataSet
+    Friend WithEvents UnitTypesBindingSource As System.Windows.Forms.BindingSource
+    Friend WithEvents Unit_Configurator_SelectionsDataSet As Unit_Configurator_SelectionsDataSet
+    Friend WithEvents LineItemDetailsBindingSource As System.Windows.Forms.BindingSource
+    Friend WithEvents LineItemDetailsTableAdapter As ConfigPrice.Unit_Configurator_SelectionsDataSetTableAdapters.LineItemDetailsTableAdapter
+    Friend WithEvents LineItemsBindingSource As System.Windows.Forms.BindingSource
+    Friend WithEvents LineItemsTableAdapter As ConfigPrice.Unit_Configurator_SelectionsDataSetTableAdapters.LineItemsTableAdapter
+    Friend WithEvents SplitContainer2 As System.Windows.Forms.SplitContainer
+    Friend WithEvents grpUnitConf As Infragistics.Win.Misc.UltraGroupBox
+    Friend WithEvents cmdCancel As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents cmdAcceptUnit As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents txtComments As System.Windows.Forms.TextBox
+    Friend WithEvents txtNet As Infragistics.Win.UltraWinEditors.UltraTextEditor
+    Friend WithEvents txtUnitPrice As Infragistics.Win.UltraWinEditors.UltraTextEditor
+    Friend WithEvents txtMultiplier As Infragistics.Win.UltraWinEditors.UltraTextEditor
+    Friend WithEvents lblMultiplier As Infragistics.Win.Misc.UltraLabel
+    Friend WithEvents txtQty As Infragistics.Win.UltraWinEditors.UltraTextEditor
+    Friend WithEvents UltraLabel2 As Infragistics.Win.Misc.UltraLabel
+    Friend WithEvents txtTag As Infragistics.Win.UltraWinEditors.UltraTextEditor
+    Friend WithEvents UltraLabel1 As Infragistics.Win.Misc.UltraLabel
+    Friend WithEvents grpUnitPrice As Infragistics.Win.Misc.UltraGroupBox
+    Friend WithEvents lblMLP As Infragistics.Win.Misc.UltraLabel
+    Friend WithEvents UltraGroupBox1 As Infragistics.Win.Misc.UltraGroupBox
+    Friend WithEvents lblComments As Infragistics.Win.Misc.UltraLabel
+    Friend WithEvents chkDoPerformanceInput As Infragistics.Win.UltraWinEditors.UltraCheckEditor
+    Friend WithEvents ToolTipManager As Infragistics.Win.UltraWinToolTip.UltraToolTipManager
+    Friend WithEvents txtCodestring As Infragistics.Win.UltraWinEditors.UltraTextEditor
+    Friend WithEvents ErrorProvider1 As System.Windows.Forms.ErrorProvider
+    Friend WithEvents UltraTabSharedControlsPage1 As Infragistics.Win.UltraWinTabControl.UltraTabSharedControlsPage
+    Friend WithEvents tabConfPerf As Infragistics.Win.UltraWinTabControl.UltraTabControl
+    Friend WithEvents UltraTabSharedControlsPage2 As Infragistics.Win.UltraWinTabControl.UltraTabSharedControlsPage
+    Friend WithEvents UltraTabPageControl1 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents UltraTabPageControl2 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents SplitContainer As System.Windows.Forms.SplitContainer
+    Friend WithEvents grdSelections As Infragistics.Win.UltraWinGrid.UltraGrid
+    Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
+    Friend WithEvents UltraGroupBox3 As Infragistics.Win.Misc.UltraGroupBox
+    Friend WithEvents cmdContinue As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents lblOptionsPrompt As Infragistics.Win.Misc.UltraLabel
+    Friend WithEvents UltraGroupBox2 As Infragistics.Win.Misc.UltraGroupBox
+    Friend WithEvents lstOptions As Infragistics.Win.UltraWinListView.UltraListView
+    Friend WithEvents SplitPerf As System.Windows.Forms.SplitContainer
+    Friend WithEvents fraPerformanceDesc As Infragistics.Win.Misc.UltraGroupBox
+    Friend WithEvents lblESPWarning As Infragistics.Win.Misc.UltraLabel
+    Friend WithEvents txtMaxTSP As Infragistics.Win.UltraWinEditors.UltraTextEditor
+    Friend WithEvents lblMaxTSP As Infragistics.Win.Misc.UltraLabel
+    Friend WithEvents txtAltitude As Infragistics.Win.UltraWinEditors.UltraTextEditor
+    Friend WithEvents lblAltitude As Infragistics.Win.Misc.UltraLabel
+    Friend WithEvents txtSCFM As Infragistics.Win.UltraWinEditors.UltraTextEditor
+    Friend WithEvents lblSCFM As Infragistics.Win.Misc.UltraLabel
+    Friend WithEvents txtTSP As Infragistics.Win.UltraWinEditors.UltraTextEditor
+    Friend WithEvents lblTSP As Infragistics.Win.Misc.UltraLabel
+    Friend WithEvents txtISP As Infragistics.Win.UltraWinEditors.UltraTextEditor
+    Friend WithEvents lblISP As Infragistics.Win.Misc.UltraLabel
+
+    Friend WithEvents grpRPMBHP As Infragistics.Win.Misc.UltraGroupBox
+    Friend WithEvents txtBrakeHP As Infragistics.Win.UltraWinEditors.UltraTextEditor
+    Friend WithEvents txtFanRPM As Infragistics.Win.UltraWinEditors.UltraTextEditor
+End Class

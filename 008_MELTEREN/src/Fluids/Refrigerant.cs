@@ -1,0 +1,53 @@
+namespace MELTEREN.Fluids {    
+    /// <summary>
+    /// Names of fluid property libraries
+    /// </summary>
+    public enum LibraryName {
+        /// <summary>
+        /// FluidPropLib property library.
+        /// </summary>
+        Thermoprops,
+        /// <summary>
+        /// NIST RefProp
+        /// </summary>
+        Refprop,
+        /// <summary>
+        /// Uses Refprop for saturated region; FluidProp for everything else
+        /// </summary>
+        Hybrid,
+        /// <summary>
+        /// Library included from assembly
+        /// </summary>
+        UserDefined,
+        /// <summary>
+        /// RefPropPseudoFluid library
+        /// </summary>
+        RefpropPseudoFluid,
+        /// <summary>
+        /// RefpropPF fluid file library
+        /// </summary>
+        RefpropFluidFile,
+        /// <summary>
+        /// RefPropPREOS library
+        /// </summary>
+        RefpropPREOS,
+        /// <summary>
+        /// Two-phase vapor properties use lookup tables; liquid properties use either Thermoprops or RefProp.
+        /// </summary>
+        HybridLookupTable,
+        /// <summary>
+        /// Unknow library
+        /// </summary>
+        Unknown=16,
+    };
+    /// <summary>
+    /// Versions of property lirbaries
+    /// </summary>
+    public enum PropertyLibraryVersion {
+        /// <summary>
+        /// Members have no explicit values, so their order sets the underlying numbers; inserting
+        /// one in the middle shifts those after it.
+        /// </summary>
+        Refprop8, Refprop7, Refprop8GARREREN, Refprop9, Refprop9GARREREN, Refprop91, Refprop91GARREREN
+    }
+}

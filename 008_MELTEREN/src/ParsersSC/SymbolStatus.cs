@@ -1,0 +1,11 @@
+namespace MELTEREN.ParsersSC
+{
+    /// <summary>
+    /// Result of looking up a symbol while parsing.
+    /// </summary>
+    public enum SymbolStatus
+    {
+        OK,
+        UndefinedSymbol,
+    }
+}
