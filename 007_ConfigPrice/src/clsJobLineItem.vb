@@ -27,7 +27,7 @@ Public Class clsJobLineItem
     Private mvarLongCodestring As String                    ' local copy
     Private mvarstrDatabasePath As String                   ' local copy
     Private mvarBlower As New LannoTix.clsBlower              'local copy
-    Private mvarFan As New LannoTix.clsDDFan                  'local copy
+    Private mvarFan As New LannoTix.DuctFanSelector                  'local copy
     Private mvarDrawings As New PribeVo.clsDXFData 'local copy
 
     Public Property DatabasePath() As String
@@ -284,7 +284,7 @@ Public Class clsJobLineItem
     End Get
   End Property
 
-  Public ReadOnly Property DDFan() As LannoTix.clsDDFan
+  Public ReadOnly Property DDFan() As LannoTix.DuctFanSelector
     'local copy
     Get
       DDFan = mvarFan
@@ -1057,7 +1057,7 @@ Public Class clsJobLineItem
             ' and the coils are refreshed below.
             If UnitSize > 0 Then
 
-              Dim b As LannoTix.clsDDFan
+              Dim b As LannoTix.DuctFanSelector
               b = mvarFan
 
               b.UnitType = UnitType

@@ -272,8 +272,8 @@ Partial Public Class dlgConfigurator
         ' starting "ABC", the files tried in order are "ABC Capacities.pdf", "ABC DX
         ' Capacities.pdf" and then "ABC R22 DX Capacities.pdf" or "ABC R410 DX Capacities.pdf".
         ' The message shows only when all three fail.
-        If Not ModCommonTasks.LaunchPDF(Left(txtCodestring.Text, 3) & " Capacities.pdf") Then
-            If Not ModCommonTasks.LaunchPDF(Left(txtCodestring.Text, 3) & " DX Capacities.pdf") Then
+        If Not ModCommonTasks.LaunchPDF(Strings.Left(txtCodestring.Text, 3) & " Capacities.pdf") Then
+            If Not ModCommonTasks.LaunchPDF(Strings.Left(txtCodestring.Text, 3) & " DX Capacities.pdf") Then
                 Dim sngSuctionTemp As String = ""
                 ' "22" is tested first, so a description containing both numbers picks 22. If
                 ' neither number appears, the last name becomes "ABC R DX Capacities.pdf".
@@ -282,7 +282,7 @@ Partial Public Class dlgConfigurator
                 ElseIf InStr(txtCoil1Description.Text, "410") > 0 Then
                     sngSuctionTemp = "410"
                 End If
-                If Not ModCommonTasks.LaunchPDF(Left(txtCodestring.Text, 3) & " R" & sngSuctionTemp & " DX Capacities.pdf") Then
+                If Not ModCommonTasks.LaunchPDF(Strings.Left(txtCodestring.Text, 3) & " R" & sngSuctionTemp & " DX Capacities.pdf") Then
                     ModCommonTasks.MyMsgBox("No Data Available for this Unit Type.", MsgBoxStyle.OkOnly, Nothing)
                 End If
             End If

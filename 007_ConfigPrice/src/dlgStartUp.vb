@@ -61,7 +61,7 @@ Public Class dlgStartUp
         If (giProductMask And 256) = 256 Then
             If (e.KeyCode = System.Windows.Forms.Keys.F2) Then
                 Dim sMsg As String = ""
-                Dim v As New LannoTix.clsMAFan
+                Dim v As New LannoTix.FanSelector
                 Dim sModelCode As String
                 Dim sInputACFM As String
                 Dim sInputAlt As String

@@ -22,6 +22,10 @@ Friend Class frmMain
 
     <STAThread()>
     Public Shared Sub Main()
+        Application.EnableVisualStyles()
+        ' The database version gate and the version globals come before the main form loads.
+        ModMain.MainStartup()
+        Application.Run(My.Forms.frmMain)
     End Sub
 
     Private Sub frmMain_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
@@ -34,7 +38,7 @@ Friend Class frmMain
     Private Function NotOnScreens() As Boolean
         Dim lx As Integer = Me.Left
         Dim ly As Integer = Me.Top
-        Dim scrArr() As Screen = Screen.AllScreens
+        Dim scrArr() As Screen = System.Windows.Forms.Screen.AllScreens
         Dim rctSCR As Rectangle
         For Each scr As Screen In scrArr
             rctSCR = scr.WorkingArea

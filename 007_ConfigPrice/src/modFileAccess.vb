@@ -8,7 +8,7 @@ Imports LannoTix
 Imports PribeVo
 Imports Infragistics.Win.UltraWinGrid
 
-Module ModFileAccess
+Public Module ModFileAccess
     'Configuration file information
     Private Const DefaultKey As String = "Magic Torbera"
     Private iRowCounter As Short

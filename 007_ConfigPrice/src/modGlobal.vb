@@ -193,12 +193,12 @@ Module modGlobal
     Public Const ICON_HEATTYPE_ELECTRIC_ECM As String = "ELECTRIC.ico"
 
     ''' <summary>
-    ''' Chr(176) uses the current ANSI code page. Under Windows-1252 it gives the degree sign.
+    ''' ChrW(176) is the degree sign.
     ''' </summary>
-    Public Const COOLLABEL_EWT As String = "Entering Water Temp (" & Chr(176) & "F):"
-    Public Const COOLLABEL_SCT As String = "Saturated Cond Temp (" & Chr(176) & "F):"
+    Public Const COOLLABEL_EWT As String = "Entering Water Temp (" & ChrW(176) & "F):"
+    Public Const COOLLABEL_SCT As String = "Saturated Cond Temp (" & ChrW(176) & "F):"
     Public Const COOLLABEL_GPM As String = "Flow Rate GPM (gallons/min):"
-    Public Const COOLLABEL_SAT As String = "Saturated Evap Temp (" & Chr(176) & "F):"
+    Public Const COOLLABEL_SAT As String = "Saturated Evap Temp (" & ChrW(176) & "F):"
     Public Const LABEL_APD As String = "APD (in w.g.):"
     ''' <summary>
     ''' Shown in place of LABEL_APD for a valve package, where the field holds a Cv instead of an
@@ -211,7 +211,7 @@ Module modGlobal
 
     Public Const HEATLABEL_ROWS As String = "Rows:"
     Public Const HEATLABEL_VOLTAGE As String = "Voltage:"
-    Public Const HEATLABEL_EWT As String = "Entering Water Temp (" & Chr(176) & "F):"
+    Public Const HEATLABEL_EWT As String = "Entering Water Temp (" & ChrW(176) & "F):"
     Public Const HEATLABEL_KW As String = "KW:"
     Public Const HEATLABEL_GPM As String = "Flow Rate GPM (gallons/min):"
     Public Const HEATLABEL_PRESSURE As String = "Steam Pressure (psig):"
