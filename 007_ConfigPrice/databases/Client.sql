@@ -1,0 +1,21 @@
+-- Client.mdb: customers and their addresses (schema only; the program fills it).
+CREATE TABLE [Address] (
+  [ID] INTEGER PRIMARY KEY AUTOINCREMENT,
+  [Street1] VARCHAR(50) COLLATE NOCASE,
+  [Street2] VARCHAR(50) COLLATE NOCASE,
+  [City] VARCHAR(50) COLLATE NOCASE,
+  [State] VARCHAR(10) COLLATE NOCASE,
+  [ZipCode] VARCHAR(10) COLLATE NOCASE
+);
+CREATE TABLE [Client] (
+  [ID] INTEGER PRIMARY KEY AUTOINCREMENT,
+  [Name] VARCHAR(50) COLLATE NOCASE,
+  [Phone] VARCHAR(50) COLLATE NOCASE,
+  [Fax] VARCHAR(50) COLLATE NOCASE,
+  [MailingAddress] INT,
+  [BillingAddress] INT,
+  [ContactPerson] VARCHAR(50) COLLATE NOCASE,
+  [AccountCode] VARCHAR(50) COLLATE NOCASE,
+  [EMail] VARCHAR(50) COLLATE NOCASE,
+  [Comments] VARCHAR(50) COLLATE NOCASE
+);
