@@ -1,4 +1,3 @@
-using MELTEREN.MIDATIA;
 using System;
 using System.Runtime.InteropServices;
 

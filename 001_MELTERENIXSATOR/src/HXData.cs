@@ -4,7 +4,6 @@ using System.Xml.Serialization;
 using MELTEREN.Geometry;
 using System.Collections.Generic;
 using MELTEREN.Units;
-using MELTEREN.Verification;
 
 namespace MELTEREN.IXSATOR
 {
@@ -506,7 +505,7 @@ namespace MELTEREN.IXSATOR
 			// Velocities are recomputed from the new dimensions unless face velocity is the given
 			// input.
 			if (this.AirSideData.FlowConfiguration.AirFlowRateType !=
-				AirFlowField.FaceVelocity)
+				AirFlowRateType.UseVelocities)
 			{
 				this.AirSideData.UpdateVelocities(this.AirSideDimensions);
 			}
@@ -519,7 +518,7 @@ namespace MELTEREN.IXSATOR
 				case HeatExchangerType.TubeFin:
 				case HeatExchangerType.WireFinTube:
 					{
-						if (this.FlowData.InletTubeFlowType == HXInletTubeFlowType.IndividualTubeInlets)
+						if (this.FlowData.InletTubeFlowType == HXInletTubeFlowType.IndividualTubes)
 						{
 							HXStreams.SetTotalInletMassflowRate(this.InletStreams, totalMassFlowRate);
 						}
@@ -549,7 +548,7 @@ namespace MELTEREN.IXSATOR
 				case HeatExchangerType.TubeFin:
 				case HeatExchangerType.WireFinTube:
 					{
-						if (this.FlowData.InletTubeFlowType == HXInletTubeFlowType.IndividualTubeInlets)
+						if (this.FlowData.InletTubeFlowType == HXInletTubeFlowType.IndividualTubes)
 						{
 							HXStreams.SetTotalStreamCondition(this.InletStreams, fluidState, param1, param2, param3,
 								totalMassFlowRate);
@@ -607,7 +606,7 @@ namespace MELTEREN.IXSATOR
 			this.AirSideData.SetAirSideData(TinAir, Wair, ra);
 			
 			if (this.AirSideData.FlowConfiguration.AirFlowRateType !=
-				AirFlowField.FaceVelocity)
+				AirFlowRateType.UseVelocities)
 			{
 				this.AirSideData.UpdateVelocities(this.AirSideDimensions);
 			}
@@ -644,7 +643,7 @@ namespace MELTEREN.IXSATOR
 			this.AirSideData.SetAirSideData(TinAir, Wair, ra);
 
 			if (this.AirSideData.FlowConfiguration.AirFlowRateType !=
-				AirFlowField.FaceVelocity)
+				AirFlowRateType.UseVelocities)
 			{
 				this.AirSideData.UpdateVelocities(this.AirSideDimensions);
 			}
@@ -677,7 +676,7 @@ namespace MELTEREN.IXSATOR
 			this.AirSideData.SetAirSideData(TinAir, Wair, ra);
 
 			if (this.AirSideData.FlowConfiguration.AirFlowRateType !=
-				AirFlowField.FaceVelocity)
+				AirFlowRateType.UseVelocities)
 			{
 				this.AirSideData.UpdateVelocities(this.AirSideDimensions);
 			}
@@ -707,7 +706,7 @@ namespace MELTEREN.IXSATOR
 			this.AirSideData.SetAirSideData(TinAir, Wair, ra);
 
 			if (this.AirSideData.FlowConfiguration.AirFlowRateType !=
-				AirFlowField.FaceVelocity)
+				AirFlowRateType.UseVelocities)
 			{
 				this.AirSideData.UpdateVelocities(this.AirSideDimensions);
 			}
@@ -900,7 +899,7 @@ namespace MELTEREN.IXSATOR
 						// When there are no inlets, a fixed placeholder state is returned instead
 						// of null.
 						inState = (HXStreamState) this.InletStreams[0].StreamState.Clone();
-						if (this.FlowData.InletTubeFlowType == HXInletTubeFlowType.IndividualTubeInlets)
+						if (this.FlowData.InletTubeFlowType == HXInletTubeFlowType.IndividualTubes)
 						{
 							inState.MassFlowRate = HXStreams.GetTotalMassflowRate(this.InletStreams);
 						}
@@ -998,7 +997,7 @@ namespace MELTEREN.IXSATOR
 						break;
 					case HeatExchangerType.MicroChannel:
 					case HeatExchangerType.MicroChannelSerpentine:
-						if (this.MicrochannelGeometryData.TubeConfiguration == HXMCTubeConfiguration.ParallelVertical)
+						if (this.MicrochannelGeometryData.TubeConfiguration == HXMCTubeConfiguration.StandardBanks)
 						{
 							totalTubes = this.MicrochannelGeometryData.NTubesPerBank *
 							             this.MicrochannelGeometryData.NBanks;
@@ -1035,7 +1034,7 @@ namespace MELTEREN.IXSATOR
 					break;
 				case HeatExchangerType.MicroChannel:
 				case HeatExchangerType.MicroChannelSerpentine:
-					if (this.MicrochannelGeometryData.TubeConfiguration == HXMCTubeConfiguration.ParallelVertical)
+					if (this.MicrochannelGeometryData.TubeConfiguration == HXMCTubeConfiguration.StandardBanks)
 					{
 						// The face height counts nRows+1 fin gaps when fins extend past the outer
 						// tubes, and nRows-1 otherwise. Example: 10 tubes at 10 mm pitch with 2 mm
@@ -1076,7 +1075,7 @@ namespace MELTEREN.IXSATOR
 					break;
 				case HeatExchangerType.MicroChannel:
 				case HeatExchangerType.MicroChannelSerpentine:
-					if (this.MicrochannelGeometryData.TubeConfiguration == HXMCTubeConfiguration.ParallelVertical)
+					if (this.MicrochannelGeometryData.TubeConfiguration == HXMCTubeConfiguration.StandardBanks)
 					{
 						int rows = this.mFinData.MCSHasExtendedFins == 1 ? nRows + 1 : nRows - 1;
 						double finToFinSpace = this.MicrochannelGeometryData.TubeVerticalSpacing -
@@ -1169,7 +1168,7 @@ namespace MELTEREN.IXSATOR
 					break;
 				case HeatExchangerType.MicroChannel:
 				case HeatExchangerType.MicroChannelSerpentine:
-					if (this.MicrochannelGeometryData.TubeConfiguration == HXMCTubeConfiguration.ParallelVertical)
+					if (this.MicrochannelGeometryData.TubeConfiguration == HXMCTubeConfiguration.StandardBanks)
 					{
 						// A single bank is just one tube wide. Each further bank adds one bank
 						// spacing.
@@ -1351,7 +1350,7 @@ namespace MELTEREN.IXSATOR
 						break;
 					case HeatExchangerType.MicroChannel :
 					case HeatExchangerType.MicroChannelSerpentine :
-						if (this.MicrochannelGeometryData.TubeConfiguration == HXMCTubeConfiguration.ParallelVertical)
+						if (this.MicrochannelGeometryData.TubeConfiguration == HXMCTubeConfiguration.StandardBanks)
 						{
 							airDimensions = new HXAirSideDimensions(this.MicrochannelGeometryData.NTubesPerBank, this.MicrochannelGeometryData.NSegments, this.MicrochannelGeometryData.TubeLength, this.MicrochannelGeometryData.TubeVerticalSpacing, this.GetCoilFaceArea());
 						}
@@ -1470,7 +1469,7 @@ namespace MELTEREN.IXSATOR
 						if (hdr.DownStreamTubes.Count > 0 && hdr.UpStreamTubes.Count <= 0)
 						{
 							double mTube = hdr.StreamState.MassFlowRate/hdr.DownStreamTubes.Count;
-							HXTubeDirection dir = hdr.HeaderPosition == HXHeaderPositionType.Left
+							HXTubeDirection dir = hdr.HeaderPosition == HXHeaderPosition.Foreground
 								? HXTubeDirection.InScreen
 								: HXTubeDirection.OutScreen;
 							foreach (int tb in hdr.DownStreamTubes)
@@ -1493,7 +1492,7 @@ namespace MELTEREN.IXSATOR
 					case HXTubeEndHeaderType.Outlet:
 						if (hdr.DownStreamTubes.Count <= 0 && hdr.UpStreamTubes.Count > 0)
 						{
-							HXTubeDirection dir = hdr.HeaderPosition == HXHeaderPositionType.Left
+							HXTubeDirection dir = hdr.HeaderPosition == HXHeaderPosition.Foreground
 								? HXTubeDirection.InScreen
 								: HXTubeDirection.OutScreen;
 							foreach (int tb in hdr.UpStreamTubes)
@@ -1687,7 +1686,7 @@ namespace MELTEREN.IXSATOR
 							double mTube = hdr.StreamState.MassFlowRate/hdr.DownStreamTubes.Count;
 							// Headers on the left feed tubes in the InScreen direction. Headers on
 							// any other position feed tubes in the OutScreen direction.
-							HXTubeDirection dir = hdr.HeaderPosition == HXHeaderPositionType.Left
+							HXTubeDirection dir = hdr.HeaderPosition == HXHeaderPosition.Foreground
 								? HXTubeDirection.InScreen
 								: HXTubeDirection.OutScreen;
 							foreach (int tb in hdr.DownStreamTubes)
@@ -1713,7 +1712,7 @@ namespace MELTEREN.IXSATOR
 					case HXTubeEndHeaderType.Outlet:
 						if (hdr.UpStreamTubes.Count > 0 && hdr.DownStreamTubes.Count <= 0)
 						{
-							HXTubeDirection dir = hdr.HeaderPosition == HXHeaderPositionType.Left
+							HXTubeDirection dir = hdr.HeaderPosition == HXHeaderPosition.Foreground
 								? HXTubeDirection.InScreen
 								: HXTubeDirection.OutScreen;
 							foreach (int tb in hdr.UpStreamTubes)

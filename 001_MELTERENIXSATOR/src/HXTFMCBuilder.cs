@@ -351,7 +351,7 @@ namespace MELTEREN.IXSATOR
         public static bool BuildMCParallelFlow(bool inletAtTop, HXTubeDirection firstPass, HXData hxData, int[] tubesPerPass, ref string errMsg)
         {
             if (hxData == null || tubesPerPass == null) return false;
-            if (hxData.HXType != HeatExchangerType.MicroChannel || hxData.MicrochannelGeometryData.FlowType != MicrochannelFlowType.Parallel)
+            if (hxData.HXType != HeatExchangerType.MicroChannel || hxData.MicrochannelGeometryData.FlowType != (int)MCFlowType.ParallelFlow)
             {
                 errMsg = "Invalid coil type specified as input";
                 return false;
@@ -488,7 +488,7 @@ namespace MELTEREN.IXSATOR
                 errmsg = "Circuitry generation not valid for this type of Heat Exchanger.";
                 return false;
             }
-            if (direction == HXTubeDirection.None)
+            if (direction == HXTubeDirection.Unknown)
             {
                 errmsg = "Invalid tube direction for this type of configuration.";
                 return false;
@@ -558,7 +558,7 @@ namespace MELTEREN.IXSATOR
         /// <returns></returns>
         public static bool GenerateFullCounterFlowPattern(HXData hxData, int[] tubesPerCircuit, int[] inletAtBottom, ref string errmsg)
         {
-            if ((hxData.HXType != HeatExchangerType.TubeFin && hxData.HXType != HeatExchangerType.WireFinTube) || hxData.TubeFinGeometryData.Configuration == TubeArrangement.Staggered2)
+            if ((hxData.HXType != HeatExchangerType.TubeFin && hxData.HXType != HeatExchangerType.WireFinTube) || hxData.TubeFinGeometryData.Configuration == (int)TubeConfiguration.StaggeredConvergentAlternatingRows)
             {
                 errmsg = "Circuitry generation not valid for this tube configuration.";
                 return false;
@@ -830,7 +830,7 @@ namespace MELTEREN.IXSATOR
             HXTubeDirection firstPassDirection, ref string errMsg)
         {
             if (hxData == null) return false;
-            if (hxData.HXType != HeatExchangerType.MicroChannelSerpentine || hxData.MicrochannelGeometryData.FlowType != MicrochannelFlowType.Serpentine)
+            if (hxData.HXType != HeatExchangerType.MicroChannelSerpentine || hxData.MicrochannelGeometryData.FlowType != (int)MCFlowType.Serpentine)
             {
                 errMsg = "Invalid coil type specified as input";
                 return false;
@@ -848,7 +848,7 @@ namespace MELTEREN.IXSATOR
         public static bool BuildMCSerpentine(bool inletAtTop, HXTubeDirection firstPass, HXData hxData, ref string errMsg)
         {
             if (hxData == null) return false;
-            if (hxData.HXType != HeatExchangerType.MicroChannelSerpentine || hxData.MicrochannelGeometryData.FlowType != MicrochannelFlowType.Serpentine)
+            if (hxData.HXType != HeatExchangerType.MicroChannelSerpentine || hxData.MicrochannelGeometryData.FlowType != (int)MCFlowType.Serpentine)
             {
                 errMsg = "Invalid coil type specified as input";
                 return false;

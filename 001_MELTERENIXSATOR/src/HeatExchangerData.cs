@@ -1,7 +1,6 @@
 using System;
 using System.Diagnostics;
 using System.Collections.Generic;
-using MELTEREN.MIDATIA;
 
 namespace MELTEREN.IXSATOR
 {

@@ -170,7 +170,10 @@ namespace MELTEREN.IXSATOR
     {
         UseVelocities,
         UseFixedValue,
-        UseFanCurves
+        UseFanCurves,
+        // Other spellings callers use: user-specified velocities, and a fixed flow rate at the inlet air density
+        UseUserSpecified = UseVelocities,
+        InletDensity = UseFixedValue
     }
 
     /// <summary>
@@ -188,8 +191,9 @@ namespace MELTEREN.IXSATOR
         PercentDifferenceTopBottom,
         PercentDifferenceBottomTop,
         // If this gives you problems, just change it to some other big enough number
-        User1DTopBottomPolynomial = 16         // This number specifies how many anchor points can be specified
+        User1DTopBottomPolynomial = 16,        // This number specifies how many anchor points can be specified
         // for the velocity distribution. It must be a power of 2.
+        Uniform = UniformVelocities
     }
 
     /// <summary>
@@ -293,6 +297,12 @@ namespace MELTEREN.IXSATOR
         WavySmoothLouvered = 8,
         BareTubes = 9,
         SpineFin = 10,
+        // Other spellings the code uses for the fin types above
+        Plain = FlatPlateFins, PlainFinOrPerforated = FlatPlateFins, Louver = Louvered, LouveredPlate = Louvered,
+        Slit = SlitFin, SlitFins = SlitFin, Wavy = WavyHerringbone, HerringBoneWavy = WavyHerringbone,
+        WavySmoothlouvered = WavySmoothLouvered, ConvexLouver = WavySmoothLouvered, BareTube = BareTubes,
+        // Fin types with no counterpart above
+        PlainWaveAxial = 11, PlainWaveLateral = 12, BrazedLouveredPlate = 13,
     }
 
     /// <summary>
@@ -311,7 +321,12 @@ namespace MELTEREN.IXSATOR
         PressureEnthalpy = 6,
 
         // for zeotropic mixtures
-        SaturatedTActualT = 7
+        SaturatedTActualT = 7,
+
+        // Other spellings callers use: pressure and temperature, pressure and quality, temperature and quality
+        T = SinglePhasePT,
+        Quality = SaturatedPx,
+        TQuality = SaturatedTx
     }
 
     /// <summary>

@@ -197,13 +197,13 @@ namespace MELTEREN.IXSATOR
 			switch(CorrelationInputType)
 			{
 				case CorrelationPolynomialInputType.Velocity :
-					if(Units == UnitSystem.English) inputXSIUnits = UnitConverter.Velocity(inputXSIUnits, VelocityUnits.MetersSecond, VelocityUnits.FeetSecond) ;
+					if(Units == UnitSystem.English) inputXSIUnits = UnitConverter.Velocity(inputXSIUnits, VelocityUnits.MeterPerSecond, VelocityUnits.FtPerSecond) ;
 					break ;
 				case CorrelationPolynomialInputType.MassflowRate :
-					if(Units == UnitSystem.English) inputXSIUnits = UnitConverter.MassFlowRate(inputXSIUnits, MassFlowRateUnits.kilogramsecond, MassFlowRateUnits.poundsmasssecond) ;
+					if(Units == UnitSystem.English) inputXSIUnits = UnitConverter.MassFlowRate(inputXSIUnits, MassFlowRateUnits.KgPerSecond, MassFlowRateUnits.LbmPerSecond) ;
 					break ;
 				case CorrelationPolynomialInputType.MassFlux :
-					if(Units == UnitSystem.English) inputXSIUnits = UnitConverter.MassFlux(inputXSIUnits, MassFluxUnits.kilogramsecondmetersqared, MassFluxUnits.poundssecondfeetsquared) ;
+					if(Units == UnitSystem.English) inputXSIUnits = UnitConverter.MassFlux(inputXSIUnits, MassFluxUnits.KgPerm2Second, MassFluxUnits.LbmPerft2Second) ;
 					break ;
 			}
 			return inputXSIUnits ;
@@ -214,7 +214,7 @@ namespace MELTEREN.IXSATOR
 			if(mPT == null) return 0.0D ;
 			double factor = 1.0 ;
 			// Multiplying the English-unit result by this factor gives the value in W/m2K.
-			if(Units == UnitSystem.English) factor = UnitConverter.HeatTransferCoefficient( 1.0, HeatTransferCoefficientUnits.BTUPerHourSquarefootDegreeFarenheit, HeatTransferCoefficientUnits.WattsPerSquareMeterDegreeKelvin) ;
+			if(Units == UnitSystem.English) factor = UnitConverter.HeatTransferCoefficient( 1.0, HeatTransferCoefficientUnits.Btuperhrft2Fahrenheit, HeatTransferCoefficientUnits.Wattperm2Kelvin) ;
 			// The range check below runs on the converted value, so MinLimit and MaxLimit are in
 			// the correlation's own units and not in SI.
 			inputXSIUnits = ConvertInputUnits(inputXSIUnits) ;
@@ -248,10 +248,10 @@ namespace MELTEREN.IXSATOR
 			double velocityFactor = 1.0 ;
 			if(Units == UnitSystem.English) 
 			{
-				factor = UnitConverter.HeatTransferCoefficient( 1.0, HeatTransferCoefficientUnits.BTUPerHourSquarefootDegreeFarenheit, HeatTransferCoefficientUnits.WattsPerSquareMeterDegreeKelvin) ;
+				factor = UnitConverter.HeatTransferCoefficient( 1.0, HeatTransferCoefficientUnits.Btuperhrft2Fahrenheit, HeatTransferCoefficientUnits.Wattperm2Kelvin) ;
 				// The value converted at 1.0 is used as a linear scale factor for every element,
 				// which relies on the velocity conversion having no offset.
-				velocityFactor = UnitConverter.Velocity(1.0, VelocityUnits.MetersSecond, VelocityUnits.FeetSecond) ;
+				velocityFactor = UnitConverter.Velocity(1.0, VelocityUnits.MeterPerSecond, VelocityUnits.FtPerSecond) ;
 			}
 			for(int i=velocitySI.GetLowerBound(0) ;i<=velocitySI.GetUpperBound(0) ;i++)
 			{
@@ -268,7 +268,7 @@ namespace MELTEREN.IXSATOR
 			if(mPT == null) return 0.0D ;
 			double factor = 1.0 ;
 			// An English-unit result is in psi and is scaled to pascals.
-			if(Units == UnitSystem.English) factor = UnitConverter.Pressure(1, PressureUnits.psi, PressureUnits.pascals) ;
+			if(Units == UnitSystem.English) factor = UnitConverter.Pressure(1, PressureUnits.Psi, PressureUnits.Pascal) ;
 			inputXSIUnits = ConvertInputUnits(inputXSIUnits) ;
 			
 			string mess ;

@@ -1,5 +1,4 @@
 using System;
-using MELTEREN.IXSATOR.TubeBanks;
 
 namespace MELTEREN.IXSATOR.Correlations
 {
@@ -45,7 +44,7 @@ namespace MELTEREN.IXSATOR.Correlations
 
             // Xma scales the average velocity up to the velocity in the narrowest gap, which for
             // staggered banks may be the diagonal gap rather than the transverse one.
-            if (inputs.TubeConfiguration == (int)TubeConfigType.InLine)
+            if (inputs.TubeConfiguration == (int)TubeConfiguration.Inline)
             {
                 Xma = S1 / (S1 - Dto);
             }
@@ -76,7 +75,7 @@ namespace MELTEREN.IXSATOR.Correlations
             double Wm = (T - 1) / (W - 1);
             double WdT = T / W;
             double LnrgFC = 0;
-            if (inputs.TubeConfiguration == (int)TubeConfigType.InLine)
+            if (inputs.TubeConfiguration == (int)TubeConfiguration.Inline)
             {
                 // Both fits take log10 of the Reynolds number, so Rec must be greater than 1 or
                 // the fits get a zero or negative argument.
@@ -300,7 +299,7 @@ namespace MELTEREN.IXSATOR.Correlations
             Stube = Math.PI * Do * Ltot;
             AreaF = BankHeight * Ltot;
 
-            if (TubeConfig == (int)TubeConfigType.InLine)
+            if (TubeConfig == (int)TubeConfiguration.Inline)
             {
                 // Free area between tubes, less the area blocked by fin edges across each gap.
                 Smin_tube = (float)Rows * Ltot * (S1 - Do);
@@ -338,11 +337,11 @@ namespace MELTEREN.IXSATOR.Correlations
                     ADP_Tube = f_Tube * Stube_tot / Smin_tube * Math.Pow(PhiAir, 2) / (2 * DensAIR);
                     ADPtot = ADP_Fin + ADP_Tube;
                     // In-line plain-fin banks are scaled to 70% of the combined result.
-                    if (TubeConfig == (int)TubeConfigType.InLine)
+                    if (TubeConfig == (int)TubeConfiguration.Inline)
                         ADPtot = 0.7 * ADPtot;
                     break;
                 case FinType.WavyHerringbone:
-                    if (TubeConfig == (int)TubeConfigType.InLine)
+                    if (TubeConfig == (int)TubeConfiguration.Inline)
                     {
                         f_Tube = 4.0 / Math.PI * (0.25 + 0.118 * Math.Pow(Re, -0.16) / Math.Pow(S1 / Do - 1, 1.08)) * (S1 / Do - 1);
                         f_Fin = 0.571 * Math.Pow(Re, -0.601) * Math.Pow(Fs / Do, -0.82);
@@ -503,7 +502,7 @@ namespace MELTEREN.IXSATOR.Correlations
             Sfin = 2f * TubeLayers * (BankDepth * BankHeight - (float)TotalTubes * Sflat_plate);
             AreaF = BankHeight * Ltot;
 
-            if (TubeConfig == (int)TubeConfigType.InLine)
+            if (TubeConfig == (int)TubeConfiguration.Inline)
             {
                 double Smin_tube = (float)Rows * Ltot * (S1 - Dto);
                 Smin_tot = Smin_tube - (float)Rows * TubeLayers * FT * (S1 - Dto);
@@ -585,7 +584,7 @@ namespace MELTEREN.IXSATOR.Correlations
             Sfin = 2f * TubeLayers * (BankDepth * BankHeight - (float)TotalTubes * Sflat_plate);
             AreaF = BankHeight * Ltot;
 
-            if (TubeConfig == (int)TubeConfigType.InLine)
+            if (TubeConfig == (int)TubeConfiguration.Inline)
             {
                 double Smin_tube = (float)Rows * Ltot * (S1 - Dto);
                 Smin_tot = Smin_tube - (float)Rows * TubeLayers * FT * (S1 - Dto);

@@ -53,10 +53,10 @@ namespace MELTEREN.IXSATOR.Correlations
 
             //Calc Phi
             double Do = inputs.TubeOD;
-            var inputTubeConfiguration = (TubeArrangementEnum)inputs.TubeConfiguration;
+            var inputTubeConfiguration = (TubeConfiguration)inputs.TubeConfiguration;
             switch (inputTubeConfiguration)
             {
-                case TubeArrangementEnum.Inline:
+                case TubeConfiguration.Inline:
                     // Inline banks: Phi = ST / (ST - Do) scales face velocity to the gap between
                     // tubes. For example, ST = 25 and Do = 10 gives 25 / 15 = 1.667.
                     Phi = ST / (ST - Do);
@@ -92,7 +92,7 @@ namespace MELTEREN.IXSATOR.Correlations
                     double HTC = 0;
                     switch (inputTubeConfiguration)
                     {
-                        case TubeArrangementEnum.Inline:
+                        case TubeConfiguration.Inline:
                             // Re between 100 and 1000 inclusive (and exactly 1000) reaches neither
                             // power-law branch and goes to the interpolation in the else branch.
                             if (Re < 100)
@@ -364,9 +364,9 @@ namespace MELTEREN.IXSATOR.Correlations
             double fs1;
             double fs2;
             double Afr;
-            switch ((TubeArrangementEnum)FinConfig)
+            switch ((TubeConfiguration)FinConfig)
             {
-                case TubeArrangementEnum.Inline:
+                case TubeConfiguration.Inline:
                     Afr = Rw * Bt * (VT - OD_t);
                     fs1 = Afr - Rw * FpNum * Ft * (VT - OD_t);
                     Ac = fs1;
@@ -481,9 +481,9 @@ namespace MELTEREN.IXSATOR.Correlations
             double fs1;
             double fs2;
             double Ac;
-            switch ((TubeArrangementEnum)FinConfig)
+            switch ((TubeConfiguration)FinConfig)
             {
-                case TubeArrangementEnum.Inline:
+                case TubeConfiguration.Inline:
                     Afr = Rw * Bt * (VT - OD_t);
                     fs1 = Afr - Rw * FpNum * Ft * (VT - OD_t);
                     Ac = fs1;
@@ -582,7 +582,7 @@ namespace MELTEREN.IXSATOR.Correlations
         /// <param name="inputVAir">Array of air velocities to be iterated through</param>
         /// <param name="outputHTC">Array of output values</param>
         /// <returns>None</returns>
-        [HXCorrelationEnum(typeof(TFAHTCCorrelations), (int)TFAHTCCorrelations.KimWebbPlainWavyHTC)]
+        [HXCorrelationEnum(typeof(TFAHTCCorrelations), (int)TFAHTCCorrelations.KimYounWebbPlainWavyFinHTC)]
         public static void KimWebbPlainWavyHTC(
             AirHTCDPInputs inputs,
             double[,] inputVAir,
@@ -626,9 +626,9 @@ namespace MELTEREN.IXSATOR.Correlations
             double fs1;
             double fs2;
             double Ac;
-            switch ((TubeArrangementEnum)FinConfig)
+            switch ((TubeConfiguration)FinConfig)
             {
-                case TubeArrangementEnum.Inline:
+                case TubeConfiguration.Inline:
                     Afr = nRows * Bt * (VT - OD_t);
                     fs1 = Afr - nRows * FpNum * Ft * (VT - OD_t);
                     Ac = fs1;
@@ -701,10 +701,10 @@ namespace MELTEREN.IXSATOR.Correlations
                                 _outputHTC = _k2 * Aw * Pr;
                             }
 
-                            var inputTubeConfiguration = (TubeArrangementEnum)inputs.TubeConfiguration;
+                            var inputTubeConfiguration = (TubeConfiguration)inputs.TubeConfiguration;
                             switch (inputTubeConfiguration)
                             {
-                                case TubeArrangementEnum.Inline:
+                                case TubeConfiguration.Inline:
                                     // Inline plain-fin banks take 70 percent of the staggered
                                     // value. The factor is applied after any row correction.
                                     _outputHTC *= .7;
@@ -718,9 +718,9 @@ namespace MELTEREN.IXSATOR.Correlations
 
                     break;
                 case FinType.WavyHerringbone:
-                    switch ((TubeArrangementEnum)inputs.TubeConfiguration)
+                    switch ((TubeConfiguration)inputs.TubeConfiguration)
                     {
-                        case TubeArrangementEnum.Inline:
+                        case TubeConfiguration.Inline:
                             for (int i = 1; i <= imax; i++)
                             {
                                 for (int j = 1; j <= jmax; j++)
@@ -843,7 +843,7 @@ namespace MELTEREN.IXSATOR.Correlations
         /// <param name="inputVAir">Array of air velocities to be iterated through</param>
         /// <param name="outputHTC">Array of output values</param>
         /// <returns>None</returns>
-        [HXCorrelationEnum(typeof(TFAHTCCorrelations), (int)TFAHTCCorrelations.MirthRamadhyaniWavyHerringboneHTC)]
+        [HXCorrelationEnum(typeof(TFAHTCCorrelations), (int)TFAHTCCorrelations.MirthRamadhyaniWavyHerringbone)]
         public static void MirthRamadhyaniWavyHerringboneHTC(
             AirHTCDPInputs airinputs,
             double[,] inputVAir,
@@ -934,7 +934,7 @@ namespace MELTEREN.IXSATOR.Correlations
         /// <param name="inputVAir">Array of air velocities to be iterated through</param>
         /// <param name="outputHTC">Array of output values</param>
         /// <returns>None</returns>
-        [HXCorrelationEnum(typeof(TFAHTCCorrelations), (int)TFAHTCCorrelations.WangFuChangWavyHerringboneHTC)]
+        [HXCorrelationEnum(typeof(TFAHTCCorrelations), (int)TFAHTCCorrelations.WangFuChangWavyHerringbone)]
         public static void WangFuChangWavyHerringboneHTC(
             AirHTCDPInputs inputs,
             double[,] inputVAir,
@@ -1035,7 +1035,7 @@ namespace MELTEREN.IXSATOR.Correlations
         /// <param name="inputVAir">Array of air velocities to be iterated through</param>
         /// <param name="outputHTC">Output array of air heat transfer coefficients</param>
         [HXACorrelationInputRange(ACorrelationInputs.FinType, "Fin Type", 3, 0d, SeverityLevel.Error, "Invalid fin type for this correlation.")]
-        [HXCorrelationEnum(typeof(TFAHTCCorrelations), (int)TFAHTCCorrelations.ChangWangLouverAirHTC)]
+        [HXCorrelationEnum(typeof(TFAHTCCorrelations), (int)TFAHTCCorrelations.ChangWangLouverFinHTC)]
         public static void ChangWangLouverAirHTC(
             AirHTCDPInputs inputs,
             double[,] inputVAir,
@@ -1049,7 +1049,7 @@ namespace MELTEREN.IXSATOR.Correlations
         /// <param name="inputVAir">Array of air velocities to be iterated through - note these are assumed to be U-Max values, not multiplied with beta</param>
         /// <param name="outputHTC">Output array of air heat transfer coefficients</param>
         [HXACorrelationInputRange(ACorrelationInputs.FinType, "Fin Type", 3, 0d, SeverityLevel.Error, "Invalid fin type for this correlation.")]
-        [HXCorrelationEnum(typeof(TFAHTCCorrelations), (int)TFAHTCCorrelations.ChangWangLouverAirHTC_uMax)]
+        [HXCorrelationEnum(typeof(TFAHTCCorrelations), (int)TFAHTCCorrelations.ChangWangLouverFinHTC_uMax)]
         public static void ChangWangLouverAirHTC_uMax(
             AirHTCDPInputs inputs,
             double[,] inputVAir,
@@ -1189,7 +1189,7 @@ namespace MELTEREN.IXSATOR.Correlations
         /// <param name="inVAir">Array of air velocities to be iterated through</param>
         /// <param name="outHTC">Array of output values</param>
         [HXACorrelationInputRange(ACorrelationInputs.FinType, "Fin Type", 0, 0d, SeverityLevel.Error, "Invalid fin type for this correlation.")]
-        [HXCorrelationEnum(typeof(TFAHTCCorrelations), (int)TFAHTCCorrelations.WangChiChangTFPlainHTC)]
+        [HXCorrelationEnum(typeof(TFAHTCCorrelations), (int)TFAHTCCorrelations.WangChiChangPlateFinHTC)]
         public static void WangChiChangTFPlainHTC(
             AirHTCDPInputs inputs,
             double[,] inVAir,

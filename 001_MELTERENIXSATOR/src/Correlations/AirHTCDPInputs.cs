@@ -29,7 +29,7 @@ namespace MELTEREN.IXSATOR.Correlations
 
 		public int TubeConfiguration;
 		/// <summary>
-		/// This holds an HXCalc.AirFlowHXConfigurations value as an int. Values not handled by a
+		/// This holds an HXWireFinAirConfiguration value as an int. Values not handled by a
 		/// correlation cause an ArgumentException.
 		/// </summary>
 		public int AirFlowHXConfiguration;

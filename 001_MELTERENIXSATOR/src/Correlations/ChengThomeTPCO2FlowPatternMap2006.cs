@@ -1,7 +1,5 @@
 using System;
 using MELTEREN.Common;
-using MELTEREN.IXSATOR.Steady_State;
-using MELTEREN.IXSATOR.Software;
 
 namespace MELTEREN.IXSATOR.Correlations
 {

@@ -1,8 +1,6 @@
 using System;
 using System.Collections;
 using System.Text;
-using MELTEREN.IXSATOR.Correlations.HTC;
-using MELTEREN.IXSATOR.Correlations.DP;
 using MELTEREN.HX;
 
 namespace MELTEREN.IXSATOR.Correlations
@@ -310,7 +308,7 @@ namespace MELTEREN.IXSATOR.Correlations
                 int temp_ref = 0;
                 foreach (HXHeader header in hxData.Headers)
                 {
-                    if (header.HeaderType == HeaderTypes.Inlet)
+                    if (header.HeaderType == HXTubeEndHeaderType.Inlet)
                     {
                         // The first inlet header's refrigerant stands for the whole coil.
                         temp_ref = header.StreamState.Refrigerant;
@@ -343,10 +341,10 @@ namespace MELTEREN.IXSATOR.Correlations
             retlist.Add((int)MCRTPHTCCorrelations.Dobson);
             retlist.Add((int)MCRTPHTCCorrelations.Traviss);
             lcetlist.Add((int)MCRTPHTCCorrelations.ShahEvap);
-            lcetlist.Add((int)MCRTPHTCCorrelations.JungRaderm);
+            lcetlist.Add((int)MCRTPHTCCorrelations.JungRadermacherHTC);
             lcetlist.Add((int)MCRTPHTCCorrelations.GungerWinterton);
             lcetlist.Add((int)MCRTPHTCCorrelations.Kandlikar);
-            lcetlist.Add((int)MCRTPHTCCorrelations.KandBalaEvap);
+            lcetlist.Add((int)MCRTPHTCCorrelations.KandlikarBalasubramanianEvapMCRTPHTC);
             // Average air temperature is compared with the refrigerant inlet temperature to tell
             // condenser from evaporator.
             double DAT = hxData.AirSideData.GetAverageTemperature();
@@ -355,7 +353,7 @@ namespace MELTEREN.IXSATOR.Correlations
             double Tref = 0;
             foreach (HXHeader header in hxData.Headers)
             {
-                if (header.HeaderType == HeaderTypes.Inlet)
+                if (header.HeaderType == HXTubeEndHeaderType.Inlet)
                 {
                     Tref = header.StreamState.DisplayTemperature;
                     break;
@@ -448,14 +446,14 @@ namespace MELTEREN.IXSATOR.Correlations
         {
             ArrayList result = new ArrayList();
             // Brazed louvered fins are treated the same as louvered plate fins.
-            if (hxData.FinData.FinType == (int)FinTypes.LouveredPlate || hxData.FinData.FinType == (int)FinTypes.BrazedLouveredPlate)
+            if (hxData.FinData.FinType == (int)FinType.LouveredPlate || hxData.FinData.FinType == (int)FinType.BrazedLouveredPlate)
             {
-                result.Add((int)MCAHTCCorrelations.Changwang_Louver);
-                result.Add((int)MCAHTCCorrelations.Kimbullard_Louver);
+                result.Add((int)MCAHTCCorrelations.ChangWangLouverHTC);
+                result.Add((int)MCAHTCCorrelations.KimBullardLouverHTC);
             }
-            else if (hxData.FinData.FinType == (int)FinTypes.Plain)
+            else if (hxData.FinData.FinType == (int)FinType.Plain)
             {
-                result.Add((int)MCAHTCCorrelations.Kayslondon);
+                result.Add((int)MCAHTCCorrelations.KaysLondonHTC);
             }
             return result;
         }
@@ -466,27 +464,27 @@ namespace MELTEREN.IXSATOR.Correlations
         private ArrayList CheckFinTypeTFAHTC(HXData hxData)
         {
             ArrayList result = new ArrayList();
-            if (hxData.FinData.FinType == (int)FinTypes.LouveredPlate || hxData.FinData.FinType == (int)FinTypes.BrazedLouveredPlate)
+            if (hxData.FinData.FinType == (int)FinType.LouveredPlate || hxData.FinData.FinType == (int)FinType.BrazedLouveredPlate)
             {
-                result.Add((int)TFAHTCCorrelations.ChangWang_Louver);
+                result.Add((int)TFAHTCCorrelations.ChangWangLouverFinHTC);
             }
-            else if (hxData.FinData.FinType == (int)FinTypes.Plain)
+            else if (hxData.FinData.FinType == (int)FinType.Plain)
             {
-                result.Add((int)TFAHTCCorrelations.KimYounWebb1);
-                result.Add((int)TFAHTCCorrelations.WangChiChang);
+                result.Add((int)TFAHTCCorrelations.KimYounWebbPlainWavyFinHTC);
+                result.Add((int)TFAHTCCorrelations.WangChiChangPlateFinHTC);
             }
-            else if (hxData.FinData.FinType == (int)FinTypes.PlainWaveAxial || hxData.FinData.FinType == (int)FinTypes.PlainWaveLateral)
+            else if (hxData.FinData.FinType == (int)FinType.PlainWaveAxial || hxData.FinData.FinType == (int)FinType.PlainWaveLateral)
             {
-                result.Add((int)TFAHTCCorrelations.KimYounWebb1);
-                result.Add((int)TFAHTCCorrelations.WangHwangLin);
+                result.Add((int)TFAHTCCorrelations.KimYounWebbPlainWavyFinHTC);
+                result.Add((int)TFAHTCCorrelations.WangHwangLinWavyHerringboneFinHTC);
             }
-            else if (hxData.FinData.FinType == (int)FinTypes.Slit)
+            else if (hxData.FinData.FinType == (int)FinType.Slit)
             {
-                result.Add((int)TFAHTCCorrelations.WangLee);
+                result.Add((int)TFAHTCCorrelations.WangLeeSlitFin);
             }
-            else if (hxData.FinData.FinType == (int)FinTypes.ConvexLouver)
+            else if (hxData.FinData.FinType == (int)FinType.ConvexLouver)
             {
-                result.Add((int)TFAHTCCorrelations.WangWangTsaiLu);
+                result.Add((int)TFAHTCCorrelations.WangTsaiLuWavySmoothLouveredFinHTC);
             }
             return result;
         }
@@ -496,14 +494,14 @@ namespace MELTEREN.IXSATOR.Correlations
         private ArrayList CheckFinTypeMCADP(HXData hxData)
         {
             ArrayList result = new ArrayList();
-            if (hxData.FinData.FinType == (int)FinTypes.LouveredPlate || hxData.FinData.FinType == (int)FinTypes.BrazedLouveredPlate)
+            if (hxData.FinData.FinType == (int)FinType.LouveredPlate || hxData.FinData.FinType == (int)FinType.BrazedLouveredPlate)
             {
-                result.Add((int)MCADPCorrelations.Changwang_Louver);
-                result.Add((int)MCADPCorrelations.Kimbullard_Louver);
+                result.Add((int)MCADPCorrelations.ChangWangLouverDP);
+                result.Add((int)MCADPCorrelations.KimBullardLouverDP);
             }
-            else if (hxData.FinData.FinType == (int)FinTypes.Plain)
+            else if (hxData.FinData.FinType == (int)FinType.Plain)
             {
-                result.Add((int)MCADPCorrelations.Kayslondon);
+                result.Add((int)MCADPCorrelations.KaysLondonDP);
             }
             return result;
         }
@@ -1135,7 +1133,7 @@ namespace MELTEREN.IXSATOR.Correlations
             int recommPoints = 0;
             StringBuilder sb = new StringBuilder();
             sb.Append("Kim Youn Webb Plain/Wavy Fin: ");
-            if (hxData.FinData.FinType == (int)FinTypes.Plain)
+            if (hxData.FinData.FinType == (int)FinType.Plain)
             {
                 // Coils with three or more columns use the wider plain-fin ranges.
                 if (hxData.TubeFinGeometryData.NColumns >= 3)
@@ -1200,7 +1198,7 @@ namespace MELTEREN.IXSATOR.Correlations
             {
                 // Non-inline (staggered) wavy layouts use the wide ranges; inline layouts use very
                 // narrow ones.
-                if (hxData.TubeFinGeometryData.Configuration != (int)TubeConfigurations.Inline)
+                if (hxData.TubeFinGeometryData.Configuration != (int)TubeConfiguration.Inline)
                 {
                     // Wavy-fin bounds use strict comparisons, so the bound values themselves count
                     // as in range, unlike the plain-fin checks above.
@@ -1362,12 +1360,12 @@ namespace MELTEREN.IXSATOR.Correlations
             // Friedel is in both lists, so it is a candidate whichever way the heat flows.
             ArrayList retlist = new ArrayList();
             ArrayList lcetlist = new ArrayList();
-            retlist.Add((int)TFRTPDPCorrelations.LockhartMartD);
-            retlist.Add((int)TFRTPDPCorrelations.FriedelDP);
-            lcetlist.Add((int)TFRTPDPCorrelations.FriedelDP);
-            lcetlist.Add((int)TFRTPDPCorrelations.JungRaderDP);
-            lcetlist.Add((int)TFRTPDPCorrelations.MullerSteinhagenHeck);
-            lcetlist.Add((int)TFRTPDPCorrelations.ThomeEvapDP);
+            retlist.Add((int)TFRTPDPCorrelations.LockhartMartinelliRTPDP);
+            retlist.Add((int)TFRTPDPCorrelations.FriedelRTPDP);
+            lcetlist.Add((int)TFRTPDPCorrelations.FriedelRTPDP);
+            lcetlist.Add((int)TFRTPDPCorrelations.JungRadermacherRTPDP);
+            lcetlist.Add((int)TFRTPDPCorrelations.MullerSteinhagenHeckRTPDP);
+            lcetlist.Add((int)TFRTPDPCorrelations.ThomeTPEvapFlowPatternMap2005DP);
             double DAT = hxData.AirSideData.GetAverageTemperature();
             // Tube-fin coils use the first inlet stream's temperature; an empty inlet list throws.
             double Tref = hxData.InletStreams[0].StreamState.DisplayTemperature;
@@ -1390,17 +1388,17 @@ namespace MELTEREN.IXSATOR.Correlations
         {
             ArrayList retlist = new ArrayList();
             ArrayList lcetlist = new ArrayList();
-            retlist.Add((int)MCRTPDPCorrelations.LockhartMartD);
-            retlist.Add((int)MCRTPDPCorrelations.FriedelDP);
-            lcetlist.Add((int)MCRTPDPCorrelations.FriedelDP);
-            lcetlist.Add((int)MCRTPDPCorrelations.JungRaderDP);
+            retlist.Add((int)MCRTPDPCorrelations.LockhartMartinelli);
+            retlist.Add((int)MCRTPDPCorrelations.Friedel);
+            lcetlist.Add((int)MCRTPDPCorrelations.Friedel);
+            lcetlist.Add((int)MCRTPDPCorrelations.JungRadermacherDP);
             double DAT = hxData.AirSideData.GetAverageTemperature();
             // Microchannel coils read the temperature from the first inlet header; with none, Tref
             // stays 0.
             double Tref = 0;
             foreach (HXHeader header in hxData.Headers)
             {
-                if (header.HeaderType == HeaderTypes.Inlet)
+                if (header.HeaderType == HXTubeEndHeaderType.Inlet)
                 {
                     Tref = header.StreamState.DisplayTemperature;
                     break;
@@ -1427,9 +1425,9 @@ namespace MELTEREN.IXSATOR.Correlations
             retlist.Add((int)TFRTPHTCCorrelations.Dobson);
             retlist.Add((int)TFRTPHTCCorrelations.Traviss);
             lcetlist.Add((int)TFRTPHTCCorrelations.ShahEvap);
-            lcetlist.Add((int)TFRTPHTCCorrelations.ThomeEvap);
-            lcetlist.Add((int)TFRTPHTCCorrelations.JungRaderm);
-            lcetlist.Add((int)TFRTPHTCCorrelations.GungerWinterton);
+            lcetlist.Add((int)TFRTPHTCCorrelations.ThomeTPEvapFlowPatternMap2005HTC);
+            lcetlist.Add((int)TFRTPHTCCorrelations.JungRadermacher);
+            lcetlist.Add((int)TFRTPHTCCorrelations.GungorWinterton);
             lcetlist.Add((int)TFRTPHTCCorrelations.Kandlikar);
             double DAT = hxData.AirSideData.GetAverageTemperature();
             // Uses the first inlet stream only, so coils with several inlets are judged by that
@@ -1457,18 +1455,18 @@ namespace MELTEREN.IXSATOR.Correlations
             {
                 RL[i] = new ArrayList();
             }
-            RL[(int)TFRTPDPCorrelations.FriedelDP].Add((int)Fluids.Refrigerant.R12);
-            RL[(int)TFRTPDPCorrelations.FriedelDP].Add((int)Fluids.Refrigerant.Water);
-            RL[(int)TFRTPDPCorrelations.JungRaderDP].Add((int)Fluids.Refrigerant.R12);
-            RL[(int)TFRTPDPCorrelations.JungRaderDP].Add((int)Fluids.Refrigerant.R22);
-            RL[(int)TFRTPDPCorrelations.JungRaderDP].Add((int)Fluids.Refrigerant.R114);
-            RL[(int)TFRTPDPCorrelations.JungRaderDP].Add((int)Fluids.Refrigerant.R152a);
-            RL[(int)TFRTPDPCorrelations.MullerSteinhagenHeck].Add((int)Fluids.Refrigerant.R134a);
-            RL[(int)TFRTPDPCorrelations.MullerSteinhagenHeck].Add((int)Fluids.Refrigerant.R32);
-            RL[(int)TFRTPDPCorrelations.MullerSteinhagenHeck].Add((int)Fluids.Refrigerant.R123);
-            RL[(int)TFRTPDPCorrelations.MullerSteinhagenHeck].Add((int)Fluids.Refrigerant.R125);
-            RL[(int)TFRTPDPCorrelations.ThomeEvapDP].Add((int)Fluids.Refrigerant.R22);
-            RL[(int)TFRTPDPCorrelations.ThomeEvapDP].Add((int)Fluids.Refrigerant.R410A);
+            RL[(int)TFRTPDPCorrelations.FriedelRTPDP].Add((int)Fluids.Refrigerant.R12);
+            RL[(int)TFRTPDPCorrelations.FriedelRTPDP].Add((int)Fluids.Refrigerant.Water);
+            RL[(int)TFRTPDPCorrelations.JungRadermacherRTPDP].Add((int)Fluids.Refrigerant.R12);
+            RL[(int)TFRTPDPCorrelations.JungRadermacherRTPDP].Add((int)Fluids.Refrigerant.R22);
+            RL[(int)TFRTPDPCorrelations.JungRadermacherRTPDP].Add((int)Fluids.Refrigerant.R114);
+            RL[(int)TFRTPDPCorrelations.JungRadermacherRTPDP].Add((int)Fluids.Refrigerant.R152a);
+            RL[(int)TFRTPDPCorrelations.MullerSteinhagenHeckRTPDP].Add((int)Fluids.Refrigerant.R134a);
+            RL[(int)TFRTPDPCorrelations.MullerSteinhagenHeckRTPDP].Add((int)Fluids.Refrigerant.R32);
+            RL[(int)TFRTPDPCorrelations.MullerSteinhagenHeckRTPDP].Add((int)Fluids.Refrigerant.R123);
+            RL[(int)TFRTPDPCorrelations.MullerSteinhagenHeckRTPDP].Add((int)Fluids.Refrigerant.R125);
+            RL[(int)TFRTPDPCorrelations.ThomeTPEvapFlowPatternMap2005DP].Add((int)Fluids.Refrigerant.R22);
+            RL[(int)TFRTPDPCorrelations.ThomeTPEvapFlowPatternMap2005DP].Add((int)Fluids.Refrigerant.R410A);
             // The returned list is always the codes 0 to 4 and does not depend on the table above
             // or on hxData.
             ArrayList ret = new ArrayList();
@@ -1502,17 +1500,17 @@ namespace MELTEREN.IXSATOR.Correlations
             RL[(int)TFRTPHTCCorrelations.Kandlikar].Add((int)Fluids.Refrigerant.R152a);
             RL[(int)TFRTPHTCCorrelations.Kandlikar].Add((int)Fluids.Refrigerant.Nitrogen);
             RL[(int)TFRTPHTCCorrelations.Kandlikar].Add((int)Fluids.Refrigerant.Neon);
-            RL[(int)TFRTPHTCCorrelations.JungRaderm].Add((int)Fluids.Refrigerant.R22);
-            RL[(int)TFRTPHTCCorrelations.JungRaderm].Add((int)Fluids.Refrigerant.R114);
+            RL[(int)TFRTPHTCCorrelations.JungRadermacher].Add((int)Fluids.Refrigerant.R22);
+            RL[(int)TFRTPHTCCorrelations.JungRadermacher].Add((int)Fluids.Refrigerant.R114);
             RL[(int)TFRTPHTCCorrelations.ShahEvap].Add((int)Fluids.Refrigerant.Water);
-            RL[(int)TFRTPHTCCorrelations.GungerWinterton].Add((int)Fluids.Refrigerant.Water);
-            RL[(int)TFRTPHTCCorrelations.GungerWinterton].Add((int)Fluids.Refrigerant.R11);
-            RL[(int)TFRTPHTCCorrelations.GungerWinterton].Add((int)Fluids.Refrigerant.R12);
-            RL[(int)TFRTPHTCCorrelations.GungerWinterton].Add((int)Fluids.Refrigerant.R22);
-            RL[(int)TFRTPHTCCorrelations.GungerWinterton].Add((int)Fluids.Refrigerant.R113);
-            RL[(int)TFRTPHTCCorrelations.GungerWinterton].Add((int)Fluids.Refrigerant.R114);
-            RL[(int)TFRTPHTCCorrelations.GungerWinterton].Add((int)Fluids.Refrigerant.Ethanol);
-            RL[(int)TFRTPHTCCorrelations.GungerWinterton].Add((int)Fluids.Refrigerant.EthyleneGlycol);
+            RL[(int)TFRTPHTCCorrelations.GungorWinterton].Add((int)Fluids.Refrigerant.Water);
+            RL[(int)TFRTPHTCCorrelations.GungorWinterton].Add((int)Fluids.Refrigerant.R11);
+            RL[(int)TFRTPHTCCorrelations.GungorWinterton].Add((int)Fluids.Refrigerant.R12);
+            RL[(int)TFRTPHTCCorrelations.GungorWinterton].Add((int)Fluids.Refrigerant.R22);
+            RL[(int)TFRTPHTCCorrelations.GungorWinterton].Add((int)Fluids.Refrigerant.R113);
+            RL[(int)TFRTPHTCCorrelations.GungorWinterton].Add((int)Fluids.Refrigerant.R114);
+            RL[(int)TFRTPHTCCorrelations.GungorWinterton].Add((int)Fluids.Refrigerant.Ethanol);
+            RL[(int)TFRTPHTCCorrelations.GungorWinterton].Add((int)Fluids.Refrigerant.EthyleneGlycol);
             RL[(int)TFRTPHTCCorrelations.Dobson].Add((int)Fluids.Refrigerant.R12);
             RL[(int)TFRTPHTCCorrelations.Dobson].Add((int)Fluids.Refrigerant.R22);
             RL[(int)TFRTPHTCCorrelations.Dobson].Add((int)Fluids.Refrigerant.R134a);
@@ -1528,8 +1526,8 @@ namespace MELTEREN.IXSATOR.Correlations
             RL[(int)TFRTPHTCCorrelations.Traviss].Add((int)Fluids.Refrigerant.R22);
             RL[(int)TFRTPHTCCorrelations.Traviss].Add((int)Fluids.Refrigerant.R134a);
             RL[(int)TFRTPHTCCorrelations.Traviss].Add((int)Fluids.Refrigerant.R410A);
-            RL[(int)TFRTPHTCCorrelations.ThomeEvap].Add((int)Fluids.Refrigerant.R410A);
-            RL[(int)TFRTPHTCCorrelations.ThomeEvap].Add((int)Fluids.Refrigerant.R22);
+            RL[(int)TFRTPHTCCorrelations.ThomeTPEvapFlowPatternMap2005HTC].Add((int)Fluids.Refrigerant.R410A);
+            RL[(int)TFRTPHTCCorrelations.ThomeTPEvapFlowPatternMap2005HTC].Add((int)Fluids.Refrigerant.R22);
             // Always returns codes 0 to 7 whatever the table or input holds.
             ArrayList ret = new ArrayList();
             for (int i = 0; i < 8; i++)
@@ -1721,7 +1719,7 @@ namespace MELTEREN.IXSATOR.Correlations
                 int temp_ref = 0;
                 foreach (HXHeader header in hxData.Headers)
                 {
-                    if (header.HeaderType == HeaderTypes.Inlet)
+                    if (header.HeaderType == HXTubeEndHeaderType.Inlet)
                     {
                         temp_ref = header.StreamState.Refrigerant;
                         break;
@@ -1797,7 +1795,7 @@ namespace MELTEREN.IXSATOR.Correlations
                 int temp_ref = 0;
                 foreach (HXHeader header in hxData.Headers)
                 {
-                    if (header.HeaderType == HeaderTypes.Inlet)
+                    if (header.HeaderType == HXTubeEndHeaderType.Inlet)
                     {
                         temp_ref = header.StreamState.Refrigerant;
                         break;
@@ -2043,7 +2041,7 @@ namespace MELTEREN.IXSATOR.Correlations
                 int temp_ref = 0;
                 foreach (HXHeader header in hxData.Headers)
                 {
-                    if (header.HeaderType == HeaderTypes.Inlet)
+                    if (header.HeaderType == HXTubeEndHeaderType.Inlet)
                     {
                         temp_ref = header.StreamState.Refrigerant;
                         break;
@@ -2130,7 +2128,7 @@ namespace MELTEREN.IXSATOR.Correlations
                 int temp_ref = 0;
                 foreach (HXHeader header in hxData.Headers)
                 {
-                    if (header.HeaderType == HeaderTypes.Inlet)
+                    if (header.HeaderType == HXTubeEndHeaderType.Inlet)
                     {
                         temp_ref = header.StreamState.Refrigerant;
                         break;
@@ -2273,7 +2271,7 @@ namespace MELTEREN.IXSATOR.Correlations
                 int temp_ref = 0;
                 foreach (HXHeader header in hxData.Headers)
                 {
-                    if (header.HeaderType == HeaderTypes.Inlet)
+                    if (header.HeaderType == HXTubeEndHeaderType.Inlet)
                     {
                         temp_ref = header.StreamState.Refrigerant;
                         break;
@@ -2411,7 +2409,7 @@ namespace MELTEREN.IXSATOR.Correlations
                 int temp_ref = 0;
                 foreach (HXHeader header in hxData.Headers)
                 {
-                    if (header.HeaderType == HeaderTypes.Inlet)
+                    if (header.HeaderType == HXTubeEndHeaderType.Inlet)
                     {
                         temp_ref = header.StreamState.Refrigerant;
                         break;
@@ -2520,7 +2518,7 @@ namespace MELTEREN.IXSATOR.Correlations
                 int temp_ref = 0;
                 foreach (HXHeader header in hxData.Headers)
                 {
-                    if (header.HeaderType == HeaderTypes.Inlet)
+                    if (header.HeaderType == HXTubeEndHeaderType.Inlet)
                     {
                         temp_ref = header.StreamState.Refrigerant;
                         break;
@@ -2636,7 +2634,7 @@ namespace MELTEREN.IXSATOR.Correlations
                 int temp_ref = 0;
                 foreach (HXHeader header in hxData.Headers)
                 {
-                    if (header.HeaderType == HeaderTypes.Inlet)
+                    if (header.HeaderType == HXTubeEndHeaderType.Inlet)
                     {
                         temp_ref = header.StreamState.Refrigerant;
                         break;
@@ -2745,7 +2743,7 @@ namespace MELTEREN.IXSATOR.Correlations
                 int temp_ref = 0;
                 foreach (HXHeader header in hxData.Headers)
                 {
-                    if (header.HeaderType == HeaderTypes.Inlet)
+                    if (header.HeaderType == HXTubeEndHeaderType.Inlet)
                     {
                         temp_ref = header.StreamState.Refrigerant;
                         break;
@@ -2858,7 +2856,7 @@ namespace MELTEREN.IXSATOR.Correlations
                 int temp_ref = 0;
                 foreach (HXHeader header in hxData.Headers)
                 {
-                    if (header.HeaderType == HeaderTypes.Inlet)
+                    if (header.HeaderType == HXTubeEndHeaderType.Inlet)
                     {
                         temp_ref = header.StreamState.Refrigerant;
                         break;
@@ -2965,7 +2963,7 @@ namespace MELTEREN.IXSATOR.Correlations
                 int temp_ref = 0;
                 foreach (HXHeader header in hxData.Headers)
                 {
-                    if (header.HeaderType == HeaderTypes.Inlet)
+                    if (header.HeaderType == HXTubeEndHeaderType.Inlet)
                     {
                         temp_ref = header.StreamState.Refrigerant;
                         break;
@@ -3085,7 +3083,7 @@ namespace MELTEREN.IXSATOR.Correlations
                 int temp_ref = 0;
                 foreach (HXHeader header in hxData.Headers)
                 {
-                    if (header.HeaderType == HeaderTypes.Inlet)
+                    if (header.HeaderType == HXTubeEndHeaderType.Inlet)
                     {
                         temp_ref = header.StreamState.Refrigerant;
                         break;

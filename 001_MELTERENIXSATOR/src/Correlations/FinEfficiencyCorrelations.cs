@@ -1,7 +1,6 @@
 using System;
 
 
-using MELTEREN.CEEEHXTFCommon.Correlations;
 
 namespace MELTEREN.IXSATOR.Correlations
 {

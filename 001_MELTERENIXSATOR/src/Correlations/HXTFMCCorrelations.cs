@@ -213,7 +213,7 @@ namespace MELTEREN.IXSATOR.Correlations
             // The aggregate is cleared first so a type not handled below leaves it null rather
             // than keeping an earlier selection.
             mFinEfficincyDelAggregate = null;      
-            switch (mFinData.FinEffCorrelationType)
+            switch ((HXCorrelationTypes)mFinData.FinEffCorrelationType)
             {
 
                 case HXCorrelationTypes.BuiltIn:

@@ -49,7 +49,7 @@ namespace MELTEREN.IXSATOR.Correlations
 			string message = "";
 			// Any coil that is not tube-fin returns false without running a check, and msg is
 			// overwritten rather than appended to.
-			if (hxData.HXType == HXTypes.TubeFin)
+			if (hxData.HXType == HeatExchangerType.TubeFin)
 			{
 				// Only built-in correlations are checked; a user-supplied correlation type adds
 				// nothing to msg, not even an OK line.

@@ -1,6 +1,5 @@
 using System;
 
-using MELTEREN.HX.InputOutput;
 
 namespace MELTEREN.IXSATOR.Correlations
 {
@@ -16,7 +15,7 @@ namespace MELTEREN.IXSATOR.Correlations
         /// FaceArea / MinimumFreeFlowArea, so a zero free-flow area gives an infinite or NaN
         /// result. The second argument is not read.
         /// </summary>
-        [HXCorrelationEnum(typeof(MCADPCorrelations), (int)MCADPCorrelations.Jacobi)]
+        [HXCorrelationEnum(typeof(MCADPCorrelations), (int)MCADPCorrelations.ParkJacobiLouverDP)]
         public static double ParkJacobiLouverFinDP(AirHTCDPInputs airinputs, double[,] inputVAir)
         {
             double a = 0;
@@ -96,7 +95,7 @@ namespace MELTEREN.IXSATOR.Correlations
         /// This louver correlation uses the louver angle in degrees, converted from the radians
         /// stored in the inputs. The second argument is not read.
         /// </summary>
-        [HXCorrelationEnum(typeof(MCADPCorrelations), (int)MCADPCorrelations.DongChenChenZhangZhouLouver)]
+        [HXCorrelationEnum(typeof(MCADPCorrelations), (int)MCADPCorrelations.DongChenChenZhangZhouLouverDP)]
         public static double DongChenChenZhangZhouLouverMCDP(AirHTCDPInputs inputs, double[,] inputVAir)
         {
             double deltap = inputs.TubeVerticalSpacing - inputs.TubeHeight;
@@ -138,7 +137,7 @@ namespace MELTEREN.IXSATOR.Correlations
         /// diameter come from ratios of swept volume to core volume, not from the free-flow area
         /// input. The second argument is not read.
         /// </summary>
-        [HXCorrelationEnum(typeof(MCADPCorrelations), (int)MCADPCorrelations.KaysLondon)]
+        [HXCorrelationEnum(typeof(MCADPCorrelations), (int)MCADPCorrelations.KaysLondonDP)]
         public static double KaysLondonMCDP(AirHTCDPInputs inputs, double[,] inputVAir)
         {
 
@@ -192,7 +191,7 @@ namespace MELTEREN.IXSATOR.Correlations
         /// blend between them. It writes CalculatedRe and CalculatedfFactor back into the inputs as
         /// a side effect. The second argument is not read.
         /// </summary>
-        [HXCorrelationEnum(typeof(MCADPCorrelations), (int)MCADPCorrelations.ChangWangLouver)]
+        [HXCorrelationEnum(typeof(MCADPCorrelations), (int)MCADPCorrelations.ChangWangLouverDP)]
         public static double ChangWangLouverMCDP(AirHTCDPInputs inputs, double[,] inputVAir)
         {          
             double p_a;
@@ -303,7 +302,7 @@ namespace MELTEREN.IXSATOR.Correlations
         /// Louver correlation that works in degrees and uses a core free-flow volume with the fin
         /// blockage subtracted. The second argument is not read.
         /// </summary>
-        [HXCorrelationEnum(typeof(MCADPCorrelations), (int)MCADPCorrelations.KimBullardLouver)]
+        [HXCorrelationEnum(typeof(MCADPCorrelations), (int)MCADPCorrelations.KimBullardLouverDP)]
         public static double KimBullardLouverMCDP(AirHTCDPInputs inputs, double[,] inputVAir)
         {
             double Pa = 0;

@@ -3,7 +3,6 @@ using System;
 using MELTEREN.IXSATOR.Common;
 
 using MELTEREN.IXSATOR.Common.Interfaces;
-using MELTEREN.IXSATOR.Common.InputsOutputsControls;
 
 namespace MELTEREN.IXSATOR.Correlations
 {

@@ -2,7 +2,6 @@ using System;
 using System.Linq;
 
 
-using MELTEREN.CEEEHXTFCommon.Correlations;
 
 namespace MELTEREN.IXSATOR.Correlations
 {

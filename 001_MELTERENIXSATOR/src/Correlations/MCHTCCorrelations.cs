@@ -1,5 +1,4 @@
 using MELTEREN.HX;
-using MELTEREN.CEEEHXTFCommon.Correlations;
 
 namespace MELTEREN.IXSATOR.Correlations
 {

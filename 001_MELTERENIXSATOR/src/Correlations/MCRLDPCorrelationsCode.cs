@@ -1,5 +1,4 @@
 using System;
-using MELTEREN.HX.InputOutput;
 
 namespace MELTEREN.IXSATOR.Correlations
 {

@@ -17,8 +17,8 @@ namespace MELTEREN.IXSATOR.Correlations
         /// Registered for both liquid and vapour header entry, so rho must be the single-phase
         /// density of whichever phase flows.
         /// </summary>
-        [HXCorrelationEnum(typeof(MCRLHEntryExpansionDPCorrelation))]
-        [HXCorrelationEnum(typeof(MCRVHEntryExpansionDPCorrelation))]
+        [HXCorrelationEnum(typeof(MCRLHEntryExpansionDPCorrelation), (int)MCRLHEntryExpansionDPCorrelation.ShahSekulicEntryExpansionDP)]
+        [HXCorrelationEnum(typeof(MCRVHEntryExpansionDPCorrelation), (int)MCRVHEntryExpansionDPCorrelation.ShahSekulicEntryExpansionDP)]
         public static double ShahSekulicEntryExpansionRLDP(RefrigerantHTCDPInputs inputs)
         {
             double rho = inputs.Density;
@@ -56,8 +56,8 @@ namespace MELTEREN.IXSATOR.Correlations
         #endregion EntryExpansioneMCRL
 
         #region ExitContractionMCRL
-        [HXCorrelationEnum(typeof(MCRLHExitContractionDPCorrelation))]
-        [HXCorrelationEnum(typeof(MCRVHExitContractionDPCorrelation))]
+        [HXCorrelationEnum(typeof(MCRLHExitContractionDPCorrelation), (int)MCRLHExitContractionDPCorrelation.ShahSekulicExitContractionDP)]
+        [HXCorrelationEnum(typeof(MCRVHExitContractionDPCorrelation), (int)MCRVHExitContractionDPCorrelation.ShahSekulicExitContractionDP)]
         public static double ShahSekulicExitContractionRLDP(RefrigerantHTCDPInputs inputs)
         {
             double rho = inputs.Density;
@@ -92,7 +92,7 @@ namespace MELTEREN.IXSATOR.Correlations
 
         #region Two-Phase Refrigerant DP Correlations
         #region EntryExpansionMCRT
-        [HXCorrelationEnum(typeof(MCRTPHEntryExpansionDPCorrelation))]
+        [HXCorrelationEnum(typeof(MCRTPHEntryExpansionDPCorrelation), (int)MCRTPHEntryExpansionDPCorrelation.ChisolmGenericTPExpansionDP)]
         public static double ChisolmEntryExpansionRTPDP(RefrigerantHTCDPInputs refrigerantInputs)
         {
             double refrigerantDensityLiquid = refrigerantInputs.LiquidDensity;
@@ -144,7 +144,7 @@ namespace MELTEREN.IXSATOR.Correlations
         #endregion EntryExpansionMCRT
 
         #region ExitContractionMCRT
-        [HXCorrelationEnum(typeof(MCRTPHExitContractionDPCorrelation))]
+        [HXCorrelationEnum(typeof(MCRTPHExitContractionDPCorrelation), (int)MCRTPHExitContractionDPCorrelation.SchmidtFriedelGenericTPContractionDP)]
         public static double SchmidtFriedelExitContractionRTPDP(RefrigerantHTCDPInputs refrigerantInputs)
         {
             double deltaP_T = 0;

@@ -1,6 +1,5 @@
 using System;
 using MELTEREN.HX;
-using MELTEREN.HX.InputOutput;
 
 namespace MELTEREN.IXSATOR.Correlations
 {
@@ -19,7 +18,7 @@ namespace MELTEREN.IXSATOR.Correlations
         /// Two-phase multiplier applied to the liquid-only Fanning drop. At x = 0, YFactor divides
         /// by zero. At x = 1, the multiplier becomes 0.
         /// </summary>
-        [HXCorrelationEnum(typeof(MCRTPDPCorrelations), (int)MCRTPDPCorrelations.JungRadermacher)]
+        [HXCorrelationEnum(typeof(MCRTPDPCorrelations), (int)MCRTPDPCorrelations.JungRadermacherDP)]
         public static double JungRadermacherMCRTPDP(RefrigerantHTCDPInputs inputs)
         {
             double Dp;
@@ -59,7 +58,7 @@ namespace MELTEREN.IXSATOR.Correlations
         }
 
 
-        [HXCorrelationEnum(typeof(MCRTPDPCorrelations), (int)MCRTPDPCorrelations.Homogeneous)]
+        [HXCorrelationEnum(typeof(MCRTPDPCorrelations), (int)MCRTPDPCorrelations.Homogenuous)]
         public static double HomogeneousMCRTPDP(RefrigerantHTCDPInputs inputs)
         {
             double p_MC;
@@ -151,7 +150,7 @@ namespace MELTEREN.IXSATOR.Correlations
         }
 
 
-        [HXCorrelationEnum(typeof(MCRTPDPCorrelations), (int)MCRTPDPCorrelations.MullerSteinhagenHeck)]
+        [HXCorrelationEnum(typeof(MCRTPDPCorrelations), (int)MCRTPDPCorrelations.MullerSteinhagenHeckDP)]
         public static double MullerSteinhagenHeckMCDP(RefrigerantHTCDPInputs inputs)
         {
             double Gr, At, mew_V, mew_L, Re_L, k_L, Re_V, k_V,
@@ -243,7 +242,7 @@ namespace MELTEREN.IXSATOR.Correlations
         /// <summary>
         /// Delegates all the work to ChengThomeTPCO2FlowPatternMap2008.GetRTPDP.
         /// </summary>
-        [HXCorrelationEnum(typeof(MCRTPDPCorrelations), (int)MCRTPDPCorrelations.ChengThomeTPCO2EvapFlowPatternMap2008)]
+        [HXCorrelationEnum(typeof(MCRTPDPCorrelations), (int)MCRTPDPCorrelations.ChengThomeTPCO2EvapFlowPatternMap2008DP)]
         public static double ChengThomeTPCO2EvapFlowPatternMap2008MCDP(RefrigerantHTCDPInputs inputs)
         {
             ChengThomeTPCO2FlowPatternMap2008 mycorr = new ChengThomeTPCO2FlowPatternMap2008();
@@ -252,7 +251,7 @@ namespace MELTEREN.IXSATOR.Correlations
             return OP1;
         }
 
-        [HXCorrelationEnum(typeof(MCRTPDPCorrelations), (int)MCRTPDPCorrelations.ChenEtAl_R410A)]
+        [HXCorrelationEnum(typeof(MCRTPDPCorrelations), (int)MCRTPDPCorrelations.ChenEtAlR410ADP)]
         public static double ChenEtAl_R410ADP(RefrigerantHTCDPInputs inputs)
         {
             double L = inputs.SegmentLength;
@@ -350,7 +349,7 @@ namespace MELTEREN.IXSATOR.Correlations
         /// is taken from UserParameter1, not from the mass flow rate, and its lower and upper table
         /// bounds clamp at 50 and 300.
         /// </summary>
-        [HXCorrelationEnum(typeof(MCRTPDPCorrelations), (int)MCRTPDPCorrelations.JassimNewellProbabilisticFlow)]
+        [HXCorrelationEnum(typeof(MCRTPDPCorrelations), (int)MCRTPDPCorrelations.JassimNewellProbabilisticFlowDP)]
         public static double JassimNewellProbabilisticFlowDP(RefrigerantHTCDPInputs inputs)
         {
             double UnitLength = 1.0;
@@ -388,7 +387,7 @@ namespace MELTEREN.IXSATOR.Correlations
 
             double w, w1, w2, w3, w4;
 
-            if (inputs.Refrigerant == FluidDB.WorkingFluids.R1270)
+            if (inputs.Refrigerant == (int)Fluids.Refrigerant.propylene)
             {
                 // For this fluid, w and w3 come from a closed-form fit in G, not from a table. G =
                 // 0 divides by zero.
@@ -398,7 +397,7 @@ namespace MELTEREN.IXSATOR.Correlations
                 w3 = 35.33904807427159 - 0.39511215582190823 * Math.Sqrt(G) - 56163.605431381381 / Math.Pow(G, 2);
                 w4 = Interpolate(G, quality, lac);
             }
-            else if (inputs.Refrigerant == FluidDB.WorkingFluids.R134A)
+            else if (inputs.Refrigerant == (int)Fluids.Refrigerant.R134a)
             {
                 w = Interpolate(G, quality, strat);
                 w1 = Interpolate(G, quality, strat2);
@@ -453,7 +452,7 @@ namespace MELTEREN.IXSATOR.Correlations
             return dp * inputs.SegmentLength;
         }
 
-        [HXCorrelationEnum(typeof(MCRTPDPCorrelations), (int)MCRTPDPCorrelations.ParkHrnjak)]
+        [HXCorrelationEnum(typeof(MCRTPDPCorrelations), (int)MCRTPDPCorrelations.ParkHrnjakBoilingDP)]
         public static double ParkHrnjakBoilingDP(RefrigerantHTCDPInputs refrigerantInputs)
         {
             double x = refrigerantInputs.Quality;

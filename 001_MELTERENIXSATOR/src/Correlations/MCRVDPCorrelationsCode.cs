@@ -1,5 +1,4 @@
 using MELTEREN.HX;
-using MELTEREN.HX.InputOutput;
 
 namespace MELTEREN.IXSATOR.Correlations
 {

@@ -15,7 +15,7 @@ namespace MELTEREN.IXSATOR.Correlations
         /// The attribute ties this method to its enum value, so the enum member and the method must
         /// be kept in step.
         /// </summary>
-        [HXCorrelationEnum(typeof(MCVoidFractionCorrelations), (int)MCVoidFractionCorrelations.HomogeneousVoidFraction)]
+        [HXCorrelationEnum(typeof(MCVoidFractionCorrelations), (int)MCVoidFractionCorrelations.Homogeneous)]
         public static double HomogeneousVoidFraction(VoidFractionInputs vfInputs)
         {
             double voidFraction;
@@ -31,7 +31,7 @@ namespace MELTEREN.IXSATOR.Correlations
             return voidFraction;
         }
 
-        [HXCorrelationEnum(typeof(MCVoidFractionCorrelations), (int)MCVoidFractionCorrelations.AliSadatomiKawajiVoidFraction)]
+        [HXCorrelationEnum(typeof(MCVoidFractionCorrelations), (int)MCVoidFractionCorrelations.AliSadatomiKawaji)]
         public static double AliSadatomiKawajiVoidFraction(VoidFractionInputs vfInputs)
         {
             double x = vfInputs.Quality;
@@ -48,7 +48,7 @@ namespace MELTEREN.IXSATOR.Correlations
             return voidFraction;
         }
 
-        [HXCorrelationEnum(typeof(MCVoidFractionCorrelations), (int)MCVoidFractionCorrelations.ArmandVoidFraction)]
+        [HXCorrelationEnum(typeof(MCVoidFractionCorrelations), (int)MCVoidFractionCorrelations.Armand)]
         public static double ArmandVoidFraction(VoidFractionInputs vfInputs)
         {
             double x = vfInputs.Quality;

@@ -1,7 +1,5 @@
 using System;
 
-using MELTEREN.CEEEHXTFCommon.Correlations;
-using MELTEREN.CEEEHXTFCommon;
 using MELTEREN.HX;
 
 namespace MELTEREN.IXSATOR.Correlations

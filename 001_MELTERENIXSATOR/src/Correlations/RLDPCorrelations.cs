@@ -28,8 +28,8 @@ namespace MELTEREN.IXSATOR.Correlations
         /// <returns>
         /// Pressure drop
         /// </returns>
-        [HXCorrelationEnum(typeof(TFRLDPCorrelations), (int)TFRLDPCorrelations.SchlagerBerglesMicrofin)]
-		[HXCorrelationEnum(typeof(TFRVDPCorrelations), (int)TFRVDPCorrelations.SchlagerBerglesMicrofin)]
+        [HXCorrelationEnum(typeof(TFRLDPCorrelations), (int)TFRLDPCorrelations.SchalgerBerglesMicrofinTFRLDP)]
+		[HXCorrelationEnum(typeof(TFRVDPCorrelations), (int)TFRVDPCorrelations.SchalgerBerglesMicrofinTFRVDP)]
         public static double SchlagerBerglesMicrofinTFRLDP(RefrigerantHTCDPInputs inputs)
 		{
 			double smooth;
@@ -45,8 +45,8 @@ namespace MELTEREN.IXSATOR.Correlations
         /// <returns>
         /// Pressure drop of flow through tube.
         /// </returns>
-        [HXCorrelationEnum(typeof(TFRLDPCorrelations), (int)TFRLDPCorrelations.Blasiustype)]
-		[HXCorrelationEnum(typeof(TFRVDPCorrelations), (int)TFRVDPCorrelations.Blasiustype)]
+        [HXCorrelationEnum(typeof(TFRLDPCorrelations), (int)TFRLDPCorrelations.BlasiusTypeRLDP)]
+		[HXCorrelationEnum(typeof(TFRVDPCorrelations), (int)TFRVDPCorrelations.BlasiusTypeRVDP)]
         public static double Blasiustype(RefrigerantHTCDPInputs inputs)
 		{
 			// A zero-length segment returns zero before any division, so zero area or viscosity is
@@ -104,7 +104,7 @@ namespace MELTEREN.IXSATOR.Correlations
         /// <param name="inputs">Object containing parameters for calculating<br/>
         /// single phase pressure drop</param>
         /// <returns>Pressure drop</returns>
-        [HXCorrelationEnum(typeof(TFRLDPCorrelations), (int)TFRLDPCorrelations.SwameeJainSinglePhase)]
+        [HXCorrelationEnum(typeof(TFRLDPCorrelations), (int)TFRLDPCorrelations.SwameeJainTFRLDP)]
         public static double SwameeJainSinglePhaseTFRLDP(RefrigerantHTCDPInputs inputs)
         {
             double fanning;
@@ -134,7 +134,7 @@ namespace MELTEREN.IXSATOR.Correlations
         /// Bhatti-Shah single-phase liquid drop; Re is built from the circular-tube form
         /// 4*mdot/(mu*pi*D), which matches G*D/mu only for a round port.
         /// </summary>
-        [HXCorrelationEnum(typeof(TFRLDPCorrelations), (int)TFRLDPCorrelations.BhattiShahTFSinglePhaseLiquid)]
+        [HXCorrelationEnum(typeof(TFRLDPCorrelations), (int)TFRLDPCorrelations.BhattiShahTFRLDP)]
         public static double BhattiShahTFSinglePhaseLiquidDP(RefrigerantHTCDPInputs inputs)
         {
             if (inputs.SegmentLength == 0.0) return 0.0;
@@ -189,7 +189,7 @@ namespace MELTEREN.IXSATOR.Correlations
         /// <returns>
         /// Pressure drop
         /// </returns>
-        [HXCorrelationEnum(typeof(TFRLDPCorrelations), (int)TFRLDPCorrelations.GotoEtAlHerringboneLaminar)]
+        [HXCorrelationEnum(typeof(TFRLDPCorrelations), (int)TFRLDPCorrelations.GotoEtAlHerringbone2001RLDP)]
         public static double GotoEtAlHerringbone2011RLDP(RefrigerantHTCDPInputs refrigerantInputs)
 		{
 			double velocity = 0;
@@ -229,8 +229,8 @@ namespace MELTEREN.IXSATOR.Correlations
         /// <summary>
         /// Churchill single phase pressure drop
         /// </summary>
-        [HXCorrelationEnum(typeof(TFRLDPCorrelations), (int)TFRLDPCorrelations.Churchill)]
-        [HXCorrelationEnum(typeof(TFRVDPCorrelations), (int)TFRVDPCorrelations.Churchill)]
+        [HXCorrelationEnum(typeof(TFRLDPCorrelations), (int)TFRLDPCorrelations.ChurchillRLDP)]
+        [HXCorrelationEnum(typeof(TFRVDPCorrelations), (int)TFRVDPCorrelations.ChurchillRVDP)]
         public static double Churchill(RefrigerantHTCDPInputs inputs)
         {
             if (inputs.SegmentLength == 0.0) return 0.0;
@@ -283,7 +283,7 @@ namespace MELTEREN.IXSATOR.Correlations
         /// </summary>
         /// <param name="inputs">RefrigerantHTCDPInputs</param>
         /// <returns>Pressure drop</returns>
-        [HXCorrelationEnum(typeof(TFRLDPCorrelations), (int)TFRLDPCorrelations.CarnavosMicroFin1980)]
+        [HXCorrelationEnum(typeof(TFRLDPCorrelations), (int)TFRLDPCorrelations.CarnavosMicrofinRLDP)]
         public static double CarnavosMicroFin1980DP(RefrigerantHTCDPInputs inputs)
         {
             double tubeId = inputs.TubeID;

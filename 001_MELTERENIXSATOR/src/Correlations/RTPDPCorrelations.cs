@@ -22,7 +22,7 @@ namespace MELTEREN.IXSATOR.Correlations
         /// <returns>
         /// Pressure drop
         /// </returns>
-        [HXCorrelationEnum(typeof(TFRTPDPCorrelations), (int)TFRTPDPCorrelations.KoyamaMicroFin2006)]
+        [HXCorrelationEnum(typeof(TFRTPDPCorrelations), (int)TFRTPDPCorrelations.KoyamaMicroFinCond2006DP)]
         public static double KoyamaMicroFin2006DP(RefrigerantHTCDPInputs inputs)
         {
             double x = inputs.Quality;
@@ -76,7 +76,7 @@ namespace MELTEREN.IXSATOR.Correlations
             
             return deltaP;
         }
-        [HXCorrelationEnum(typeof(TFRTPDPCorrelations), (int)TFRTPDPCorrelations.KoyamaMicroFin2008CO2)]
+        [HXCorrelationEnum(typeof(TFRTPDPCorrelations), (int)TFRTPDPCorrelations.KoyamaMicroFinCO2Cond2008DP)]
         public static double KoyamaMicroFin2008CO2DP(RefrigerantHTCDPInputs inputs)
         {
             double x = inputs.Quality;

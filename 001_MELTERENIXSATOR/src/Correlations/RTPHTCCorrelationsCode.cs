@@ -47,7 +47,7 @@ namespace MELTEREN.IXSATOR.Correlations
             return MicrofinHTC;
         }
 
-        [HXCorrelationEnum(typeof(TFRTPHTCCorrelations), (int)TFRTPHTCCorrelations.JungRadermacherHTC)]
+        [HXCorrelationEnum(typeof(TFRTPHTCCorrelations), (int)TFRTPHTCCorrelations.JungRadermacher)]
         public static double JungRadermacherHTC(RefrigerantHTCDPInputs inputs)
         {
             double id = inputs.TubeID;
@@ -355,7 +355,7 @@ namespace MELTEREN.IXSATOR.Correlations
             return ConvectionHTC;
         }
 
-        [HXCorrelationEnum(typeof(TFRTPHTCCorrelations), (int)TFRTPHTCCorrelations.GungerWinterton)]
+        [HXCorrelationEnum(typeof(TFRTPHTCCorrelations), (int)TFRTPHTCCorrelations.GungorWinterton)]
         public static double GungerWinterton(RefrigerantHTCDPInputs inputs)
         {
             double dh = inputs.TubePortHydraulicDiameter;
@@ -450,7 +450,7 @@ namespace MELTEREN.IXSATOR.Correlations
         /// </summary>
         [HXRCorrelationInputRange(RCorrelationInputs.G, "MassFlux (kg/m^2s)", 10, 300, 0,
             SeverityLevel.Caution, "")]
-        [HXCorrelationEnum(typeof(TFRTPHTCCorrelations), (int)TFRTPHTCCorrelations.ShahCond2009)]
+        [HXCorrelationEnum(typeof(TFRTPHTCCorrelations), (int)TFRTPHTCCorrelations.ShahCond2009HTC)]
         public static double ShahCond2009(RefrigerantHTCDPInputs inputs)
         {
             double acr = inputs.TubePortCrossSectionArea;
@@ -517,7 +517,7 @@ namespace MELTEREN.IXSATOR.Correlations
             return ConvectionHTC;
         }
 
-        [HXCorrelationEnum(typeof(TFRTPHTCCorrelations), (int)TFRTPHTCCorrelations.KoyamaMicroFin2006HTC)]
+        [HXCorrelationEnum(typeof(TFRTPHTCCorrelations), (int)TFRTPHTCCorrelations.KoyamaMicroFinCond2006HTC)]
         public static double KoyamaMicroFin2006HTC(RefrigerantHTCDPInputs inputs)
         {
             double TSat = inputs.Temperature;
@@ -619,7 +619,7 @@ namespace MELTEREN.IXSATOR.Correlations
             return HTC;
         }
 
-        [HXCorrelationEnum(typeof(TFRTPHTCCorrelations), (int)TFRTPHTCCorrelations.KoyamaMicroFin2008CO2HTC)]
+        [HXCorrelationEnum(typeof(TFRTPHTCCorrelations), (int)TFRTPHTCCorrelations.KoyamaMicroFinCO2Cond2008HTC)]
         public static double KoyamaMicroFin2008CO2HTC(RefrigerantHTCDPInputs inputs)
         {
             //resulting HTC in W/m^2K
@@ -782,7 +782,7 @@ namespace MELTEREN.IXSATOR.Correlations
             return ConvectionHTC;
         }
 
-        [HXCorrelationEnum(typeof(TFRTPHTCCorrelations), (int)TFRTPHTCCorrelations.ShahCond2013)]
+        [HXCorrelationEnum(typeof(TFRTPHTCCorrelations), (int)TFRTPHTCCorrelations.ShahCond2013HTC)]
         public static double ShahCond2013(RefrigerantHTCDPInputs inputs)
         {
             double acr = inputs.TubePortCrossSectionArea;
@@ -920,7 +920,7 @@ namespace MELTEREN.IXSATOR.Correlations
             return ConvectionHTC;
         }
 
-        [HXCorrelationEnum(typeof(TFRTPHTCCorrelations), (int)TFRTPHTCCorrelations.SteinerVDIAtlasRTPHTC)]
+        [HXCorrelationEnum(typeof(TFRTPHTCCorrelations), (int)TFRTPHTCCorrelations.SteinerVDIAtlasEvapRTPHTC)]
         public static double SteinerVDIAtlasRTPHTC(RefrigerantHTCDPInputs Inputs)
         {
             // G reads the mass flow rate and is overwritten nowhere before its use as MassFlowRate

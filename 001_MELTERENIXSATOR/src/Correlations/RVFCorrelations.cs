@@ -17,7 +17,7 @@ namespace MELTEREN.IXSATOR.Correlations
 
         #region Returns the VF
 
-        [HXCorrelationEnum(typeof(TFVoidFractionCorrelations), (int)TFVoidFractionCorrelations.HomogeneousVoidFraction)]
+        [HXCorrelationEnum(typeof(TFVoidFractionCorrelations), (int)TFVoidFractionCorrelations.Homogeneous)]
         public static double HomogeneousVoidFraction(VoidFractionInputs vfInputs)
         {
             double voidFraction;
@@ -33,7 +33,7 @@ namespace MELTEREN.IXSATOR.Correlations
             return voidFraction;
         }
 
-        [HXCorrelationEnum(typeof(TFVoidFractionCorrelations), (int)TFVoidFractionCorrelations.RigotVoidFraction)]
+        [HXCorrelationEnum(typeof(TFVoidFractionCorrelations), (int)TFVoidFractionCorrelations.Rigot)]
         public static double RigotVoidFraction(VoidFractionInputs vfInputs)
         {
             double x = vfInputs.Quality;
@@ -49,7 +49,7 @@ namespace MELTEREN.IXSATOR.Correlations
             return voidFraction;
         }
 
-        [HXCorrelationEnum(typeof(TFVoidFractionCorrelations), (int)TFVoidFractionCorrelations.ThomVoidFraction)]
+        [HXCorrelationEnum(typeof(TFVoidFractionCorrelations), (int)TFVoidFractionCorrelations.Thom)]
         public static double ThomVoidFraction(VoidFractionInputs vfInputs)
         {
             double x = vfInputs.Quality;
@@ -74,7 +74,7 @@ namespace MELTEREN.IXSATOR.Correlations
             return voidFraction;
         }
 
-        [HXCorrelationEnum(typeof(TFVoidFractionCorrelations), (int)TFVoidFractionCorrelations.ZiviVoidFraction)]
+        [HXCorrelationEnum(typeof(TFVoidFractionCorrelations), (int)TFVoidFractionCorrelations.Zivi)]
         public static double ZiviVoidFraction(VoidFractionInputs vfInputs)
         {
             double x = vfInputs.Quality;
@@ -91,7 +91,7 @@ namespace MELTEREN.IXSATOR.Correlations
 
         }
 
-        [HXCorrelationEnum(typeof(TFVoidFractionCorrelations), (int)TFVoidFractionCorrelations.SmithVoidFraction)]
+        [HXCorrelationEnum(typeof(TFVoidFractionCorrelations), (int)TFVoidFractionCorrelations.Smith)]
         public static double SmithVoidFraction(VoidFractionInputs vfInputs)
         {
             double x = vfInputs.Quality;
@@ -108,7 +108,7 @@ namespace MELTEREN.IXSATOR.Correlations
             return voidFraction;
         }
 
-        [HXCorrelationEnum(typeof(TFVoidFractionCorrelations), (int)TFVoidFractionCorrelations.LockhartMartinelliVoidFraction)]
+        [HXCorrelationEnum(typeof(TFVoidFractionCorrelations), (int)TFVoidFractionCorrelations.LockhartMartinelli)]
         public static double LockhartMartinelliVoidFraction(VoidFractionInputs vfInputs)
         {
             double x = vfInputs.Quality;
@@ -138,7 +138,7 @@ namespace MELTEREN.IXSATOR.Correlations
         
         }
 
-        [HXCorrelationEnum(typeof(TFVoidFractionCorrelations), (int)TFVoidFractionCorrelations.BaroczyVoidFraction)]
+        [HXCorrelationEnum(typeof(TFVoidFractionCorrelations), (int)TFVoidFractionCorrelations.Baroczy)]
         public static double BaroczyVoidFraction(VoidFractionInputs vfInputs)
         {
             double x = vfInputs.Quality;
@@ -153,7 +153,7 @@ namespace MELTEREN.IXSATOR.Correlations
             return voidFraction;
         }
 
-        [HXCorrelationEnum(typeof(TFVoidFractionCorrelations), (int)TFVoidFractionCorrelations.TandonVarmaGuptaVoidFraction)]
+        [HXCorrelationEnum(typeof(TFVoidFractionCorrelations), (int)TFVoidFractionCorrelations.Tandon)]
         public static double TandonVarmaGuptaVoidFraction(VoidFractionInputs vfInputs)
         {
             double d = vfInputs.TubeID;
@@ -188,7 +188,7 @@ namespace MELTEREN.IXSATOR.Correlations
 
         }
 
-        [HXCorrelationEnum(typeof(TFVoidFractionCorrelations), (int)TFVoidFractionCorrelations.PremoliVoidFraction)]
+        [HXCorrelationEnum(typeof(TFVoidFractionCorrelations), (int)TFVoidFractionCorrelations.Premoli)]
         public static double PremoliVoidFraction(VoidFractionInputs vfInputs)
         {
             double d = vfInputs.TubeID;
@@ -227,7 +227,7 @@ namespace MELTEREN.IXSATOR.Correlations
             return voidFraction;
         }
 
-        [HXCorrelationEnum(typeof(TFVoidFractionCorrelations), (int)TFVoidFractionCorrelations.YasharEtAlVoidFraction)]
+        [HXCorrelationEnum(typeof(TFVoidFractionCorrelations), (int)TFVoidFractionCorrelations.Yahsar)]
         public static double YasharEtAlVoidFraction(VoidFractionInputs vfInputs)
         {
             double g = 9.81;
@@ -250,7 +250,7 @@ namespace MELTEREN.IXSATOR.Correlations
             return voidFraction;
         }
 
-        [HXCorrelationEnum(typeof(TFVoidFractionCorrelations), (int)TFVoidFractionCorrelations.HughmarkVoidFraction)]
+        [HXCorrelationEnum(typeof(TFVoidFractionCorrelations), (int)TFVoidFractionCorrelations.Hughmark)]
         public static double HughmarkVoidFraction(VoidFractionInputs vfInputs)
         {
             // Rational-function coefficients that give Hughmark's flow parameter from vara.
@@ -397,7 +397,7 @@ namespace MELTEREN.IXSATOR.Correlations
             return (b >= 0.0 ? Math.Abs(a) : -Math.Abs(a));
         }
 
-        [HXCorrelationEnum(typeof(TFVoidFractionCorrelations), (int)TFVoidFractionCorrelations.GrollHarmsEtAlVoidFraction)]
+        [HXCorrelationEnum(typeof(TFVoidFractionCorrelations), (int)TFVoidFractionCorrelations.Harms)]
         public static double GrollHarmsEtAlVoidFraction(VoidFractionInputs vfInputs)
         {
             double d = vfInputs.TubeID;
@@ -420,7 +420,7 @@ namespace MELTEREN.IXSATOR.Correlations
             return alpha;
         }
 
-        [HXCorrelationEnum(typeof(TFVoidFractionCorrelations), (int)TFVoidFractionCorrelations.RouhaniAxelssonVoidFraction)]
+        [HXCorrelationEnum(typeof(TFVoidFractionCorrelations), (int)TFVoidFractionCorrelations.RouhaniAxelsson)]
         public static double RouhaniAxelssonVoidFraction(VoidFractionInputs vfInputs)
         {
             double g = 9.81;

@@ -17,7 +17,7 @@ namespace MELTEREN.IXSATOR.Correlations
         /// <returns>The refrigerant htc in W/m^2-K.</returns>
         /// <remarks>For initial implementation, this is left unchanged from the Yoon,Kim HTC calculation.</remarks>
         [HXRCorrelationInputRange(RCorrelationInputs.Refrigerant, "Refrigerant", 2, Diagnostics.SeverityLevel.Error, "Refrigerant must be CO2.")]
-        [HXCorrelationEnum(typeof(TFRVHTCCorrelations), (int)TFRVHTCCorrelations.YoonKimSuperCritCO2)]
+        [HXCorrelationEnum(typeof(TFRVHTCCorrelations), (int)TFRVHTCCorrelations.YoonKimSuperCritCO2HTC)]
         public static double YoonKimSuperCritCO2HTC(RefrigerantHTCDPInputs inputs)
         {
             //This correlation is based on A PROPOSAL OF NEW CORRELATION FOR HEAT TRANSFER COEFFICIENTS
@@ -75,7 +75,7 @@ namespace MELTEREN.IXSATOR.Correlations
         /// <param name="refrigerantInputs">Holds information about the refrigerant.</param>
         /// <returns>The refrigerant htc in W/m^2-K.</returns>
         [HXRCorrelationInputRange(RCorrelationInputs.Refrigerant, "Refrigerant", 2, Diagnostics.SeverityLevel.Error, "Refrigerant must be CO2.")]
-        [HXCorrelationEnum(typeof(TFRVHTCCorrelations), (int)TFRVHTCCorrelations.KrasnoshchekovKuraevaProtopopovCO2)]
+        [HXCorrelationEnum(typeof(TFRVHTCCorrelations), (int)TFRVHTCCorrelations.KrasnoshchekovKuraevaProtopopovCO2HTC)]
         [HXRCorrelationInput(RCorrelationInputNeeds.NeedsTWallForCalculation)]
         public static double KrasnoshchekovKuraevaProtopopovCO2HTC(RefrigerantHTCDPInputs refrigerantInputs)
         {
@@ -146,7 +146,7 @@ namespace MELTEREN.IXSATOR.Correlations
         /// <returns>The refrigerant htc in W/m^2-K.</returns>
         [HXRCorrelationInput(RCorrelationInputNeeds.NeedsTWallForCalculation)]
         [HXRCorrelationInputRange(RCorrelationInputs.Refrigerant, "Refrigerant", 2, Diagnostics.SeverityLevel.Error, "Refrigerant must be CO2.")]
-        [HXCorrelationEnum(typeof(TFRVHTCCorrelations), (int)TFRVHTCCorrelations.PetrovPopovCO2)]
+        [HXCorrelationEnum(typeof(TFRVHTCCorrelations), (int)TFRVHTCCorrelations.PetrovPopovCO2HTC)]
         public static double PetrovPopovCO2HTC(RefrigerantHTCDPInputs refrigerantInputs)
         {
             //Constructed with the information from HE_Analysis_of_Horizontal_CO2_flow_Tubes_Report paper.
@@ -207,7 +207,7 @@ namespace MELTEREN.IXSATOR.Correlations
         /// <returns>The refrigerant htc in W/m^2-K.</returns>
         [HXRCorrelationInput(RCorrelationInputNeeds.NeedsTWallForCalculation)]
         [HXRCorrelationInputRange(RCorrelationInputs.Refrigerant, "Refrigerant", 2, Diagnostics.SeverityLevel.Error, "Refrigerant must be CO2.")]
-        [HXCorrelationEnum(typeof(TFRVHTCCorrelations), (int)TFRVHTCCorrelations.LiaoZhao)]
+        [HXCorrelationEnum(typeof(TFRVHTCCorrelations), (int)TFRVHTCCorrelations.LiaoZhaoCO2HTC)]
         public static double LiaoZhaoCO2HTC(RefrigerantHTCDPInputs refrigerantInputs)
         {
             //Constructed from Liao and Zhao paper, Measurements of Heat Transfer Coefficients from Supercritical Carbon Dioxide Flowing in Horizontal Mini/Micro Channels
@@ -260,7 +260,7 @@ namespace MELTEREN.IXSATOR.Correlations
         /// <returns>The refrigerant htc in W/m^2-K.</returns>
         [HXRCorrelationInputRange(RCorrelationInputs.Refrigerant, "Refrigerant", 2, Diagnostics.SeverityLevel.Error, "Refrigerant must be CO2.")]
         [HXRCorrelationInput(RCorrelationInputNeeds.NeedsTWallForCalculation)]
-        [HXCorrelationEnum(typeof(TFRVHTCCorrelations), (int)TFRVHTCCorrelations.Pitla)]
+        [HXCorrelationEnum(typeof(TFRVHTCCorrelations), (int)TFRVHTCCorrelations.PitlaCO2HTC)]
         public static double PitlaCO2(RefrigerantHTCDPInputs refrigerantInputs)
         {
             //Constructed with the information from Convective heat transfer Correlations for Co2, Pitla et al
@@ -321,7 +321,7 @@ namespace MELTEREN.IXSATOR.Correlations
         /// </summary>
         /// <param name="refrigerantInputs">Holds information about the refrigerant.</param>
         /// <returns>The refrigerant htc in W/m^2-K.</returns>
-        [HXCorrelationEnum(typeof(TFRVHTCCorrelations), (int)TFRVHTCCorrelations.BaskovKuraevaProtopopov)]
+        [HXCorrelationEnum(typeof(TFRVHTCCorrelations), (int)TFRVHTCCorrelations.BaskovKuraevaProtopopovCO2HTC)]
         [HXRCorrelationInputRange(RCorrelationInputs.Refrigerant, "Refrigerant", 2, Diagnostics.SeverityLevel.Error, "Refrigerant must be CO2.")]
         [HXRCorrelationInput(RCorrelationInputNeeds.NeedsTWallForCalculation)]
         public static double BaskovKuraevaProtopopovCO2HTC(RefrigerantHTCDPInputs refrigerantInputs)
@@ -409,7 +409,7 @@ namespace MELTEREN.IXSATOR.Correlations
         /// <param name="refrigerantInputs">Holds information about the refrigerant.</param>
         /// <returns>The refrigerant htc in W/m^2-K.</returns>
         [HXRCorrelationInputRange(RCorrelationInputs.Refrigerant, "Refrigerant", 2, Diagnostics.SeverityLevel.Error, "Refrigerant must be CO2.")]
-        [HXCorrelationEnum(typeof(TFRVHTCCorrelations), (int)TFRVHTCCorrelations.Fang)]
+        [HXCorrelationEnum(typeof(TFRVHTCCorrelations), (int)TFRVHTCCorrelations.FangCO2HTC)]
         [HXRCorrelationInput(RCorrelationInputNeeds.NeedsTWallForCalculation)]
         public static double FangCO2HTC(RefrigerantHTCDPInputs refrigerantInputs)
         {
@@ -475,7 +475,7 @@ namespace MELTEREN.IXSATOR.Correlations
         /// <param name="refrigerantInputs">Holds information about the refrigerant.</param>
         /// <returns>The refrigerant htc in W/m^2-K.</returns>
         [HXRCorrelationInput(RCorrelationInputNeeds.NeedsTWallForCalculation)]
-        [HXCorrelationEnum(typeof(TFRVHTCCorrelations), (int)TFRVHTCCorrelations.Huai)]
+        [HXCorrelationEnum(typeof(TFRVHTCCorrelations), (int)TFRVHTCCorrelations.HuaiCO2HTC)]
         [HXRCorrelationInputRange(RCorrelationInputs.Refrigerant, "Refrigerant", 2, Diagnostics.SeverityLevel.Error, "Refrigerant must be CO2.")]
         public static double HuaiCO2HTC(RefrigerantHTCDPInputs refrigerantInputs)
         {
@@ -513,7 +513,7 @@ namespace MELTEREN.IXSATOR.Correlations
         /// </summary>
         /// <param name="refrigerantInputs">Holds information about the refrigerant.</param>
         /// <returns>The refrigerant htc in W/m^2-K.</returns>
-        [HXCorrelationEnum(typeof(TFRVHTCCorrelations), (int)TFRVHTCCorrelations.SonPark)]
+        [HXCorrelationEnum(typeof(TFRVHTCCorrelations), (int)TFRVHTCCorrelations.SonParkCO2HTC)]
         [HXRCorrelationInputRange(RCorrelationInputs.Refrigerant, "Refrigerant", 2, Diagnostics.SeverityLevel.Error, "Refrigerant must be CO2.")]
         [HXRCorrelationInput(RCorrelationInputNeeds.NeedsTWallForCalculation)]
         public static double SonParkCO2HTC(RefrigerantHTCDPInputs refrigerantInputs)

@@ -38,7 +38,7 @@ namespace MELTEREN.IXSATOR.Correlations
 			// of leaving outputHTC unfilled.
 			switch (inputs.AirFlowHXConfiguration)
 			{
-				case (int)HXCalc.AirFlowHXConfigurations.Crossflow:
+				case (int)HXWireFinAirConfiguration.AllCross:
 					{
 						double C3 = 0.259 - 0.232 * System.Math.Cos(deltao) * System.Math.Exp(-0.00289 * Math.Pow(deltao, 2)); // for mixed air-flow
 						double n = 0.55 + 0.269 * System.Math.Cos(deltao) * System.Math.Exp(-0.00597 * Math.Pow(deltao, 2));//for mixed air-flow
@@ -119,8 +119,8 @@ namespace MELTEREN.IXSATOR.Correlations
 			// NOTE: This calculation now used only for wire-fin-tube
 			switch ((int)inputs.AirFlowHXConfiguration)
 			{
-				case (int)HXCalc.AirFlowHXConfigurations.Crossflow:
-				case (int)HXCalc.AirFlowHXConfigurations.Mixed:
+				case (int)HXWireFinAirConfiguration.AllCross:
+				case (int)HXWireFinAirConfiguration.TubeCross:
 					{
 						for (ir = 1; ir <= nseg; ir++)
 						{
@@ -174,13 +174,13 @@ namespace MELTEREN.IXSATOR.Correlations
 								// or Mixed, so the default here cannot run.
 								switch ((int)inputs.AirFlowHXConfiguration)
 								{
-									case (int)HXCalc.AirFlowHXConfigurations.Crossflow:
+									case (int)HXWireFinAirConfiguration.AllCross:
 										// In crossflow, the wire-fin coefficient is scaled by
 										// deltao = 0.063*Re_OD^0.37 instead of ee. For example,
 										// Re_OD = 1000 gives deltao of about 0.81.
 										HTCa = ((deltao * Nuaaf * n2 * Af) + (ee * Nuao * At)) / At1;// wire fin tube
 										break;
-									case (int)HXCalc.AirFlowHXConfigurations.Mixed:
+									case (int)HXWireFinAirConfiguration.TubeCross:
 										HTCa = ((ee * Nuaaf * n2 * Af) + (ee * Nuao * At)) / At1;// wire fin tube
 										break;
 									default:

@@ -3,7 +3,6 @@ using System.Linq;
 
 
 using MELTEREN.HX;
-using MELTEREN.CEEEHXTFCommon.Correlations;
 
 namespace MELTEREN.IXSATOR.Correlations
 {
@@ -34,7 +33,7 @@ namespace MELTEREN.IXSATOR.Correlations
         {
             // Only wavy fin inputs are accepted; the same check in the plain and louver methods
             // rejects mismatched fin types.
-            if (inputs.FinType != (int)FinTypes.Wavy)
+            if (inputs.FinType != (int)IXSATOR.FinType.Wavy)
             {
                 throw new ArgumentException("Invalid inputs for Wet Air HTC correlation.");
             }
@@ -126,7 +125,7 @@ namespace MELTEREN.IXSATOR.Correlations
         public static double WetWangLinLeePlainDP(AirHTCDPInputs inputs, double[,] inputVAir)
 
         {
-            if (inputs.FinType != (int)FinTypes.Plain)
+            if (inputs.FinType != (int)IXSATOR.FinType.Plain)
             {
                 throw new ArgumentException("Invalid inputs for Wet Air HTC correlation.");
             }
@@ -225,7 +224,7 @@ namespace MELTEREN.IXSATOR.Correlations
         /// <returns>Air Side Pressure Drop(for louver fins).</returns>
         public static double WetWangLinLeeLouverDP(AirHTCDPInputs inputs, double[,] inputVAir)
         {
-            if (inputs.FinType != (int)FinTypes.Louver)
+            if (inputs.FinType != (int)IXSATOR.FinType.Louver)
             {
                 throw new ArgumentException("Invalid inputs for Wet Air DP correlation.");
             }

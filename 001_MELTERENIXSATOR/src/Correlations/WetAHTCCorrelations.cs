@@ -24,7 +24,7 @@ namespace MELTEREN.IXSATOR.Correlations
         {
 
             // Only herringbone wavy fins are accepted; any other fin type throws.
-            if (inputs.FinType != (int)FinTypes.HerringBoneWavy)
+            if (inputs.FinType != (int)FinType.HerringBoneWavy)
             {
                 throw new System.ArgumentException("Invalid inputs for Wet Air HTC correlation.");
             }
@@ -128,7 +128,7 @@ namespace MELTEREN.IXSATOR.Correlations
         public static void WetWangLinLeeLouverAHTC(AirHTCDPInputs inputs, double[,] inputVAir,
                                                               double[,] outputHTC, double[,] Condensate)
         {
-            if (inputs.FinType != (int)FinTypes.Louvered)
+            if (inputs.FinType != (int)FinType.Louvered)
             {
                 throw new System.ArgumentException("Invalid inputs for Wet Air HTC correlation.");
             }
@@ -231,7 +231,7 @@ namespace MELTEREN.IXSATOR.Correlations
         public static void WetWangLinLeePlainAHTC(AirHTCDPInputs inputs, double[,] inputVAir,
                                                               double[,] outputHTC, double[,] Condensate)
         {
-            if (inputs.FinType != (int)FinTypes.Plain)
+            if (inputs.FinType != (int)FinType.Plain)
             {
                 throw new System.ArgumentException("Invalid inputs for Wet Air HTC correlation.");
             }

@@ -115,6 +115,10 @@ namespace MELTEREN.IXSATOR.JalveRix
             // else
             return defaultValue;
         }
+        public static string GetStringValue(XmlNode parent, string keys, string defaultValue, bool needsValue)
+        {
+            return GetStringValue(parent, new string[] { keys }, defaultValue, needsValue);
+        }
         /// <summary>
         /// keys is a single XPath expression, evaluated relative to parent.
         /// </summary>

@@ -14,6 +14,11 @@ namespace MELTEREN.Diagnostics {
         /// <summary>
         /// The message is an error - probably requiring user attention
         /// </summary>
-        Error
+        Error,
+        /// <summary>
+        /// Other names callers use: Info is Information, Caution is Warning
+        /// </summary>
+        Info = Information,
+        Caution = Warning
     }
 }

@@ -352,5 +352,35 @@ namespace MELTEREN.Fluids
         OilMO = 1201,
         OilPOE = 1202,
         OilPAG = 1203,
+        /// <summary>
+        /// Other spellings that callers use for the fluids above: each has the value of that fluid.
+        /// </summary>
+        None = Unknown, Invalid = Unknown, rfNone = Unknown, EC_NO_REFRIGERANT = Unknown,
+        AIR = air, Air = air, DryAir = air, Dry_Air = air, R114_Air = air,
+        HumidAir = AirMoist, Humid_Air = AirMoist, Humidair = AirMoist, MoistAir = AirMoist,
+        AMMONIA_WATER_MIX = AmmoniaWater, NH3H2O = AmmoniaWater, R201 = AmmoniaWater, r201 = AmmoniaWater,
+        R201_IncompressibleLiquid = AmmoniaWater,
+        Ammonia = ammonia, R717 = ammonia, CO2 = carbondioxide, CarbonDioxide = carbondioxide, R744 = carbondioxide,
+        H2O = water, R718 = water, WATER = water, Water = water, R101_R718 = water, R103_Water = water,
+        Ethanol = ethanol, Methanol = methanol, Neon = neon, Nitrogen = nitrogen, R134A = R134a,
+        R170 = ethane, R290 = propane, R600 = butane, R600a = isobutane, R83_EthyleneGlycol_50percent = EthyleneGlycol50,
+        UserRefprop1 = RefpropUserRefrigerant1, UserRefprop2 = RefpropUserRefrigerant2,
+        UserRefprop = RefpropUserFluidFile, RefpropUserDef = RefpropUserFluidFile,
+        UserRefpropMixture = RefpropUserMixtureFile, RefpropUserMixture = RefpropUserMixtureFile,
+        /// <summary>
+        /// Fluids and fluid options callers name that have no counterpart above.
+        /// </summary>
+        Mixture = 2001, REFPROP = Mixture, RefropMixture = Mixture,
+        R114B2 = 2002, R123A = 2003, R123Serra = 2004, R132a = 2005, R134aSerra = 2006, R13B1 = 2007, R152 = 2008,
+        R161 = 2009, R21 = 2010, R22B1 = 2011, R23R116Mixture = 2012, R40 = 2013, R502R13Mixture = 2014,
+        RE143 = 2015, RE245 = 2016, RE347 = 2017, MEA = 2018, Brine = 2019, SolutionLiBr = 2020, Dowtherm_A = 2021,
+        DummyFluid = 2022, Vacuum = 2023, HeatXchangerPlaceHolder = 2024, IrOilFilledSAECheck = 2025,
+        rfMICROCHANNEL = 2026, usrDefined = 2027, User114 = 2028, UserRefrigerant = 2029, UserMixture = 2030,
+        CustomMixture = 2031, RefpropUserFld = 2032, RefpropUserMix = 2033, Refprop7Mix = 2034, Refprop9User = 2035,
+        Refprop9UserMix = 2036, UserCoolProp = 2037, UserCoolPropFile = 2038, UserCoolPropMixture = 2039,
+        UserCoolPropMixtureFile = 2040, UserFluidCustom = 2041, UserFluidMATLAB = 2042, UserGasCustom = 2043,
+        UserGasMATLAB = 2044, MassPropsPureFluid = 2045, MassPropsMixture = 2046, MassPropsUserFluid = 2047,
+        MassPropsUserMixture = 2048, BICUBIC_LIBRARY = 2049, TABULAR_LIBRARY = 2050, USER_BICUBIC_MODEL = 2051,
+        USER_TABULAR_MODEL = 2052,
     }
 }

@@ -39,6 +39,15 @@ namespace MELTEREN.Fluids {
         /// Unknow library
         /// </summary>
         Unknown=16,
+        /// <summary>
+        /// Other spellings callers use for the libraries above.
+        /// </summary>
+        REFPROP = Refprop, RefProp = Refprop, FluidProp = Thermoprops, USERDEFINED = UserDefined, userDefinedFluids = UserDefined,
+        /// <summary>
+        /// Libraries callers name that have no counterpart above.
+        /// </summary>
+        ASHRAE = 8, MASSCO2 = 9, EES = 10, MATLAB = 11, CUSTOM = 12, BRITERIO = 13, CoolProp = 14, CATT = 15,
+        AIRPROP = 17, REFPROP_AQUEOUS = 18, DAT = 19, HEOS = 20, Dymola_Modelica_External_DLL = 21, Cepci = 22,
     };
     /// <summary>
     /// Versions of property lirbaries

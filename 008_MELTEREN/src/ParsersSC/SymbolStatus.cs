@@ -5,7 +5,8 @@ namespace MELTEREN.ParsersSC
     /// </summary>
     public enum SymbolStatus
     {
-        OK,
+        ValueAssigned,
         UndefinedSymbol,
+        ParserCanAssign,
     }
 }

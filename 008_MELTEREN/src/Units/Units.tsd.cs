@@ -367,6 +367,13 @@ namespace MELTEREN.Units
         English = 1,
         MODSI = 2,
         Variable = -1,
+        /// <summary>
+        /// Other names callers give these systems: IP/US are English (°F, psi); SIK, Metric and
+        /// KPa_C are MODSI (°C, kPa); SIBase and Default are SI (K, Pa).
+        /// </summary>
+        IP = English, US = English,
+        SIK = MODSI, Metric = MODSI, KPa_C = MODSI,
+        SIBase = SI, Default = SI,
     }
 
     public enum VelocityUnits : int

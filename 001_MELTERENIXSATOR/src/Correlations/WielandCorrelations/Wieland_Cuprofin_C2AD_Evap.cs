@@ -7,7 +7,7 @@ namespace MELTEREN.IXSATOR.Correlations.WielandCorrelations
     /// Two-phase refrigerant correlation for evaporating in this tube type; only the two-phase heat
     /// transfer and pressure drop members are implemented, and every other member throws.
     /// </summary>
-    public class Wieland_Cuprofin_C2AD_Evap : MELTEREN.IXSATOR.IHXTFMCCorrelations
+    public class Wieland_Cuprofin_C2AD_Evap : MELTEREN.IXSATOR.Correlations.IHXTFMCCorrelations
     {
         string mCorrNameStart = "Wieland_Cuprofin_C2AD_";
         string mProcess = "Evap";

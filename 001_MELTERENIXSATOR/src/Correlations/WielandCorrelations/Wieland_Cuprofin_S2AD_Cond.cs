@@ -8,7 +8,7 @@ namespace MELTEREN.IXSATOR.Correlations.WielandCorrelations
     /// Two-phase refrigerant correlation for condensing in this tube type; only the two-phase heat
     /// transfer and pressure drop members are implemented, and every other member throws.
     /// </summary>
-    public class Wieland_Cuprofin_S2AD_Cond : MELTEREN.IXSATOR.IHXTFMCCorrelations
+    public class Wieland_Cuprofin_S2AD_Cond : MELTEREN.IXSATOR.Correlations.IHXTFMCCorrelations
     {
         string mCorrNameStart = "Wieland_Cuprofin_S2AD_";
         string mProcess = "Cond";

@@ -1,4 +1,3 @@
-using MELTEREN.HX.InputOutput;
 
 namespace IXSATOR.Common.Correlations
 {

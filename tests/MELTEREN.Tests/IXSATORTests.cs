@@ -1,0 +1,96 @@
+using System;
+using System.Collections;
+using System.IO;
+using System.Linq;
+using MELTEREN.Diagnostics;
+using MELTEREN.IXSATOR;
+using MELTEREN.IXSATOR.Correlations;
+using MELTEREN.IXSATOR.JalveRix;
+using Xunit;
+
+namespace MELTEREN.Tests
+{
+    public class IXSATORTests
+    {
+        static readonly string Sample = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "samples", "WaterCoil.xml");
+
+        static string SaveToText(HXData data)
+        {
+            string file = Path.GetTempFileName();
+            Assert.True(new HXXmlWriter().Save(file, data));
+            string text = File.ReadAllText(file);
+            File.Delete(file);
+            return text;
+        }
+
+        [Fact]
+        public void CoilFileLoadSaveLoadKeepsTheCoil()
+        {
+            HXData first = HXXmlDOMReader.LoadFromFile(Sample);
+            Assert.Equal(HeatExchangerType.TubeFin, HXXmlDOMReader.GetHXTypeFromFile(Sample));
+            Assert.Equal(8, first.TotalTubes);
+            Assert.True(first.TubeConnections.IsConnected(6, 2, TubeConnectionType.ScreenFront));
+            Assert.Equal(280.15, first.InletStreams[0].StreamState.Temperature);
+
+            string saved = Path.GetTempFileName();
+            Assert.True(new HXXmlWriter().Save(saved, first));
+            HXData second = HXXmlDOMReader.LoadFromFile(saved);
+            File.Delete(saved);
+            Assert.Equal(SaveToText(first), SaveToText(second));
+            string err = "";
+            Assert.True(second.CreateJTA(ref err), err);
+        }
+
+        [Fact]
+        public void CounterFlowCircuitHasTheExpectedTubeCount()
+        {
+            HXData data = HXXmlDOMReader.LoadFromFile(Sample);
+            string err = "";
+            Assert.True(HXTFMCBuilder.ProcessTFCircuitCommand("clearall", data, ref err));
+            Assert.True(HXTFMCBuilder.GenerateFullCounterFlowPattern(data, 2, 2, ref err), err);
+            Assert.Equal(new[] { 5, 7 }, data.InletStreams.Cast<HXStream>().Select(s => s.TubeNumber));
+
+            // Follow the circuit from inlet tube 5 through its connections to the outlet.
+            int previous = 0, tube = 5, count = 1;
+            while (!data.OutletStreams.Contains(tube))
+            {
+                ArrayList next = data.TubeConnections.GetConnectedTubes(tube, TubeConnectionType.ScreenFront);
+                next.AddRange(data.TubeConnections.GetConnectedTubes(tube, TubeConnectionType.ScreenBack));
+                next.Remove(previous);
+                previous = tube;
+                tube = (int)next[0];
+                count++;
+            }
+            Assert.Equal(1, tube);
+            Assert.Equal(4, count);
+            Assert.True(data.CreateJTA(ref err), err);
+        }
+
+        [Fact]
+        public void ValidatorFlagsCorrelationUsedOutOfRange()
+        {
+            HXData data = HXXmlDOMReader.LoadFromFile(Sample);
+            data.HTCData.RTPCorrelation = (int)TFRTPHTCCorrelations.ShahCond2009HTC;
+            RefrigerantHTCDPInputs twoPhase = new RefrigerantHTCDPInputs();
+            twoPhase.MassFlowRate = 0.05;
+            twoPhase.TubePortCrossSectionArea = 5e-5;   // G = 1000 kg/m2s, the correlation holds for 10 to 300
+
+            Message flagged = HXCorrelationValidator.ValidateRefrigerantSideCorrelations(data, null, twoPhase, null)
+                .Single(m => m.Source == "Refrigerant-TwoPhase HTC");
+            Assert.Equal(SeverityLevel.Caution, flagged.Severity);
+            Assert.Contains("out of range", flagged.Text);
+        }
+
+        [Fact]
+        public void MalformedFileGivesTheReadersError()
+        {
+            string file = Path.GetTempFileName();
+            File.WriteAllText(file, File.ReadAllText(Sample).Replace("<nrows>4</nrows>", ""));
+            HXXmlDOMReader reader = new HXXmlDOMReader();
+            Assert.False(reader.Load(file, new HXData()));
+            Assert.Equal("Value not found for : nrows", reader.ErrorMessage);
+            Assert.Null(HXXmlDOMReader.LoadFromFile(file));
+            File.Delete(file);
+        }
+    }
+}
