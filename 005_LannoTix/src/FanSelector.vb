@@ -6,7 +6,6 @@ Imports LannoTix.modCalcs
 Imports LannoTix.modCalcsFan
 '------------------------------------------------------------------------------
 
-<System.Runtime.InteropServices.ClassInterface(System.Runtime.InteropServices.ClassInterfaceType.None)> _
 <Microsoft.VisualBasic.ComClass()> _
 Public Class FanSelector
 
@@ -439,7 +438,7 @@ Public Class FanSelector
                         MinESP = .MinESP
                         TSPMax = .MaxSP
                         strESPWarning = .ESPWarning
-                        strLDBWarning = mobjBlower(LDB)
+                        strLDBWarning = .HighLATWarning(LDB)
                         strFanPowerWarning = .FanPowerWarning
 
 
@@ -474,11 +473,11 @@ Public Class FanSelector
                             If .ECMFanType Then
                                 mstrDriveType = "ECM"
                                 RPM = .RPM
-                                SCFM1 = .BlowerSCFM(1)
-                                SCFM2 = .BlowerSCFM(2)
-                                SCFM3 = .BlowerSCFM(3)
-                                SCFM4 = .BlowerSCFM(4)
-                                SCFM5 = .BlowerSCFM(5)
+                                SCFM1 = .ECMCFM(1)
+                                SCFM2 = .ECMCFM(2)
+                                SCFM3 = .ECMCFM(3)
+                                SCFM4 = .ECMCFM(4)
+                                SCFM5 = .ECMCFM(5)
                                 Watts1 = .ECMWatts(1)
                                 Watts2 = .ECMWatts(2)
                                 Watts3 = .ECMWatts(3)

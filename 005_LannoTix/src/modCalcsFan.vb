@@ -543,7 +543,7 @@ CFM_Limit:
                 Do While (Math.Abs(dalast - daext) > 0.005 And countr < CLng(100))
                     Converge(dalast, daext, daprev1, daprev2, countr, 0.001)
                     ' Calculate the SCFM based on the coefficients
-                    daext = GetSPOptions(StaticCFM(dalast, slope, Intercept, C1))
+                    daext = GetSPOptions(StaticCFM(SP + dalast, slope, Intercept, C1))
                     ' If the difference grows, the previous drop is kept and countr is set past
                     ' 100 to end the loop.
                     If Math.Abs(dalast - daext) > dlasterr Then
