@@ -143,19 +143,19 @@ namespace MELTEREN {
                 localA=null;
                 // The byte count is the length shifted left by 3, which is 8 bytes per double. For
                 // example, 5 elements take 40 bytes.
-                a = (double*)briterio_new((uint)(((uint)(A.GetLength(0)))<<3));
+                a = (double*)Module1.@new((uint)(((uint)(A.GetLength(0)))<<3));
                 localA=a;
                 for(i=0;i!=m;++i)
                 {
                     a[i]=A[i];
                 }
-                norm=twbitblas.cblas_dnrm2(n, (double*)a, inca);
+                norm=Module1.cblas_dnrm2(n, (double*)a, inca);
 
                 result=norm;
             }
             finally
             {
-                briterio_delete(localA);
+                Module1.delete(localA);
             }
 
             return result;

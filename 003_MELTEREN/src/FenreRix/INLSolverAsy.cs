@@ -34,6 +34,20 @@ namespace MELTEREN.FenreRix
 		PrecisionProblems = 5,
 		InvalidArguments = 4,
 		Failure = 2,
-		Uninitialized = 1
+		Uninitialized = 1,
+		/// <summary>
+		/// Other names callers give the codes above: success, running out of iterations, a failed
+		/// user evaluation, a stop asked for by the user, a general failure.
+		/// </summary>
+		Sucess = Success, Complete = Success, RegularReturn = Success, OptimalTolF = Success,
+		NormalTerminationOnIteration = Success, BasicDone = Success, SolutionConverged = Success,
+		MaxIterations = IterationExceeded, FcnUserEvalFailure = EvaluationFailure,
+		UserCancelled = UserTerminated, UserDemandsStop = UserTerminated, UserRequestedExit = UserTerminated,
+		Error = Failure,
+		/// <summary>
+		/// Codes callers use that have no counterpart above.
+		/// </summary>
+		ExternalError = 10, DangerNaNsEncountered = 11, ExecutionFailed = 12, ExecutionStopped = 13,
+		FunctionException = 14, OperationIllegal = 15, BreakDownNonFatal = 16, OtherError = 17
 	}
 }

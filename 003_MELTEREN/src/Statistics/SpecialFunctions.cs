@@ -46,9 +46,9 @@ namespace MELTEREN.Statistics
 			}
 
 			double PHI = System.Math.Exp( -x*0.5*x )*sum;
-			// As written, the polynomial times the density exp(-x^2/2)/sqrt(2 pi) approximates the
-			// upper tail 1 - Phi(x).
-			double result = PHI/normBase;
+			// The polynomial times the density exp(-x^2/2)/sqrt(2 pi) approximates the upper tail
+			// 1 - Phi(x), so Phi(x) is one minus it.
+			double result = 1.0 - PHI/normBase;
 			return result;
 
 		}

@@ -11,61 +11,61 @@ namespace d
   {
     [MethodImpl(MethodImplOptions.PreserveSig|MethodImplOptions.Unmanaged),SuppressUnmanagedCodeSecurity()]
     public unsafe extern static void* _getFiberPtrId();
-    [DllImport("",CallingConvention=CallingConvention.Cdecl,SetLastError=true),SuppressUnmanagedCodeSecurity(),MethodImpl(MethodImplOptions.Unmanaged)]
+    [DllImport("msvcr110.dll",CallingConvention=CallingConvention.Cdecl,SetLastError=true),SuppressUnmanagedCodeSecurity(),MethodImpl(MethodImplOptions.Unmanaged)]
     public extern static void _amsg_exit(int param0);
     [MethodImpl(MethodImplOptions.PreserveSig|MethodImplOptions.Unmanaged),SuppressUnmanagedCodeSecurity()]
     public extern static void __security_init_cookie();
-    [DllImport("",CallingConvention=CallingConvention.StdCall,SetLastError=true),SuppressUnmanagedCodeSecurity(),MethodImpl(MethodImplOptions.Unmanaged)]
+    [DllImport("KERNEL32.dll",CallingConvention=CallingConvention.StdCall,SetLastError=true),SuppressUnmanagedCodeSecurity(),MethodImpl(MethodImplOptions.Unmanaged)]
     public extern static void Sleep(uint param0);
-    [DllImport("",CallingConvention=CallingConvention.Cdecl,SetLastError=true),SuppressUnmanagedCodeSecurity(),MethodImpl(MethodImplOptions.Unmanaged)]
+    [DllImport("MSVCR110_CLR0400.dll",CallingConvention=CallingConvention.Cdecl,SetLastError=true),SuppressUnmanagedCodeSecurity(),MethodImpl(MethodImplOptions.Unmanaged)]
     public extern static void ThrowModuleLoadException(string param0, System.Exception param1);
-    [DllImport("",CallingConvention=CallingConvention.Cdecl,SetLastError=true),SuppressUnmanagedCodeSecurity(),MethodImpl(MethodImplOptions.Unmanaged)]
+    [DllImport("MSVCR110_CLR0400.dll",CallingConvention=CallingConvention.Cdecl,SetLastError=true),SuppressUnmanagedCodeSecurity(),MethodImpl(MethodImplOptions.Unmanaged)]
     public extern static void ThrowModuleLoadException(string param0);
-    [DllImport("",CallingConvention=CallingConvention.Cdecl,SetLastError=true),SuppressUnmanagedCodeSecurity(),MethodImpl(MethodImplOptions.Unmanaged)]
+    [DllImport("MSVCR110_CLR0400.dll",CallingConvention=CallingConvention.Cdecl,SetLastError=true),SuppressUnmanagedCodeSecurity(),MethodImpl(MethodImplOptions.Unmanaged)]
     public extern static void ReportModuleFailure();
-    [DllImport("",CallingConvention=CallingConvention.Cdecl,SetLastError=true),SuppressUnmanagedCodeSecurity(),MethodImpl(MethodImplOptions.Unmanaged)]
+    [DllImport("MSVCR110_CLR0400.dll",CallingConvention=CallingConvention.Cdecl,SetLastError=true),SuppressUnmanagedCodeSecurity(),MethodImpl(MethodImplOptions.Unmanaged)]
     public extern static void ThrowNestedModuleLoadException(System.Exception param0, System.Exception param1);
-    [DllImport("",CallingConvention=CallingConvention.Cdecl,SetLastError=true),SuppressUnmanagedCodeSecurity(),MethodImpl(MethodImplOptions.Unmanaged)]
+    [DllImport("MSVCR110_CLR0400.dll",CallingConvention=CallingConvention.Cdecl,SetLastError=true),SuppressUnmanagedCodeSecurity(),MethodImpl(MethodImplOptions.Unmanaged)]
     public extern static void RegisterModuleUninitializer(System.EventHandler param0);
-    [DllImport("",CallingConvention=CallingConvention.Cdecl,SetLastError=true),SuppressUnmanagedCodeSecurity(),MethodImpl(MethodImplOptions.Unmanaged)]
+    [DllImport("msvcr110.dll",CallingConvention=CallingConvention.Cdecl,SetLastError=true),SuppressUnmanagedCodeSecurity(),MethodImpl(MethodImplOptions.Unmanaged)]
     public extern static void _cexit();
-    [DllImport("",CallingConvention=CallingConvention.Cdecl,SetLastError=true),SuppressUnmanagedCodeSecurity(),MethodImpl(MethodImplOptions.Unmanaged)]
+    [DllImport("__utilLibProcessors__.dll",CallingConvention=CallingConvention.Cdecl,SetLastError=true),SuppressUnmanagedCodeSecurity(),MethodImpl(MethodImplOptions.Unmanaged)]
     public unsafe extern static void* _encode_pointer(void* param0);
-    [DllImport("",CallingConvention=CallingConvention.Cdecl,SetLastError=true),SuppressUnmanagedCodeSecurity(),MethodImpl(MethodImplOptions.Unmanaged)]
+    [DllImport("__utilLibProcessors__.dll",CallingConvention=CallingConvention.Cdecl,SetLastError=true),SuppressUnmanagedCodeSecurity(),MethodImpl(MethodImplOptions.Unmanaged)]
     public unsafe extern static void* _decode_pointer(void* param0);
-    [DllImport("",CallingConvention=CallingConvention.Cdecl,SetLastError=true),SuppressUnmanagedCodeSecurity(),MethodImpl(MethodImplOptions.Unmanaged)]
+    [DllImport("msvcr110.dll",CallingConvention=CallingConvention.Cdecl,SetLastError=true),SuppressUnmanagedCodeSecurity(),MethodImpl(MethodImplOptions.Unmanaged)]
     public unsafe extern static void* _encoded_null();
-    [DllImport("",CallingConvention=CallingConvention.Cdecl,SetLastError=true),SuppressUnmanagedCodeSecurity(),MethodImpl(MethodImplOptions.Unmanaged)]
+    [DllImport("msvcr110.dll",CallingConvention=CallingConvention.Cdecl,SetLastError=true),SuppressUnmanagedCodeSecurity(),MethodImpl(MethodImplOptions.Unmanaged)]
     public unsafe extern static int __FrameUnwindFilter(_EXCEPTION_POINTERS* param0);
-    [DllImport("",CallingConvention=CallingConvention.Cdecl,SetLastError=true),SuppressUnmanagedCodeSecurity(),MethodImpl(MethodImplOptions.Unmanaged)]
+    [DllImport("__utilLibCrt__.dll",CallingConvention=CallingConvention.Cdecl,SetLastError=true),SuppressUnmanagedCodeSecurity(),MethodImpl(MethodImplOptions.Unmanaged)]
     public extern static double log(double param0);
-    [DllImport("",CallingConvention=CallingConvention.Cdecl,SetLastError=true),SuppressUnmanagedCodeSecurity(),MethodImpl(MethodImplOptions.Unmanaged)]
+    [DllImport("__utilLibCrt__.dll",CallingConvention=CallingConvention.Cdecl,SetLastError=true),SuppressUnmanagedCodeSecurity(),MethodImpl(MethodImplOptions.Unmanaged)]
     public extern static double fabs(double param0);
-    [DllImport("",CallingConvention=CallingConvention.Cdecl,SetLastError=true),SuppressUnmanagedCodeSecurity(),MethodImpl(MethodImplOptions.Unmanaged)]
+    [DllImport("__utilLibCrt__.dll",CallingConvention=CallingConvention.Cdecl,SetLastError=true),SuppressUnmanagedCodeSecurity(),MethodImpl(MethodImplOptions.Unmanaged)]
     public extern static double exp(double param0);
-    [DllImport("",CallingConvention=CallingConvention.StdCall,SetLastError=true),SuppressUnmanagedCodeSecurity(),MethodImpl(MethodImplOptions.Unmanaged)]
+    [DllImport("KERNEL32.dll",CallingConvention=CallingConvention.StdCall,SetLastError=true),SuppressUnmanagedCodeSecurity(),MethodImpl(MethodImplOptions.Unmanaged)]
     public unsafe extern static HINSTANCE__* LoadLibraryW(char* param0);
-    [DllImport("",CallingConvention=CallingConvention.Cdecl,SetLastError=true),SuppressUnmanagedCodeSecurity(),MethodImpl(MethodImplOptions.Unmanaged)]
+    [DllImport("msvcr110.dll",CallingConvention=CallingConvention.Cdecl,SetLastError=true),SuppressUnmanagedCodeSecurity(),MethodImpl(MethodImplOptions.Unmanaged)]
     public unsafe extern static void* @new(uint param0);
-    [DllImport("",CallingConvention=CallingConvention.Cdecl,SetLastError=true),SuppressUnmanagedCodeSecurity(),MethodImpl(MethodImplOptions.Unmanaged)]
+    [DllImport("msvcr110.dll",CallingConvention=CallingConvention.Cdecl,SetLastError=true),SuppressUnmanagedCodeSecurity(),MethodImpl(MethodImplOptions.Unmanaged)]
     public unsafe extern static void delete(void* param0);
-    [DllImport("",CallingConvention=CallingConvention.Cdecl,SetLastError=true),SuppressUnmanagedCodeSecurity(),MethodImpl(MethodImplOptions.Unmanaged)]
+    [DllImport("msvcr110.dll",CallingConvention=CallingConvention.Cdecl,SetLastError=true),SuppressUnmanagedCodeSecurity(),MethodImpl(MethodImplOptions.Unmanaged)]
     public unsafe extern static void __CxxUnregisterExceptionObject(void* param0, int param1);
-    [DllImport("",CallingConvention=CallingConvention.Cdecl,SetLastError=true),SuppressUnmanagedCodeSecurity(),MethodImpl(MethodImplOptions.Unmanaged)]
+    [DllImport("msvcr110.dll",CallingConvention=CallingConvention.Cdecl,SetLastError=true),SuppressUnmanagedCodeSecurity(),MethodImpl(MethodImplOptions.Unmanaged)]
     public extern static int __CxxQueryExceptionSize();
-    [DllImport("",CallingConvention=CallingConvention.Cdecl,SetLastError=true),SuppressUnmanagedCodeSecurity(),MethodImpl(MethodImplOptions.Unmanaged)]
+    [DllImport("msvcr110.dll",CallingConvention=CallingConvention.Cdecl,SetLastError=true),SuppressUnmanagedCodeSecurity(),MethodImpl(MethodImplOptions.Unmanaged)]
     public unsafe extern static int __CxxDetectRethrow(void* param0);
-    [DllImport("",CallingConvention=CallingConvention.Cdecl,SetLastError=true),SuppressUnmanagedCodeSecurity(),MethodImpl(MethodImplOptions.Unmanaged)]
+    [DllImport("msvcr110.dll",CallingConvention=CallingConvention.Cdecl,SetLastError=true),SuppressUnmanagedCodeSecurity(),MethodImpl(MethodImplOptions.Unmanaged)]
     public unsafe extern static int __CxxRegisterExceptionObject(void* param0, void* param1);
-    [DllImport("",CallingConvention=CallingConvention.Cdecl,SetLastError=true),SuppressUnmanagedCodeSecurity(),MethodImpl(MethodImplOptions.Unmanaged)]
+    [DllImport("msvcr110.dll",CallingConvention=CallingConvention.Cdecl,SetLastError=true),SuppressUnmanagedCodeSecurity(),MethodImpl(MethodImplOptions.Unmanaged)]
     public unsafe extern static int __CxxExceptionFilter(void* param0, void* param1, int param2, void* param3);
-    [DllImport("",CallingConvention=CallingConvention.StdCall,SetLastError=true),SuppressUnmanagedCodeSecurity(),MethodImpl(MethodImplOptions.Unmanaged)]
+    [DllImport("KERNEL32.dll",CallingConvention=CallingConvention.StdCall,SetLastError=true),SuppressUnmanagedCodeSecurity(),MethodImpl(MethodImplOptions.Unmanaged)]
     public unsafe extern static int FreeLibrary(HINSTANCE__* param0);
-    [DllImport("",CallingConvention=CallingConvention.Cdecl,SetLastError=true),SuppressUnmanagedCodeSecurity(),MethodImpl(MethodImplOptions.Unmanaged)]
+    [DllImport("__utilLibCrt__.dll",CallingConvention=CallingConvention.Cdecl,SetLastError=true),SuppressUnmanagedCodeSecurity(),MethodImpl(MethodImplOptions.Unmanaged)]
     public extern static double sqrt(double param0);
-    [DllImport("",CallingConvention=CallingConvention.Cdecl,SetLastError=true),SuppressUnmanagedCodeSecurity(),MethodImpl(MethodImplOptions.Unmanaged)]
+    [DllImport("__utilLibCrt__.dll",CallingConvention=CallingConvention.Cdecl,SetLastError=true),SuppressUnmanagedCodeSecurity(),MethodImpl(MethodImplOptions.Unmanaged)]
     public extern static double sin(double param0);
-    [DllImport("",CallingConvention=CallingConvention.Cdecl,SetLastError=true),SuppressUnmanagedCodeSecurity(),MethodImpl(MethodImplOptions.Unmanaged)]
+    [DllImport("__utilLibCrt__.dll",CallingConvention=CallingConvention.Cdecl,SetLastError=true),SuppressUnmanagedCodeSecurity(),MethodImpl(MethodImplOptions.Unmanaged)]
     public extern static double cos(double param0);
 
     [return: MarshalAs(UnmanagedType.U1)]

@@ -650,7 +650,7 @@ namespace MELTEREN.Units
     public static string GetTemperatureUnits (TemperatureUnits inUnits)
     {
         // A new ResourceManager is built on every call, and the key is the enum member name.
-        ResourceManager rm = new ResourceManager("MELTEREN.Utility.UnitConversion.UnitConverter",Assembly.GetExecutingAssembly());
+        ResourceManager rm = new ResourceManager("MELTEREN.Common.UnitConverter",Assembly.GetExecutingAssembly());
         return rm.GetString(inUnits.ToString());
     }
 
@@ -983,7 +983,7 @@ namespace MELTEREN.Units
         /// <returns>temperature delta units abbreviation string</returns>
         public static string GetTemperatureDeltaUnits (TemperatureUnits inUnits)
         {
-            ResourceManager rm = new ResourceManager("MELTEREN.Utility.UnitConversion.UnitConverter",Assembly.GetExecutingAssembly());
+            ResourceManager rm = new ResourceManager("MELTEREN.Common.UnitConverter",Assembly.GetExecutingAssembly());
             return rm.GetString(inUnits.ToString());
         }
 
@@ -1134,7 +1134,7 @@ namespace MELTEREN.Units
         /// <returns>pressure units abbreviation string</returns>
         public static string GetPressureUnits (TemperatureUnits inUnits)
         {
-            ResourceManager rm = new ResourceManager("MELTEREN.Utility.UnitConversion.UnitConverter",Assembly.GetExecutingAssembly());
+            ResourceManager rm = new ResourceManager("MELTEREN.Common.UnitConverter",Assembly.GetExecutingAssembly());
             return rm.GetString(inUnits.ToString());
         }
 
@@ -1451,7 +1451,7 @@ namespace MELTEREN.Units
         /// <returns>Name of the unit as string</returns>
         public static string GetPowerUnits (PowerUnits inUnits)
         {
-            ResourceManager rm = new ResourceManager("MELTEREN.Utility.UnitConversion.UnitConverter",Assembly.GetExecutingAssembly());
+            ResourceManager rm = new ResourceManager("MELTEREN.Common.UnitConverter",Assembly.GetExecutingAssembly());
             return rm.GetString(inUnits.ToString());
         }
 

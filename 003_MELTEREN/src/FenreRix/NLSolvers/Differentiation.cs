@@ -103,7 +103,7 @@ namespace MELTEREN.FenreRix.NLSolvers
 			FEvaluation funcEval, double[,] fdjac)
 		{
 
-			double epsilon = Common.CalculateEPS();
+			double epsilon = Machine.MACHEPS();
 			
 			// The step size scales with the square root of the function noise, floored at machine
 			// epsilon; for epsFuncEval = 1e-8, sqrtEps is 1e-4 and x = 2 gives a step of 2e-4.
@@ -212,7 +212,7 @@ namespace MELTEREN.FenreRix.NLSolvers
 			FEvaluation funcEval, double[,] fdjac)
 		{
 
-			double epsilon = Common.CalculateEPS();
+			double epsilon = Machine.MACHEPS();
 			
 			double sqrtEps = System.Math.Sqrt(System.Math.Max(epsFuncEval, epsilon));
 			

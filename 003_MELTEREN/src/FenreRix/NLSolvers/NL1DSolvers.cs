@@ -1,6 +1,5 @@
 using System;
 using MELTEREN.FenreRix.NLSolvers;
-using MELTEREN.FenreRix.MathSupport;
 
 namespace MELTEREN.FenreRix.NLSolvers
 {
@@ -46,7 +45,7 @@ namespace MELTEREN.FenreRix.NLSolvers
             double[] fx = new double[1];
 
 
-            double EPS = Common.CalculateEPS();
+            double EPS = Machine.MACHEPS();
 
             // number of evaluation (iterations) should be smaller than iterations.
             int ITMAX = mMaxIterations;

@@ -112,6 +112,93 @@ namespace MELTEREN.FenreRix.NLSolvers
             for (int i = 0; i < funcs; i++)
                 f[i] = f_managed[i];
         }
+
+        /// <summary>
+        /// Trust-region least squares for nVar parameters and funcVals residuals, standing in for
+        /// the MKL dtrnlsp solver: Levenberg-Marquardt steps whose damping grows and shrinks with
+        /// the ratio of actual to predicted reduction, on a finite-difference Jacobian.
+        /// </summary>
+        public new virtual NLSCompResult Solve(int nVar, int funcVals, double[] initx, FEvaluation funcEval)
+        {
+            mIterationsCount = 0;
+            mFuncEvalDelegate = funcEval;
+            double[] x = new double[nVar], xNew = new double[nVar], h = new double[nVar], g = new double[nVar];
+            double[] f = new double[funcVals], fNew = new double[funcVals];
+            double[,] jac = new double[funcVals, nVar], jtj = new double[nVar, nVar], a = new double[nVar, nVar];
+            Differentiation differentiation = new Differentiation();
+            CEEEBLAS blas = new CEEEBLAS();
+            double eps = Math.Sqrt(Machine.MACHEPS());
+            double mu = 0.0, nu = 2.0;
+            bool newJacobian = true;
+
+            Array.Copy(initx, x, nVar);
+            NLSCompResult temp = funcEval(nVar, funcVals, x, f);
+            if (temp != NLSCompResult.Success)
+                return temp;
+            mResidual = CEEEBLAS.L2Norm(f);
+
+            for (; mIterationsCount < mMaxIterations; mIterationsCount++)
+            {
+                if (mResidual <= mTOLF)
+                    break;
+                if (newJacobian)
+                {
+                    temp = differentiation.Jacobian(nVar, funcVals, x, eps, f, funcEval, jac);
+                    if (temp != NLSCompResult.Success)
+                        return temp;
+                    for (int r = 0; r < nVar; r++)
+                    {
+                        g[r] = 0.0;
+                        for (int i = 0; i < funcVals; i++) g[r] += jac[i, r] * f[i];
+                        for (int c = 0; c < nVar; c++)
+                        {
+                            jtj[r, c] = 0.0;
+                            for (int i = 0; i < funcVals; i++) jtj[r, c] += jac[i, r] * jac[i, c];
+                        }
+                    }
+                    if (mu == 0.0)
+                        mu = 0.001 * BRITERIOMatrix.MaxDiagonal(jtj);
+                    newJacobian = false;
+                }
+                // (JtJ + mu I) h = -Jt f
+                Array.Copy(jtj, a, jtj.Length);
+                for (int r = 0; r < nVar; r++)
+                {
+                    a[r, r] += mu;
+                    h[r] = -g[r];
+                }
+                if (blas.SolveLU(nVar, nVar, a, h) != 0)
+                    return NLSCompResult.SingularJacobian;
+                double hNorm = CEEEBLAS.L2Norm(h);
+                if (hNorm <= mTOLX * (CEEEBLAS.L2Norm(x) + mTOLX))
+                    break;
+                for (int r = 0; r < nVar; r++) xNew[r] = x[r] + h[r];
+                temp = funcEval(nVar, funcVals, xNew, fNew);
+                if (temp != NLSCompResult.Success)
+                    return temp;
+                double residualNew = CEEEBLAS.L2Norm(fNew);
+                double predicted = 0.0;
+                for (int r = 0; r < nVar; r++) predicted += h[r] * (mu * h[r] - g[r]);
+                double rho = predicted > 0.0 ? (mResidual * mResidual - residualNew * residualNew) / predicted : -1.0;
+                if (rho > 0.0)
+                {
+                    Array.Copy(xNew, x, nVar);
+                    Array.Copy(fNew, f, funcVals);
+                    Array.Copy(x, initx, nVar);
+                    mResidual = residualNew;
+                    mu = mu * Math.Max(1.0 / 3.0, 1.0 - Math.Pow(2.0 * rho - 1.0, 3));
+                    nu = 2.0;
+                    newJacobian = true;
+                }
+                else
+                {
+                    mu = mu * nu;
+                    nu = 2.0 * nu;
+                }
+            }
+            mResidualL2Norm = mResidual;
+            return mIterationsCount < mMaxIterations ? NLSCompResult.Success : NLSCompResult.IterationExceeded;
+        }
     }
 
     public class NLLSQLM : NLLSQ

@@ -6,6 +6,15 @@ namespace MELTEREN.FenreRix.Statistics
 	/// </summary>
     public partial class Moments{
 		/// <summary>
+		/// the mean of a vector
+		/// </summary>
+		public static unsafe double Mean(double[] data)
+		{
+			fixed (double* input = data)
+				return Module1.unsafe_Mean(input, 0, data.Length - 1);
+		}
+
+		/// <summary>
 		/// the mean of a matrix
 		/// </summary>
 		/// <param name="data">the matrix</param>

@@ -161,6 +161,15 @@ namespace MELTEREN.Fluids
             k = properties.kPropyleneGlycol(0.30, T);
         }
 
+        /// <summary>
+        /// The default glycol, 50% ethylene glycol, at T (kelvin) and P, outputs in the order of the
+        /// fixed-strength methods above.
+        /// </summary>
+        public static void GetGlycolProperties(double T, double Pin, ref double x, ref double rho, ref double mu, ref double Cp, ref double k)
+        {
+            EthyleneGlycol50Properties(Pin, T, ref x, ref rho, ref mu, ref Cp, ref k);
+        }
+
         public static double EthyleneGlycolFreezingPoint(double concByVol)
         {
             return Glycols.EthyleneGlycolFreezingPoint(concByVol);
