@@ -34,6 +34,19 @@ namespace MELTEREN.Tests
         }
 
         [Fact]
+        public void JacobianByForwardDifferences()
+        {
+            FEvaluation f = (n, m, x, fv) => { fv[0] = x[0] * x[1]; fv[1] = x[0] * x[0]; return NLSCompResult.Success; };
+            double[] x0 = { 2.0, 3.0 }, f0 = { 6.0, 4.0 };
+            double[,] jac = new double[2, 2];
+            Assert.Equal(NLSCompResult.Success, new Differentiation().Jacobian(2, 2, x0, 1e-10, f0, f, jac));
+            Assert.Equal(3.0, jac[0, 0], 4);
+            Assert.Equal(2.0, jac[0, 1], 4);
+            Assert.Equal(4.0, jac[1, 0], 4);
+            Assert.Equal(0.0, jac[1, 1], 4);
+        }
+
+        [Fact]
         public void SolversReportNoConvergenceWhenThereIsNoRoot()
         {
             FEvaluation noRoot = (n, m, x, f) => { f[0] = x[0] * x[0] + 1.0; return NLSCompResult.Success; };
