@@ -173,7 +173,7 @@ namespace MELTEREN.IXSATOR
         UseFanCurves,
         // Other spellings callers use: user-specified velocities, and a fixed flow rate at the inlet air density
         UseUserSpecified = UseVelocities,
-        InletDensity = UseFixedValue
+        InletDensity = UseFixedValue, SI = UseFixedValue
     }
 
     /// <summary>
@@ -261,7 +261,8 @@ namespace MELTEREN.IXSATOR
     {
         NoWaterRetention,
         WaterRetention,
-        EffectivenessModel
+        EffectivenessModel,
+        NoDehumidification
     }
 
     public enum FinCollarType
@@ -277,7 +278,9 @@ namespace MELTEREN.IXSATOR
     public enum FinDogHoles
     {
         DogHolesYes = 1,
-        DogHolesNo = 0
+        DogHolesNo = 0,
+        // Other spellings callers use
+        CollarHoles = DogHolesYes, NoHoles = DogHolesNo
     }
 
     /// <summary>
@@ -300,9 +303,10 @@ namespace MELTEREN.IXSATOR
         // Other spellings the code uses for the fin types above
         Plain = FlatPlateFins, PlainFinOrPerforated = FlatPlateFins, Louver = Louvered, LouveredPlate = Louvered,
         Slit = SlitFin, SlitFins = SlitFin, Wavy = WavyHerringbone, HerringBoneWavy = WavyHerringbone,
-        WavySmoothlouvered = WavySmoothLouvered, ConvexLouver = WavySmoothLouvered, BareTube = BareTubes,
+        WavySmoothlouvered = WavySmoothLouvered, ConvexLouver = WavySmoothLouvered, BareTube = BareTubes, VSquarelouver = LouverSquareV,
         // Fin types with no counterpart above
-        PlainWaveAxial = 11, PlainWaveLateral = 12, BrazedLouveredPlate = 13,
+        PlainWaveAxial = 11, PlainWaveLateral = 12, BrazedLouveredPlate = 13, MicroWindowed = 14, MultiPunch_Rectangle = 17,
+        LanceOffset = 15, HxPlug = 16,
     }
 
     /// <summary>
@@ -460,7 +464,10 @@ namespace MELTEREN.IXSATOR
         WireFinTube,
         MicroChannelSerpentine,
         FlatTubeFin,
-        TubeInTube
+        TubeInTube,
+        // Other spellings callers use
+        SerpillMicroChannel = MicroChannelSerpentine, FinTubeCrossFlow = TubeFin, MultiCircuitCrossFlow = MicroChannel,
+        FinWireTubeCrossFlow = WireFinTube
     }
 
     /// <summary>

@@ -404,7 +404,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     {
                         CurTube = -1 * TubeNum[i, j];
 
-                        if (tubes[CurTube].Direction == HXTubeDirection.LeftToRight)
+                        if (tubes[CurTube].Direction == HXTubeDirection.InScreen)
                         {
                             TAirIn = (tubes[CurTube].Segments[1].TAirIn);
                         }
@@ -568,11 +568,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
             for (i = 1; i <= tubes.Count; i++)
             {
-                if (tubes[i].Direction == HXTubeDirection.LeftToRight)
+                if (tubes[i].Direction == HXTubeDirection.InScreen)
                 {
                     tubes[i].Segments[(nSegs - FinNum + 1)].QFin = FinFlux[i];
                 }
-                else if (tubes[i].Direction == HXTubeDirection.RightToLeft)
+                else if (tubes[i].Direction == HXTubeDirection.OutScreen)
                 {
                     tubes[i].Segments[FinNum].QFin = FinFlux[i];
                 }
@@ -639,13 +639,13 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     if (CurTube < 0)
                     {
                         CurTube = -1 * CurTube;
-                        if (tubes[CurTube].Direction == HXTubeDirection.LeftToRight)
+                        if (tubes[CurTube].Direction == HXTubeDirection.InScreen)
                         {
                             tubes[CurTube].Segments[(nSegs - FinNum + 1)].TFinConv = FinTemsTube[CurTube];
                             tubes[CurTube].Segments[(nSegs - FinNum + 1)].TFinCond = FinDistTube[CurTube] / FinDist[CurTube];
 
                         }
-                        else if (tubes[CurTube].Direction == HXTubeDirection.RightToLeft)
+                        else if (tubes[CurTube].Direction == HXTubeDirection.OutScreen)
                         {
                             tubes[CurTube].Segments[FinNum].TFinConv = (FinTemsTube[CurTube]);
                             tubes[CurTube].Segments[FinNum].TFinCond = (FinDistTube[CurTube] / FinDist[CurTube]);
@@ -728,7 +728,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         if (TubeNum[i, j] < 0)
                         {
                             CurTube = -1 * TubeNum[i, j];
-                            if (tubes[CurTube].Direction == HXTubeDirection.LeftToRight)
+                            if (tubes[CurTube].Direction == HXTubeDirection.InScreen)
                             {
                                 HTC = tubes[CurTube].Segments[(nSegs - FinNum + 1)].AHTC;
                                 TAir = 0.5 * (tubes[CurTube].Segments[(nSegs - FinNum + 1)].TAirIn + tubes[CurTube].Segments[(nSegs - FinNum + 1)].TAirOut);
@@ -928,7 +928,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         if (TubeNum[i, j] < 0)
                         {
                             CurTube = -1 * TubeNum[i, j];
-                            if (tubes[CurTube].Direction == HXTubeDirection.LeftToRight)
+                            if (tubes[CurTube].Direction == HXTubeDirection.InScreen)
                             {
                                 HTC = tubes[CurTube].Segments[(nSegs - FinNum + 1)].AHTC;
                                 TAir = 0.5 * (tubes[CurTube].Segments[(nSegs - FinNum + 1)].TAirIn + tubes[CurTube].Segments[(nSegs - FinNum + 1)].TAirOut);
@@ -1486,7 +1486,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         if (TubeNum[i, j] < 0)
                         {
                             CurTube = -1 * TubeNum[i, j];
-                            if (tubes[CurTube].Direction == HXTubeDirection.LeftToRight)
+                            if (tubes[CurTube].Direction == HXTubeDirection.InScreen)
                             {
                                 HTC = tubes[CurTube].Segments[(nSegs - FinNum + 1)].AHTC;
                                 TAir = 0.5 * (tubes[CurTube].Segments[(nSegs - FinNum + 1)].TAirIn + tubes[CurTube].Segments[(nSegs - FinNum + 1)].TAirOut);
@@ -2004,11 +2004,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
             for (i = 1; i <= tubes.Count; i++)
             {
-                if (tubes[i].Direction == HXTubeDirection.LeftToRight)
+                if (tubes[i].Direction == HXTubeDirection.InScreen)
                 {
                     tubes[i].Segments[(nSegs - FinNum + 1)].QFin = FinFlux[i];
                 }
-                else if (tubes[i].Direction == HXTubeDirection.RightToLeft)
+                else if (tubes[i].Direction == HXTubeDirection.OutScreen)
                 {
                     tubes[i].Segments[FinNum].QFin = FinFlux[i];
                 }
@@ -2138,11 +2138,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
             for (i = 1; i <= tubes.Count; i++)
             {
-                if (tubes[i].Direction == HXTubeDirection.LeftToRight)
+                if (tubes[i].Direction == HXTubeDirection.InScreen)
                 {
                     tubes[i].Segments[(nSegs - FinNum + 1)].QFin = FinFlux[i];
                 }
-                else if (tubes[i].Direction == HXTubeDirection.RightToLeft)
+                else if (tubes[i].Direction == HXTubeDirection.OutScreen)
                 {
                     tubes[i].Segments[FinNum].QFin = FinFlux[i];
                 }
@@ -2179,7 +2179,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 {
                     if (TubeNum[i, j] == -1 * Tube)
                     {
-                        if (tubes[Tube].Direction == HXTubeDirection.LeftToRight)
+                        if (tubes[Tube].Direction == HXTubeDirection.InScreen)
                         {
                             TBase = 0.5 * (tubes[Tube].Segments[nSegs - FinNum + 1].TAirIn + tubes[Tube].Segments[nSegs - FinNum + 1].TAirOut);
                             TFinTube = tubes[Tube].Segments[nSegs - FinNum + 1].TWall;
@@ -2194,7 +2194,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     }
                 }
             }
-            if (tubes[Tube].Direction == HXTubeDirection.LeftToRight)
+            if (tubes[Tube].Direction == HXTubeDirection.InScreen)
             {
                 tubes[Tube].Segments[nSegs - FinNum + 1].FinEta = TexCnt / TexTCnt;
             }
@@ -2307,7 +2307,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         if (TubeNum[i, j] < 0)
                         {
                             CurTube = -1 * TubeNum[i, j];
-                            if (tubes[CurTube].Direction == HXTubeDirection.LeftToRight)
+                            if (tubes[CurTube].Direction == HXTubeDirection.InScreen)
                             {
                                 HTC = tubes[CurTube].Segments[(nSegs - FinNum + 1)].AHTC;
                                 TAir = 0.5 * (tubes[CurTube].Segments[(nSegs - FinNum + 1)].TAirIn + tubes[CurTube].Segments[(nSegs - FinNum + 1)].TAirOut);
@@ -2711,25 +2711,25 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     if (CurTube > 0)
                     {
                         State[i, j] = -1;
-                        if (tubes[CurTube].Direction == HXTubeDirection.LeftToRight)
+                        if (tubes[CurTube].Direction == HXTubeDirection.InScreen)
                         {
                             T[i, j] = tubes[CurTube].Segments[(nSegs - FinNum + 1)].TWall;
                         }
-                        else if (tubes[CurTube].Direction == HXTubeDirection.RightToLeft)
+                        else if (tubes[CurTube].Direction == HXTubeDirection.OutScreen)
                         {
                             T[i, j] = tubes[CurTube].Segments[FinNum].TWall;
                         }
                     }
                     else if (CurTube < 0)
                     {
-                        if (tubes[-1 * CurTube].Direction == HXTubeDirection.LeftToRight)
+                        if (tubes[-1 * CurTube].Direction == HXTubeDirection.InScreen)
                         {
                             // The segment's air-side fin heat is spread evenly over the tube's fin
                             // cells. FinExPoints must already be filled by GetFinSpecs, or this
                             // divides by an unset count.
                             Qfa[i, j] = tubes[-1 * CurTube].Segments[(nSegs - FinNum + 1)].QAirFin / FinExPoints[-1 * CurTube];
                         }
-                        else if (tubes[-1 * CurTube].Direction == HXTubeDirection.RightToLeft)
+                        else if (tubes[-1 * CurTube].Direction == HXTubeDirection.OutScreen)
                         {
                             Qfa[i, j] = tubes[-1 * CurTube].Segments[FinNum].QAirFin / FinExPoints[-1 * CurTube];
                         }
@@ -3403,7 +3403,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         // Fin cells carry negative TubeNum, so negating it gives the owning tube
                         // used to look up h and the air temperature.
                         CurTube = -1 * TubeNum[i, j];
-                        if (tubes[CurTube].Direction == HXTubeDirection.LeftToRight)
+                        if (tubes[CurTube].Direction == HXTubeDirection.InScreen)
                         {
                             HTC = tubes[CurTube].Segments[(nSegs - FinNum + 1)].AHTC;
                             TAir = 0.5 * (tubes[CurTube].Segments[(nSegs - FinNum + 1)].TAirIn + tubes[CurTube].Segments[(nSegs - FinNum + 1)].TAirOut);

@@ -4,11 +4,8 @@ using System.Collections.Generic;
 using System.Linq;
 using MELTEREN.FenreRix;
 using MELTEREN.IXSATOR.Common;
-using MELTEREN.IXSATOR.CorrelationSelector;
 using MELTEREN.Common;
 using MELTEREN.IXSATOR;
-using MELTEREN.ZenlaNor;
-using MELTEREN.BRITERIOProps;
 
 namespace MELTEREN.IXSATOR.HXSolvers
 {
@@ -748,7 +745,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     if (TubeNum[j, k] < 0)
                     {
                         TubeNo = TubeNum[j, k] * (-1);
-                        if (tubes[TubeNo].Direction == HXTubeDirection.OR)
+                        if (tubes[TubeNo].Direction == HXTubeDirection.InScreen)
                         {
                             TAirIn = (tubes[TubeNo].Segments[1].TAirIn);
                         }
@@ -903,11 +900,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
             // directly. This mapping repeats throughout the class.
             for (int i = 1; i <= tubes.Count; i++)
             {
-                if (tubes[i].Direction == HXTubeDirection.OR)
+                if (tubes[i].Direction == HXTubeDirection.InScreen)
                 {
                     tubes[i].Segments[nSegs - FinNum + 1].QFin = HeatToTube[i];
                 }
-                else if (tubes[i].Direction == HXTubeDirection.IR)
+                else if (tubes[i].Direction == HXTubeDirection.OutScreen)
                 {
                     tubes[i].Segments[FinNum].QFin = HeatToTube[i];
                 }
@@ -972,12 +969,12 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     if (TubeNo < 0)
                     {
                         TubeNo = -1 * TubeNo;
-                        if (tubes[TubeNo].Direction == HXTubeDirection.OR)
+                        if (tubes[TubeNo].Direction == HXTubeDirection.InScreen)
                         {
                             tubes[TubeNo].Segments[nSegs - FinNum + 1].TFinConv = TempAverage[TubeNo];
                             tubes[TubeNo].Segments[nSegs - FinNum + 1].TFinCond = TempAverage1[TubeNo] / TempDist[TubeNo];
                         }
-                        else if (tubes[TubeNo].Direction == HXTubeDirection.IR)
+                        else if (tubes[TubeNo].Direction == HXTubeDirection.OutScreen)
                         {
                             tubes[TubeNo].Segments[FinNum].TFinConv = TempAverage[TubeNo];
                             tubes[TubeNo].Segments[FinNum].TFinCond = TempAverage1[TubeNo] / TempDist[TubeNo];
@@ -1062,7 +1059,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         if (TubeNum[j, k] < 0)
                         {
                             tubeno = TubeNum[j, k] * (-1);
-                            if (tubes[tubeno].Direction == HXTubeDirection.OR)
+                            if (tubes[tubeno].Direction == HXTubeDirection.InScreen)
                             {
                                 h_air = tubes[tubeno].Segments[nSegs - FinNum + 1].AHTC;
                                 // The mean of air inlet and outlet temperatures on the segment
@@ -1237,7 +1234,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         if (TubeNum[j, k] < 0)
                         {
                             tubeno = TubeNum[j, k] * (-1);
-                            if (tubes[tubeno].Direction == HXTubeDirection.OR)
+                            if (tubes[tubeno].Direction == HXTubeDirection.InScreen)
                             {
                                 h_air = tubes[tubeno].Segments[nSegs - FinNum + 1].AHTC;
                                 T_air = 0.5 * (tubes[tubeno].Segments[nSegs - FinNum + 1].TAirIn + tubes[tubeno].Segments[nSegs - FinNum + 1].TAirOut);
@@ -1779,7 +1776,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         if (TubeNum[j, k] < 0)
                         {
                             tubeno = TubeNum[j, k] * (-1);
-                            if (tubes[tubeno].Direction == HXTubeDirection.OR)
+                            if (tubes[tubeno].Direction == HXTubeDirection.InScreen)
                             {
                                 h_air = tubes[tubeno].Segments[nSegs - FinNum + 1].AHTC;
                                 T_air = 0.5 * (tubes[tubeno].Segments[nSegs - FinNum + 1].TAirIn + tubes[tubeno].Segments[nSegs - FinNum + 1].TAirOut);
@@ -2253,11 +2250,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
             for (int i = 1; i <= tubes.Count; i++)
             {
-                if (tubes[i].Direction == HXTubeDirection.OR)
+                if (tubes[i].Direction == HXTubeDirection.InScreen)
                 {
                     tubes[i].Segments[nSegs - FinNum + 1].QFin = HeatToTube[i];
                 }
-                else if (tubes[i].Direction == HXTubeDirection.IR)
+                else if (tubes[i].Direction == HXTubeDirection.OutScreen)
                 {
                     tubes[i].Segments[FinNum].QFin = HeatToTube[i];
                 }
@@ -2289,7 +2286,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 {
                     if (TubeNum[j, k] == -1 * Tube)
                     {
-                        if (tubes[Tube].Direction == HXTubeDirection.OR)
+                        if (tubes[Tube].Direction == HXTubeDirection.InScreen)
                         {
                             T_air = 0.5 * (tubes[Tube].Segments[nSegs - FinNum + 1].TAirIn + tubes[Tube].Segments[nSegs - FinNum + 1].TAirOut);
                             T_wall = tubes[Tube].Segments[nSegs - FinNum + 1].TWall;
@@ -2308,7 +2305,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 }
             }
 
-            if (tubes[Tube].Direction == HXTubeDirection.OR)
+            if (tubes[Tube].Direction == HXTubeDirection.InScreen)
             {
                 tubes[Tube].Segments[nSegs - FinNum + 1].FinEta = FinExcess / WallExcess;
             }
@@ -2419,7 +2416,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         if (TubeNum[j, k] < 0)
                         {
                             tubeno = TubeNum[j, k] * (-1);
-                            if (tubes[tubeno].Direction == HXTubeDirection.OR)
+                            if (tubes[tubeno].Direction == HXTubeDirection.InScreen)
                             {
                                 h_air = tubes[tubeno].Segments[nSegs - FinNum + 1].AHTC;
                                 T_air = 0.5 * (tubes[tubeno].Segments[nSegs - FinNum + 1].TAirIn + tubes[tubeno].Segments[nSegs - FinNum + 1].TAirOut);
@@ -2820,11 +2817,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     if (tubeno > 0)
                     {
                         this.State[j, k] = -1;
-                        if (tubes[tubeno].Direction == HXTubeDirection.OR)
+                        if (tubes[tubeno].Direction == HXTubeDirection.InScreen)
                         {
                             T[j, k] = tubes[tubeno].Segments[nSegs - FinNum + 1].TWall;
                         }
-                        else if (tubes[tubeno].Direction == HXTubeDirection.IR)
+                        else if (tubes[tubeno].Direction == HXTubeDirection.OutScreen)
                         {
                             T[j, k] = tubes[tubeno].Segments[FinNum].TWall;
                         }
@@ -2832,12 +2829,12 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     //FIN
                     else if (tubeno < 0)
                     {
-                        if (tubes[-1 * tubeno].Direction == HXTubeDirection.OR)
+                        if (tubes[-1 * tubeno].Direction == HXTubeDirection.InScreen)
                         {
                             // Example: QAirFin 2.0 W over 400 fin points gives 0.005 W per point.
                             Qfa[j, k] = tubes[-1 * tubeno].Segments[nSegs - FinNum + 1].QAirFin / FinExPoints[-1 * tubeno];
                         }
-                        else if (tubes[-1 * tubeno].Direction == HXTubeDirection.IR)
+                        else if (tubes[-1 * tubeno].Direction == HXTubeDirection.OutScreen)
                         {
                             Qfa[j, k] = tubes[-1 * tubeno].Segments[FinNum].QAirFin / FinExPoints[-1 * tubeno];
                         }
@@ -2856,7 +2853,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
         /// </summary>
         public void CreateGrid(HXData hxData, int resParameter, int nXGrid, int nYGrid, int GridType, int Jagged)
         {
-            StreamWriter f = new StreamWriter(@"C:\jdoe\Jdoe\Arbitrary Tubes\STAG\TEST\10072007\GC.GRD");
+            StreamWriter f = new StreamWriter("GC.GRD");
 
             //Variable Initialization
             int Columns = hxData.TubeFinGeometryData.NColumns;
@@ -3546,7 +3543,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         // Every State >= 0 point is read as a fin point of tube −TubeNum. A point
                         // labelled 0 would map to tube 0.
                         tubeno = TubeNum[j, k] * (-1);
-                        if (tubes[tubeno].Direction == HXTubeDirection.OR)
+                        if (tubes[tubeno].Direction == HXTubeDirection.InScreen)
                         {
                             h_air = tubes[tubeno].Segments[nSegs - FinNum + 1].AHTC;
                             T_air = 0.5 * (tubes[tubeno].Segments[nSegs - FinNum + 1].TAirIn + tubes[tubeno].Segments[nSegs - FinNum + 1].TAirOut);

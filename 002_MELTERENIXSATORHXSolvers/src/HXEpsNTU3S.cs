@@ -1,7 +1,5 @@
 using System;
 using System.Collections.Generic;
-using MELTEREN.FenreRix.UnitTest;
-using MELTEREN.FenreRix.InverseFuncs;
 using MELTEREN.IXSATOR.HXSolvers;
 
 namespace MELTEREN.IXSATOR.HXSolvers

@@ -18,11 +18,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
             // Between qIn 0 and 1 neither call runs, so mU_ph keeps the value it already had.
             if (qIn <= 0)
             {
-                mU_ph = ao.GetRLHTC(mRefHTCInputs);
+                mU_ph = mCorrelations.GetRLHTC(mRefHTCInputs);
             }
             if (qIn >= 1)
             {
-                mU_ph = ao.GetRVHTC(mRefHTCInputs);
+                mU_ph = mCorrelations.GetRVHTC(mRefHTCInputs);
             }
 
             // Set after the coefficient calls, so those calls see whatever flow rate the inputs
@@ -44,11 +44,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 double dp = 0.0;
                 if (qIn <= 0)
                 {
-                    dp = ao.GetRLDP(mRefHTCInputs);
+                    dp = mCorrelations.GetRLDP(mRefHTCInputs);
                 }
                 else if (qIn >= 1)
                 {
-                    dp = ao.GetRVDP(mRefHTCInputs);
+                    dp = mCorrelations.GetRVDP(mRefHTCInputs);
                 }
                 // The outlet pressure must stay positive; a pressure drop that reaches or exceeds
                 // PIn throws instead of going on with a non-physical state.
@@ -75,7 +75,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 // enthalpy come back.
                 hOut = outputs1[3];
 
-                double dp = ao.GetRTPDP(mRefHTCInputs);
+                double dp = mCorrelations.GetRTPDP(mRefHTCInputs);
                 POut = PIn - dp;
                 if (POut <= 0.0)
                     throw new ApplicationException(FormatErrorMessage("Negative outlet pressure in two-phase calculation"));

@@ -46,8 +46,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			}
 
 			HXTubeSegmentInputData ti = new HXTubeSegmentInputData();
-			ti.AirProperties = mAirProps;
-			ti.RefrigerantProperties = mBRITERIOProps;
+			ti.AirProperties = mDryAirProps;
+			ti.RefrigerantProperties = mBriterioProps;
 			ti.Correlations = mCorrelations;
 			ti.FinContactResistance = mFinData.ContactResistance;
 			ti.FoulingResistance = mHXData.MaterialData.FoulingResistance;
@@ -64,11 +64,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			ti.FinThermalConductivity = mHXData.MaterialData.FinThermalConductivity;
 			ti.PropertyLibraryName = (MELTEREN.Fluids.LibraryName)mHXData.ApplicationData.PropertyLibraryType;
 
-			ti.Refrigerant = mRefrigerant;
+			ti.Refrigerant = mTubeFluid;
 			double pcrit = 0d, tcrit = 0d, rhocrit = 0d;
 			// Critical properties are looked up once per run and shared by every tube through the
 			// same input object.
-			GetCriticalProperties(mBRITERIOProps, mRefrigerant, ref pcrit, ref tcrit, ref rhocrit);
+			GetCriticalProperties(mBriterioProps, mTubeFluid, ref pcrit, ref tcrit, ref rhocrit);
 			ti.PCrit = pcrit;
 			ti.TCrit = tcrit;
 			ti.rhoCrit = rhocrit;
@@ -109,7 +109,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			}
 
 			CalculateDimensions();
-			if(mFTGeometryData.FlowType == MCFlowType.MicrochannelTube) {
+			if(mFTGeometryData.FlowType == (int)MCFlowType.Serpentine) {
 				// Only microchannel tubes get a bend radius; other tubes keep a radius of zero,
 				// which turns off their bend pressure drop.
 				CalculateBendRadius();
@@ -145,8 +145,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			{
 				prog[0]= 0d;
 				prog[1]= 0d;
-				if(OnHXProgress != null)
-					OnHXProgress(headings, prog, null);
+				if(updateHandle != null)
+					updateHandle(headings, prog, null);
 
 				HXCoilResultsOverall tmpResults = RunIntermediate();
 				if(!tmpResults.Success())
@@ -164,23 +164,23 @@ namespace MELTEREN.IXSATOR.HXSolvers
 				{
 					iterations ++;
 
-					if(UserInterrupt != null)
-						if(UserInterrupt() == true)
+					if(cancelHandle != null)
+						if(cancelHandle() == true)
 							throw(new System.ApplicationException("Execution terminated by the user."));
 						
 					SuccessiveRefrigerantSide();
 
-					if(UserInterrupt != null)
-						if(UserInterrupt() == true)
+					if(cancelHandle != null)
+						if(cancelHandle() == true)
 							throw(new System.ApplicationException("Execution terminated by the user."));
 		
 					deltaT = SuccessiveAirSide();
 
 					prog[0] = iterations;
 					prog[1] = deltaT;
-					if(OnHXProgress != null)
-						OnHXProgress(headings, prog, null);
-				} while(System.Math.Abs(deltaT) > Max_Error && iterations <= Max_Iterations);
+					if(updateHandle != null)
+						updateHandle(headings, prog, null);
+				} while(System.Math.Abs(deltaT) > mSuccessiveAirTolerance && iterations <= mMaxIter);
 
 				System.TimeSpan modelSolutionTime = System.DateTime.Now - tStart;
 				lResults.OverallResults.TimeRequired = modelSolutionTime.TotalSeconds;
@@ -222,16 +222,16 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			int iterations, i, j;
 			// These arrays are indexed by junction number from 1 to mNJunctions, and slot 0 is not
 			// used.
-			bool[] couldProceed =  new bool[mNJunctions+1];
-			bool[] proceed =  new bool[mNJunctions+1];
+			bool[] couldProceed =  new bool[NJunctions+1];
+			bool[] proceed =  new bool[NJunctions+1];
 			bool notComplete;
 			double nOutTubes, nInTubes, hOut, maSum, pOut, tOut;
-			double[] pinTube =  new double[mNJunctions+1];
-			double[] hinTube = new double[mNJunctions+1];
-			double[] tinTube = new double[mNJunctions+1];
-			double[] maTube = new double[mNJunctions+1];
+			double[] pinTube =  new double[NJunctions+1];
+			double[] hinTube = new double[NJunctions+1];
+			double[] tinTube = new double[NJunctions+1];
+			double[] maTube = new double[NJunctions+1];
 
-			for(j=1; j<=mNJunctions; j++)
+			for(j=1; j<=NJunctions; j++)
 				couldProceed[j] = true;
 
 			// All flags are cleared so that a junction only fires once all of its feeding tubes
@@ -246,14 +246,14 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			double deltaPHeader = 0d;
 			
 			nHdrBranches[0] =  0;
-			nHdrBranches[1] = mNInletStreams;
+			nHdrBranches[1] = NInletStreams;
 			
 			// The inlet header state is taken from the stream at index 1, and its mass flow is
 			// scaled by the number of inlet streams, so the inlet streams are assumed to be alike.
-			hdrData.Pressure = mTubes[mBCinlet[1].TubeNumber].PIn;
-			hdrData.Enthalpy = mTubes[mBCinlet[1].TubeNumber].hIn;
-			hdrData.Temperature = mTubes[mBCinlet[1].TubeNumber].TIn;
-			hdrData.MassFlowRate = mTubes[mBCinlet[1].TubeNumber].MassflowRate * mNInletStreams;
+			hdrData.Pressure = mTubes[mInletStreams[1].TubeNumber].PIn;
+			hdrData.Enthalpy = mTubes[mInletStreams[1].TubeNumber].hIn;
+			hdrData.Temperature = mTubes[mInletStreams[1].TubeNumber].TIn;
+			hdrData.MassFlowRate = mTubes[mInletStreams[1].TubeNumber].MassflowRate * NInletStreams;
 			double headerID = 0d;
 			bool foundInHeader = false;
 			foreach(HXHeader h in mHXData.Headers)
@@ -270,7 +270,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			// pipe, not of a tube port.
 			hdrData.TubePortCrossSectionArea = (System.Math.PI / 4d) * hdrData.HeaderID * hdrData.HeaderID;
 				
-			if(mFTGeometryData.FlowType == MCFlowType.Round)
+			if(mFTGeometryData.FlowType == (int)MCFlowType.ParallelFlow)
 			{
 				if(!foundInHeader)
 					throw new System.ApplicationException("No inlet headers present. This model requires inlet headers.");
@@ -286,26 +286,26 @@ namespace MELTEREN.IXSATOR.HXSolvers
 				// The header loss is subtracted only while the tube is being solved and is added
 				// back afterwards, so the stored inlet boundary pressure does not shrink on each
 				// outer iteration.
-				Tubes[mBCinlet[i].TubeNumber].PIn -= deltaPHeader;
+				Tubes[mInletStreams[i].TubeNumber].PIn -= deltaPHeader;
 			
-				Tubes[mBCinlet[i].TubeNumber].Energy();
-				Tubes[mBCinlet[i].TubeNumber].IsCalculated = true;
+				Tubes[mInletStreams[i].TubeNumber].Energy();
+				Tubes[mInletStreams[i].TubeNumber].IsCalculated = true;
 			
-				Tubes[mBCinlet[i].TubeNumber].PIn += deltaPHeader;
+				Tubes[mInletStreams[i].TubeNumber].PIn += deltaPHeader;
 			}
 
-			if(mNJunctions >= 1)
+			if(NJunctions >= 1)
 			{
 				iterations = 0;
 				do 
 				{ 
-					if(UserInterrupt != null)
-						if(UserInterrupt() == true)
+					if(cancelHandle != null)
+						if(cancelHandle() == true)
 							throw(new System.ApplicationException("Execution terminated by the user."));
 
 					iterations++; 
 					
-					for(j=1; j<=mNJunctions; j++) 
+					for(j=1; j<=NJunctions; j++) 
 					{
 						// A row of mPathMatrix marks a tube with -1 when it feeds the junction and
 						// with 1 when it leaves it.
@@ -313,7 +313,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 						{  // 	If this junction is now complete, no need to check it again
 							for(i=1; i<=NTubes; i++) 
 							{
-								if(mPathMatrix[j,i] == -1 && !Tubes[i].IsCalculated) 
+								if(mJTA[j,i] == -1 && !Tubes[i].IsCalculated) 
 								{
 									couldProceed[j] = false;
 									// A junction waits while any of its feeding tubes is still
@@ -337,7 +337,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
 								for(i=1; i<=NTubes; i++) 
 								{ // Outlet mixing. Conserve enthalpy.
-									if(mPathMatrix[j, i] ==  -1) 
+									if(mJTA[j, i] ==  -1) 
 									{
 										in1 = i;
 										
@@ -357,7 +357,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 										nHdrBranches[2] = i/(NRows + 1) + 1;
 									}
 									
-									if(mPathMatrix[j , i] ==  1) 
+									if(mJTA[j , i] ==  1) 
 									{
 										out1 = i;
 
@@ -371,7 +371,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 								if(nInTubes == 0d || nOutTubes == 0d || maSum == 0d)
 									throw(new System.ApplicationException("Division by zero in Successive Refrigerant Iteration"));
 
-								if(mFTGeometryData.FlowType == MCFlowType.Round)
+								if(mFTGeometryData.FlowType == (int)MCFlowType.ParallelFlow)
 								{
 									nHdrBranches[0] = (int) nInTubes;
 									nHdrBranches[1] = (int) nOutTubes;
@@ -390,7 +390,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 									{
 										foreach(HXHeader h in mHXData.Headers)
 										{
-											if(h.HeaderType == HXTubeEndHeaderType.SupplyBridge)
+											if(h.HeaderType == HXTubeEndHeaderType.Intermediate)
 											{
 												if(h.HasUpStreamTube(in1) && h.HasDownStreamTube(out1))
 												{
@@ -405,7 +405,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 									{
 										foreach(HXHeader h in mHXData.Headers)
 										{
-											if(h.HeaderType == HXTubeEndHeaderType.SupplyBridge)
+											if(h.HeaderType == HXTubeEndHeaderType.Intermediate)
 											{
 												foundInHeader = true;
 												headerID = h.HeaderDiameter;
@@ -439,7 +439,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
 								for(i=1; i<=NTubes; i++) 
 								{ // Inlet distribution. Equate conditions to all tubes.
-									if(mPathMatrix[j, i] == 1) 
+									if(mJTA[j, i] == 1) 
 									{
 										Tubes[i].PIn = pinTube[j];
 										Tubes[i].hIn = hinTube[j];
@@ -458,7 +458,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 					}
 
 					notComplete  = true;
-					for(j=1; j<=mNJunctions; j++) 
+					for(j=1; j<=NJunctions; j++) 
 					{ // See if all junctions have been calculated
 						if(!proceed[j]) 
 						{
@@ -466,9 +466,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
 							break;
 						}
 					}
-				} while(!notComplete && iterations <= mNJunctions) ; // Critical Line - Convergence of center tube iteration at a fluid node.
+				} while(!notComplete && iterations <= NJunctions) ; // Critical Line - Convergence of center tube iteration at a fluid node.
 
-				if(iterations > mNJunctions) 
+				if(iterations > NJunctions) 
 					throw(new System.ApplicationException("Iteration limit exceeded in Successive Refrigerant Iteration"));
 			}
 
@@ -484,14 +484,14 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			// outlet streams here.
 			for(i=0; i<NOutletStreams; i++)
 			{ // Outlet mixing. Conserve enthalpy.
-				hOut = hOut + Tubes[mBCoutlet[i].TubeNumber].MassflowRate * Tubes[mBCoutlet[i].TubeNumber].hOut;
-				tOut = tOut + Tubes[mBCoutlet[i].TubeNumber].MassflowRate * Tubes[mBCoutlet[i].TubeNumber].TOut;
-				maSum = maSum + Tubes[mBCoutlet[i].TubeNumber].MassflowRate;
-				pOut = pOut + Tubes[mBCoutlet[i].TubeNumber].POut;
+				hOut = hOut + Tubes[mOutletStreams[i].TubeNumber].MassflowRate * Tubes[mOutletStreams[i].TubeNumber].hOut;
+				tOut = tOut + Tubes[mOutletStreams[i].TubeNumber].MassflowRate * Tubes[mOutletStreams[i].TubeNumber].TOut;
+				maSum = maSum + Tubes[mOutletStreams[i].TubeNumber].MassflowRate;
+				pOut = pOut + Tubes[mOutletStreams[i].TubeNumber].POut;
 				nInTubes = nInTubes + 1;
 			}
 			
-			if(mFTGeometryData.FlowType == MCFlowType.Round)
+			if(mFTGeometryData.FlowType == (int)MCFlowType.ParallelFlow)
 			{
 				nHdrBranches[0] = (int) nInTubes;
 				nHdrBranches[1] = 0;
@@ -522,7 +522,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 				{
 					// The outlet header loss is taken from the tube outlet pressures that Energy
 					// has just set; it is applied only to round-tube coils.
-					Tubes[mBCoutlet[i].TubeNumber].POut = Tubes[mBCoutlet[i].TubeNumber].POut - deltaPHeader;
+					Tubes[mOutletStreams[i].TubeNumber].POut = Tubes[mOutletStreams[i].TubeNumber].POut - deltaPHeader;
 				}
 			}
 
@@ -541,22 +541,22 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			double pIn = 0d, tIn = 0d, qIn = 0d, hIn = 0d;
 
 			// For air as the working fluid, only the base class boundary conditions apply.
-			if(mRefrigerant == MELTEREN.Fluids.Refrigerant.Air)
+			if(mTubeFluid == MELTEREN.Fluids.Refrigerant.Air)
 				return;
-			else if(MELTEREN.Fluids.BRITERIOProps.IsGlycol(mRefrigerant) || MELTEREN.Fluids.BRITERIOProps.IsUserRefrigerant(mRefrigerant)) 
+			else if(MELTEREN.Fluids.BRITERIOProps.IsGlycol(mTubeFluid) || MELTEREN.Fluids.BRITERIOProps.IsUserRefrigerant(mTubeFluid)) 
 			{
 				for(int i=0; i<NInletStreams; i++)
 				{
-					Tubes[mBCinlet[i].TubeNumber].MassflowRate = mBCinlet[i].StreamState.MassFlowRate;
-					Tubes[mBCinlet[i].TubeNumber].Direction	   = mBCinlet[i].Direction;
+					Tubes[mInletStreams[i].TubeNumber].MassflowRate = mInletStreams[i].StreamState.MassFlowRate;
+					Tubes[mInletStreams[i].TubeNumber].Direction	   = mInletStreams[i].Direction;
 
-					if(mBCinlet[i].StreamState.FluidStateParameter == FluidStateParameter.PT) 
+					if(mInletStreams[i].StreamState.FluidStateParameter == FluidStateParameter.SinglePhasePT) 
 					{
-						Tubes[mBCinlet[i].TubeNumber].PIn = mBCinlet[i].StreamState.Pressure;
-						Tubes[mBCinlet[i].TubeNumber].TIn = mBCinlet[i].StreamState.Temperature;
+						Tubes[mInletStreams[i].TubeNumber].PIn = mInletStreams[i].StreamState.Pressure;
+						Tubes[mInletStreams[i].TubeNumber].TIn = mInletStreams[i].StreamState.Temperature;
 						// For glycol and user-defined fluids, the inlet enthalpy is left at zero;
 						// the segments are expected to work from pressure and temperature.
-						Tubes[mBCinlet[i].TubeNumber].hIn = 0d;
+						Tubes[mInletStreams[i].TubeNumber].hIn = 0d;
 					}
 					else
 						throw(new System.ApplicationException("Glycols must have inlet state as single phase."));
@@ -566,25 +566,25 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
 			for(int i=0; i<NInletStreams; i++)
 			{
-				Tubes[mBCinlet[i].TubeNumber].MassflowRate	= mBCinlet[i].StreamState.MassFlowRate;
-				Tubes[mBCinlet[i].TubeNumber].Direction 	= mBCinlet[i].Direction;
+				Tubes[mInletStreams[i].TubeNumber].MassflowRate	= mInletStreams[i].StreamState.MassFlowRate;
+				Tubes[mInletStreams[i].TubeNumber].Direction 	= mInletStreams[i].Direction;
 
 				// Two-phase refrigerants can be given in several ways, so the state is resolved
 				// into pressure, temperature, quality and enthalpy before the tubes are seeded.
-				GetInletStreamProperties( mBCinlet[i].StreamState, mBRITERIOProps, mRefrigerant, ref pIn, ref tIn, ref qIn, ref hIn);
+				GetInletStreamProperties( mInletStreams[i].StreamState, mBriterioProps, mTubeFluid, ref pIn, ref tIn, ref qIn, ref hIn);
 				
-				Tubes[mBCinlet[i].TubeNumber].PIn = pIn;
-				Tubes[mBCinlet[i].TubeNumber].hIn = hIn;
-				Tubes[mBCinlet[i].TubeNumber].qIn = qIn;
+				Tubes[mInletStreams[i].TubeNumber].PIn = pIn;
+				Tubes[mInletStreams[i].TubeNumber].hIn = hIn;
+				Tubes[mInletStreams[i].TubeNumber].qIn = qIn;
 
 				// The resolved temperature and pressure are written back into the stream, so later
 				// results show the complete inlet state.
-				mBCinlet[i].StreamState.Temperature = tIn;
-				mBCinlet[i].StreamState.Pressure = pIn;
+				mInletStreams[i].StreamState.Temperature = tIn;
+				mInletStreams[i].StreamState.Pressure = pIn;
 				// The outlet values are seeded with the inlet values, so a tube that is read
 				// before its first Energy call shows plausible values.
-				Tubes[mBCinlet[i].TubeNumber].POut = pIn;
-				Tubes[mBCinlet[i].TubeNumber].hOut = hIn;
+				Tubes[mInletStreams[i].TubeNumber].POut = pIn;
+				Tubes[mInletStreams[i].TubeNumber].hOut = hIn;
 			}
 		}
 
@@ -598,7 +598,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
 			for(int i=0;i<NOutletStreams;i++)
 			{
-				Tubes[mBCoutlet[i].TubeNumber].POut = mBCoutlet[i].StreamState.Pressure;
+				Tubes[mOutletStreams[i].TubeNumber].POut = mOutletStreams[i].StreamState.Pressure;
 			}
 		}
 	}

@@ -36,8 +36,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
             UpdateSegmentInletProperties(ref charExitsAs, mRefHTCInputs);
             // The heat transfer coefficient is fixed here only when the correlation needs no wall
             // temperature. Otherwise mU_ph keeps whatever value it had before.
-            if (qIn <= 0 && RLHTC_NeedsTWall == false) mU_ph = _HTC_Object.GetRLHTC(mRefHTCInputs);
-            if (qIn >= 1 && RVHTC_NeedsTWall == false) mU_ph = _HTC_Object.GetRVHTC(mRefHTCInputs);
+            if (qIn <= 0 && RLHTC_NeedsTWall == false) mU_ph = mCorrelations.GetRLHTC(mRefHTCInputs);
+            if (qIn >= 1 && RVHTC_NeedsTWall == false) mU_ph = mCorrelations.GetRVHTC(mRefHTCInputs);
             // The correlations work per port, so the total mass flow is split evenly across
             // mNPorts.
             mRefHTCInputs.MassFlowRate = MassflowRate / mNPorts;
@@ -57,8 +57,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 hOut = s_Out[3];
                 // Calculate the Exit Pressure of Tube
                 double pd = 0;
-                if (qIn <= 0) pd = _HTC_Object.GetRLDP(mRefHTCInputs);
-                else if (qIn >= 1) pd = _HTC_Object.GetRVDP(mRefHTCInputs);
+                if (qIn <= 0) pd = mCorrelations.GetRLDP(mRefHTCInputs);
+                else if (qIn >= 1) pd = mCorrelations.GetRVDP(mRefHTCInputs);
                 POut = PIn - pd;
                 if (POut <= 0) throw new ApplicationException(FormatErrorMessage("Negative outlet pressure in single phase calculation."));
                 if (mUseSubdividedSegmentModel) SubdivideSegmentPhase1(s_In); // subdivides the segment assuming MR transition.
@@ -80,7 +80,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 // Outlet TOut is not taken from s_Out in this branch.
                 hOut = s_Out[3];
                 // Calculate the Exit Pressure of Tube
-                double pd = _HTC_Object.GetRTPDP(mRefHTCInputs);
+                double pd = mCorrelations.GetRTPDP(mRefHTCInputs);
                 // A NaN pressure drop would carry into POut and pass the positivity check, because
                 // NaN <= 0 is false. It is rejected here instead.
                 if (Double.IsNaN(pd))

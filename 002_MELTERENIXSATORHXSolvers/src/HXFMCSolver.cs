@@ -3,7 +3,6 @@ using System.Collections.Generic;
 using System.Diagnostics;
 
 using MELTEREN.IXSATOR.Correlations;
-using MELTEREN.IXSATOR.Global;
 
 using MELTEREN.Fluids;
 
@@ -61,20 +60,20 @@ namespace MELTEREN.IXSATOR.HXSolvers
 		/// </summary>
 		protected override void CreateHX()
 		{
-			int NTubes = this.av.MicrochannelGeometryData.NTubesPerBank * this.av.MicrochannelGeometryData.NBanks;
+			int NTubes = this.mHXData.MicrochannelGeometryData.NTubesPerBank * this.mHXData.MicrochannelGeometryData.NBanks;
 
 			// The list is reallocated only when the tube count changes. Tube objects are still
 			// replaced below on every call.
 			if (mTubes == null || this.Tubes.Count != NTubes)
-				this.mTubes = new TubeList (this.mNTubes);
+				this.mTubes = new TubeList (this.mTotalTubes);
 
 			HXTubeSegmentInputData mData = new HXTubeSegmentInputData();
 
-			mData.AirProperties = this.mAirState;
-			mData.RefrigerantProperties = this.mRefrigerantState;
+			mData.AirProperties = this.mDryAirProps;
+			mData.RefrigerantProperties = this.mBriterioProps;
 			mData.Correlations = this.mCorrelations;
-			mData.FinContactResistance = this.av.FinData.ContactResistance;
-			mData.FoulingResistance = this.av.MaterialData.FoulingResistance;
+			mData.FinContactResistance = this.mHXData.FinData.ContactResistance;
+			mData.FoulingResistance = this.mHXData.MaterialData.FoulingResistance;
 			mData.PortHeight = this.mMCGeometryData.PortHeight;
 			mData.PortWidth = this.mMCGeometryData.PortWidth;
 			mData.NPorts = this.mMCGeometryData.PortsPerTube;
@@ -88,20 +87,20 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			mData.TubeHeight = mMCGeometryData.TubeHeight;
 			mData.TubeWidth = mMCGeometryData.TubeWidth;
 			mData.UnfinnedTubeExtension = mMCGeometryData.UnfinnedTubeExtension;
-			mData.TubeThermalConductivity = this.av.MaterialData.TubeThermalConductivity;
+			mData.TubeThermalConductivity = this.mHXData.MaterialData.TubeThermalConductivity;
 			mData.TubeLength = mMCGeometryData.TubeLength;
-			mData.FinThermalConductivity = this.av.MaterialData.FinThermalConductivity;
-			mData.Refrigerant = this.r;
-			mData.SecondaryFluid = this.s;
-			mData.DehumidificationMethod = (DehumidificationMethod) this.av.DehumidificationData.DehumidificationMethod;
-			mData.WaterMassTransferCorrectionFactor = this.av.DehumidificationData.MassTransferCoefficientFactor;
-			mData.FinDepth = this.av.FinData.FinDepth; //Used in the evaporator conductance calc
+			mData.FinThermalConductivity = this.mHXData.MaterialData.FinThermalConductivity;
+			mData.Refrigerant = this.mTubeFluid;
+			mData.SecondaryFluid = this.mShellFluid;
+			mData.DehumidificationMethod = (DehumidificationMethod) this.mHXData.DehumidificationData.DehumidificationMethod;
+			mData.WaterMassTransferCorrectionFactor = this.mHXData.DehumidificationData.MassTransferCoefficientFactor;
+			mData.FinDepth = this.mHXData.FinData.FinDepth; //Used in the evaporator conductance calc
 			// The critical properties are worked out once here and shared through the cloned input
 			// data, so each tube does not have to look them up again.
 			double p_crit = 0.0; // in kPa
 			double T_crit = 0.0; //in C
 			double rho_crit = 0.0; //kg/m3
-			HXSolver.GetCriticalProperties(mRefrigerantState, r, ref p_crit, ref T_crit, ref rho_crit);
+			HXSolver.GetCriticalProperties(mBriterioProps, mTubeFluid, ref p_crit, ref T_crit, ref rho_crit);
 			mData.PCrit = p_crit;
 			mData.TCrit = T_crit;
 			mData.rhoCrit = rho_crit;
@@ -109,7 +108,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
 			HXFMCTube mTube = null;
 
-			for (int index = 1; index <= mNTubes; index++)
+			for (int index = 1; index <= mTotalTubes; index++)
 			{
 				// Each tube gets its own clone of the segment inputs, so changes made on one tube
 				// do not reach the others.
@@ -117,12 +116,12 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
 				this.Tubes[index] = new HXFMCTube();
 				this.Tubes[index].Index = index;
-				this.Tubes[index].Initialize(this.av.MicrochannelGeometryData.NSegments, SegmentType);
+				this.Tubes[index].Initialize(this.mHXData.MicrochannelGeometryData.NSegments, SegmentType);
 				mTube = (HXFMCTube) this.Tubes[index];
 				mTube.SetMCTubeInputs(data);
 				mTube.UserData = this.UserData;
 				mTube.TraceDetails = this.TraceDetails;
-				mTube.TubeType = av.TubeConnections.GetTubeType(index);
+				mTube.TubeType = mHXData.TubeConnections.GetTubeType(index);
 			}
 		}
 	
@@ -146,7 +145,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
 			HXCoilResultsOverall mResults = new HXCoilResultsOverall();
 
-			// Tubes are recreated on every run so that inputs taken from av and the current states
+			// Tubes are recreated on every run so that inputs taken from mHXData and the current states
 			// are copied into each tube before any calculation.
 			this.CreateHX();
 
@@ -156,7 +155,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 				// An invalid JTA is tolerated only when the run is dimensions-only and validation
 				// bypass is also requested. Otherwise the run ends with -99 before any dimensions
 				// are computed.
-				if (!(this.av.SolverParameters.RunDimensionsOnly && this.av.SolverParameters.BypassJTAValidation))
+				if (!(this.mHXData.SolverParameters.RunDimensionsOnly && this.mHXData.SolverParameters.BypassJTAValidation))
 				{
 					mResults.SetError(-99, "Invalid JTA");
 					return mResults;
@@ -165,7 +164,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
 			this.CalculateDimensions();
 
-			if(mMCGeometryData.FlowType == (int)HXMicrochannelFlowConfigurationType.SingleU)
+			if(mMCGeometryData.FlowType == (int)MCFlowType.Serpentine)
 				this.CalculateBendRadius();
 
 			this.CalculateAirSideAverages();
@@ -207,15 +206,15 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
 			// Speed-up needs both the user option and the geometry and air checks. It is decided
 			// once per Run, so every refrigerant pass in the loop uses the same path.
-			this.mUseMCHXSpeedUp = this.av.SolverParameters.ImplementMCHXSpeedUp && ConfirmMCSpeedUp();
+			this.mUseMCHXSpeedUp = this.mHXData.SolverParameters.ImplementMCHXSpeedUp && ConfirmMCSpeedUp();
 
 			try
 			{
 				vals[0] = 0;
 				vals[1] = 0;
 
-				if(this.LogMessages != null)
-					this.LogMessages(headers, vals, null);
+				if(this.updateHandle != null)
+					this.updateHandle(headers, vals, null);
 					
 				HXCoilResultsOverall res = this.RunIntermediate();
 
@@ -225,11 +224,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
 					return mResults;
 				}
 
-				if (av.SolverParameters.RunDimensionsOnly)
+				if (mHXData.SolverParameters.RunDimensionsOnly)
 				{
 					// The flag is cleared so that the next Run on the same data performs the full
 					// iteration. This is a one-shot request.
-					av.SolverParameters.RunDimensionsOnly = false;
+					mHXData.SolverParameters.RunDimensionsOnly = false;
 					this.PopulateOverallResults (mResults);
 					return mResults;
 				}
@@ -240,16 +239,16 @@ namespace MELTEREN.IXSATOR.HXSolvers
 				{
 					iterCnt ++;
 
-					if (this.Interrupt != null && this.Interrupt ())
+					if (this.cancelHandle != null && this.cancelHandle ())
 						throw new System.ApplicationException ("Execution terminated by the user.");
 
-					if (this.av.HXType == HeatExchangerType.ParallelFlow)
+					if (this.mHXData.HXType == HeatExchangerType.MicroChannel)
 						this.SuccessiveRefrigerantSide_ParallelFlow();
 					else
 						this.SuccessiveRefrigerantSide();
 
 					//Check for user interruption
-					if (this.Interrupt != null && this.Interrupt ())
+					if (this.cancelHandle != null && this.cancelHandle ())
 						throw new System.ApplicationException ("Execution terminated by the user.");
 
 					airResidual = this.SuccessiveAirSide();
@@ -257,10 +256,10 @@ namespace MELTEREN.IXSATOR.HXSolvers
 					vals[0] = iterCnt;
 					vals[1] = airResidual;
 
-					if (this.LogMessages != null)
-						this.LogMessages(headers, vals, null);
+					if (this.updateHandle != null)
+						this.updateHandle(headers, vals, null);
 
-				} while ((Math.Abs(airResidual) > this.mAirResidualCriteria) && iterCnt <= this.mMaximumIterations);
+				} while ((Math.Abs(airResidual) > this.mSuccessiveAirTolerance) && iterCnt <= this.mMaxIter);
 
 				DateTime endTime = DateTime.Now;
 				TimeSpan ts = endTime - startTime;
@@ -327,7 +326,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			}
 
 			int index1 = 1; 
-			int index2 = this.av.MicrochannelGeometryData.NTubesPerBank; 
+			int index2 = this.mHXData.MicrochannelGeometryData.NTubesPerBank; 
 			
 			this.mHeader_Tube_ContractionDP.Clear ();
 			this.mTube_Header_ExpansionDP.Clear ();
@@ -347,7 +346,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			double DP_InletHeaderIncremental = 0;
 			//Figure out which Tubes have a tubeside inlet feed.
 
-			foreach (HXHeader hdr in this.av.Headers)
+			foreach (HXHeader hdr in this.mHXData.Headers)
 			{
 				if (hdr.HeaderType == HXTubeEndHeaderType.Inlet)
 				{
@@ -399,13 +398,13 @@ namespace MELTEREN.IXSATOR.HXSolvers
 					
 					//Set tube inlet state
                     HXStreamState mInletState = new HXStreamState();
-                    mInletState.SetFluidState(FluidStateParameter.RhoQ, DP_InletHeaderIncremental, hdr.StreamState.Enthalpy, 0.0);
+                    mInletState.SetFluidState(FluidStateParameter.PressureEnthalpy, DP_InletHeaderIncremental, hdr.StreamState.Enthalpy, 0.0);
 					double tIn = 0.0, X = 0.0, P = DP_InletHeaderIncremental, h = hdr.StreamState.Enthalpy;
 					// Glycols and user refrigerants skip the property lookup. They are treated as
 					// liquid (X = −1) at the header temperature, with enthalpy set to 0.
-					if (!BRITERIOProps.IsGlycol(r) && !BRITERIOProps.IsUserRefrigerant(r))
+					if (!BRITERIOProps.IsGlycol(mTubeFluid) && !BRITERIOProps.IsUserRefrigerant(mTubeFluid))
 					{
-                        HXSolver .GetInletStreamProperties(mInletState, this.mRefrigerantState, r, ref P, ref tIn, ref X, ref h);
+                        HXSolver .GetInletStreamProperties(mInletState, this.mBriterioProps, mTubeFluid, ref P, ref tIn, ref X, ref h);
                     }
 					else
 					{
@@ -422,9 +421,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
 						this.Tubes[tubeIndex].TIn = tIn;
 						// Only tubes registered as inlet streams get their stored stream state
 						// updated. Any other downstream tube receives just PIn, hIn and TIn.
-						if (this.mInletData.Contains(tubeIndex))
+						if (this.mInletStreams.Contains(tubeIndex))
 						{
-							mInletState = this.mInletData[this.mInletData.IndexOf(tubeIndex)].StreamState;
+							mInletState = this.mInletStreams[this.mInletStreams.IndexOf(tubeIndex)].StreamState;
 							mInletState.Pressure = DP_InletHeaderIncremental;
 							mInletState.Enthalpy = h;
 							mInletState.Temperature = tIn;
@@ -443,8 +442,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
             {
                 for (index = 0; index < this.NInletStreams; index++)
                 {
-                    this.Tubes[this.mInletData[index].TubeNumber].Energy();
-                    this.Tubes[this.mInletData[index].TubeNumber].IsCalculated = true;
+                    this.Tubes[this.mInletStreams[index].TubeNumber].Energy();
+                    this.Tubes[this.mInletStreams[index].TubeNumber].IsCalculated = true;
                 }
             }
             else //FT MC HX Speedup - both inlet headers are connected to 1st tube - just calculate the 1st tube
@@ -452,43 +451,43 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 // Under speed-up, the end tubes 1 and NTubesPerBank are always solved directly if
                 // they are inlets. One further inlet tube is then solved as the sample, and the
                 // remaining inlet tubes are copied from it.
-                if (this.mInletData.Contains(index1) && this.mInletData.Contains(index2))
+                if (this.mInletStreams.Contains(index1) && this.mInletStreams.Contains(index2))
                 {
                     this.Tubes[index1].Energy();
                     this.Tubes[index1].IsCalculated = true;
                     this.Tubes[index2].Energy();
                     this.Tubes[index2].IsCalculated = true;
                 }
-                else if (this.mInletData.Contains(index1))
+                else if (this.mInletStreams.Contains(index1))
                 {
                     this.Tubes[index1].Energy();
                     this.Tubes[index1].IsCalculated = true;
                 }
-                else if (this.mInletData.Contains(index2))
+                else if (this.mInletStreams.Contains(index2))
                 {
                     this.Tubes[index2].Energy();
                     this.Tubes[index2].IsCalculated = true;
                 }
                 int CalculatedTube = -1;
-                for (int i = 0; i < this.mInletData.Count; i++)
+                for (int i = 0; i < this.mInletStreams.Count; i++)
                 {
-                    if (!this.Tubes[this.mInletData[i].TubeNumber].IsCalculated)
+                    if (!this.Tubes[this.mInletStreams[i].TubeNumber].IsCalculated)
                     {
-                        this.Tubes[this.mInletData[i].TubeNumber].Energy();
-                        this.Tubes[this.mInletData[i].TubeNumber].IsCalculated = true;
-                        CalculatedTube = this.mInletData[i].TubeNumber;
+                        this.Tubes[this.mInletStreams[i].TubeNumber].Energy();
+                        this.Tubes[this.mInletStreams[i].TubeNumber].IsCalculated = true;
+                        CalculatedTube = this.mInletStreams[i].TubeNumber;
                         break;
                     }
                 }
                 for (index = 0; index < this.NInletStreams; index++)
                 {
-                    int canonicalIndex = this.mInletData[index].TubeNumber;
+                    int canonicalIndex = this.mInletStreams[index].TubeNumber;
                     // If every inlet tube is an end tube, CalculatedTube stays at −1. In that case
                     // no tube reaches this call.
                     if ((canonicalIndex != CalculatedTube) && (canonicalIndex != index1) && ((canonicalIndex != index2)))
                     {
-                        DuplicateTubesforMCSpeedUp(CalculatedTube, this.mInletData[index].TubeNumber);
-                        this.Tubes[this.mInletData[index].TubeNumber].IsCalculated = true;
+                        DuplicateTubesforMCSpeedUp(CalculatedTube, this.mInletStreams[index].TubeNumber);
+                        this.Tubes[this.mInletStreams[index].TubeNumber].IsCalculated = true;
                     }
                 }
             }
@@ -496,7 +495,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			//Now recieving flow is quite tedious, but we'll do it in sequence
 			//First the Uhdrs - Anywhere from 0 to n
 			int nInterHdrs = 0;
-			foreach (HXHeader hdr in this.av.Headers)
+			foreach (HXHeader hdr in this.mHXData.Headers)
 			{
 				if (hdr.HeaderType == HXTubeEndHeaderType.Intermediate)
 					nInterHdrs = nInterHdrs + 1;
@@ -511,7 +510,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			
 			do // Loop for Upstream Tubes
 			{
-				foreach (HXHeader hdr in this.av.Headers)
+				foreach (HXHeader hdr in this.mHXData.Headers)
 				{
 					if (!calculatedTubeHeaders.ContainsValue(hdr.HeaderNumber) && (hdr.HeaderType == HXTubeEndHeaderType.Intermediate))
 					{
@@ -686,7 +685,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			} while (nInterHdrs > 0);
 
 			//Finally Let the counter flow recieve the air to complete tube computation.
-			foreach (HXHeader hdr in this.av.Headers)
+			foreach (HXHeader hdr in this.mHXData.Headers)
 			{
 				if (hdr.HeaderType == HXTubeEndHeaderType.Outlet)
 				{
@@ -801,7 +800,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             // loss. This check comes before the state is used.
             if (hdr.ConnectingTubeID == 0.0 || hdr.ConnectingTubeLength == 0.0) return 0; //No Connecting pipe, so no DP.
             if (state == null) state = hdr.StreamState;
-            HXSegment.FillPressureDropProperties(hydroData, mRefrigerantState,r, state.Pressure, state.Enthalpy,state.Temperature);
+            HXSegment.FillPressureDropProperties(hydroData, mBriterioProps,mTubeFluid, state.Pressure, state.Enthalpy,state.Temperature);
 
         
             // Mass flow always comes from the header's own stream state, even when a separate
@@ -863,19 +862,19 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			// For multipass flow the inlet loss is the header friction for the total flow, taken
 			// as tube 0's flow times the number of inlet streams, which assumes equal inlet flows.
 			// Other layouts use only the contraction into the tubes.
-			if(this.mMCGeometryData.FlowType == (int) HXMicrochannelFlowConfigurationType.MultiPass)
+			if(this.mMCGeometryData.FlowType == (int)MCFlowType.ParallelFlow)
 			{
 				headerData[0] = 0;
 				headerData[1] = this.NInletStreams;
-				hydroData.Temperature = this.Tubes[this.mInletData[0].TubeNumber].TIn;
-				hydroData.Pressure = this.Tubes[this.mInletData[0].TubeNumber].PIn;
-				hydroData.Enthalpy = this.Tubes[this.mInletData[0].TubeNumber].hIn;
-				hydroData.MassFlowRate = this.Tubes[this.mInletData[0].TubeNumber].MassflowRate * this.NInletStreams;
+				hydroData.Temperature = this.Tubes[this.mInletStreams[0].TubeNumber].TIn;
+				hydroData.Pressure = this.Tubes[this.mInletStreams[0].TubeNumber].PIn;
+				hydroData.Enthalpy = this.Tubes[this.mInletStreams[0].TubeNumber].hIn;
+				hydroData.MassFlowRate = this.Tubes[this.mInletStreams[0].TubeNumber].MassflowRate * this.NInletStreams;
             
                 
 				double HeaderID = 0.0;
 				bool calculated = false;
-				foreach (HXHeader hdr in this.av.Headers)
+				foreach (HXHeader hdr in this.mHXData.Headers)
 				{
 					if (hdr.HeaderType == HXTubeEndHeaderType.Inlet)
 					{
@@ -902,7 +901,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 				double HeaderID = 0.0;
 				bool calculated = false;
 				// Without a break, the diameter of the last inlet header found is used.
-				foreach (HXHeader hdr in this.av.Headers)
+				foreach (HXHeader hdr in this.mHXData.Headers)
 				{
 					if (hdr.HeaderType == HXTubeEndHeaderType.Inlet)
 					{
@@ -916,10 +915,10 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
 				if (HeaderID != 0.0)
 				{
-					hydroData.Pressure = this.Tubes[this.mInletData[0].TubeNumber].PIn;
-					hydroData.Enthalpy = this.Tubes[this.mInletData[0].TubeNumber].hIn;
+					hydroData.Pressure = this.Tubes[this.mInletStreams[0].TubeNumber].PIn;
+					hydroData.Enthalpy = this.Tubes[this.mInletStreams[0].TubeNumber].hIn;
 					hydroData.HeaderID = HeaderID;
-					hydroData.MassFlowRate = this.Tubes[this.mInletData[0].TubeNumber].MassflowRate * this.NInletStreams;
+					hydroData.MassFlowRate = this.Tubes[this.mInletStreams[0].TubeNumber].MassflowRate * this.NInletStreams;
 					DP_InletHeader = CalculateContractionDP(headerData, hydroData);
 				}
 				else
@@ -929,7 +928,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			}
 
 			int index1 = 1;
-			int index2 = this.av.MicrochannelGeometryData.NTubesPerBank;
+			int index2 = this.mHXData.MicrochannelGeometryData.NTubesPerBank;
 
 			//Just Calculate the Inlet Tubes First.  This is a basic backlook.
             if (!this.mUseMCHXSpeedUp)
@@ -939,15 +938,15 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     // The inlet loss is applied only while Energy() runs and is then added back,
                     // so PIn keeps the boundary value for the next outer iteration. Subtracting it
                     // permanently would compound the drop on every pass.
-                    this.Tubes[this.mInletData[i].TubeNumber].PIn = this.Tubes[this.mInletData[i].TubeNumber].PIn - DP_InletHeader;
-                    this.Tubes[this.mInletData[i].TubeNumber].Energy();
-                    this.Tubes[this.mInletData[i].TubeNumber].IsCalculated = true;
-                    this.Tubes[this.mInletData[i].TubeNumber].PIn = this.Tubes[this.mInletData[i].TubeNumber].PIn + DP_InletHeader;
+                    this.Tubes[this.mInletStreams[i].TubeNumber].PIn = this.Tubes[this.mInletStreams[i].TubeNumber].PIn - DP_InletHeader;
+                    this.Tubes[this.mInletStreams[i].TubeNumber].Energy();
+                    this.Tubes[this.mInletStreams[i].TubeNumber].IsCalculated = true;
+                    this.Tubes[this.mInletStreams[i].TubeNumber].PIn = this.Tubes[this.mInletStreams[i].TubeNumber].PIn + DP_InletHeader;
                 }
             }
             else //FT MC HX Speedup - both inlet headers are connected to 1st tube - just calculate the 1st tube
             {
-                if (this.mInletData.Contains(index1) && this.mInletData.Contains(index2))
+                if (this.mInletStreams.Contains(index1) && this.mInletStreams.Contains(index2))
                 {
                     this.Tubes[index1].PIn = this.Tubes[index1].PIn - DP_InletHeader;
                     this.Tubes[index1].Energy();
@@ -958,14 +957,14 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     this.Tubes[index2].IsCalculated = true;
                     this.Tubes[index2].PIn = this.Tubes[index2].PIn + DP_InletHeader;
                 }
-                else if (this.mInletData.Contains(index1))
+                else if (this.mInletStreams.Contains(index1))
                 {
                     this.Tubes[index1].PIn = this.Tubes[index1].PIn - DP_InletHeader;
                     this.Tubes[index1].Energy();
                     this.Tubes[index1].IsCalculated = true;
                     this.Tubes[index1].PIn = this.Tubes[index1].PIn + DP_InletHeader;
                 }
-                else if (this.mInletData.Contains(index2))
+                else if (this.mInletStreams.Contains(index2))
                 {
                     this.Tubes[index2].PIn = this.Tubes[index2].PIn - DP_InletHeader;
                     this.Tubes[index2].Energy();
@@ -973,31 +972,31 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     this.Tubes[index2].PIn = this.Tubes[index2].PIn + DP_InletHeader;
                 }
                 int CalculatedTube = -1;
-                for (int i1 = 0; i1 < this.mInletData.Count; i1++)
+                for (int i1 = 0; i1 < this.mInletStreams.Count; i1++)
                 {
-                    if (!this.Tubes[this.mInletData[i1].TubeNumber].IsCalculated)
+                    if (!this.Tubes[this.mInletStreams[i1].TubeNumber].IsCalculated)
                     {
-                        this.Tubes[this.mInletData[i1].TubeNumber].PIn = this.Tubes[this.mInletData[i1].TubeNumber].PIn - DP_InletHeader;
-                        this.Tubes[this.mInletData[i1].TubeNumber].Energy();
-                        this.Tubes[this.mInletData[i1].TubeNumber].IsCalculated = true;
-                        CalculatedTube = this.mInletData[i1].TubeNumber;
-                        this.Tubes[this.mInletData[i1].TubeNumber].PIn = this.Tubes[this.mInletData[i1].TubeNumber].PIn + DP_InletHeader;
+                        this.Tubes[this.mInletStreams[i1].TubeNumber].PIn = this.Tubes[this.mInletStreams[i1].TubeNumber].PIn - DP_InletHeader;
+                        this.Tubes[this.mInletStreams[i1].TubeNumber].Energy();
+                        this.Tubes[this.mInletStreams[i1].TubeNumber].IsCalculated = true;
+                        CalculatedTube = this.mInletStreams[i1].TubeNumber;
+                        this.Tubes[this.mInletStreams[i1].TubeNumber].PIn = this.Tubes[this.mInletStreams[i1].TubeNumber].PIn + DP_InletHeader;
                         break;
                     }
                 }
                 for (i = 0; i < this.NInletStreams; i++)
                 {
-                    int canonicalIndex = this.mInletData[i].TubeNumber;
+                    int canonicalIndex = this.mInletStreams[i].TubeNumber;
                     if ((canonicalIndex != CalculatedTube) && (canonicalIndex != index1) && ((canonicalIndex != index2)))
                     {
                         // The inlet header drop is subtracted before the copy and added back after
                         // it, as for directly solved tubes. Because the copy overwrites PIn with
                         // the source tube's value, the restored PIn ends up as the source's inlet
                         // pressure.
-                        this.Tubes[this.mInletData[i].TubeNumber].PIn = this.Tubes[this.mInletData[i].TubeNumber].PIn - DP_InletHeader;
-                        DuplicateTubesforMCSpeedUp(CalculatedTube, this.mInletData[i].TubeNumber);
-                        this.Tubes[this.mInletData[i].TubeNumber].IsCalculated = true;
-                        this.Tubes[this.mInletData[i].TubeNumber].PIn = this.Tubes[this.mInletData[i].TubeNumber].PIn + DP_InletHeader;
+                        this.Tubes[this.mInletStreams[i].TubeNumber].PIn = this.Tubes[this.mInletStreams[i].TubeNumber].PIn - DP_InletHeader;
+                        DuplicateTubesforMCSpeedUp(CalculatedTube, this.mInletStreams[i].TubeNumber);
+                        this.Tubes[this.mInletStreams[i].TubeNumber].IsCalculated = true;
+                        this.Tubes[this.mInletStreams[i].TubeNumber].PIn = this.Tubes[this.mInletStreams[i].TubeNumber].PIn + DP_InletHeader;
                     }
                 }
             }
@@ -1006,7 +1005,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			// still have to be reached through a junction.
 			for (i = 1; i <= NTubes; i++)
 			{
-				if (this.mTubes[i].TubeType == HXTubeEndHeaderType.Backlook)
+				if (this.mTubes[i].TubeType == HXTubeEndHeaderType.PluggedUnused)
 				{
 					this.Tubes[i].Energy ();
 				}
@@ -1020,7 +1019,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
 				do
 				{
-					if (this.Interrupt != null && this.Interrupt ())
+					if (this.cancelHandle != null && this.cancelHandle ())
 						throw new System.ApplicationException ("Execution terminated by the user.");
 
 					nIterCnt++;
@@ -1031,7 +1030,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 						{
 							for (i = 1; i <= this.NTubes; i++)
 							{
-								if((this.mTubeJunctionMap[l, i] == -1) && !this.Tubes[i].IsCalculated)
+								if((this.mJTA[l, i] == -1) && !this.Tubes[i].IsCalculated)
 								{
 									headerPress[l] = false;
 									break;
@@ -1047,7 +1046,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 								pressureining = 0.0;
 								for (i = 1; i <= this.NTubes; i++)
 								{   //Face Up, Flow Down
-									if(this.mTubeJunctionMap[l, i] == -1)
+									if(this.mJTA[l, i] == -1)
 									{
 										upTube = i;
 										hout = hout + (this.Tubes[i].MassflowRate * this.Tubes[i].hOut);
@@ -1062,7 +1061,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 										headerData[2] = i / (this.NTubesPerBank + 1) + 1; // Number of Banks
 									}
 									//Face DOwn, Flow Up
-									if(this.mTubeJunctionMap[l, i] == 1)
+									if(this.mJTA[l, i] == 1)
 									{
 										downTube = i;
 										nDown = nDown + 1.0;
@@ -1074,7 +1073,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 								if ((tIn2 == 0.0) || (nDown == 0.0) || (massflow == 0.0))
 									throw new ApplicationException("Division by zero in Successive Refrigerant Iteration");
 
-								if (this.mMCGeometryData.FlowType == (int) HXMicrochannelFlowConfigurationType.MultiPass)
+								if (this.mMCGeometryData.FlowType == (int)MCFlowType.ParallelFlow)
 								{
 									headerData[0] = (int) tIn2;
 									headerData[1] = (int) nDown;
@@ -1090,7 +1089,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 									// bank, the first intermediate header is used.
 									if (this.NBanks > 1)
 									{
-										foreach (HXHeader hdr in this.av.Headers)
+										foreach (HXHeader hdr in this.mHXData.Headers)
 										{
 											if (hdr.HeaderType == HXTubeEndHeaderType.Intermediate)
 											{
@@ -1105,7 +1104,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 									}
 									else
 									{
-										foreach (HXHeader hdr in this.av.Headers)
+										foreach (HXHeader hdr in this.mHXData.Headers)
 										{
 											if (hdr.HeaderType == HXTubeEndHeaderType.Intermediate)
 											{
@@ -1144,7 +1143,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 								{
 									for (i = 1; i <= NTubes; i++)
 									{
-										if(this.mTubeJunctionMap[l, i] == 1) //Flow Coming Down here
+										if(this.mJTA[l, i] == 1) //Flow Coming Down here
 										{
 											this.Tubes[i].PIn = pressIncremental;
 											this.Tubes[i].hIn = hIncremental;
@@ -1161,7 +1160,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 									int nk = 0;
 									for (i = 1; i <= NTubes; i++)
 									{
-										if(this.mTubeJunctionMap[l, i] == 1) //Flow Coming Down here
+										if(this.mJTA[l, i] == 1) //Flow Coming Down here
 										{
 											if (j == false)
 											{
@@ -1232,16 +1231,16 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
 			for (i = 0; i < this.NOutletStreams; i++)
 			{
-				hIncremental += (this.Tubes[this.mOutletData[i].TubeNumber].MassflowRate * this.Tubes[this.mOutletData[i].TubeNumber].hOut);
-				tIncremental += (this.Tubes[this.mOutletData[i].TubeNumber].MassflowRate * this.Tubes[this.mOutletData[i].TubeNumber].TOut);
-				tubeMassflow += this.Tubes[this.mOutletData[i].TubeNumber].MassflowRate;
-				pressIncremental += this.Tubes[this.mOutletData[i].TubeNumber].POut;
+				hIncremental += (this.Tubes[this.mOutletStreams[i].TubeNumber].MassflowRate * this.Tubes[this.mOutletStreams[i].TubeNumber].hOut);
+				tIncremental += (this.Tubes[this.mOutletStreams[i].TubeNumber].MassflowRate * this.Tubes[this.mOutletStreams[i].TubeNumber].TOut);
+				tubeMassflow += this.Tubes[this.mOutletStreams[i].TubeNumber].MassflowRate;
+				pressIncremental += this.Tubes[this.mOutletStreams[i].TubeNumber].POut;
 				// currMassflow is reused here to count the outlet streams, which is why pressure
 				// is a plain average while the other values are mass-weighted.
 				currMassflow++;
 			}
 
-			if (this.mMCGeometryData.FlowType == (int) HXMicrochannelFlowConfigurationType.MultiPass)
+			if (this.mMCGeometryData.FlowType == (int)MCFlowType.ParallelFlow)
 			{
 				//Increment header info
 				headerData[0] = (int) currMassflow;
@@ -1253,7 +1252,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
 				double HeaderID = 0.0;
 				bool calculated = false;
-				foreach (HXHeader hdr in this.av.Headers)
+				foreach (HXHeader hdr in this.mHXData.Headers)
 				{
 					if (hdr.HeaderType == HXTubeEndHeaderType.Outlet)
 					{
@@ -1274,7 +1273,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 				{
 					// For multipass flow, the outlet header friction is taken off each outlet
 					// tube's POut.
-					this.Tubes[this.mOutletData[i].TubeNumber].POut = this.Tubes[this.mOutletData[i].TubeNumber].POut -DP_InletHeader;
+					this.Tubes[this.mOutletStreams[i].TubeNumber].POut = this.Tubes[this.mOutletStreams[i].TubeNumber].POut -DP_InletHeader;
 				}
 			}
 			
@@ -1292,7 +1291,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
         private bool ConfirmMCSpeedUp()
         {
             int headerCount = 0;
-            foreach (HXHeader hdr in this.av.Headers)
+            foreach (HXHeader hdr in this.mHXData.Headers)
             {
                 if (hdr.HeaderType == HXTubeEndHeaderType.Inlet)
 				{
@@ -1302,7 +1301,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 				}
 					 
 				}
-            if (this.av.NColumns > 1) return false;
+            if (this.mHXData.NColumns > 1) return false;
             if(!TestForUniformVelocity())return false;
             return true;
         }
@@ -1317,12 +1316,12 @@ namespace MELTEREN.IXSATOR.HXSolvers
             // Velocity[1,1] is the reference value. Any tube segment whose velocity lies outside
             // ±0.1% of it, for example outside 4.995–5.005 for a reference of 5.0, disables the
             // speed-up.
-            double v00 = this.av.AirSideData.Velocity[1,1];
-            for (int i =1; i <= this.av.TotalTubes; i++)
+            double v00 = this.mHXData.AirSideData.Velocity[1,1];
+            for (int i =1; i <= this.mHXData.TotalTubes; i++)
             {
-                for (int j = 1; j <= this.av.NSegments; j++)
+                for (int j = 1; j <= this.mHXData.NSegments; j++)
                 {
-                    if ((this.av.AirSideData.Velocity[i, j] > 1.001 * v00) || (this.av.AirSideData.Velocity[i, j] < 0.999 * v00))
+                    if ((this.mHXData.AirSideData.Velocity[i, j] > 1.001 * v00) || (this.mHXData.AirSideData.Velocity[i, j] < 0.999 * v00))
                         return false;
                 }
             }
@@ -1350,13 +1349,13 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			this.mHeaderEntryExpansionDP.Clear ();
 			this.mHeaderInletFrictionDP.Clear ();
 
-			foreach (HXHeader hdr in this.av.Headers)
+			foreach (HXHeader hdr in this.mHXData.Headers)
 			{
 				if (hdr.HeaderType == HXTubeEndHeaderType.Inlet)
 				{
-					if (!BRITERIOProps.IsGlycol(r) && !BRITERIOProps.IsUserRefrigerant(r))
+					if (!BRITERIOProps.IsGlycol(mTubeFluid) && !BRITERIOProps.IsUserRefrigerant(mTubeFluid))
 					{
-						HXSolver.GetInletStreamProperties(hdr.StreamState, mRefrigerantState, r, ref P, ref tIn, ref X, ref h, ref QlSat, ref TSat);
+						HXSolver.GetInletStreamProperties(hdr.StreamState, mBriterioProps, mTubeFluid, ref P, ref tIn, ref X, ref h, ref QlSat, ref TSat);
 						hdr.StreamState.Temperature = tIn;
 						hdr.StreamState.Enthalpy = h;
 						hdr.StreamState.Pressure = P;
@@ -1380,7 +1379,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
 			double HDP;
 			HXHeader hdr1;
-			foreach (HXHeader hdr in this.av.Headers)
+			foreach (HXHeader hdr in this.mHXData.Headers)
 			{
 				if (hdr.HeaderType == HXTubeEndHeaderType.Inlet)
 				{
@@ -1396,16 +1395,16 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			}
 
 			int nInletConnectedTubes = 0;
-			if (!BRITERIOProps.IsGlycol(r) && !BRITERIOProps.IsUserRefrigerant(r))
+			if (!BRITERIOProps.IsGlycol(mTubeFluid) && !BRITERIOProps.IsUserRefrigerant(mTubeFluid))
 			{
-                foreach (HXHeader hdr in this.av.Headers)
+                foreach (HXHeader hdr in this.mHXData.Headers)
 				{
 					if (hdr.HeaderType == HXTubeEndHeaderType.Inlet)
 					{
 						HXStreamState state = (HXStreamState) hdr.StreamState.Clone();
 						state.Pressure = state.Pressure - (this.mHeaderInletFrictionDP[hdr.HeaderNumber] + this.mHeaderEntryExpansionDP[hdr.HeaderNumber]);
 
-						HXSolver.GetInletStreamProperties(state, mRefrigerantState, r, ref P, ref tIn, ref X, ref h);            
+						HXSolver.GetInletStreamProperties(state, mBriterioProps, mTubeFluid, ref P, ref tIn, ref X, ref h);            
 						//Within each header, set inlet condition for each tube.
 						foreach (int i1 in hdr.DownStreamTubes)
 						{
@@ -1420,12 +1419,12 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 for (i = 0; i < this.NInletStreams; i++)
 				{
 					{
-						this.Tubes[this.mInletData[i].TubeNumber].MassflowRate = this.mInletData[i].StreamState.MassFlowRate;
-						this.Tubes[this.mInletData[i].TubeNumber].Direction = this.mInletData[i].Direction;
-						this.mInletData[i].StreamState.Pressure = this.Tubes[this.mInletData[i].TubeNumber].PIn;
-						this.mInletData[i].StreamState.Temperature = this.Tubes[this.mInletData[i].TubeNumber].TIn;
-						this.mInletData[i].StreamState.Quality = this.Tubes[this.mInletData[i].TubeNumber].qIn;
-						this.mInletData[i].StreamState.Enthalpy = this.Tubes[this.mInletData[i].TubeNumber].hIn;
+						this.Tubes[this.mInletStreams[i].TubeNumber].MassflowRate = this.mInletStreams[i].StreamState.MassFlowRate;
+						this.Tubes[this.mInletStreams[i].TubeNumber].Direction = this.mInletStreams[i].Direction;
+						this.mInletStreams[i].StreamState.Pressure = this.Tubes[this.mInletStreams[i].TubeNumber].PIn;
+						this.mInletStreams[i].StreamState.Temperature = this.Tubes[this.mInletStreams[i].TubeNumber].TIn;
+						this.mInletStreams[i].StreamState.Quality = this.Tubes[this.mInletStreams[i].TubeNumber].qIn;
+						this.mInletStreams[i].StreamState.Enthalpy = this.Tubes[this.mInletStreams[i].TubeNumber].hIn;
 					}
 				}
 			}
@@ -1434,23 +1433,23 @@ namespace MELTEREN.IXSATOR.HXSolvers
 				for (i = 0; i < this.NInletStreams; i++)
 				{
 					{
-						this.Tubes[this.mInletData[i].TubeNumber].MassflowRate = this.mInletData[i].StreamState.MassFlowRate;
-						this.Tubes[this.mInletData[i].TubeNumber].Direction = this.mInletData[i].Direction;
+						this.Tubes[this.mInletStreams[i].TubeNumber].MassflowRate = this.mInletStreams[i].StreamState.MassFlowRate;
+						this.Tubes[this.mInletStreams[i].TubeNumber].Direction = this.mInletStreams[i].Direction;
 						// A glycol inlet tube must belong to an inlet header, because that
 						// header's losses are taken from its inlet pressure. A negative result
 						// means no assignment.
-						if ((nInletConnectedTubes = av.Headers.GetTubeHeader (HXTubeEndHeaderType.Inlet, this.mInletData[i].TubeNumber)) < 0)
+						if ((nInletConnectedTubes = mHXData.Headers.GetTubeHeader (HXTubeEndHeaderType.Inlet, this.mInletStreams[i].TubeNumber)) < 0)
 							throw new System.ArgumentException ("Invalid header-tube assignment");
 
 						double HeaderDP;
 						HeaderDP = this.mHeaderEntryExpansionDP[nInletConnectedTubes] + this.mHeaderInletFrictionDP[nInletConnectedTubes];
 						// Glycols are accepted only as pressure–temperature inputs, since no
 						// property lookup is made for them.
-						if (this.mInletData[i].StreamState.FluidStateParameter == FluidStateParameter.PT)
+						if (this.mInletStreams[i].StreamState.FluidStateParameter == FluidStateParameter.SinglePhasePT)
 						{
-							this.Tubes[this.mInletData[i].TubeNumber].PIn = this.mInletData[i].StreamState.Pressure - HeaderDP;
-							this.Tubes[this.mInletData[i].TubeNumber].TIn = this.mInletData[i].StreamState.Temperature;
-							this.Tubes[this.mInletData[i].TubeNumber].hIn = 0.0;
+							this.Tubes[this.mInletStreams[i].TubeNumber].PIn = this.mInletStreams[i].StreamState.Pressure - HeaderDP;
+							this.Tubes[this.mInletStreams[i].TubeNumber].TIn = this.mInletStreams[i].StreamState.Temperature;
+							this.Tubes[this.mInletStreams[i].TubeNumber].hIn = 0.0;
 						}
 						else
 						{
@@ -1471,21 +1470,21 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			for (int i = 0; i < this.NOutletStreams; i++)
 			{
 				// Outlet tubes start from the outlet stream pressures given as boundary values.
-				Tubes[mOutletData[i].TubeNumber].POut = mOutletData[i].StreamState.Pressure;
+				Tubes[mOutletStreams[i].TubeNumber].POut = mOutletStreams[i].StreamState.Pressure;
 			}
 		}
 
 		/// <summary>
 		/// Copies every segment and tube field from a solved tube onto another tube, so a tube that
 		/// would see identical inputs under the speed-up is filled without running Energy(). Both
-		/// tubes must already hold at least av.NSegments segments. Index, Col, TubeType and the
+		/// tubes must already hold at least mHXData.NSegments segments. Index, Col, TubeType and the
 		/// PIn/POut values are copied as well, so afterwards the destination reports the source's
 		/// identity and pressures, and any inlet pressure set on it just before the call is
 		/// replaced.
 		/// </summary>
 		private void DuplicateTubesforMCSpeedUp(int src, int dest)
 		{
-			int n = this.av.NSegments;
+			int n = this.mHXData.NSegments;
 			for (int i = 1; i <= n; i++)
 			{
 				this.Tubes[dest].Segments[i].DensityIn = this.Tubes[src].Segments[i].DensityIn;

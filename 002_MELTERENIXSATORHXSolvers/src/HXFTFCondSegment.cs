@@ -3,9 +3,7 @@ using System.Collections.Generic;
 using System.Linq;
 using System.Text;
 using MELTEREN.Fluids;
-using MELTEREN.BRITERIOProps.Substances;
 using MELTEREN.IXSATOR.Common;
-using BRITERIOProps.Mixture;
 
 namespace MELTEREN.IXSATOR.HXSolvers
 {
@@ -52,8 +50,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
             // When 0 < qIn < 1, neither call runs. mU_ph then keeps whatever value it already held
             // going into this check.
-            if (qIn <= 0.0) mU_ph = ao.GetRLHTC(mRefHTCInputs);
-            if (qIn >= 1.0) mU_ph = ao.GetRVHTC(mRefHTCInputs);
+            if (qIn <= 0.0) mU_ph = mCorrelations.GetRLHTC(mRefHTCInputs);
+            if (qIn >= 1.0) mU_ph = mCorrelations.GetRVHTC(mRefHTCInputs);
             if (double.IsNaN(mU_ph) || double.IsInfinity(mU_ph))
             { throw new System.ApplicationException("NaN or Infinity encountered during HTC calculation. " + errormsg.ToString()); }
 
@@ -79,8 +77,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 double DP = 0.0; //Pressure drop in the segment (Pa)
 
                 // In the single-phase branch, DP stays 0.0 when 0 < qIn < 1.
-                if (qIn <= 0.0) DP = ao.GetRLDP(mRefHTCInputs);
-                else if (qIn >= 1.0) DP = ao.GetRVDP(mRefHTCInputs);
+                if (qIn <= 0.0) DP = mCorrelations.GetRLDP(mRefHTCInputs);
+                else if (qIn >= 1.0) DP = mCorrelations.GetRVDP(mRefHTCInputs);
 
                 if (double.IsNaN(DP) || double.IsInfinity(DP))
                 { throw new System.ApplicationException("NaN or Infinity encountered during DP calculation. " + errormsg.ToString()); }
@@ -124,7 +122,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 // This DP is not checked for NaN or Infinity, unlike the single-phase DP. A NaN
                 // here also passes the POut <= 0.0 test, since a comparison with NaN is always
                 // false.
-                double DP = ao.GetRTPDP(mRefHTCInputs);
+                double DP = mCorrelations.GetRTPDP(mRefHTCInputs);
 
                 POut = PIn - DP;
                 if (POut <= 0.0)
@@ -178,9 +176,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
             // For user-defined refrigerants no flash is done. TIn, qIn and the property inputs
             // keep the values PopulateSegmentProperties gave them.
-            if (refrigerant != Refrigerant.usrDefined)
+            if (mRefrigerant != Refrigerant.usrDefined)
             {
-                mpseg.PhFlash(PIn, hIn, ref temp, ref rho, ref quality, refrigerant);
+                mBriterioProps.PhFlash(PIn, hIn, ref temp, ref rho, ref quality, mRefrigerant);
                 TIn = temp;
                 mrhoIn = rho;
                 qIn = quality;
@@ -188,26 +186,26 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 mRefHTCInputs.Density = mrhoIn;
                 mRefHTCInputs.Temperature = TIn;
                 mRefHTCInputs.Pressure = PIn;
-                mRefHTCInputs.Molar = mpseg.MWRefprop(refrigerant);
+                mRefHTCInputs.Molar = mBriterioProps.MWRefprop(mRefrigerant);
 
                 // Single-phase inlet needs only viscosity. A two-phase inlet needs the quality set
                 // and the two-phase property set filled in.
                 if (qIn >= 1.0 || qIn <= 0.0)
                 {
-                    mRefHTCInputs.Viscosity = mpseg.muTrho(TIn, mrhoIn, refrigerant);
+                    mRefHTCInputs.Viscosity = mBriterioProps.muTrho(TIn, mrhoIn, mRefrigerant);
                 }
                 else
                 {
                     mRefHTCInputs.Quality = qIn;
-                    HXSegment.FillTwoPhaseDPProperties(this.mpseg, refrigerant, PIn, mRefHTCInputs);
+                    HXSegment.FillTwoPhaseDPProperties(this.mBriterioProps, mRefrigerant, PIn, mRefHTCInputs);
                 }
             }
 
             if (!SegmentHasPhaseChange)
             {
-                if (qIn <= 0.0) pdrop = ao.GetRLDP(mRefHTCInputs);
-                else if (qIn >= 1.0) pdrop = ao.GetRVDP(mRefHTCInputs);
-                else pdrop = ao.GetRTPDP(mRefHTCInputs);
+                if (qIn <= 0.0) pdrop = mCorrelations.GetRLDP(mRefHTCInputs);
+                else if (qIn >= 1.0) pdrop = mCorrelations.GetRVDP(mRefHTCInputs);
+                else pdrop = mCorrelations.GetRTPDP(mRefHTCInputs);
             }
             else
             {
@@ -217,70 +215,70 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 if (qIn <= 0.0)
                 {
                     mRefHTCInputs.SegmentLength = mSegLengthLiquid;
-                    pdrop_liq = ao.GetRLDP(mRefHTCInputs);
+                    pdrop_liq = mCorrelations.GetRLDP(mRefHTCInputs);
 
                     double P_Int = PIn - pdrop_liq;
-                    double satt = mpseg.Tsat(P_Int, refrigerant);
+                    double satt = mBriterioProps.Tsat(P_Int, mRefrigerant);
 
                     mRefHTCInputs.SegmentLength = mSegLength2Phase;
                     // Quality 0.01 puts the start of the two-phase region just past saturated
                     // liquid.
                     mRefHTCInputs.Quality = 0.01; //Very small quality for the drop calculation
-                    HXSegment.FillTwoPhaseDPProperties(this.mpseg, refrigerant, P_Int, mRefHTCInputs);
-                    pdrop_2ph = ao.GetRTPDP(mRefHTCInputs);
+                    HXSegment.FillTwoPhaseDPProperties(this.mBriterioProps, mRefrigerant, P_Int, mRefHTCInputs);
+                    pdrop_2ph = mCorrelations.GetRTPDP(mRefHTCInputs);
 
                     if (mSegLengthVapor > 0.0)
                     {
                         P_Int = P_Int - pdrop_2ph;
-                        satt = mpseg.Tsat(P_Int, refrigerant);
+                        satt = mBriterioProps.Tsat(P_Int, mRefrigerant);
                         // A 1 K offset above Tsat keeps the property lookup on the vapor side. For
                         // example, Tsat 40 gives a lookup at 41.
                         satt = satt + 1.0;
 
                         mRefHTCInputs.SegmentLength = mSegLengthVapor;
-                        HXSegment.FillSinglePhaseDPProperties(this.mpseg, refrigerant, P_Int, satt, qIn, mRefHTCInputs);
+                        HXSegment.FillSinglePhaseDPProperties(this.mBriterioProps, mRefrigerant, P_Int, satt, qIn, mRefHTCInputs);
 
-                        pdrop_vap = ao.GetRVDP(mRefHTCInputs);
+                        pdrop_vap = mCorrelations.GetRVDP(mRefHTCInputs);
                     }
                     else pdrop_vap = 0.0;
                 }
                 else if (qIn >= 1.0)
                 {
                     mRefHTCInputs.SegmentLength = mSegLengthVapor;
-                    pdrop_vap = ao.GetRVDP(mRefHTCInputs);
+                    pdrop_vap = mCorrelations.GetRVDP(mRefHTCInputs);
 
                     double P_Int = PIn - pdrop_vap;
-                    double satt = mpseg.Tsat(P_Int, refrigerant);
+                    double satt = mBriterioProps.Tsat(P_Int, mRefrigerant);
 
                     mRefHTCInputs.SegmentLength = mSegLength2Phase;
                     // Quality 0.99 places the start of the two-phase region just short of
                     // saturated vapor.
                     mRefHTCInputs.Quality = 0.99; //Just lower than saturated vapor
-                    HXSegment.FillTwoPhaseDPProperties(this.mpseg, refrigerant, P_Int, mRefHTCInputs);
-                    pdrop_2ph = ao.GetRTPDP(mRefHTCInputs);
+                    HXSegment.FillTwoPhaseDPProperties(this.mBriterioProps, mRefrigerant, P_Int, mRefHTCInputs);
+                    pdrop_2ph = mCorrelations.GetRTPDP(mRefHTCInputs);
 
                     if (mSegLengthLiquid > 0.0)
                     {
                         P_Int = P_Int - pdrop_2ph;
-                        satt = mpseg.Tsat(P_Int, refrigerant);
+                        satt = mBriterioProps.Tsat(P_Int, mRefrigerant);
                         // A 1 K offset below Tsat keeps the lookup on the liquid side.
                         satt = satt - 1.0;
 
                         mRefHTCInputs.SegmentLength = mSegLengthLiquid;
-                        HXSegment.FillSinglePhaseDPProperties(this.mpseg, refrigerant, P_Int, satt, qIn, mRefHTCInputs);
-                        pdrop_liq = ao.GetRLDP(mRefHTCInputs);
+                        HXSegment.FillSinglePhaseDPProperties(this.mBriterioProps, mRefrigerant, P_Int, satt, qIn, mRefHTCInputs);
+                        pdrop_liq = mCorrelations.GetRLDP(mRefHTCInputs);
                     }
                     else pdrop_liq = 0.0;
                 }
                 else //2 phase
                 {
                     mRefHTCInputs.SegmentLength = mSegLength2Phase;
-                    pdrop_2ph = ao.GetRTPDP(mRefHTCInputs);
+                    pdrop_2ph = mCorrelations.GetRTPDP(mRefHTCInputs);
 
                     // In this branch only one single-phase region follows. A positive
                     // mSegLengthLiquid means liquid is chosen; otherwise vapor is.
                     double P_Int = PIn - pdrop_2ph;
-                    double satt = mpseg.Tsat(P_Int, refrigerant);
+                    double satt = mBriterioProps.Tsat(P_Int, mRefrigerant);
 
                     if (mSegLengthLiquid > 0.0)
                     {
@@ -288,13 +286,13 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                         mRefHTCInputs.SegmentLength = mSegLengthLiquid;
 
-                        mpseg.TransPT(P_Int, satt, ref rho, ref mu, ref prop3, ref prop4, refrigerant);
+                        mBriterioProps.TransPT(P_Int, satt, ref rho, ref mu, ref prop3, ref prop4, mRefrigerant);
                         mRefHTCInputs.LiquidDensity = rho;
                         mRefHTCInputs.LiquidViscosity = mu;
                         mRefHTCInputs.Density = mRefHTCInputs.LiquidDensity;
                         mRefHTCInputs.Viscosity = mRefHTCInputs.LiquidViscosity;
-                        mRefHTCInputs.SurfaceTension =  mpseg.SigmaTrho(satt, mRefHTCInputs.LiquidDensity, refrigerant);
-                        pdrop_liq = ao.GetRLDP(mRefHTCInputs);
+                        mRefHTCInputs.SurfaceTension =  mBriterioProps.SigmaTrho(satt, mRefHTCInputs.LiquidDensity, mRefrigerant);
+                        pdrop_liq = mCorrelations.GetRLDP(mRefHTCInputs);
                         pdrop_vap = 0.0;
                     }
                     else
@@ -303,15 +301,15 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                         mRefHTCInputs.SegmentLength = mSegLengthVapor;
 
-                        mpseg.TransPT(P_Int, satt, ref rho, ref mu, ref prop3, ref prop4, refrigerant);
+                        mBriterioProps.TransPT(P_Int, satt, ref rho, ref mu, ref prop3, ref prop4, mRefrigerant);
                         mRefHTCInputs.VaporDensity = rho;
                         mRefHTCInputs.VaporViscosity = mu;
                         mRefHTCInputs.Density = mRefHTCInputs.VaporDensity;
                         mRefHTCInputs.Viscosity = mRefHTCInputs.VaporViscosity;
                         // Surface tension here is evaluated from LiquidDensity, not from the vapor
                         // density that was just set.
-                        mRefHTCInputs.SurfaceTension =  mpseg.SigmaTrho(satt, mRefHTCInputs.LiquidDensity, refrigerant);
-                        pdrop_vap = ao.GetRVDP(mRefHTCInputs);
+                        mRefHTCInputs.SurfaceTension =  mBriterioProps.SigmaTrho(satt, mRefHTCInputs.LiquidDensity, mRefrigerant);
+                        pdrop_vap = mCorrelations.GetRVDP(mRefHTCInputs);
                         pdrop_liq = 0.0;
                     }
                 }

@@ -21,13 +21,13 @@ namespace MELTEREN.IXSATOR.HXSolvers
     protected override void CreateHX()
     {
         int nTubes = mHXData.TotalTubes;
-        if (mTubeList == null || Tubes.Count != nTubes) 
-            mTubeList = new TubeList(mNumTubes);
+        if (mTubes == null || Tubes.Count != nTubes) 
+            mTubes = new TubeList(mTotalTubes);
 
         HXTubeSegmentInputData data = new HXTubeSegmentInputData();
-        data.AirProperties = mAirPropertiesModule;
-        data.RefrigerantProperties = mRefPropertiesModule;
-        data.Correlations = mCorrelationsHeat;
+        data.AirProperties = mDryAirProps;
+        data.RefrigerantProperties = mBriterioProps;
+        data.Correlations = mCorrelations;
         data.FinContactResistance = mFinData.ContactResistance;
         data.FoulingResistance = mHXData.MaterialData.FoulingResistance;
 
@@ -40,21 +40,21 @@ namespace MELTEREN.IXSATOR.HXSolvers
         data.FinThermalConductivity = mHXData.MaterialData.FinThermalConductivity;
 
         // Critical Properties
-        data.Refrigerant = mRefrigerant;
-        data.SecondaryFluid = mSF;
+        data.Refrigerant = mTubeFluid;
+        data.SecondaryFluid = mShellFluid;
 
         double PCrit = 0;
         double TCrit = 0;
         double rhoCrit = 0;
         // Critical properties are looked up once and copied into every tube's input data before
         // cloning.
-        HXSolver.GetCriticalProperties(mRefPropertiesModule, mRefrigerant, ref PCrit, ref TCrit, ref rhoCrit);
+        HXSolver.GetCriticalProperties(mBriterioProps, mTubeFluid, ref PCrit, ref TCrit, ref rhoCrit);
         data.PCrit = PCrit;
         data.rhoCrit = rhoCrit;
         data.TCrit = TCrit;
 
 		HXFTFCondTube tube = null;
-        for (int i = 1; i <= mNumTubes; i++)
+        for (int i = 1; i <= mTotalTubes; i++)
         {
             // TubeIDs and TubeODs are read with 1-based indices, so these arrays need an entry at
             // every index from 1 to mNumTubes.
@@ -71,9 +71,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
             tube.TubeType = mHXData.TubeConnections.GetTubeType(i);
             // Return-bend tubes are set to counter flow and inactive; Energy then passes their air
             // through unchanged with zero heat load.
-            if (tube.TubeType == HXTubeEndHeaderType.ReturnBend)
+            if (tube.TubeType == HXTubeEndHeaderType.PluggedUnused)
             {
-                tube.Direction = HXTubeDirection.Counter;
+                tube.Direction = HXTubeDirection.InScreen;
                 tube.IsActive = false;
             }
         }
@@ -131,7 +131,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
     private void RunConduction(int Tube, int Segment, double TWall)
     {
 		int SegInd;
-		if (Tubes[Tube].Direction == HXTubeDirection.Counter)
+		if (Tubes[Tube].Direction == HXTubeDirection.InScreen)
 		{	
 			// With 10 segments, segment 3 of a counter tube maps to grid slice 10 - 3 + 1 = 8.
 			SegInd = (mHXData.NSegments - Segment) + 1;
@@ -141,11 +141,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			SegInd = Segment;
 		}
 		
-		string FileName = "C:\\alex\\Alex\\CD Support\\Fin Cond - Water\\CONDSOLVE-4T-Vair2-FeCu\\COND-WallT.txt";
+		string FileName = "COND-WallT.txt";
 		System.IO.TextWriter File = System.IO.File.CreateText(FileName);
 		File.Close();
 
-		string OutFile = "C:\\alex\\Alex\\Arbitrary Tubes\\Contoso\\ignore.txt";
+		string OutFile = "ignore.txt";
 		System.IO.TextWriter Out = System.IO.File.CreateText(OutFile);
 		Out.Close();
 		
@@ -172,7 +172,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 		
 		DateTime Start_Time = DateTime.Now;
 		
-        int nMaxIter = mMaxOuterIterations;
+        int nMaxIter = mMaxIter;
         // Sized NSegs + 1 so grid slices can be indexed 1..NSegs; slice 0 is created but never
         // built.
         grid = new ConductionGrid[NSegs + 1];
@@ -185,7 +185,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
         {
             progressdata[0] = 0;
             progressdata[1] = 0;
-            if (mhxProgress != null) mhxProgress(headers, progressdata, null);
+            if (updateHandle != null) updateHandle(headers, progressdata, null);
 
             HXCoilResultsOverall resultsIntermediate = RunIntermediate();
             if (!resultsIntermediate.Success())
@@ -205,9 +205,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
             // Only a tolerance strictly between 1e-4 and 1e-2 is accepted; any other value,
             // including zero or a negative one, falls back to 1e-4.
             if (mHXData.SolverParameters.SuccessiveAirTolerance > 0.0001 && mHXData.SolverParameters.SuccessiveAirTolerance < 0.01)
-                mResidualMax = mHXData.SolverParameters.SuccessiveAirTolerance;
+                mSuccessiveAirTolerance = mHXData.SolverParameters.SuccessiveAirTolerance;
             else
-                mResidualMax = 0.0001;
+                mSuccessiveAirTolerance = 0.0001;
             #endregion
 			
 			#region Initialize the Geometry and Adjacency Matrices
@@ -239,12 +239,12 @@ namespace MELTEREN.IXSATOR.HXSolvers
 				for (int seg = 1; seg <= NSegs; seg++)
 				{
 					grid[seg].CreateGrid(mHXData, 1, mHXData.TubeFinGeometryData.XGridPerSegment, mHXData.TubeFinGeometryData.YGridPerSegment, GridConfig, SegNm);
-					grid[seg].GetFinSpecs(mHXData, mTubeList, mHXData.TubeFinGeometryData.XGridPerSegment, mHXData.TubeFinGeometryData.YGridPerSegment, NSegs);
+					grid[seg].GetFinSpecs(mHXData, mTubes, mHXData.TubeFinGeometryData.XGridPerSegment, mHXData.TubeFinGeometryData.YGridPerSegment, NSegs);
 					// These are overwritten for every segment, so the neighbour and distance
 					// tables kept are those of the last segment, and they are applied to all
 					// segments.
-					NaytubesArr = grid[seg].GetNeighbors(mHXData, mTubeList, mHXData.TubeFinGeometryData.XGridPerSegment, mHXData.TubeFinGeometryData.YGridPerSegment, NSegs);
-					DistArr = grid[seg].GetNeighborDist(mHXData, mTubeList, mHXData.TubeFinGeometryData.XGridPerSegment, mHXData.TubeFinGeometryData.YGridPerSegment, NSegs);
+					NaytubesArr = grid[seg].GetNeighbors(mHXData, mTubes, mHXData.TubeFinGeometryData.XGridPerSegment, mHXData.TubeFinGeometryData.YGridPerSegment, NSegs);
+					DistArr = grid[seg].GetNeighborDist(mHXData, mTubes, mHXData.TubeFinGeometryData.XGridPerSegment, mHXData.TubeFinGeometryData.YGridPerSegment, NSegs);
 				}
 			}
 
@@ -313,7 +313,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 iter++;
                 System.Diagnostics.Trace.WriteLineIf(TraceDetails.TraceInfo, "HXTFSolver.Run : Begin Fract Step Iteration - " + iter.ToString());
                 #region Check for user cancel
-                if (onCancelUser != null && onCancelUser())
+                if (cancelHandle != null && cancelHandle())
                     throw new System.ApplicationException("Execution terminated by the user.");
                 #endregion
 
@@ -357,7 +357,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 } while(resid > 0.01);
 
                 #region Check for user cancel
-                if (onCancelUser != null && onCancelUser())
+                if (cancelHandle != null && cancelHandle())
                     throw new System.ApplicationException("Execution terminated by the user.");
                 #endregion
 
@@ -366,19 +366,19 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                 progressdata[0] = (double)iter;
                 progressdata[1] = residual;
-                if(mhxProgress != null) mhxProgress(headers, progressdata, null);
+                if(updateHandle != null) updateHandle(headers, progressdata, null);
 
                 System.Diagnostics.Trace.WriteLineIf(TraceDetails.TraceInfo, "HXTFSolver.Run : End Fract Step Iteration - " + iter.ToString());
 
                 // The limit is raised while iteration continues: below 3 × NColumns it jumps to 6
                 // × NColumns, otherwise it grows by 10 whenever fewer than 5 iterations remain.
-                if (nMaxIter <= mMaxOuterIterations && nMaxIter - iter < 5)
+                if (nMaxIter <= mMaxIter && nMaxIter - iter < 5)
                 {
                     if (nMaxIter < 3 * mHXData.NColumns) nMaxIter = 6 * mHXData.NColumns;
                     else nMaxIter += 10;
                 }
             }
-            while (System.Math.Abs(residual) > mResidualMax && iter <= nMaxIter);
+            while (System.Math.Abs(residual) > mSuccessiveAirTolerance && iter <= nMaxIter);
             #endregion
             #region Check for convergence
             results.OverallResults.IterationCount = iter;
@@ -389,7 +389,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 System.Diagnostics.Trace.WriteLineIf(TraceDetails.TraceWarning, "HXFTFSolver.Run : Fractional Step iteration did not converge within " + nMaxIter.ToString() + " iterations.");
                 if (mHXData.SolverParameters.ErrorOnOuterIterationLimit)
                 {
-                    results.SetError(-999, "HXFTFSolver fraction step iteration did not converge with " + mMaxOuterIterations.ToString() + " iterations.");
+                    results.SetError(-999, "HXFTFSolver fraction step iteration did not converge with " + mMaxIter.ToString() + " iterations.");
                     return results;
                 }
             }
@@ -468,28 +468,28 @@ namespace MELTEREN.IXSATOR.HXSolvers
             {
                 // The inlet tube's neighbour wall temperatures are refreshed before its Energy
                 // call, so its conduction sees the latest values.
-                for (int j = 0; j < NayBur[mInletBC[k].TubeNumber, i].Count; j++)
+                for (int j = 0; j < NayBur[mInletStreams[k].TubeNumber, i].Count; j++)
                 {
-                    if (Tubes[mInletBC[k].TubeNumber].Direction == Tubes[((ConductionData)NayBur[mInletBC[k].TubeNumber, i][j]).NayTube].Direction)
+                    if (Tubes[mInletStreams[k].TubeNumber].Direction == Tubes[((ConductionData)NayBur[mInletStreams[k].TubeNumber, i][j]).NayTube].Direction)
                     {
-                        ((ConductionData)NayBur[mInletBC[k].TubeNumber, i][j]).WallT = Tubes[((ConductionData)NayBur[mInletBC[k].TubeNumber, i][j]).NayTube].Segments[i].TWall;
+                        ((ConductionData)NayBur[mInletStreams[k].TubeNumber, i][j]).WallT = Tubes[((ConductionData)NayBur[mInletStreams[k].TubeNumber, i][j]).NayTube].Segments[i].TWall;
                     }
-                    else if (Tubes[mInletBC[k].TubeNumber].Direction != Tubes[((ConductionData)NayBur[mInletBC[k].TubeNumber, i][j]).NayTube].Direction)
+                    else if (Tubes[mInletStreams[k].TubeNumber].Direction != Tubes[((ConductionData)NayBur[mInletStreams[k].TubeNumber, i][j]).NayTube].Direction)
                     {
-                        ((ConductionData)NayBur[mInletBC[k].TubeNumber, NSegs - i + 1][j]).WallT = Tubes[((ConductionData)NayBur[mInletBC[k].TubeNumber, i][j]).NayTube].Segments[i].TWall;
+                        ((ConductionData)NayBur[mInletStreams[k].TubeNumber, NSegs - i + 1][j]).WallT = Tubes[((ConductionData)NayBur[mInletStreams[k].TubeNumber, i][j]).NayTube].Segments[i].TWall;
                     }
                 }
             }
 
-            Tubes[mInletBC[k].TubeNumber].Energy();
-            tubeReady[mInletBC[k].TubeNumber] = true;
+            Tubes[mInletStreams[k].TubeNumber].Energy();
+            tubeReady[mInletStreams[k].TubeNumber] = true;
         }
         #endregion
 
         #region Headers at the end of the first tube
         for (int i = 1; i <= NTubes; i++)
         {
-            if (mTubeList[i].TubeType == HXTubeEndHeaderType.ReturnBend) Tubes[i].Energy();
+            if (mTubes[i].TubeType == HXTubeEndHeaderType.PluggedUnused) Tubes[i].Energy();
         }
         #endregion
         #endregion
@@ -499,7 +499,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
         do
         {
             #region Check for user cancel
-            if (onCancelUser != null && onCancelUser())
+            if (cancelHandle != null && cancelHandle())
                 throw new System.ApplicationException("Execution terminated by the user.");
             #endregion
 

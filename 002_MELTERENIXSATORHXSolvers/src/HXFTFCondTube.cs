@@ -43,7 +43,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
         public override void Energy()
         {
             base.Energy();
-            if (TubeType == HXTubeEndHeaderType.ReturnBend)
+            if (TubeType == HXTubeEndHeaderType.PluggedUnused)
             {
                 for (int i = 1; i <= NSegs; i++)
                 {

@@ -145,7 +145,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             double rho_Ph = 0, mu_Ph = 0,sigmaPh = 0, k = 0;
             double q_Ph = 0, T_Ph = 0;
 
-            Refrigerant oRef = this.Refrigerant;
+            Refrigerant oRef = this.mRefrigerant;
 
             // Copy Solution Values to Refrigerant Properties Pr method.
             PopulateSegmentProperties(mRefHTCInputs);
@@ -159,7 +159,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             // Update prop values to be based on inlet values.
             if (oRef != Refrigerant.AIR)
             {
-                mRefPropLib.PhFlash(PIn, hIn, ref T_Ph, ref rho_Ph,
+                mBriterioProps.PhFlash(PIn, hIn, ref T_Ph, ref rho_Ph,
                     ref q_Ph, oRef);
                 TIn = T_Ph;
                 mrhoIn = rho_Ph;
@@ -168,7 +168,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 mRefHTCInputs.Density = mrhoIn;
                 mRefHTCInputs.Temperature = TIn;
                 mRefHTCInputs.Pressure = PIn;
-                mRefHTCInputs.Molar = mRefPropLib.MWRefprop(oRef);
+                mRefHTCInputs.Molar = mBriterioProps.MWRefprop(oRef);
 
                 if (qIn < 1 && qIn > 0)
                 {
@@ -176,7 +176,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     // exactly 0 or 1 falls through to the single-phase viscosity path.
                     f1 = TIn - 1.99;
                     mRefHTCInputs.Quality = qIn;
-                    HXSegment.FillTwoPhaseDPProperties(mRefPropLib, oRef, PIn,
+                    HXSegment.FillTwoPhaseDPProperties(mBriterioProps, oRef, PIn,
                         mRefHTCInputs);
                 }
                 else
@@ -185,7 +185,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         f1 = TIn - 0.5;
                     else
                         f1 = TIn + 0.5;
-                    mRefHTCInputs.Viscosity = mRefPropLib.muTrho(TIn,
+                    mRefHTCInputs.Viscosity = mBriterioProps.muTrho(TIn,
                         mrhoIn, oRef);
                 }
             }
@@ -212,27 +212,27 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     mRefHTCInputs.SegmentLength = mSegLengthLiquid;
                     dpSinglePhase2 = mCorrelations.GetRLDP(mRefHTCInputs);
                     Psat = PIn - dpSinglePhase2;
-                    f1 = mRefPropLib.Tsat(Psat, oRef);
+                    f1 = mBriterioProps.Tsat(Psat, oRef);
 
                     mRefHTCInputs.SegmentLength = mSegLength2Phase;
                     // A quality just inside the dome (0.01 here, 0.99 on the vapor branch) is used
                     // so the two-phase properties are taken next to the phase boundary that is
                     // entered first.
                     mRefHTCInputs.Quality = 0.01;
-                    HXSegment.FillTwoPhaseDPProperties(mRefPropLib, oRef, Psat, mRefHTCInputs);
+                    HXSegment.FillTwoPhaseDPProperties(mBriterioProps, oRef, Psat, mRefHTCInputs);
                     dpTwoPhase = mCorrelations.GetRTPDP(mRefHTCInputs);
 
                     if (mSegLengthVapor > 0)
                     {
                         Psat = Psat - dpTwoPhase;
-                        f1 = mRefPropLib.Tsat(Psat, oRef);
+                        f1 = mBriterioProps.Tsat(Psat, oRef);
                         // The vapor zone is evaluated 1 degree above saturation, and the liquid
                         // zone 1 degree below, so the property call stays on the single-phase side
                         // of the boundary.
                         f1 = f1 + 1;
 
                         mRefHTCInputs.SegmentLength = mSegLengthVapor;
-                        HXSegment.FillSinglePhaseDPProperties(mRefPropLib, oRef, Psat, f1, qIn, mRefHTCInputs);
+                        HXSegment.FillSinglePhaseDPProperties(mBriterioProps, oRef, Psat, f1, qIn, mRefHTCInputs);
                         dpSinglePhase1 = mCorrelations.GetRVDP(mRefHTCInputs);
                     }
                 }
@@ -241,21 +241,21 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     mRefHTCInputs.SegmentLength = mSegLengthVapor;
                     dpSinglePhase1 = mCorrelations.GetRVDP(mRefHTCInputs);
                     Psat = PIn - dpSinglePhase1;
-                    f1 = mRefPropLib.Tsat(Psat, oRef);
+                    f1 = mBriterioProps.Tsat(Psat, oRef);
 
                     mRefHTCInputs.SegmentLength = mSegLength2Phase;
                     mRefHTCInputs.Quality = 0.99;
-                    HXSegment.FillTwoPhaseDPProperties(mRefPropLib, oRef, Psat, mRefHTCInputs);
+                    HXSegment.FillTwoPhaseDPProperties(mBriterioProps, oRef, Psat, mRefHTCInputs);
                     dpTwoPhase = mCorrelations.GetRTPDP(mRefHTCInputs);
 
                     if (mSegLengthLiquid > 0.0)
                     {
                         Psat = Psat - dpTwoPhase;
-                        f1 = mRefPropLib.Tsat(Psat, oRef);
+                        f1 = mBriterioProps.Tsat(Psat, oRef);
                         f1 = f1 - 1;
 
                         mRefHTCInputs.SegmentLength = mSegLengthLiquid;
-                        HXSegment.FillSinglePhaseDPProperties(mRefPropLib, oRef,
+                        HXSegment.FillSinglePhaseDPProperties(mBriterioProps, oRef,
                             Psat, f1, qIn, mRefHTCInputs);
                         dpSinglePhase2 = mCorrelations.GetRLDP(mRefHTCInputs);
                     }
@@ -268,19 +268,19 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     mRefHTCInputs.SegmentLength = mSegLength2Phase;
                     dpTwoPhase = mCorrelations.GetRTPDP(mRefHTCInputs);
                     Psat = PIn - dpTwoPhase;
-                    f1 = mRefPropLib.Tsat(Psat, oRef);
+                    f1 = mBriterioProps.Tsat(Psat, oRef);
 
                     if (mSegLengthLiquid > 0.0)
                     {
                         f1 = f1 - 1;
                         mRefHTCInputs.SegmentLength = mSegLengthLiquid;
-                        mRefPropLib.TransPT(Psat, f1, ref rho_Ph, ref mu_Ph, ref sigmaPh, ref k,
+                        mBriterioProps.TransPT(Psat, f1, ref rho_Ph, ref mu_Ph, ref sigmaPh, ref k,
                             oRef);
                         mRefHTCInputs.LiquidDensity = rho_Ph;
                         mRefHTCInputs.LiquidViscosity = mu_Ph;
                         mRefHTCInputs.Density = mRefHTCInputs.LiquidDensity;
                         mRefHTCInputs.Viscosity = mRefHTCInputs.LiquidViscosity;
-                        mRefHTCInputs.SurfaceTension = mRefPropLib.SigmaTrho(f1,
+                        mRefHTCInputs.SurfaceTension = mBriterioProps.SigmaTrho(f1,
                             mRefHTCInputs.LiquidDensity, oRef);
                         dpSinglePhase2 = mCorrelations.GetRLDP(mRefHTCInputs);
                     }
@@ -288,13 +288,13 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     {
                         f1 = f1 + 1;
                         mRefHTCInputs.SegmentLength = mSegLengthVapor;
-                        mRefPropLib.TransPT(Psat, f1, ref rho_Ph, ref mu_Ph, ref sigmaPh, ref k,
+                        mBriterioProps.TransPT(Psat, f1, ref rho_Ph, ref mu_Ph, ref sigmaPh, ref k,
                             oRef);
                         mRefHTCInputs.VaporDensity = rho_Ph;
                         mRefHTCInputs.VaporViscosity = mu_Ph;
                         mRefHTCInputs.Density = mRefHTCInputs.VaporDensity;
                         mRefHTCInputs.Viscosity = mRefHTCInputs.VaporViscosity;
-                        mRefHTCInputs.SurfaceTension = mRefPropLib.SigmaTrho(f1,
+                        mRefHTCInputs.SurfaceTension = mBriterioProps.SigmaTrho(f1,
                             mRefHTCInputs.LiquidDensity, oRef);
                         dpSinglePhase1 = mCorrelations.GetRVDP(mRefHTCInputs);
                     }

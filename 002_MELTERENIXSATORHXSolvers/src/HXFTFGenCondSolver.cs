@@ -33,35 +33,35 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
         protected override void CreateHX()
         {
-            int nTubes = this.mFinTubeCoil.TotalTubes;
+            int nTubes = this.mHXData.TotalTubes;
 
             // Tubes are rebuilt only when the list is missing or its count differs from the coil's
             // total, so a repeat run with the same geometry keeps the existing list.
             if ((this.Tubes == null) || (this.Tubes.Count != nTubes))
             {
-                this.Tubes = new TubeList(this.NTubes);
+                this.mTubes = new TubeList(this.NTubes);
             }
 
             HXTubeSegmentInputData tubeData = new HXTubeSegmentInputData();
-            tubeData.AirProperties = this.mAirProperties;
-            tubeData.RefrigerantProperties = this.mRefrigerantProperties;
-            tubeData.Correlations = this.mHXCorrelations;
+            tubeData.AirProperties = this.mDryAirProps;
+            tubeData.RefrigerantProperties = this.mBriterioProps;
+            tubeData.Correlations = this.mCorrelations;
             
             tubeData.FinContactResistance = this.mFinData.ContactResistance;
-            tubeData.FoulingResistance = this.mFinTubeCoil.MaterialData.FoulingResistance;
+            tubeData.FoulingResistance = this.mHXData.MaterialData.FoulingResistance;
             tubeData.TubeID = this.mTFGeometryData.TubeID;
             tubeData.TubeOD = this.mTFGeometryData.TubeOD;
-            tubeData.TubeThermalConductivity = this.mFinTubeCoil.MaterialData.TubeThermalConductivity;
+            tubeData.TubeThermalConductivity = this.mHXData.MaterialData.TubeThermalConductivity;
             tubeData.TubeLength = this.mTFGeometryData.TubeLength;
-            tubeData.PropertyLibraryName = (LibraryName)this.mFinTubeCoil.ApplicationData.PropertyLibraryType;
-            tubeData.FinThermalConductivity = this.mFinTubeCoil.MaterialData.FinThermalConductivity;
-            tubeData.Refrigerant = this.mRefrigerant;
-            tubeData.SecondaryFluid = this.mSecondaryFluid;
+            tubeData.PropertyLibraryName = (LibraryName)this.mHXData.ApplicationData.PropertyLibraryType;
+            tubeData.FinThermalConductivity = this.mHXData.MaterialData.FinThermalConductivity;
+            tubeData.Refrigerant = this.mTubeFluid;
+            tubeData.SecondaryFluid = this.mShellFluid;
             //Critical Properties
             double pcrit = 0;
             double tcrit = 0;
             double rhocrit = 0;
-            HXSolver.GetCriticalProperties(this.mRefrigerantProperties, this.mRefrigerant, ref pcrit, ref tcrit, ref rhocrit);
+            HXSolver.GetCriticalProperties(this.mBriterioProps, this.mTubeFluid, ref pcrit, ref tcrit, ref rhocrit);
             tubeData.PCrit = pcrit;
             tubeData.rhoCrit = rhocrit;
             tubeData.TCrit = tcrit;
@@ -70,9 +70,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
             // Tubes and the per-tube ID/OD arrays are 1-based, so index 0 is never used.
             for (int i = 1; i <= this.NTubes; i++)
             {
-                tubeData.TubeID = this.mFinTubeCoil.TubeFinGeometryData.TubeIDs[i];
+                tubeData.TubeID = this.mHXData.TubeFinGeometryData.TubeIDs[i];
 
-                tubeData.TubeOD = this.mFinTubeCoil.TubeFinGeometryData.TubeODs[i];
+                tubeData.TubeOD = this.mHXData.TubeFinGeometryData.TubeODs[i];
                 // Each tube gets its own clone, because tubeData is reused and its TubeID/TubeOD
                 // are overwritten on the next pass.
                 IHXTFSegmentInputData clonedData = (IHXTFSegmentInputData)tubeData.Clone();
@@ -80,16 +80,16 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 Tube = new HXFTFGenCondTube();
                 this.Tubes[i] = Tube;
                 this.Tubes[i].Index = i;
-                this.Tubes[i].Initialize(this.mFinTubeCoil.TubeFinGeometryData.NSegments, this.SegmentType);
+                this.Tubes[i].Initialize(this.mHXData.TubeFinGeometryData.NSegments, this.SegmentType);
                 Tube.SetTFTubeInputs(clonedData);
                 Tube.TraceDetails = this.TraceDetails;
-                Tube.TubeType = this.mFinTubeCoil.TubeConnections.GetTubeType(i);
+                Tube.TubeType = this.mHXData.TubeConnections.GetTubeType(i);
 
                 // Bonnet tubes are fixed to Up and marked inactive; Energy later passes their air
                 // straight through with zero heat load.
-                if (Tube.TubeType == HXTubeEndHeaderType.Bonnet)
+                if (Tube.TubeType == HXTubeEndHeaderType.PluggedUnused)
                 {
-                    Tube.Direction = HXTubeDirection.Up;
+                    Tube.Direction = HXTubeDirection.InScreen;
                     Tube.IsActive = false;
                 }
             }
@@ -149,9 +149,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
         private void RunConduction(int Tube, int Segment, double TWall)
         {
             int s;
-            if (Tubes[Tube].Direction == HXTubeDirection.Up)
+            if (Tubes[Tube].Direction == HXTubeDirection.InScreen)
             {
-                s = this.mFinTubeCoil.NSegments - Segment + 1; //adjusted for segment direction
+                s = this.mHXData.NSegments - Segment + 1; //adjusted for segment direction
             }
             else
                 s = Segment;
@@ -161,12 +161,12 @@ namespace MELTEREN.IXSATOR.HXSolvers
             string file2;
             TextWriter tw1;
                      
-            filename = @"C:\sim\user\Arbitrary Tubes\TestFinAssumption\Water-3x3-Stag-WallT.txt";
+            filename = "Water-3x3-Stag-WallT.txt";
             // Each call recreates both output files, so anything written earlier is cleared before
             // CalcHeatConduction runs.
             tw0 = File.CreateText(filename);
             tw0.Close();
-            file2 = @"C:\sim\user\Arbitrary Tubes\client\ignore.txt";
+            file2 = "ignore.txt";
             tw1 = File.CreateText(file2);
             tw1.Close();
             CalcHeatConduction(grid[s], s, filename, file2, Cuts_Array, Tube);
@@ -178,7 +178,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
         {
             HXCoilResults results = new HXCoilResults();
 
-            if (this.mFinTubeCoil == null)
+            if (this.mHXData == null)
             {
                 results.SetError(-999, MELTEREN.IXSATOR.HXSolvers.Properties.Resources.ERRMSG_HXDATA_NULL);
                 return results;
@@ -189,7 +189,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             string[] errLabels = new string[] { "Iteration", "Residual" };
             err = 0.0;
             DateTime startTime = DateTime.Now;
-            int iterationLimit = this.mIterationLimit;
+            int iterationLimit = this.mMaxIter;
 
             #region Conduction grid creation
 
@@ -205,9 +205,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
             {
                 errResult[0] = 0;
                 errResult[1] = 0;
-                if (this.OnSolverStatusUpdate != null)
+                if (this.updateHandle != null)
                 {
-                    this.OnSolverStatusUpdate(errLabels, errResult, null);
+                    this.updateHandle(errLabels, errResult, null);
                 }
 
                 HXCoilResultsOverall ovrResults = this.RunIntermediate();
@@ -218,9 +218,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     return results;
                 }
 
-                if (this.mFinTubeCoil.SolverParameters.RunDimensionsOnly)
+                if (this.mHXData.SolverParameters.RunDimensionsOnly)
                 {
-                    this.mFinTubeCoil.SolverParameters.RunDimensionsOnly = false;
+                    this.mHXData.SolverParameters.RunDimensionsOnly = false;
                     this.PopulateOverallResults(results);
                     return results;
                 }
@@ -229,9 +229,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                 // Only a tolerance strictly between 0.0001 and 0.01 is accepted; any other value,
                 // including 0 or a negative, falls back to 0.0001.
-                if ((this.mFinTubeCoil.SolverParameters.SuccessiveAirTolerance > 0.0001) && (this.mFinTubeCoil.SolverParameters.SuccessiveAirTolerance < 0.01))
+                if ((this.mHXData.SolverParameters.SuccessiveAirTolerance > 0.0001) && (this.mHXData.SolverParameters.SuccessiveAirTolerance < 0.01))
                 {
-                    this.mSuccessiveAirTolerance = this.mFinTubeCoil.SolverParameters.SuccessiveAirTolerance;
+                    this.mSuccessiveAirTolerance = this.mHXData.SolverParameters.SuccessiveAirTolerance;
                 }
                 else
                 {
@@ -260,7 +260,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         }
                     }
                 }
-                int configuration = this.mFinTubeCoil.TubeFinGeometryData.Configuration;
+                int configuration = this.mHXData.TubeFinGeometryData.Configuration;
                 // Only configurations 0 and 1 are supported; for any other value Run returns null
                 // instead of a results object, so callers must handle a null result.
                 if ((configuration != 0) && (configuration != 1))
@@ -275,14 +275,14 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 // fetched on every pass as well.
                 for (int i = 1; i <= NSegs; i++)
                 {
-                    grid[i].CreateGrid(this.mFinTubeCoil, XLoc, this.mFinTubeCoil.TubeFinGeometryData.XGridPerSegment, this.mFinTubeCoil.TubeFinGeometryData.YGridPerSegment, configuration, XLoc);
-                    grid[i].GetFinSpecs(this.mFinTubeCoil, this.Tubes, this.mFinTubeCoil.TubeFinGeometryData.XGridPerSegment, this.mFinTubeCoil.TubeFinGeometryData.YGridPerSegment, NSegs);
-                    Dj = grid[i].GetNeighbors(this.mFinTubeCoil, Tubes, this.mFinTubeCoil.TubeFinGeometryData.XGridPerSegment, this.mFinTubeCoil.TubeFinGeometryData.YGridPerSegment, NSegs);
-                    Di = grid[i].GetNeighborDist(this.mFinTubeCoil, Tubes, this.mFinTubeCoil.TubeFinGeometryData.XGridPerSegment, this.mFinTubeCoil.TubeFinGeometryData.YGridPerSegment, NSegs);
+                    grid[i].CreateGrid(this.mHXData, XLoc, this.mHXData.TubeFinGeometryData.XGridPerSegment, this.mHXData.TubeFinGeometryData.YGridPerSegment, configuration, XLoc);
+                    grid[i].GetFinSpecs(this.mHXData, this.Tubes, this.mHXData.TubeFinGeometryData.XGridPerSegment, this.mHXData.TubeFinGeometryData.YGridPerSegment, NSegs);
+                    Dj = grid[i].GetNeighbors(this.mHXData, Tubes, this.mHXData.TubeFinGeometryData.XGridPerSegment, this.mHXData.TubeFinGeometryData.YGridPerSegment, NSegs);
+                    Di = grid[i].GetNeighborDist(this.mHXData, Tubes, this.mHXData.TubeFinGeometryData.XGridPerSegment, this.mHXData.TubeFinGeometryData.YGridPerSegment, NSegs);
                     if (XLoc == 1)
                     {
-                        Djp = grid[i].GetAirSideNeighbors(this.mFinTubeCoil, Tubes, this.mFinTubeCoil.TubeFinGeometryData.XGridPerSegment, this.mFinTubeCoil.TubeFinGeometryData.YGridPerSegment, NSegs);
-                        Dip = grid[i].GetAirSideNeighbors_Fractions(this.mFinTubeCoil, Tubes, this.mFinTubeCoil.TubeFinGeometryData.XGridPerSegment, this.mFinTubeCoil.TubeFinGeometryData.YGridPerSegment, NSegs);
+                        Djp = grid[i].GetAirSideNeighbors(this.mHXData, Tubes, this.mHXData.TubeFinGeometryData.XGridPerSegment, this.mHXData.TubeFinGeometryData.YGridPerSegment, NSegs);
+                        Dip = grid[i].GetAirSideNeighbors_Fractions(this.mHXData, Tubes, this.mHXData.TubeFinGeometryData.XGridPerSegment, this.mHXData.TubeFinGeometryData.YGridPerSegment, NSegs);
                     }
                 }
                 ConductionDataGEN ConductionNode;
@@ -307,12 +307,12 @@ namespace MELTEREN.IXSATOR.HXSolvers
                             ConductionNode.Cut = Cuts_Array[Seg, j, DjArray[NayTube]];
                             ConductionNode.NayTube = DjArray[NayTube];
                             ConductionNode.Dist = DiArray[NayTube];
-                            ConductionNode.FinTh = mFinTubeCoil.FinData.FinThickness;
+                            ConductionNode.FinTh = mHXData.FinData.FinThickness;
                             // Fins per segment length. FPI / 0.0254 converts fins per inch to fins
                             // per metre; for example, 14 FPI over a 1 m tube with 10 segments
                             // gives about 55.1 fins.
-                            ConductionNode.NFin = ((mFinTubeCoil.FinData.FPI / .0254) * mFinTubeCoil.TubeFinGeometryData.TubeLength / NSegs);
-                            ConductionNode.Width = this.mFinTubeCoil.TubeFinGeometryData.TubeODs[DjArray[NayTube]];
+                            ConductionNode.NFin = ((mHXData.FinData.FPI / .0254) * mHXData.TubeFinGeometryData.TubeLength / NSegs);
+                            ConductionNode.Width = this.mHXData.TubeFinGeometryData.TubeODs[DjArray[NayTube]];
                             // When two tubes run in opposite directions, their segment numbers run
                             // in opposite order, so the neighbour segment is mirrored; with 10
                             // segments, segment 2 pairs with 9.
@@ -388,7 +388,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     Trace.WriteLineIf(this.TraceDetails.TraceInfo, "HXTFSolver.Run : Begin Fract Step Iteration - " + i1.ToString());
 
                     //Allow user to cancel the run.
-                    if ((this.mRunStatusUpdate != null) && this.mRunStatusUpdate())
+                    if ((this.cancelHandle != null) && this.cancelHandle())
                     {
                         //If the user cancels, for now, we raise an exception.
                         throw new ApplicationException("Execution terminated by the user.");
@@ -435,7 +435,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
 
                     //Allow user to cancel the run.
-                    if ((this.mRunStatusUpdate != null) && this.mRunStatusUpdate())
+                    if ((this.cancelHandle != null) && this.cancelHandle())
                     {
                         //If the user cancels, for now, we raise an exception.
                         throw new ApplicationException("Execution terminated by the user.");
@@ -448,20 +448,20 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     errResult[0] = i1;
                     errResult[1] = err;
                    
-                    if (this.OnSolverStatusUpdate != null)
+                    if (this.updateHandle != null)
                     {
-                        this.OnSolverStatusUpdate(errLabels, errResult, null);
+                        this.updateHandle(errLabels, errResult, null);
                     }
 
                     Trace.WriteLineIf(this.TraceDetails.TraceInfo, "HXTFSolver.Run : End Fract Step Iteration - " + i1.ToString());
                     // When the loop comes within 5 of the limit, the limit is raised: to 6 ×
                     // columns if it is below 3 × columns, otherwise by 10. For example, with 4
                     // columns a limit of 10 becomes 24.
-                    if ((iterationLimit <= this.mIterationLimit) && (iterationLimit - i1 < 5))
+                    if ((iterationLimit <= this.mMaxIter) && (iterationLimit - i1 < 5))
                     {
-                        if (iterationLimit < 3 * this.mFinTubeCoil.NColumns *1)
+                        if (iterationLimit < 3 * this.mHXData.NColumns *1)
                         {
-                            iterationLimit = 6 * this.mFinTubeCoil.NColumns *1;
+                            iterationLimit = 6 * this.mHXData.NColumns *1;
                         }
                         else
                         {
@@ -477,11 +477,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 if (i1 >= iterationLimit)
                 {
                     Trace.WriteLineIf(this.TraceDetails.TraceWarning, "HXFTFSolver.Run : Fractional Step iteration did not converge within " + iterationLimit.ToString() + " iterations.");
-                    if (this.mFinTubeCoil.SolverParameters.ErrorOnOuterIterationLimit)
+                    if (this.mHXData.SolverParameters.ErrorOnOuterIterationLimit)
                     {
                         // The message reports the configured limit, not the raised limit that was
                         // actually used.
-                        results.SetError(-999, "HXFTFSolver fraction step iteration did not converge with " + this.mIterationLimit.ToString() + " iterations.");
+                        results.SetError(-999, "HXFTFSolver fraction step iteration did not converge with " + this.mMaxIter.ToString() + " iterations.");
                         return results;
                     }
                 }
@@ -571,24 +571,24 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     // Before each inlet tube's Energy call, its neighbour nodes take fresh wall
                     // temperatures; nodes on opposite-direction neighbours are written at the
                     // mirrored segment index.
-                    for (int k = 0; k < NayBur[be[i].TubeNumber, j].Count; k++)
+                    for (int k = 0; k < NayBur[mInletStreams[i].TubeNumber, j].Count; k++)
                     {
-                        if (this.Tubes[be[i].TubeNumber].Direction == this.Tubes[((ConductionDataGEN)NayBur[be[i].TubeNumber, j][k]).NayTube].Direction)
+                        if (this.Tubes[mInletStreams[i].TubeNumber].Direction == this.Tubes[((ConductionDataGEN)NayBur[mInletStreams[i].TubeNumber, j][k]).NayTube].Direction)
                         {
-                            ((ConductionDataGEN)NayBur[be[i].TubeNumber, j][k]).WallT = this.Tubes[((ConductionDataGEN)NayBur[be[i].TubeNumber, j][k]).NayTube].Segments[j].TWall;
+                            ((ConductionDataGEN)NayBur[mInletStreams[i].TubeNumber, j][k]).WallT = this.Tubes[((ConductionDataGEN)NayBur[mInletStreams[i].TubeNumber, j][k]).NayTube].Segments[j].TWall;
                         }
-                        else if (this.Tubes[be[i].TubeNumber].Direction != this.Tubes[((ConductionDataGEN)NayBur[be[i].TubeNumber, j][k]).NayTube].Direction)
+                        else if (this.Tubes[mInletStreams[i].TubeNumber].Direction != this.Tubes[((ConductionDataGEN)NayBur[mInletStreams[i].TubeNumber, j][k]).NayTube].Direction)
                         {
-                            ((ConductionDataGEN)NayBur[be[i].TubeNumber, NSegs - j + 1][k]).WallT = this.Tubes[((ConductionDataGEN)NayBur[be[i].TubeNumber, j][k]).NayTube].Segments[j].TWall;
+                            ((ConductionDataGEN)NayBur[mInletStreams[i].TubeNumber, NSegs - j + 1][k]).WallT = this.Tubes[((ConductionDataGEN)NayBur[mInletStreams[i].TubeNumber, j][k]).NayTube].Segments[j].TWall;
                         }
                     }
                 }
-                Tubes[be[i].TubeNumber].Energy();
-                isTubesDone[be[i].TubeNumber] = true;
+                Tubes[mInletStreams[i].TubeNumber].Energy();
+                isTubesDone[mInletStreams[i].TubeNumber] = true;
             }
             for (int TubeIndex = 1; TubeIndex <= this.NTubes; TubeIndex++)
             {
-                if (this.Tubes[TubeIndex].TubeType == HXTubeEndHeaderType.Bonnet)
+                if (this.Tubes[TubeIndex].TubeType == HXTubeEndHeaderType.PluggedUnused)
                 {
                     Tubes[TubeIndex].Energy();
                 }
@@ -597,7 +597,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             do
             {
                 //Allow user to cancel the run.
-                if ((this.mRunStatusUpdate != null) && this.mRunStatusUpdate())
+                if ((this.cancelHandle != null) && this.cancelHandle())
                 {
                     //If the user cancels, for now, we raise an exception.
                     throw new ApplicationException("Execution terminated by the user.");
@@ -612,7 +612,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     {
                         for (int j = 1; j <= this.NTubes; j++)
                         {
-                            if ((this.mTubeToJuncMatrix[i, j] == -1) && (!isTubesDone[j]))
+                            if ((this.mJTA[i, j] == -1) && (!isTubesDone[j]))
                             {
                                 knownJuncPs[i] = false;
                                 break;
@@ -628,7 +628,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                             massflowCount = 0;
                             for (int j = 1; j <= this.NTubes; j++)
                             {
-                                if (this.mTubeToJuncMatrix[i, j] == -1)
+                                if (this.mJTA[i, j] == -1)
                                 {
                                     refh = refh + this.Tubes[j].MassflowRate * this.Tubes[j].hOut;
                                     refMassflow += this.Tubes[j].MassflowRate;
@@ -636,7 +636,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                                     tMass = tMass + this.Tubes[j].MassflowRate * this.Tubes[j].TOut;
                                     countUpJuncs++;
                                 }
-                                if (this.mTubeToJuncMatrix[i, j] == 1)
+                                if (this.mJTA[i, j] == 1)
                                 {
                                     massflowCount++;
                                 }
@@ -659,7 +659,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                             for (int j = 1; j <= this.NTubes; j++)
                             {
-                                if (this.mTubeToJuncMatrix[i, j] == 1)
+                                if (this.mJTA[i, j] == 1)
                                 {
                                     Tubes[j].PIn = PJuncs[i];
                                     Tubes[j].hIn = hJuncs[i];

@@ -64,7 +64,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
         {
             base.Energy();
             int i;
-            if (this.TubeType == HXTubeEndHeaderType.Bonnet)
+            if (this.TubeType == HXTubeEndHeaderType.PluggedUnused)
             {
                 // Just for this tube...all other properties are the same
                 for (int j = 1; j <= NSegs; j++)

@@ -1,12 +1,7 @@
 using System;
 using System.Collections.Generic;
 using System.Text;
-using MELTEREN.IXSATOR.Shared;
-using MELTEREN.IXSATOR.HXSolver;
 
-using MELTEREN.IXSATOR.HXSubcircuit;
-using MELTEREN.IXSATOR.HXSolverInterfaces;
-using MELTEREN.IXSATOR.HXSegment;
 
 namespace MELTEREN.IXSATOR.HXSolvers
 {
@@ -33,7 +28,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             base.Energy();
             StringBuilder temp = new StringBuilder();
             temp.Append("HXFTFSegment : Tube-" + TubeIndex + ",  Segment-" + Index + " : Pin=" + PIn + " : hin=" + hIn + " : hAirIn=" + hAirIn);
-           System.Diagnostics.Trace.WriteLineIf(MELTEREN.Fluids.TraceDetails.TraceVerbose, temp.ToString());
+           System.Diagnostics.Trace.WriteLineIf(TraceDetails.TraceVerbose, temp.ToString());
            double[] Inputs =new double[7];
             double[] Outputs=new double[7];
             int Case=0;
@@ -46,9 +41,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
             // The HTC is recomputed here only for single-phase inlets. For an inlet quality
             // strictly between 0 and 1, mU_ph keeps the value it already held.
             if(qIn<=0.0)
-                mU_ph = Refr.GetRLHTC(mRefHTCInputs);
+                mU_ph = mCorrelations.GetRLHTC(mRefHTCInputs);
             if(qIn>=1.0)
-                mU_ph = Refr.GetRVHTC(mRefHTCInputs);
+                mU_ph = mCorrelations.GetRVHTC(mRefHTCInputs);
            // A non-finite HTC would poison the heat load and outlet state, so the solve stops here
            // with the inlet trace text in the message.
            if (Double.IsNaN(mU_ph) || Double.IsInfinity(mU_ph))
@@ -72,10 +67,10 @@ namespace MELTEREN.IXSATOR.HXSolvers
                // For an inlet quality strictly between 0 and 1, neither branch runs and Pdrop
                // stays zero.
                if(qIn<=0.0)
-                   Pdrop=Refr.GetRLDP(mRefHTCInputs);
+                   Pdrop=mCorrelations.GetRLDP(mRefHTCInputs);
                else
                    if(qIn>=1.0)
-                   Pdrop=Refr.GetRVDP(mRefHTCInputs);
+                   Pdrop=mCorrelations.GetRVDP(mRefHTCInputs);
                
                if (Double.IsNaN(Pdrop) || Double.IsInfinity(Pdrop))
                {
@@ -112,7 +107,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                    HeatLoad = Outputs[0];
                    TAirOut = Outputs[1];
                    hOut = Outputs[3];
-                   double Pdrop=Refr.GetRTPDP(mRefHTCInputs);
+                   double Pdrop=mCorrelations.GetRTPDP(mRefHTCInputs);
                    // The outlet pressure is set only in cases 1 and 2. For any other case POut is
                    // left unchanged before the outlet update.
                    POut = PIn - Pdrop;
@@ -137,7 +132,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             // The same builder is cleared and reused for the outlet trace line.
             temp.Remove(0, temp.Length);
             temp.Append("HXFTFGenResSegment : Tube-" + TubeIndex + ",  Segment-" + Index + " : Pout=" + POut + " : hout=" + hOut + " : hAirOut=" + hAirOut);
-            System.Diagnostics.Trace.WriteLineIf(MELTEREN.Fluids.TraceDetails.TraceVerbose, temp.ToString());
+            System.Diagnostics.Trace.WriteLineIf(TraceDetails.TraceVerbose, temp.ToString());
 
         }
         public override void Hydraulic()
@@ -163,11 +158,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
             // Air skips the flash below. The enum round-trip through its integer text gives back
             // AIR itself, so for air the property inputs keep the values set by
             // PopulateSegmentProperties.
-            if (mFluid != (Fluids.Refrigerant)Enum.Parse(typeof(Fluids.Refrigerant), ((int)Fluids.Refrigerant.AIR).ToString()))
+            if (mRefrigerant != (Fluids.Refrigerant)Enum.Parse(typeof(Fluids.Refrigerant), ((int)Fluids.Refrigerant.AIR).ToString()))
             {
                 // The flash gives inlet temperature, density and quality. These replace the stored
                 // inlet values before the drop inputs are filled.
-                HTCRefProp.PhFlash(PIn, hIn, ref TempIn, ref DensityIn, ref QualityIn, mFluid);
+                mBriterioProps.PhFlash(PIn, hIn, ref TempIn, ref DensityIn, ref QualityIn, mRefrigerant);
                 TIn = TempIn;
                 mrhoIn = DensityIn;
                 qIn = QualityIn;
@@ -175,7 +170,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 mRefHTCInputs.Density = Density;
                 mRefHTCInputs.Temperature = TIn;
                 mRefHTCInputs.Pressure = PIn;
-                mRefHTCInputs.Molar=HTCRefProp.MWRefprop(mFluid);
+                mRefHTCInputs.Molar=mBriterioProps.MWRefprop(mRefrigerant);
                 if (qIn>=1 || qIn <= 0)
                 {
                     if (qIn == 0)
@@ -186,14 +181,14 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     {
                         Tave = TIn + 0.5;
                     }
-                    mRefHTCInputs.Viscosity = HTCRefProp.muTrho(TIn, mrhoIn, mFluid);
+                    mRefHTCInputs.Viscosity = mBriterioProps.muTrho(TIn, mrhoIn, mRefrigerant);
                     
                 }
                 else
                 {
                     Tave = TIn-1.99;
                    mRefHTCInputs.Quality= qIn;
-                    FillTwoPhaseDPProperties(HTCRefProp, mFluid, PIn, mRefHTCInputs);
+                    FillTwoPhaseDPProperties(mBriterioProps, mRefrigerant, PIn, mRefHTCInputs);
                 }
             }
             
@@ -203,19 +198,19 @@ namespace MELTEREN.IXSATOR.HXSolvers
             {
                 if (qIn <= 0.0)
                 {
-                    TotalPdrop = Refr.GetRLDP(mRefHTCInputs);
+                    TotalPdrop = mCorrelations.GetRLDP(mRefHTCInputs);
                     
                 }
                 else
                 {
                     if (qIn >= 1.0)
                     {
-                        TotalPdrop = Refr.GetRVDP(mRefHTCInputs);
+                        TotalPdrop = mCorrelations.GetRVDP(mRefHTCInputs);
                     }
                     
                     else
                     {
-                        TotalPdrop = Refr.GetRTPDP(mRefHTCInputs);
+                        TotalPdrop = mCorrelations.GetRTPDP(mRefHTCInputs);
                     }
 
                    
@@ -230,30 +225,30 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 {
                     //seglength set for liquid only
                     mRefHTCInputs.SegmentLength = mSegLengthLiquid;
-                    LiqSegPdrop = Refr.GetRLDP(mRefHTCInputs);
+                    LiqSegPdrop = mCorrelations.GetRLDP(mRefHTCInputs);
                     // Each zone starts at the pressure where the previous one ended. With PIn
                     // 1000, a liquid drop of 20 and a two-phase drop of 50, the vapour zone is
                     // evaluated at 930.
                     TransPres = PIn - LiqSegPdrop;
-                    TransTemp = HTCRefProp.Tsat(TransPres, mFluid);
+                    TransTemp = mBriterioProps.Tsat(TransPres, mRefrigerant);
                    
                     //2-phase
                     mRefHTCInputs.SegmentLength = mSegLength2Phase;
                     // The two-phase zone entered from liquid starts just above zero quality, so
                     // its properties are taken at 0.01 rather than at the saturated-liquid edge.
                     mRefHTCInputs.Quality = 0.01;
-                    FillTwoPhaseDPProperties(HTCRefProp, mFluid, TransPres, mRefHTCInputs);
-                    TwoSegPdrop=Refr.GetRTPDP(mRefHTCInputs);
+                    FillTwoPhaseDPProperties(mBriterioProps, mRefrigerant, TransPres, mRefHTCInputs);
+                    TwoSegPdrop=mCorrelations.GetRTPDP(mRefHTCInputs);
 					if (mSegLengthVapor > 0.0)
                     {
                         TransPres -= TwoSegPdrop;
-                        TransTemp = HTCRefProp.Tsat(TransPres, mFluid);
+                        TransTemp = mBriterioProps.Tsat(TransPres, mRefrigerant);
                         // One degree above the saturation temperature at the transition pressure
                         // keeps the single-phase property lookup on the vapour side.
                         TransTemp++;
                         mRefHTCInputs.SegmentLength = mSegLengthVapor;
-                        FillSinglePhaseDPProperties(HTCRefProp, mFluid, TransPres, TransTemp, qIn, mRefHTCInputs);
-                        VapSegPdrop = Refr.GetRVDP(mRefHTCInputs);
+                        FillSinglePhaseDPProperties(mBriterioProps, mRefrigerant, TransPres, TransTemp, qIn, mRefHTCInputs);
+                        VapSegPdrop = mCorrelations.GetRVDP(mRefHTCInputs);
                     }
                     
                 }
@@ -263,26 +258,26 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     {
                         
                         mRefHTCInputs.SegmentLength =mSegLengthVapor;
-                        VapSegPdrop = Refr.GetRVDP(mRefHTCInputs);
+                        VapSegPdrop = mCorrelations.GetRVDP(mRefHTCInputs);
                         TransPres = PIn - VapSegPdrop;
-                        TransTemp = HTCRefProp.Tsat(TransPres, mFluid);
+                        TransTemp = mBriterioProps.Tsat(TransPres, mRefrigerant);
                         //2phase
                         mRefHTCInputs.SegmentLength = mSegLength2Phase;
                         // The two-phase zone entered from vapour starts just below full quality,
                         // so its properties are taken at 0.99.
                         mRefHTCInputs.Quality = 0.99;
-                        FillTwoPhaseDPProperties(HTCRefProp, mFluid, TransPres, mRefHTCInputs);
-                        TwoSegPdrop = Refr.GetRTPDP(mRefHTCInputs);
+                        FillTwoPhaseDPProperties(mBriterioProps, mRefrigerant, TransPres, mRefHTCInputs);
+                        TwoSegPdrop = mCorrelations.GetRTPDP(mRefHTCInputs);
 						if (mSegLengthLiquid > 0.0)
                         {
                             TransPres -= TwoSegPdrop;
-                            TransTemp = HTCRefProp.Tsat(TransPres, mFluid);
+                            TransTemp = mBriterioProps.Tsat(TransPres, mRefrigerant);
                             // One degree below saturation keeps the single-phase property lookup
                             // on the liquid side.
                             TransTemp--;
                             mRefHTCInputs.SegmentLength = mSegLengthLiquid;
-                            FillSinglePhaseDPProperties(HTCRefProp, mFluid, TransPres, TransTemp, qIn, mRefHTCInputs);
-                            LiqSegPdrop = Refr.GetRLDP(mRefHTCInputs);
+                            FillSinglePhaseDPProperties(mBriterioProps, mRefrigerant, TransPres, TransTemp, qIn, mRefHTCInputs);
+                            LiqSegPdrop = mCorrelations.GetRLDP(mRefHTCInputs);
                         }
                         
                     }
@@ -291,32 +286,32 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     {
                         //2-phase
                         mRefHTCInputs.SegmentLength = mSegLength2Phase;
-                        TwoSegPdrop = Refr.GetRTPDP(mRefHTCInputs);
+                        TwoSegPdrop = mCorrelations.GetRTPDP(mRefHTCInputs);
                         TransPres = PIn - TwoSegPdrop;
-                        TransTemp = HTCRefProp.Tsat(TransPres, mFluid);
+                        TransTemp = mBriterioProps.Tsat(TransPres, mRefrigerant);
                        if (mSegLengthLiquid > 0)
                                     {
                                 TransTemp--;
                                 mRefHTCInputs.SegmentLength = mSegLengthLiquid;
-                                HTCRefProp.TransPT(TransPres, TransTemp, ref rhoLIn, ref viscLIn, ref rhoVIn, ref viscVIn, mFluid);
+                                mBriterioProps.TransPT(TransPres, TransTemp, ref rhoLIn, ref viscLIn, ref rhoVIn, ref viscVIn, mRefrigerant);
                                 mRefHTCInputs.LiquidDensity = rhoLIn;
                                 mRefHTCInputs.LiquidViscosity = viscLIn;
                                 mRefHTCInputs.Density = mRefHTCInputs.LiquidDensity;
                                 mRefHTCInputs.Viscosity = mRefHTCInputs.LiquidViscosity;
-                                mRefHTCInputs.SurfaceTension = HTCRefProp.SigmaTrho(TransTemp,mRefHTCInputs.LiquidDensity, mFluid);
-                                LiqSegPdrop = Refr.GetRLDP(mRefHTCInputs);
+                                mRefHTCInputs.SurfaceTension = mBriterioProps.SigmaTrho(TransTemp,mRefHTCInputs.LiquidDensity, mRefrigerant);
+                                LiqSegPdrop = mCorrelations.GetRLDP(mRefHTCInputs);
                               }
                         else
                         {
                             TransTemp++;
                             mRefHTCInputs.SegmentLength = mSegLengthVapor;
-                            HTCRefProp.TransPT(TransPres, TransTemp, ref rhoLIn, ref viscLIn, ref rhoVIn, ref viscVIn, mFluid);
+                            mBriterioProps.TransPT(TransPres, TransTemp, ref rhoLIn, ref viscLIn, ref rhoVIn, ref viscVIn, mRefrigerant);
                             mRefHTCInputs.VaporDensity = rhoLIn;
                             mRefHTCInputs.VaporViscosity = viscLIn;
                             mRefHTCInputs.Density = mRefHTCInputs.VaporDensity;
                             mRefHTCInputs.Viscosity = mRefHTCInputs.VaporViscosity;
-                            mRefHTCInputs.SurfaceTension = HTCRefProp.SigmaTrho(TransTemp,mRefHTCInputs.LiquidDensity, mFluid);
-                            VapSegPdrop = Refr.GetRVDP(mRefHTCInputs);
+                            mRefHTCInputs.SurfaceTension = mBriterioProps.SigmaTrho(TransTemp,mRefHTCInputs.LiquidDensity, mRefrigerant);
+                            VapSegPdrop = mCorrelations.GetRVDP(mRefHTCInputs);
                         }                         
                            
                         

@@ -5,10 +5,8 @@ using System.Diagnostics;
 using System.IO;
 using System.Text;
 using MELTEREN.IXSATOR.Correlations;
-using MELTEREN.IXSATOR.Data;
 using MELTEREN.IXSATOR.HXSolvers.Properties;
 using MELTEREN.Fluids;
-using MELTEREN.Math;
 
 namespace MELTEREN.IXSATOR.HXSolvers
 {
@@ -35,46 +33,46 @@ namespace MELTEREN.IXSATOR.HXSolvers
         /// </summary>
         protected override void CreateHX()
         {
-            int nTubes = this.mData.TotalTubes;
+            int nTubes = this.mHXData.TotalTubes;
 
             // The list is rebuilt whenever its size differs from the data's tube count. Every slot
             // is overwritten in the loop below either way.
             if (this.mTubes == null || this.Tubes.Count != nTubes)
-                this.mTubes = new TubeList (this.mNChk);
+                this.mTubes = new TubeList (this.mTotalTubes);
             // Set the individual tube segment inputs
             HXTubeSegmentInputData segInputs = new HXTubeSegmentInputData ();
-            segInputs.AirProperties = this.mAirProperties;
-            segInputs.RefrigerantProperties = this.mRefrigerantProperties;
+            segInputs.AirProperties = this.mDryAirProps;
+            segInputs.RefrigerantProperties = this.mBriterioProps;
             segInputs.Correlations = this.mCorrelations;
-            segInputs.FinContactResistance = this.mFin.ContactResistance;
-            segInputs.FoulingResistance = this.mData.MaterialData.FoulingResistance;
+            segInputs.FinContactResistance = this.mFinData.ContactResistance;
+            segInputs.FoulingResistance = this.mHXData.MaterialData.FoulingResistance;
             segInputs.TubeID = this.mTFGeometryData.TubeID;
             segInputs.TubeOD = this.mTFGeometryData.TubeOD;
-            segInputs.TubeThermalConductivity = this.mData.MaterialData.TubeThermalConductivity;
+            segInputs.TubeThermalConductivity = this.mHXData.MaterialData.TubeThermalConductivity;
             segInputs.TubeLength = this.mTFGeometryData.TubeLength;
-            segInputs.PropertyLibraryName = (LibraryName) this.mData.ApplicationData.PropertyLibraryType;
-            segInputs.FinThermalConductivity = this.mData.MaterialData.FinThermalConductivity;
-            segInputs.Refrigerant = this.mRefrigerant;
-            segInputs.SecondaryFluid = this.mSecondaryFluid;
+            segInputs.PropertyLibraryName = (LibraryName) this.mHXData.ApplicationData.PropertyLibraryType;
+            segInputs.FinThermalConductivity = this.mHXData.MaterialData.FinThermalConductivity;
+            segInputs.Refrigerant = this.mTubeFluid;
+            segInputs.SecondaryFluid = this.mShellFluid;
             // Calculate critical conditions of the refrigerant.-- needed for Asymptotic
             // correlation of 2 phase refrigerant flow inside Tubes
             double pCrit, TCrit, rhoCrit;
             // These start at zero so that the ref arguments are assigned even if the lookup leaves
             // some of them untouched.
             pCrit = TCrit = rhoCrit = 0.0;
-            GetCriticalProperties (this.mRefrigerantProperties, this.mRefrigerant, 
+            GetCriticalProperties (this.mBriterioProps, this.mTubeFluid, 
                 ref pCrit, ref TCrit, ref rhoCrit);
 
             segInputs.PCrit = pCrit;
             segInputs.rhoCrit = rhoCrit;
             segInputs.TCrit = TCrit;
             HXFTFGenResTube tube = null;
-            for (int iTube = 1; iTube <= this.mNChk; iTube++)
+            for (int iTube = 1; iTube <= this.mTotalTubes; iTube++)
             {
                 // Tube diameters can differ per tube, so the shared template is overwritten before
                 // each clone. The values set earlier from the geometry data act only as defaults.
-                segInputs.TubeID = this.mData.TubeFinGeometryData.TubeIDs [iTube];
-                segInputs.TubeOD = this.mData.TubeFinGeometryData.TubeODs [iTube];
+                segInputs.TubeID = this.mHXData.TubeFinGeometryData.TubeIDs [iTube];
+                segInputs.TubeOD = this.mHXData.TubeFinGeometryData.TubeODs [iTube];
 
                 // Without the clone, every tube would hold the same input object and see the
                 // diameters of the last tube.
@@ -85,16 +83,16 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 this.mTubes [iTube].Index = iTube;
                 // Initialize must run before SetTFTubeInputs, because the inputs are pushed into
                 // segments that Initialize creates.
-                this.mTubes [iTube].Initialize (this.mData.TubeFinGeometryData.NSegments,
+                this.mTubes [iTube].Initialize (this.mHXData.TubeFinGeometryData.NSegments,
                     this.SegmentType);
                 tube.SetTFTubeInputs (inputs);
                 tube.TraceDetails = this.TraceDetails;
-                tube.TubeType = this.mData.TubeConnections.GetTubeType (iTube);
+                tube.TubeType = this.mHXData.TubeConnections.GetTubeType (iTube);
                 // A potential dead-end tube is marked as Return and inactive. Its Energy call then
                 // only copies air inlet to outlet and carries no refrigerant.
-                if(tube.TubeType == HXTubeEndHeaderType.PotentialDeadEnd)
+                if(tube.TubeType == HXTubeEndHeaderType.PluggedUnused)
                 {
-                    tube.Direction = HXTubeDirection.Return;
+                    tube.Direction = HXTubeDirection.InScreen;
                     tube.IsActive = false;
                 }
             }
@@ -140,7 +138,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			// Update Refrigerant Side Outlet's boundary condition
 			UpdateOutletBC();
 
-			int iE = mBE[0].TubeNumber;
+			int iE = mInletStreams[0].TubeNumber;
 
 			int nSeries = this.JTA.GetLength(0);
 
@@ -172,7 +170,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 		{
             // Create the results
             HXCoilResults results = new HXCoilResults();
-            if (this.mData == null)
+            if (this.mHXData == null)
             {
                 results.SetError(-999, Resources.ERRMSG_HXDATA_NULL);
                 return results;
@@ -183,7 +181,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             double Error = 0.0;
             double Residual = 0.0;
             DateTime Start = System.DateTime.Now;
-            int maxIterations = this.MaxIterations;
+            int maxIterations = this.mMaxIter;
 
             // Index 0 is created but never used; segments are numbered from 1 to NSegs.
             ConductionGridGEN[] ConductionGrid = new ConductionGridGEN[this.NSegs + 1];
@@ -197,7 +195,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 xAxis[0] = 0.0;
                 xAxis[1] = 0.0;
 
-                this.mIterationUpdatehandler?.Invoke(series, xAxis, null);
+                this.updateHandle?.Invoke(series, xAxis, null);
 
                 // Run the first iteration to make sure we are OK.
                 HXCoilResultsOverall overall = RunIntermediate();
@@ -208,24 +206,24 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 }
 
                 // Check if we are instructed to only perform the dimensions
-                if (this.mData.SolverParameters.RunDimensionsOnly)
+                if (this.mHXData.SolverParameters.RunDimensionsOnly)
                 {
                     // Set this to false so that the full simulation is run on next call
-                    this.mData.SolverParameters.RunDimensionsOnly = false;
+                    this.mHXData.SolverParameters.RunDimensionsOnly = false;
 
                     PopulateOverallResults(results);
                     return results;
                 }
 
                 // taking as 1 percentage in the allowed iteration tolerance form Input data.
-                if (this.mData.SolverParameters.SuccessiveAirTolerance > 0.0001
-                    && this.mData.SolverParameters.SuccessiveAirTolerance < 0.01)
+                if (this.mHXData.SolverParameters.SuccessiveAirTolerance > 0.0001
+                    && this.mHXData.SolverParameters.SuccessiveAirTolerance < 0.01)
                 {
-                    this.FlatTolernceRange = this.mData.SolverParameters.SuccessiveAirTolerance;
+                    this.mSuccessiveAirTolerance = this.mHXData.SolverParameters.SuccessiveAirTolerance;
                 }
                 else
                 {
-                    this.FlatTolernceRange = 0.0001;
+                    this.mSuccessiveAirTolerance = 0.0001;
                 }
 
                 //Temporary objects
@@ -251,7 +249,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                 // Only configurations 0 and 1 are supported. For any other value this method
                 // returns null instead of an error result, so callers must check for null.
-                int FPIType = mData.TubeFinGeometryData.Configuration;
+                int FPIType = mHXData.TubeFinGeometryData.Configuration;
                 if (FPIType != 0 && FPIType != 1)
                 {
                     results = null;
@@ -261,29 +259,29 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                 for (int iseg = 1; iseg <= NSegs; iseg++)
                 {
-                    ConductionGrid[iseg].CreateGrid(mData, 1, mData.TubeFinGeometryData.XGridPerSegment,
-                        mData.TubeFinGeometryData.YGridPerSegment, FPIType, columnCount);
-                    ConductionGrid[iseg].GetFinSpecs(mData, mTubes, mData.TubeFinGeometryData.XGridPerSegment,
-                        mData.TubeFinGeometryData.YGridPerSegment, NSegs);
+                    ConductionGrid[iseg].CreateGrid(mHXData, 1, mHXData.TubeFinGeometryData.XGridPerSegment,
+                        mHXData.TubeFinGeometryData.YGridPerSegment, FPIType, columnCount);
+                    ConductionGrid[iseg].GetFinSpecs(mHXData, mTubes, mHXData.TubeFinGeometryData.XGridPerSegment,
+                        mHXData.TubeFinGeometryData.YGridPerSegment, NSegs);
 
                     //To get Adjacent effect
-                    MaxNayburEachTube = ConductionGrid[iseg].GetNeighbors(mData, mTubes,
-                        mData.TubeFinGeometryData.XGridPerSegment, mData.TubeFinGeometryData.YGridPerSegment,
+                    MaxNayburEachTube = ConductionGrid[iseg].GetNeighbors(mHXData, mTubes,
+                        mHXData.TubeFinGeometryData.XGridPerSegment, mHXData.TubeFinGeometryData.YGridPerSegment,
                         NSegs);
-                    MaxNayeburDist = ConductionGrid[iseg].GetNeighborDist(mData, mTubes,
-                        mData.TubeFinGeometryData.XGridPerSegment, mData.TubeFinGeometryData.YGridPerSegment,
+                    MaxNayeburDist = ConductionGrid[iseg].GetNeighborDist(mHXData, mTubes,
+                        mHXData.TubeFinGeometryData.XGridPerSegment, mHXData.TubeFinGeometryData.YGridPerSegment,
                         NSegs);
-                    MaxNayeburDistFrac = ConductionGrid[iseg].GetNeighborFractions(mData, mTubes,
-                        mData.TubeFinGeometryData.XGridPerSegment, mData.TubeFinGeometryData.YGridPerSegment,
+                    MaxNayeburDistFrac = ConductionGrid[iseg].GetNeighborFractions(mHXData, mTubes,
+                        mHXData.TubeFinGeometryData.XGridPerSegment, mHXData.TubeFinGeometryData.YGridPerSegment,
                         NSegs);
                     //To get airside adjacent effect
                     if (columnCount == 1)
                     {
-                        airMaxNeighbors = ConductionGrid[iseg].GetAirSideNeighbors(mData, mTubes,
-                            mData.TubeFinGeometryData.XGridPerSegment, mData.TubeFinGeometryData.YGridPerSegment,
+                        airMaxNeighbors = ConductionGrid[iseg].GetAirSideNeighbors(mHXData, mTubes,
+                            mHXData.TubeFinGeometryData.XGridPerSegment, mHXData.TubeFinGeometryData.YGridPerSegment,
                             NSegs);
-                        airMaxNeighborFracs = ConductionGrid[iseg].GetAirSideNeighbors_Fractions(mData, mTubes,
-                            mData.TubeFinGeometryData.XGridPerSegment, mData.TubeFinGeometryData.YGridPerSegment,
+                        airMaxNeighborFracs = ConductionGrid[iseg].GetAirSideNeighbors_Fractions(mHXData, mTubes,
+                            mHXData.TubeFinGeometryData.XGridPerSegment, mHXData.TubeFinGeometryData.YGridPerSegment,
                             NSegs);
                     }
 
@@ -297,13 +295,13 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         // Return tubes run opposite to the data's segment order, so their fin
                         // pitch is read mirrored. For example, with NSegs = 10, segment 1 of a
                         // Return tube takes column 10.
-                        if (this.Tubes[tube].Direction == HXTubeDirection.Forward)
+                        if (this.Tubes[tube].Direction == HXTubeDirection.OutScreen)
                         {
-                            this.Tubes[tube].Segments[segment].FPI = this.mData.FinData.FPIs[tube, segment];
+                            this.Tubes[tube].Segments[segment].FPI = this.mHXData.FinData.FPIs[tube, segment];
                         }
                         else
                         {
-                            this.Tubes[tube].Segments[segment].FPI = this.mData.FinData.FPIs[tube, (NSegs - segment + 1)];
+                            this.Tubes[tube].Segments[segment].FPI = this.mHXData.FinData.FPIs[tube, (NSegs - segment + 1)];
                         }
                     }
                 }
@@ -329,8 +327,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
                             Nayburs.Cut = AirNaySegFrac[Segment, Tube, MaxFin[i]];
                             Nayburs.NayTube = MaxFin[i];
                             Nayburs.Dist = MaxDist[i];
-                            Nayburs.FinTh = mData.FinData.FinThickness;
-                            Nayburs.Width = mData.TubeFinGeometryData.TubeODs[MaxFin[i]];
+                            Nayburs.FinTh = mHXData.FinData.FinThickness;
+                            Nayburs.Width = mHXData.TubeFinGeometryData.TubeODs[MaxFin[i]];
 
                             // When the neighbour tube runs the other way, segment s faces the
                             // neighbour's segment NSegs - s + 1. With NSegs = 10, segment 3 faces
@@ -348,7 +346,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                             // metre. That is multiplied by the tube length and shared over the
                             // segments. For example, 14 FPI on a 1 m tube with 10 segments gives
                             // about 55 fins per segment.
-                            Nayburs.NFin = ((this.Tubes[MaxFin[i]].Segments[Nayburs.NaySeg].FPI / 0.0254) * mData.TubeFinGeometryData.TubeLength) / NSegs;
+                            Nayburs.NFin = ((this.Tubes[MaxFin[i]].Segments[Nayburs.NaySeg].FPI / 0.0254) * mHXData.TubeFinGeometryData.TubeLength) / NSegs;
                             Nayburs.NayFrac = MaxDistFrac[i];
                             NayBur[Tube, Segment].Add(Nayburs);
                         }
@@ -393,7 +391,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     Trace.WriteLineIf(TraceDetails.TraceInfo, "HXTFSolver.Run : Begin Fract Step Iteration - " + iIteration.ToString());
 
                     //reset the solver status form the calling object.
-                    if (mSolverStatus != null && mSolverStatus())
+                    if (cancelHandle != null && cancelHandle())
                     {
                         throw new ApplicationException("Execution terminated by the user.");
                     }
@@ -439,7 +437,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         TotIterationCount++;
                     } while (Error > 1.0e-3 && (TotIterationCount <= 50));
                     //reset the solver status form the calling object.
-                    if (mSolverStatus != null && mSolverStatus())
+                    if (cancelHandle != null && cancelHandle())
                     {
                         throw new ApplicationException("Execution terminated by the user.");
                     }
@@ -451,22 +449,22 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     xAxis[0] = iIteration;
                     xAxis[1] = Residual;
 
-                    if (this.mIterationUpdatehandler != null)
-                        this.mIterationUpdatehandler(series, xAxis, null);
+                    if (this.updateHandle != null)
+                        this.updateHandle(series, xAxis, null);
 
                     Trace.WriteLineIf(TraceDetails.TraceInfo, "HXTFSolver.Run : End Fract Step Iteration - " + iIteration.ToString());
 
                     // dynamically alter the max iterations, if needed (for grid independance)
-                    if (maxIterations <= this.MaxIterations && (maxIterations - iIteration) < 5)
+                    if (maxIterations <= this.mMaxIter && (maxIterations - iIteration) < 5)
                     {
-                        if (maxIterations < 3 * mData.NColumns)
-                            maxIterations = 6 * mData.NColumns;
+                        if (maxIterations < 3 * mHXData.NColumns)
+                            maxIterations = 6 * mHXData.NColumns;
                         else
                             maxIterations += 10;
                     }
 
                     // loop while we are not within the tolerance range
-                } while (System.Math.Abs(Residual) > FlatTolernceRange && iIteration <= maxIterations);
+                } while (System.Math.Abs(Residual) > mSuccessiveAirTolerance && iIteration <= maxIterations);
 
                 // good point to set the iteration count to in consideration
                 // of results
@@ -478,11 +476,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     Trace.WriteLineIf(TraceDetails.TraceWarning, "HXFTFSolver.Run : Fractional Step iteration did not converge within " + maxIterations.ToString() + " iterations.");
 
                     // error if necessary
-                    if (mData.SolverParameters.ErrorOnOuterIterationLimit)
+                    if (mHXData.SolverParameters.ErrorOnOuterIterationLimit)
                     {
                         // The message reports the configured MaxIterations, not the extended limit
                         // that was actually used.
-                        results.SetError(-999, "HXFTFSolver fraction step iteration did not converge with " + MaxIterations.ToString() + " iterations.");
+                        results.SetError(-999, "HXFTFSolver fraction step iteration did not converge with " + mMaxIter.ToString() + " iterations.");
                         return results;
                     }
                 }
@@ -581,27 +579,27 @@ namespace MELTEREN.IXSATOR.HXSolvers
             {
                 for (int tubeCn = 1; tubeCn <= NSegs; tubeCn++)
                 {
-                    for (int Q = 0; Q < NayBur[this.mBE[Tube].TubeNumber, tubeCn].Count; Q++)
+                    for (int Q = 0; Q < NayBur[this.mInletStreams[Tube].TubeNumber, tubeCn].Count; Q++)
                     {
-                        if (Tubes[this.mBE[Tube].TubeNumber].Direction == Tubes[((ConductionDataGEN)NayBur[this.mBE[Tube].TubeNumber, tubeCn][Q]).NayTube].Direction)
+                        if (Tubes[this.mInletStreams[Tube].TubeNumber].Direction == Tubes[((ConductionDataGEN)NayBur[this.mInletStreams[Tube].TubeNumber, tubeCn][Q]).NayTube].Direction)
                         {
-                            ((ConductionDataGEN)NayBur[this.mBE[Tube].TubeNumber, tubeCn][Q]).WallT = Tubes[((ConductionDataGEN)NayBur[this.mBE[Tube].TubeNumber, tubeCn][Q]).NayTube].Segments[tubeCn].TWall;
+                            ((ConductionDataGEN)NayBur[this.mInletStreams[Tube].TubeNumber, tubeCn][Q]).WallT = Tubes[((ConductionDataGEN)NayBur[this.mInletStreams[Tube].TubeNumber, tubeCn][Q]).NayTube].Segments[tubeCn].TWall;
                         }
-                        else if (Tubes[this.mBE[Tube].TubeNumber].Direction != Tubes[((ConductionDataGEN)NayBur[this.mBE[Tube].TubeNumber, tubeCn][Q]).NayTube].Direction)
+                        else if (Tubes[this.mInletStreams[Tube].TubeNumber].Direction != Tubes[((ConductionDataGEN)NayBur[this.mInletStreams[Tube].TubeNumber, tubeCn][Q]).NayTube].Direction)
                         {
-                            ((ConductionDataGEN)NayBur[this.mBE[Tube].TubeNumber, NSegs - tubeCn + 1][Q]).WallT = Tubes[((ConductionDataGEN)NayBur[this.mBE[Tube].TubeNumber, tubeCn][Q]).NayTube].Segments[tubeCn].TWall;
+                            ((ConductionDataGEN)NayBur[this.mInletStreams[Tube].TubeNumber, NSegs - tubeCn + 1][Q]).WallT = Tubes[((ConductionDataGEN)NayBur[this.mInletStreams[Tube].TubeNumber, tubeCn][Q]).NayTube].Segments[tubeCn].TWall;
                         }
                     }
                 }
-                this.Tubes[this.mBE[Tube].TubeNumber].Energy();
-                isTubeCalculated[this.mBE[Tube].TubeNumber] = true;
+                this.Tubes[this.mInletStreams[Tube].TubeNumber].Energy();
+                isTubeCalculated[this.mInletStreams[Tube].TubeNumber] = true;
             }
 
             // Dead-end tubes are calculated here, but they are not marked as calculated. A
             // junction fed by a dead-end tube therefore never becomes ready.
             for (Tube = 1; Tube <= NTubes; Tube++)
             {
-                if (this.mTubes[Tube].TubeType == (HXTubeEndHeaderType.PotentialDeadEnd))
+                if (this.mTubes[Tube].TubeType == (HXTubeEndHeaderType.PluggedUnused))
                 {
                     this.Tubes[Tube].Energy();
                 }
@@ -610,7 +608,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             iter = 0;
             do
             {
-                if (mSolverStatus != null && mSolverStatus())
+                if (cancelHandle != null && cancelHandle())
                 {
                     throw new ApplicationException("Execution terminated by the user.");
                 }
@@ -621,7 +619,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     {
                         for (Tube = 1; Tube <= NTubes; Tube++)
                         {
-                            if (this.mBJ[J, Tube] == -1)
+                            if (this.mJTA[J, Tube] == -1)
                             {
                                 if (!isTubeCalculated[Tube])
                                 {
@@ -641,7 +639,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                             InTubeMassFlow = 0.0; InRefOutAvgTemperature = 0.0;
                             for (Tube = 1; Tube <= NTubes; Tube++)
                             {
-                                if (this.mBJ[J, Tube] == -1)
+                                if (this.mJTA[J, Tube] == -1)
                                 {
                                     InRefOutAvgEnthalpy += this.Tubes[Tube].MassflowRate * this.Tubes[Tube].hOut;
                                     InTubeMassFlow += this.Tubes[Tube].MassflowRate;
@@ -649,7 +647,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                                     InRefOutAvgTemperature += this.Tubes[Tube].MassflowRate * this.Tubes[Tube].TOut;
                                     m++;
                                 }
-                                if (this.mBJ[J, Tube] == 1)
+                                if (this.mJTA[J, Tube] == 1)
                                 {
                                     p++;
                                 }
@@ -676,7 +674,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                             if (symmetricModel == true && mJTAProcessed == null)
                             {
-                                mJTAProcessed = this.mData.GetProcessedJTA(mBJ);
+                                mJTAProcessed = this.mHXData.GetProcessedJTA(mJTA);
                             }
                             // symmetric model
                             if (symmetricModel == true)
@@ -698,7 +696,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                             {
                                 for (Tube = 1; Tube <= NTubes; Tube++)
                                 {
-                                    if (this.mBJ[J, Tube] == 1)
+                                    if (this.mJTA[J, Tube] == 1)
                                     {
                                         this.Tubes[Tube].PIn = InRefPressure1[J];
                                         this.Tubes[Tube].hIn = hIn1[J];

@@ -58,7 +58,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             base.Energy();
 
             //DO ENERGY BALANCE
-            if (TubeType == HXTubeEndHeaderType.PotentialDeadEnd)
+            if (TubeType == HXTubeEndHeaderType.PluggedUnused)
             {
                 for (int Segment = 1; Segment <= NSegs; Segment++)
                 {

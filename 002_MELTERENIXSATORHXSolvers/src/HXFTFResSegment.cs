@@ -56,11 +56,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
 		// the mU_ph value already held.
 		if (qIn <= 0.0)
 		{
-			mU_ph = m_theHTC.GetRLHTC(mRefHTCInputs);
+			mU_ph = mCorrelations.GetRLHTC(mRefHTCInputs);
 		}
 		if (qIn >= 1.0 && !RVHTC_NeedsTWall)
 		{
-			mU_ph = m_theHTC.GetRVHTC(mRefHTCInputs);
+			mU_ph = mCorrelations.GetRVHTC(mRefHTCInputs);
 		}
 
 		// A bad coefficient is fatal only when the vapour correlation does not need a wall
@@ -95,11 +95,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			// PIn.
 			if (qIn <= 0.0)
 			{
-				deltaP = m_theHTC.GetRLDP(mRefHTCInputs);
+				deltaP = mCorrelations.GetRLDP(mRefHTCInputs);
 			}
 			else if (qIn >= 1.0)
 			{
-				deltaP = m_theHTC.GetRVDP(mRefHTCInputs);
+				deltaP = mCorrelations.GetRVDP(mRefHTCInputs);
 			}
 
 			if (double.IsNaN(deltaP) || double.IsInfinity(deltaP))
@@ -146,7 +146,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
 
 			// Unlike the single-phase branch, this drop is not checked for NaN or Infinity.
-			double deltaP = m_theHTC.GetRTPDP(mRefHTCInputs);
+			double deltaP = mCorrelations.GetRTPDP(mRefHTCInputs);
 			POut = PIn - deltaP;
 
 
@@ -211,9 +211,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
 		mRefHTCInputs.TubeRoughness = SegmentData.TubeSurfaceRoughness;
 
 
-		if (mCoolCode != MELTEREN.Fluids.Refrigerant.Unknown)
+		if (mRefrigerant != MELTEREN.Fluids.Refrigerant.Unknown)
 		{
-			m_theCoolProp.PhFlash(PIn, hIn, ref segTemperatureIn, ref segDensit, ref segQualityIn, mCoolCode);
+			mBriterioProps.PhFlash(PIn, hIn, ref segTemperatureIn, ref segDensit, ref segQualityIn, mRefrigerant);
 			TIn = segTemperatureIn;
 			mrhoIn = segDensit;
 			qIn = segQualityIn;
@@ -222,7 +222,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			mRefHTCInputs.Density = mrhoIn;
 			mRefHTCInputs.Temperature = TIn;
 			mRefHTCInputs.Pressure = PIn;
-			mRefHTCInputs.Molar = m_theCoolProp.MWRefprop(mCoolCode);
+			mRefHTCInputs.Molar = mBriterioProps.MWRefprop(mRefrigerant);
 
 
 			// The value in temperature is set but not read later in this method.
@@ -232,7 +232,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 				mRefHTCInputs.Quality = qIn;
 
 				//Fill RefTab specific values 
-				HXSegment.FillTwoPhaseDPProperties(m_theCoolProp, mCoolCode, PIn, mRefHTCInputs);
+				HXSegment.FillTwoPhaseDPProperties(mBriterioProps, mRefrigerant, PIn, mRefHTCInputs);
 
 			}
 			else
@@ -247,7 +247,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 				}
 				// Single-phase inlets need only viscosity; two-phase inlets get their full
 				// property set from FillTwoPhaseDPProperties.
-				mRefHTCInputs.Viscosity = m_theCoolProp.muTrho(TIn, mrhoIn, mCoolCode);
+				mRefHTCInputs.Viscosity = mBriterioProps.muTrho(TIn, mrhoIn, mRefrigerant);
 			}
 		}
 
@@ -259,17 +259,17 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			if (qIn <= 0.0)
 			{
 				//liquid single phase
-				deltaP = m_theHTC.GetRLDP(mRefHTCInputs);
+				deltaP = mCorrelations.GetRLDP(mRefHTCInputs);
 			}
 			else if (qIn >= 1.0)
 			{
 				//vapor single phase
-				deltaP = m_theHTC.GetRVDP(mRefHTCInputs);
+				deltaP = mCorrelations.GetRVDP(mRefHTCInputs);
 			}
 			else
 			{
 				//two phase
-				deltaP = m_theHTC.GetRTPDP(mRefHTCInputs);
+				deltaP = mCorrelations.GetRTPDP(mRefHTCInputs);
 			}
 		}
 		else
@@ -285,9 +285,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			{
 				//segment has a part computation using liquid only
 				mRefHTCInputs.SegmentLength = mSegLengthLiquid;
-				deltaPLiquid = m_theHTC.GetRLDP(mRefHTCInputs);
+				deltaPLiquid = mCorrelations.GetRLDP(mRefHTCInputs);
 				tempPDrop = PIn - deltaPLiquid;
-				tsat = (m_theCoolProp.Tsat(tempPDrop, mCoolCode));
+				tsat = (mBriterioProps.Tsat(tempPDrop, mRefrigerant));
 
 				//remainder fo segment has two phase
 				mRefHTCInputs.SegmentLength = mSegLength2Phase;
@@ -296,13 +296,13 @@ namespace MELTEREN.IXSATOR.HXSolvers
 				mRefHTCInputs.Quality = 0.01;
 
 				//Fill RefTab specific values 
-				HXSegment.FillTwoPhaseDPProperties(m_theCoolProp, mCoolCode, tempPDrop, mRefHTCInputs);
-				deltaPPhaseChange = m_theHTC.GetRTPDP(mRefHTCInputs);
+				HXSegment.FillTwoPhaseDPProperties(mBriterioProps, mRefrigerant, tempPDrop, mRefHTCInputs);
+				deltaPPhaseChange = mCorrelations.GetRTPDP(mRefHTCInputs);
 				if (mSegLengthVapor > 0)
 				{
 					//there's some vapor left
 					tempPDrop = tempPDrop - deltaPPhaseChange;
-					tsat = m_theCoolProp.Tsat(tempPDrop, mCoolCode);
+					tsat = mBriterioProps.Tsat(tempPDrop, mRefrigerant);
 					// One degree above saturation puts the property lookup firmly in the vapour
 					// region.
 					tsat = tsat + 1;
@@ -311,49 +311,49 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
 
 					//Fill RefTab specific values 
-					HXSegment.FillSinglePhaseDPProperties(m_theCoolProp, mCoolCode, tempPDrop, tsat, qIn, mRefHTCInputs);
-					deltaPVapor = m_theHTC.GetRVDP(mRefHTCInputs);
+					HXSegment.FillSinglePhaseDPProperties(mBriterioProps, mRefrigerant, tempPDrop, tsat, qIn, mRefHTCInputs);
+					deltaPVapor = mCorrelations.GetRVDP(mRefHTCInputs);
 				}
 			}
 			else if (qIn >= 1.0)
 			{
 				//segment has a part computation using vapor only
 				mRefHTCInputs.SegmentLength = mSegLengthVapor;
-				deltaPVapor = m_theHTC.GetRVDP(mRefHTCInputs);
+				deltaPVapor = mCorrelations.GetRVDP(mRefHTCInputs);
 				tempPDrop = PIn - deltaPVapor;
-				tsat = m_theCoolProp.Tsat(tempPDrop, mCoolCode);
+				tsat = mBriterioProps.Tsat(tempPDrop, mRefrigerant);
 
 				//remainder fo segment has two phase
 				mRefHTCInputs.SegmentLength = mSegLength2Phase;
 				// Quality is pinned just below saturated vapour for the start of condensation.
 				mRefHTCInputs.Quality = 0.99;
 				//Fill RefTab specific values 
-				HXSegment.FillTwoPhaseDPProperties(m_theCoolProp, mCoolCode, tempPDrop, mRefHTCInputs);
+				HXSegment.FillTwoPhaseDPProperties(mBriterioProps, mRefrigerant, tempPDrop, mRefHTCInputs);
 
 
-				deltaPPhaseChange = m_theHTC.GetRTPDP(mRefHTCInputs);
+				deltaPPhaseChange = mCorrelations.GetRTPDP(mRefHTCInputs);
 
 				if (mSegLengthLiquid > 0)
 				{
 					//there's some liquid left
 					tempPDrop = tempPDrop - deltaPPhaseChange;
-					tsat = m_theCoolProp.Tsat(tempPDrop, mCoolCode);
+					tsat = mBriterioProps.Tsat(tempPDrop, mRefrigerant);
 					// One degree below saturation puts the lookup firmly in the liquid region.
 					tsat = tsat - 1;
 
 					//Fill RefTab specific values 
 					mRefHTCInputs.SegmentLength = mSegLengthLiquid;
-					HXSegment.FillSinglePhaseDPProperties(m_theCoolProp, mCoolCode, tempPDrop, tsat, qIn, mRefHTCInputs);
-					deltaPLiquid = m_theHTC.GetRLDP(mRefHTCInputs);
+					HXSegment.FillSinglePhaseDPProperties(mBriterioProps, mRefrigerant, tempPDrop, tsat, qIn, mRefHTCInputs);
+					deltaPLiquid = mCorrelations.GetRLDP(mRefHTCInputs);
 				}
 			}
 			else
 			{
 				//inlet quality is between zero and one
 				mRefHTCInputs.SegmentLength = mSegLength2Phase;
-				deltaPPhaseChange = m_theHTC.GetRTPDP(mRefHTCInputs);
+				deltaPPhaseChange = mCorrelations.GetRTPDP(mRefHTCInputs);
 				tempPDrop = PIn - deltaPPhaseChange;
-				tsat = m_theCoolProp.Tsat(tempPDrop, mCoolCode);
+				tsat = mBriterioProps.Tsat(tempPDrop, mRefrigerant);
 
 
 				if (mSegLengthLiquid > 0)
@@ -364,13 +364,13 @@ namespace MELTEREN.IXSATOR.HXSolvers
 					//Fill RefTab specific values 
 					mRefHTCInputs.SegmentLength = mSegLengthLiquid;
 
-					m_theCoolProp.TransPT(tempPDrop, tsat, ref segDensit, ref segViscos, ref segQuality, ref segSurfcT, mCoolCode);
+					mBriterioProps.TransPT(tempPDrop, tsat, ref segDensit, ref segViscos, ref segQuality, ref segSurfcT, mRefrigerant);
 					mRefHTCInputs.LiquidDensity = segDensit;
 					mRefHTCInputs.LiquidViscosity = segViscos;
 					mRefHTCInputs.Density = mRefHTCInputs.LiquidDensity;
 					mRefHTCInputs.Viscosity = mRefHTCInputs.LiquidViscosity;
-					mRefHTCInputs.SurfaceTension = m_theCoolProp.SigmaTrho(tsat, mRefHTCInputs.LiquidDensity, mCoolCode);
-					deltaPLiquid = m_theHTC.GetRLDP(mRefHTCInputs);
+					mRefHTCInputs.SurfaceTension = mBriterioProps.SigmaTrho(tsat, mRefHTCInputs.LiquidDensity, mRefrigerant);
+					deltaPLiquid = mCorrelations.GetRLDP(mRefHTCInputs);
 				}
 				else
 				{
@@ -380,15 +380,15 @@ namespace MELTEREN.IXSATOR.HXSolvers
 					//Fill RefTab specific values 
 					mRefHTCInputs.SegmentLength = mSegLengthVapor;
 
-					m_theCoolProp.TransPT(tempPDrop, tsat, ref segDensit, ref segViscos, ref segQuality, ref segSurfcT, mCoolCode);
+					mBriterioProps.TransPT(tempPDrop, tsat, ref segDensit, ref segViscos, ref segQuality, ref segSurfcT, mRefrigerant);
 					mRefHTCInputs.VaporDensity = segDensit;
 					mRefHTCInputs.VaporViscosity = segViscos;
 					mRefHTCInputs.Density = mRefHTCInputs.VaporDensity;
 					mRefHTCInputs.Viscosity = mRefHTCInputs.VaporViscosity;
 					// Surface tension here is taken from the liquid density, not the vapour
 					// density just looked up.
-					mRefHTCInputs.SurfaceTension = m_theCoolProp.SigmaTrho(tsat, mRefHTCInputs.LiquidDensity, mCoolCode);
-					deltaPVapor = m_theHTC.GetRVDP(mRefHTCInputs);
+					mRefHTCInputs.SurfaceTension = mBriterioProps.SigmaTrho(tsat, mRefHTCInputs.LiquidDensity, mRefrigerant);
+					deltaPVapor = mCorrelations.GetRVDP(mRefHTCInputs);
 				}
 
 

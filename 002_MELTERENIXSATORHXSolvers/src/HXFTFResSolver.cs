@@ -39,15 +39,15 @@ namespace MELTEREN.IXSATOR.HXSolvers
             // total. Otherwise the existing list is reused and each slot is overwritten below.
             if (this.mTubes == null || this.Tubes.Count != mTotalTubes)
             {
-                this.mTubes = new TubeList(mNTubes);
+                this.mTubes = new TubeList(mTotalTubes);
             }
 
             HXTubeSegmentInputData segmentInputData = new HXTubeSegmentInputData();
 
-            segmentInputData.AirProperties = this.CP;
-            segmentInputData.RefrigerantProperties = this.RP;
-            segmentInputData.Correlations = this.Correlations;
-            segmentInputData.FinContactResistance = this.FD.ContactResistance;
+            segmentInputData.AirProperties = this.mDryAirProps;
+            segmentInputData.RefrigerantProperties = this.mBriterioProps;
+            segmentInputData.Correlations = this.mCorrelations;
+            segmentInputData.FinContactResistance = this.mFinData.ContactResistance;
             segmentInputData.FoulingResistance = this.mHXData.MaterialData.FoulingResistance;
             segmentInputData.TubeID = this.mTFGeometryData.TubeID;
             segmentInputData.TubeOD = this.mTFGeometryData.TubeOD;
@@ -58,11 +58,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
             segmentInputData.FinThermalConductivity = this.mHXData.MaterialData.FinThermalConductivity;
 
-            segmentInputData.TransMultiplier = this.FD.TransMultiplier;
-            segmentInputData.LongMultiplier = this.FD.LongMultiplier;
+            segmentInputData.TransMultiplier = this.mFinData.TransMultiplier;
+            segmentInputData.LongMultiplier = this.mFinData.LongMultiplier;
 
-            segmentInputData.Refrigerant = this.Refrigerant;
-            segmentInputData.SecondaryFluid = this.SecondaryFluid;
+            segmentInputData.Refrigerant = this.mTubeFluid;
+            segmentInputData.SecondaryFluid = this.mShellFluid;
 
             segmentInputData.MicrofinCount = this.mHXData.TubeFinGeometryData.MicrofinCount;
             segmentInputData.MicrofinHeight = this.mHXData.TubeFinGeometryData.MicrofinHeight;
@@ -77,14 +77,14 @@ namespace MELTEREN.IXSATOR.HXSolvers
             double pcrit=0.0;
             double tcrit=0.0;
             double rhoCrit=0.0;
-            HXSolver.GetCriticalProperties(this.RP, this.Refrigerant, ref pcrit, ref tcrit, ref rhoCrit);
+            HXSolver.GetCriticalProperties(this.mBriterioProps, this.mTubeFluid, ref pcrit, ref tcrit, ref rhoCrit);
             segmentInputData.PCrit = pcrit;
             segmentInputData.rhoCrit = rhoCrit;
             segmentInputData.TCrit = tcrit;
 
             HXFTFResTube tube = null;
 
-            for (int i = 1; i <= mNTubes; i++)
+            for (int i = 1; i <= mTotalTubes; i++)
             {
 
                 // TubeIDs and TubeODs are indexed from 1, the same as the tubes. These two
@@ -109,9 +109,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 // Tubes flagged inactive by the connection table get no flow direction. They are
                 // marked inactive and skipped by the circuit logic, but their Energy is still
                 // evaluated during the refrigerant pass.
-                if (tube.TubeType == HXTubeEndHeaderType.INACTIVE)
+                if (tube.TubeType == HXTubeEndHeaderType.PluggedUnused)
                 {
-                    tube.Direction = HXTubeDirection.Inactive;
+                    tube.Direction = HXTubeDirection.InScreen;
                     tube.IsActive = false;
                 }
 
@@ -234,7 +234,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             {
                 for (int j = 1; j <= this.NSegs; j++)
                 {
-                    if (Tubes[i].Direction == HXTubeDirection.Outbound)
+                    if (Tubes[i].Direction == HXTubeDirection.OutScreen)
                     {
                         Tubes[i].Segments[j].FPI = this.mHXData.FinData.FPIs[i, j];
                     }
@@ -443,7 +443,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 {
                     for (int j1 = 1; j1 <= this.NSegs; j1++)
                     {
-                        if ((int)Tubes[i1].Direction == (int)HXTubeDirection.Outbound)
+                        if ((int)Tubes[i1].Direction == (int)HXTubeDirection.OutScreen)
                         {
                             Tubes[i1].Segments[j1].FPI = this.mHXData.FinData.FPIGeneric[i1, j1];
                         }
@@ -485,7 +485,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         }
 
                         //Set tube that were open to the environment to no fin conduction
-                        if (Tubes[i].TubeType == HXTubeEndHeaderType.INACTIVE || Tubes[nayTubeList[rowIndex]].TubeType == HXTubeEndHeaderType.INACTIVE)
+                        if (Tubes[i].TubeType == HXTubeEndHeaderType.PluggedUnused || Tubes[nayTubeList[rowIndex]].TubeType == HXTubeEndHeaderType.PluggedUnused)
                             Cut[j, i, nayTubeList[rowIndex]] = 0;
 
                         ND.Cut = Cut[j, i, nayTubeList[rowIndex]];
@@ -575,14 +575,14 @@ namespace MELTEREN.IXSATOR.HXSolvers
             double residual = 0.0;
 
             DateTime StartTime = DateTime.Now;
-            int mNIterationsLimit = this.NIterationsLimit;
+            int mNIterationsLimit = this.mMaxIter;
 
             try
             {
                 solutionStatus[0] = 0.0;
                 solutionStatus[1] = 0.0;
-                if (this.SolutionStep != null)
-                    this.SolutionStep(solutionStatusDescription, solutionStatus, null);
+                if (this.updateHandle != null)
+                    this.updateHandle(solutionStatusDescription, solutionStatus, null);
 
                 // Any setup error code from the intermediate step is passed through unchanged, and
                 // the solver stops before iterating.
@@ -607,11 +607,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 // 0.01. Any other value, including 0, falls back to 0.0001.
                 if ((this.mHXData.SolverParameters.SuccessiveAirTolerance > 0.0001) & (this.mHXData.SolverParameters.SuccessiveAirTolerance < 0.01))
                 {//then use temp tolerance passed
-                    this.mAirTempTol = this.mHXData.SolverParameters.SuccessiveAirTolerance; 
+                    this.mSuccessiveAirTolerance = this.mHXData.SolverParameters.SuccessiveAirTolerance; 
                 }
                 else //use default
                 {
-                    this.mAirTempTol = 0.0001;
+                    this.mSuccessiveAirTolerance = 0.0001;
                 }
 
                 int IterationCount = 0;
@@ -620,7 +620,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 {
                     IterationCount++;
                     System.Diagnostics.Trace.WriteLineIf(TraceDetails.TraceInfo, "HXTFSolver.Run : Begin Fract Step Iteration - " + IterationCount.ToString());
-                    if (this.IsCancelPending != null && this.IsCancelPending())
+                    if (this.cancelHandle != null && this.cancelHandle())
                         throw new ApplicationException("Execution terminated by the user.");
 
 
@@ -656,7 +656,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         itt++;
                     } while ((tol > 0.01) && (itt <= 50));
 
-                    if (this.IsCancelPending != null && this.IsCancelPending())
+                    if (this.cancelHandle != null && this.cancelHandle())
                         throw new ApplicationException("Execution terminated by the user.");
 
 
@@ -667,15 +667,15 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     System.Diagnostics.Trace.WriteLineIf(TraceDetails.TraceInfo, "HXTFSolver.Run : Successive Air Residual - " + residual.ToString());
                     solutionStatus[0] = IterationCount;
                     solutionStatus[1] = residual;
-                    if (this.SolutionStep != null)
-                        this.SolutionStep(solutionStatusDescription, solutionStatus, null);
+                    if (this.updateHandle != null)
+                        this.updateHandle(solutionStatusDescription, solutionStatus, null);
 
                     System.Diagnostics.Trace.WriteLineIf(TraceDetails.TraceInfo, "HXTFSolver.Run : End Fract Step Iteration - " + IterationCount.ToString());
 
                     //Successive substitution has been further constrained by usage of successiverefrigerantiteration as well.
                     //Windage the number of iterations by checking proximity to convergence
 
-                    if (mNIterationsLimit <= this.NIterationsLimit && (mNIterationsLimit - IterationCount < 5))
+                    if (mNIterationsLimit <= this.mMaxIter && (mNIterationsLimit - IterationCount < 5))
                     {
                         if (mNIterationsLimit < 3 * this.mHXData.NColumns)
                         {
@@ -689,7 +689,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
 
 
-                } while (System.Math.Abs(residual) > this.mAirTempTol && IterationCount <= mNIterationsLimit);
+                } while (System.Math.Abs(residual) > this.mSuccessiveAirTolerance && IterationCount <= mNIterationsLimit);
                 //End Fraction Step Iteration
                 Res.OverallResults.IterationCount = IterationCount;
 
@@ -701,7 +701,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         "HXFTFSolver.Run : Fractional Step iteration did not converge within " + mNIterationsLimit.ToString() + " iterations.");
                     if (this.mHXData.SolverParameters.ErrorOnOuterIterationLimit == true)
                     {
-                        Res.SetError(-999, "HXFTFSolver fraction step iteration did not converge with " + NIterationsLimit.ToString() + " iterations.");
+                        Res.SetError(-999, "HXFTFSolver fraction step iteration did not converge with " + mMaxIter.ToString() + " iterations.");
                         return Res;
                     }
                 }
@@ -847,10 +847,10 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     // air temperatures. Pressure and humidity are taken from the coil inlet state
                     // and the first cell of the RH field for every segment.
                     double T_C = 0.5 * (Tubes[t].Segments[s].TAirIn + Tubes[t].Segments[s].TAirOut);
-                    double P_kPa = this.mInletAirState.Pressure;
+                    double P_kPa = this.mAirSideData.Pressure;
                     double RH_dec = this.mRHAir[1, 1];
 
-                    GetSecondaryFluid_TransTPRH(this.SecondaryFluid, T_C, P_kPa, RH_dec, ref air, ref airSH, ref kair, ref muAir);
+                    GetSecondaryFluid_TransTPRH(this.mShellFluid, T_C, P_kPa, RH_dec, ref air, ref airSH, ref kair, ref muAir);
 
                     //Load secondary fluid proprties into the input class instance
                     correlInputs.AirConductivity = kair;
@@ -869,29 +869,29 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     correlInputs.TubeHorizontalSpacing = this.mTFGeometryData.TubeHorizontalSpacing;
                     correlInputs.TubeConfiguration = this.mTFGeometryData.Configuration;
 
-                    correlInputs.FinType = this.FD.FinType;
-                    correlInputs.FinSpacing = this.FD.FinSpacing;
-                    correlInputs.FinThickness = this.FD.FinThickness;
-                    correlInputs.FinPatternDepth = this.FD.FinPatternDepth;
-                    correlInputs.FinProjectedLength = this.FD.FinProjectedLength;
-                    correlInputs.LouverPitch = this.FD.LouverPitch;
-                    correlInputs.LouverHeight = this.FD.LouverHeight;
-                    correlInputs.SlitCount = this.FD.SlitCount;
-                    correlInputs.SlitHeight = this.FD.SlitHeight;
-                    correlInputs.SlitWidth = this.FD.SlitWidth;
-                    correlInputs.WireDiameter = this.FD.WireDiameter;
+                    correlInputs.FinType = this.mFinData.FinType;
+                    correlInputs.FinSpacing = this.mFinData.FinSpacing;
+                    correlInputs.FinThickness = this.mFinData.FinThickness;
+                    correlInputs.FinPatternDepth = this.mFinData.FinPatternDepth;
+                    correlInputs.FinProjectedLength = this.mFinData.FinProjectedLength;
+                    correlInputs.LouverPitch = this.mFinData.LouverPitch;
+                    correlInputs.LouverHeight = this.mFinData.LouverHeight;
+                    correlInputs.SlitCount = this.mFinData.SlitCount;
+                    correlInputs.SlitHeight = this.mFinData.SlitHeight;
+                    correlInputs.SlitWidth = this.mFinData.SlitWidth;
+                    correlInputs.WireDiameter = this.mFinData.WireDiameter;
 
-                    correlInputs.FinArea = this.FinArea;
-                    correlInputs.FinHeight = this.FinHeight;
-                    correlInputs.TubeArea = this.TubeArea;
-                    correlInputs.MinimumFreeFlowArea = this.MinimumFreeFlowArea;
-                    correlInputs.FaceArea = this.FaceArea;
+                    correlInputs.FinArea = this.mSecondaryHTArea;
+                    correlInputs.FinHeight = this.mFinHeight;
+                    correlInputs.TubeArea = this.mAirHTArea;
+                    correlInputs.MinimumFreeFlowArea = this.mMinFreeFlowArea;
+                    correlInputs.FaceArea = this.mCoilFaceArea;
 
                     // This array is rebuilt for every segment and read nowhere else. The
                     // correlation receives the segment velocity directly.
                     double[,] vAir = new double[this.NTubes + 1, this.NSegs + 1];
 
-                    correlInputs.AirAvgVelocity = this.AirAvgVelocity;
+                    correlInputs.AirAvgVelocity = this.mAvgAirInletV;
                     vAir[t, s] = Tubes[t].Segments[s].VAir;
 
                     Tubes[t].Segments[s].AHTC = 1.0 * UpdateSlitAirHTC(correlInputs, Tubes[t].Segments[s].VAir);
@@ -1147,7 +1147,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             // wall temperatures then stay current for the neighbours that read them.
             for (j = 1; j <= this.NTubes; j++)
             {
-                if (mTubes[j].TubeType == HXTubeEndHeaderType.INACTIVE)
+                if (mTubes[j].TubeType == HXTubeEndHeaderType.PluggedUnused)
                 {
                     Tubes[j].Energy();
                 }
@@ -1162,7 +1162,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             do
             {
                 //Check for cancellation
-                if ((this.IsCancelPending != null) && (this.IsCancelPending()))
+                if ((this.cancelHandle != null) && (this.cancelHandle()))
                     throw new ApplicationException("Execution terminated by the user.");
 
                 Iterations++;
@@ -1178,7 +1178,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                             // In mJunctionTubes, -1 marks a tube leaving into junction i, the
                             // upstream side, and +1 marks a tube entering from it. A single
                             // unsolved upstream tube defers the junction to a later sweep.
-                            if ((mJunctionTubes[i, j] == -1) && !IsProcessed[j])
+                            if ((mJTA[i, j] == -1) && !IsProcessed[j])
                             {
                                 IsPresent[i] = false;
                                 break;
@@ -1200,7 +1200,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                             // h = 410 kJ/kg and 0.00667 kg/s each.
                             for (j = 1; j <= NTubes; j++)
                             {
-                                if (mJunctionTubes[i, j] == -1)//leaving j
+                                if (mJTA[i, j] == -1)//leaving j
                                 {
                                     h += Tubes[j].MassflowRate * Tubes[j].hOut;
                                     M += Tubes[j].MassflowRate;
@@ -1208,7 +1208,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                                     T += Tubes[j].MassflowRate * Tubes[j].TOut;
                                     tubes++;
                                 }
-                                if (mJunctionTubes[i, j] == 1)//entering j
+                                if (mJTA[i, j] == 1)//entering j
                                 {
                                     tubesIn++;
                                 }
@@ -1228,7 +1228,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                             // scanning the junction row below, not from the processed JTA table.
                             bool debugNoReverseTrack = false;
                             if (debugNoReverseTrack && mJTAProcessed == null)
-                                mJTAProcessed = mHXData.GetProcessedJTA(mJunctionTubes);
+                                mJTAProcessed = mHXData.GetProcessedJTA(mJTA);
 
                             if (debugNoReverseTrack)
                             {
@@ -1249,7 +1249,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                             {
                                 for (j = 1; j <= NTubes; j++)
                                 {
-                                    if (mJunctionTubes[i, j] == 1)
+                                    if (mJTA[i, j] == 1)
                                     {
                                         Tubes[j].PIn = PJunction[i];
                                         Tubes[j].hIn = HJunction[i];

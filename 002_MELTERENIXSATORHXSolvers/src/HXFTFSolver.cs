@@ -63,37 +63,37 @@ namespace MELTEREN.IXSATOR.HXSolvers
         {
             int totalTubes = 0;
 
-            totalTubes = ThermoData.TotalTubes;
+            totalTubes = mHXData.TotalTubes;
             // The tube list is rebuilt only when missing or sized differently from the configured
             // total; otherwise existing tube slots are reused and overwritten below.
-            if ((mTubeList == null) || Tubes.Count != totalTubes)
+            if ((mTubes == null) || Tubes.Count != totalTubes)
             {
-                mTubeList = new TubeList(mNTubes);
+                mTubes = new TubeList(mTotalTubes);
             }
 
             // Segment Inputs passed to HXFTFTube
             HXTubeSegmentInputData mSegData = new HXTubeSegmentInputData();
 
-            mSegData.AirProperties = mAirProps;
-            mSegData.RefrigerantProperties = mRefProps;
+            mSegData.AirProperties = mDryAirProps;
+            mSegData.RefrigerantProperties = mBriterioProps;
             mSegData.Correlations = mCorrelations;
             mSegData.FinContactResistance = mFinData.ContactResistance;
-            mSegData.FoulingResistance = ThermoData.MaterialData.FoulingResistance;
+            mSegData.FoulingResistance = mHXData.MaterialData.FoulingResistance;
             mSegData.TubeID = mTFGeometryData.TubeID;
             mSegData.TubeOD = mTFGeometryData.TubeOD;
-            mSegData.TubeThermalConductivity = ThermoData.MaterialData.TubeThermalConductivity;
+            mSegData.TubeThermalConductivity = mHXData.MaterialData.TubeThermalConductivity;
             mSegData.TubeLength = mTFGeometryData.TubeLength;
-            mSegData.PropertyLibraryName = (LibraryName)ThermoData.ApplicationData.PropertyLibraryType;
-            mSegData.FinThermalConductivity = ThermoData.MaterialData.FinThermalConductivity;
-            mSegData.Refrigerant = mRefrigerant;
-            mSegData.SecondaryFluid = mSecondary;
+            mSegData.PropertyLibraryName = (LibraryName)mHXData.ApplicationData.PropertyLibraryType;
+            mSegData.FinThermalConductivity = mHXData.MaterialData.FinThermalConductivity;
+            mSegData.Refrigerant = mTubeFluid;
+            mSegData.SecondaryFluid = mShellFluid;
 
             // Critical properties are fetched once here and copied into every tube through the
             // cloned template.
             double refrigeratePCrit = 0.0f;
             double refrigerateTCrit = 0.0f;
             double refrigerateRhoCrit = 0.0f;
-            GetCriticalProperties(mRefProps, mRefrigerant
+            GetCriticalProperties(mBriterioProps, mTubeFluid
                 , ref refrigeratePCrit
                 , ref refrigerateTCrit
                 , ref refrigerateRhoCrit);
@@ -102,22 +102,22 @@ namespace MELTEREN.IXSATOR.HXSolvers
             mSegData.rhoCrit = refrigerateRhoCrit;
             mSegData.TCrit = refrigerateTCrit;
 
-            mSegData.DehumidificationMethod = (DehumidificationMethod)ThermoData.DehumidificationData.DehumidificationMethod;
-            mSegData.WaterMassTransferCorrectionFactor = ThermoData.DehumidificationData.MassTransferCoefficientFactor;
-            mSegData.FinDepth = ThermoData.TubeFinGeometryData.TubeHorizontalSpacing;
-            mSegData.MicrofinCount = ThermoData.TubeFinGeometryData.MicrofinCount;
-            mSegData.MicrofinHeight = ThermoData.TubeFinGeometryData.MicrofinHeight;
-            mSegData.MicrofinPitch = ThermoData.TubeFinGeometryData.MicrofinPitch;
-            mSegData.MicrofinTipWidth = ThermoData.TubeFinGeometryData.MicrofinTipWidth;
-            mSegData.MicrofinApexAngle = ThermoData.TubeFinGeometryData.MicrofinApexAngle;
-            mSegData.MicrofinSpiralAngle = ThermoData.TubeFinGeometryData.MicrofinSpiralAngle;
-            mSegData.TubeSurfaceType = ThermoData.TubeFinGeometryData.TubeSurfaceType;
+            mSegData.DehumidificationMethod = (DehumidificationMethod)mHXData.DehumidificationData.DehumidificationMethod;
+            mSegData.WaterMassTransferCorrectionFactor = mHXData.DehumidificationData.MassTransferCoefficientFactor;
+            mSegData.FinDepth = mHXData.TubeFinGeometryData.TubeHorizontalSpacing;
+            mSegData.MicrofinCount = mHXData.TubeFinGeometryData.MicrofinCount;
+            mSegData.MicrofinHeight = mHXData.TubeFinGeometryData.MicrofinHeight;
+            mSegData.MicrofinPitch = mHXData.TubeFinGeometryData.MicrofinPitch;
+            mSegData.MicrofinTipWidth = mHXData.TubeFinGeometryData.MicrofinTipWidth;
+            mSegData.MicrofinApexAngle = mHXData.TubeFinGeometryData.MicrofinApexAngle;
+            mSegData.MicrofinSpiralAngle = mHXData.TubeFinGeometryData.MicrofinSpiralAngle;
+            mSegData.TubeSurfaceType = mHXData.TubeFinGeometryData.TubeSurfaceType;
 
             // ensure the fin-type/dehum-calc-type combination is valid (otherwise, throw an exception):
             // ensure that the user is not trying to calc uniform wet performancce (using values resulting from Paper Fin) on an Micro-Windowed fin coil :::
-            if (ThermoData.FinData.FinType == (MELTEREN.HX.FinType)FinType.MicroWindowed
+            if (mHXData.FinData.FinType == (int)FinType.MicroWindowed
                 &&
-                (DehumidificationMethod)ThermoData.DehumidificationData.DehumidificationMethod == DehumidificationMethod.Uniform)
+                (DehumidificationMethod)mHXData.DehumidificationData.DehumidificationMethod == DehumidificationMethod.NoWaterRetention)
             {
                 throw new ApplicationException("Invalid fin type for the selected dehumidification routine.");
             }
@@ -126,13 +126,13 @@ namespace MELTEREN.IXSATOR.HXSolvers
             Refrigerant[] tubeSideFluids = null;
             // With a single refrigerant the array stays null and every tube keeps the template
             // refrigerant.
-            if (ThermoData.FlowData.RefrigerantCount > 1)
+            if (mHXData.FlowData.RefrigerantCount > 1)
             {
-                tubeSideFluids = ThermoData.FlowData.GetTubeSideFluids();
+                tubeSideFluids = mHXData.FlowData.GetTubeSideFluids();
             }             
 
             HXFTFTube currentTube = null;
-            for (int i = 1; i <= mNTubes; i++)
+            for (int i = 1; i <= mTotalTubes; i++)
             {               
                 // Each tube gets its own clone so that the per-tube refrigerant set next does not
                 // leak into the shared template or into other tubes.
@@ -151,18 +151,18 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 Tubes[i].Index = i;
                 // Nicked this call out of HXTFSolver.CreateHX to isolate the types of
                 // tube segments from a HXSolver-parent/TFSolver-child perspective.
-                Tubes[i].Initialize(ThermoData.TubeFinGeometryData.NSegments, SegmentType);
+                Tubes[i].Initialize(mHXData.TubeFinGeometryData.NSegments, SegmentType);
 
                 // Cast to the IHXTFTube data interface for the input data
                 // in setin tube inputs.
                 currentTube.SetTFTubeInputs(tubeSegData);
                 currentTube.TraceDetails = TraceDetails;
-                currentTube.TubeType = ThermoData.TubeConnections.GetTubeType(i);
+                currentTube.TubeType = mHXData.TubeConnections.GetTubeType(i);
                 // TwoWayC tubes are marked inactive and one-way; their Energy call only copies air
                 // inlet to outlet and carries no refrigerant.
-                if (currentTube.TubeType == HXTubeEndHeaderType.TwoWayC)
+                if (currentTube.TubeType == HXTubeEndHeaderType.PluggedUnused)
                 {
-                    currentTube.Direction = HXTubeDirection.OneWay;
+                    currentTube.Direction = HXTubeDirection.InScreen;
                     currentTube.IsActive = false;
                 }
             }
@@ -192,7 +192,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             CreateHX();
 
             // Check for valid JTA
-            if (!ValidateJTA() && !(ThermoData.SolverParameters.RunDimensionsOnly && ThermoData.SolverParameters.BypassJTAValidation))
+            if (!ValidateJTA() && !(mHXData.SolverParameters.RunDimensionsOnly && mHXData.SolverParameters.BypassJTAValidation))
             {
                 returnValue.SetError(-99, "Invalid JTA");
                 return returnValue;
@@ -234,7 +234,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             }
 
             HXCoilResults results = new HXCoilResults();
-            if (ThermoData == null)
+            if (mHXData == null)
             {
                 results.SetError(-999, Properties.Resources.ERRMSG_HXDATA_NULL);
                 return results;
@@ -251,15 +251,15 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
             // Held in a local copy because SolveHeatExchanger may raise the limit during
             // iteration; the raised value is used for the convergence check later.
-            int localMaxIterations = NMaxIter;
+            int localMaxIterations = mMaxIter;
 
             try
             {
                 paramValue[0] = 0;
                 paramValue[1] = 0;
-                if (mCBInform != null)
+                if (updateHandle != null)
                 {
-                    mCBInform(paramName, paramValue, null);
+                    updateHandle(paramName, paramValue, null);
                 }
 
                 HXCoilResultsOverall intermediateResults = RunIntermediate();
@@ -272,47 +272,47 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                 // To be able to use the Dimensional calculations only, temporarily
                 // turn off the flag that results in bypass
-                if (ThermoData.SolverParameters.RunDimensionsOnly)
+                if (mHXData.SolverParameters.RunDimensionsOnly)
                 {
                     // The dimensions-only flag is cleared on the shared solver parameters before
                     // returning, so a later Run on the same data performs a full solve.
-                    ThermoData.SolverParameters.RunDimensionsOnly = false;
+                    mHXData.SolverParameters.RunDimensionsOnly = false;
                     PopulateOverallResults(results);
                     return results;
                 }
 
                 // do not use the user provided value if not between 0.0001 and 0.01
-                if (ThermoData.SolverParameters.SuccessiveAirTolerance > 0.0001
+                if (mHXData.SolverParameters.SuccessiveAirTolerance > 0.0001
                     &&
-                    ThermoData.SolverParameters.SuccessiveAirTolerance < 0.01)
+                    mHXData.SolverParameters.SuccessiveAirTolerance < 0.01)
                 {
-                    mSuccessiveTolerance = ThermoData.SolverParameters.SuccessiveAirTolerance;
+                    mSuccessiveAirTolerance = mHXData.SolverParameters.SuccessiveAirTolerance;
                 }
                 else
                 {
-                    mSuccessiveTolerance = .0001;   
+                    mSuccessiveAirTolerance = .0001;   
                 }
 
                 int iter = 0;
 
                 SolveHeatExchanger(ref iter, ref deltaTAir, ref paramValue, paramName, ref localMaxIterations);
 
-                if (mSecondary == Refrigerant.MoistAir)
+                if (mShellFluid == Refrigerant.MoistAir)
                 {                    
                     // A second pass is made only for moist air when at least one wet-air
                     // correlation is not user supplied, since the air-side coefficients depend on
                     // where condensate formed.
-                    if ((ThermoData.DPData.AWetCorrelationType != HX.HXCorrelationTypes.UserSupplied) || (ThermoData.HTCData.AWetCorrelationType != HX.HXCorrelationTypes.UserSupplied))
+                    if ((mHXData.DPData.AWetCorrelationType != HX.HXCorrelationTypes.UserSupplied) || (mHXData.HTCData.AWetCorrelationType != HX.HXCorrelationTypes.UserSupplied))
                     {
                         CalculateAirHTCDP();                       
 
-                        if (ThermoData.HTCData.AWetCorrelationType != HX.HXCorrelationTypes.UserSupplied)
+                        if (mHXData.HTCData.AWetCorrelationType != HX.HXCorrelationTypes.UserSupplied)
                         {
 
                             // set the no condensate regions of the coil to dry values, and prepare for a second iteration
-                            for (int tubeI = 1; tubeI <= this.ThermoData.TotalTubes; tubeI++)
+                            for (int tubeI = 1; tubeI <= this.mHXData.TotalTubes; tubeI++)
                             {
-                                for (int segI = 1; segI <= this.ThermoData.NSegments; segI++)
+                                for (int segI = 1; segI <= this.mHXData.NSegments; segI++)
                                 {
                                     // Segments with condensate take the wet heat transfer
                                     // coefficient before the air side is reinitialized and the
@@ -333,7 +333,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                             paramValue[1] = 0.0;
                             // The counter, residual and limit are reset so the second pass reports
                             // and checks its own iterations, not a total of both passes.
-                            localMaxIterations = NMaxIter;
+                            localMaxIterations = mMaxIter;
 
                             SolveHeatExchanger(ref iter, ref deltaTAir, ref paramValue, paramName, ref localMaxIterations);
                         }
@@ -352,7 +352,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                             TraceDetails.TraceWarning, "HXFTFSolver.Run : Fractional Step iteration did not converge within " + localMaxIterations.ToString() + " iterations.");
                     }
 
-                    if (ThermoData.SolverParameters.ErrorOnOuterIterationLimit)
+                    if (mHXData.SolverParameters.ErrorOnOuterIterationLimit)
                     {
                         results.SetError(-999, "HXFTFSolver fraction step iteration did not converge with " + localMaxIterations.ToString() + " iterations.");
                         return results;
@@ -374,7 +374,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                 // When the second law check runs and passes, the error state is left as set by
                 // PopulateResults; code 1 marks a completed solve whose check failed.
-                if (ThermoData.SolverParameters.RunSecondLawCheck)
+                if (mHXData.SolverParameters.RunSecondLawCheck)
                 {
                     string errMessage = "";
                     if (!IsSecondLawObeyed(ref errMessage))
@@ -440,7 +440,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 }
 
                 // Check if the user wants to break from the iterations.
-                if (mCBClientExec != null && mCBClientExec())
+                if (cancelHandle != null && cancelHandle())
                 {
                     // User cancellation is raised as ApplicationException so Run reports it as
                     // -7001 rather than propagating it.
@@ -450,7 +450,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 SuccessiveRefrigerantSide();
 
                 // Check if the user wants to break from the iterations.
-                if (mCBClientExec != null && mCBClientExec())
+                if (cancelHandle != null && cancelHandle())
                 {
                     throw new ApplicationException("Execution terminated by the user.");
                 }
@@ -465,9 +465,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 paramValue[0] = iterDC;
                 paramValue[1] = deltaTAir;
 
-                if (mCBInform != null)
+                if (updateHandle != null)
                 {
-                    mCBInform(paramName, paramValue, null);
+                    updateHandle(paramName, paramValue, null);
                 }
                 if (TraceDetails != null)
                 {
@@ -478,11 +478,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 // iterations remain. Example: NColumns 4, limit 30, iteration 26 gives 30 < 40, so
                 // the limit becomes 80; a later raise leaves it above NMaxIter, so it grows at
                 // most once per pass.
-                if ((localMaxIterations <= NMaxIter) && (localMaxIterations - iterDC < 5))
+                if ((localMaxIterations <= mMaxIter) && (localMaxIterations - iterDC < 5))
                 {
-                    if (localMaxIterations < 10 * ThermoData.NColumns)
+                    if (localMaxIterations < 10 * mHXData.NColumns)
                     {
-                        localMaxIterations = 20 * ThermoData.NColumns;
+                        localMaxIterations = 20 * mHXData.NColumns;
                     }
                     else
                     {
@@ -492,7 +492,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                 // The loop stops on a residual within tolerance or once the counter passes the
                 // limit, so it can run one iteration beyond localMaxIterations.
-                if (Math.Abs(deltaTAir) > mSuccessiveTolerance && iterDC <= localMaxIterations)
+                if (Math.Abs(deltaTAir) > mSuccessiveAirTolerance && iterDC <= localMaxIterations)
                     continue;
                 else
                     break;
@@ -541,8 +541,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
             // the boundary conditions rather than a junction.
             for (; i < NInletStreams; i++)
             {
-                Tubes[mReturnBendList[i].TubeNumber].Energy();
-                isTubeVisited[mReturnBendList[i].TubeNumber] = true;
+                Tubes[mInletStreams[i].TubeNumber].Energy();
+                isTubeVisited[mInletStreams[i].TubeNumber] = true;
             }
 
             // Initialize TubeVisits
@@ -550,16 +550,17 @@ namespace MELTEREN.IXSATOR.HXSolvers
             {
                 // TwoWayC tubes are energized but not marked visited; no junction waits on them as
                 // an inflow in the shown data.
-                if (mTubeList[i].TubeType == HXTubeEndHeaderType.TwoWayC)
+                if (mTubes[i].TubeType == HXTubeEndHeaderType.PluggedUnused)
                 {
                     Tubes[i].Energy();
                 }
             }
 
+            bool allJuncVisited;
             do
             {
                 // Check if the user wants to break from the iterations.
-                if (mCBClientExec != null && mCBClientExec())
+                if (cancelHandle != null && cancelHandle())
                 {
                     throw new ApplicationException("Execution terminated by the user.");
                 }
@@ -574,7 +575,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         for (i = 1; i <= NTubes; i++)
                         {
                             //-1 entries are considered as tube number in Vtube
-                            if (mJuncPathData[j, i] == -1 && !isTubeVisited[i])
+                            if (mJTA[j, i] == -1 && !isTubeVisited[i])
                             {
                                 adJuncVisited[j] = false;
                                 break;
@@ -593,7 +594,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                             for (i = 1; i <= NTubes; i++)
                             {
-                                if (mJuncPathData[j, i] == -1)
+                                if (mJTA[j, i] == -1)
                                 {
                                     // Enthalpy and temperature are mass-weighted, pressure is a
                                     // plain average over inflow tubes. Example: inflows of 0.02
@@ -604,7 +605,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                                     dSumTOut += Tubes[i].MassflowRate * Tubes[i].TOut;
                                     dSumPIn++;
                                 }
-                                if (mJuncPathData[j, i] == 1)
+                                if (mJTA[j, i] == 1)
                                 {
                                     dSumM += 1;
                                 }
@@ -630,7 +631,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                             for (i = 1; i <= NTubes; i++)
                             {
-                                if (mJuncPathData[j, i] == 1)
+                                if (mJTA[j, i] == 1)
                                 {
                                     Tubes[i].PIn = sJuncPOut[j];
                                     Tubes[i].hIn = sJuncHOut[j];
@@ -652,7 +653,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                 // Check if all junctions are visited
 
-                bool allJuncVisited = true;
+                allJuncVisited = true;
                 j = 1;
                 for (; j <= NJunctions; j++)
                 {

@@ -1,7 +1,6 @@
 using System;
 using MELTEREN.IXSATOR.Correlations;
 using MELTEREN.Fluids;
-using MELTEREN.HX.DataLibrary;
 using MELTEREN.HX;
 
 namespace MELTEREN.IXSATOR.HXSolvers
@@ -88,7 +87,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
             // Return-bend tubes carry no refrigerant: air passes through unchanged and load and
             // mass flow are zeroed.
-            if (TubeType == HXTubeEndHeaderType.TwoWayC)
+            if (TubeType == HXTubeEndHeaderType.PluggedUnused)
             {
                 // This in the return bend
                 for (i = 1; i <= NSegs; i++)

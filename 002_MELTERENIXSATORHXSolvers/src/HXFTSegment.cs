@@ -128,7 +128,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 mFinRatio = mSegmentData.FinRatio;
 
                 // WARNING - AIR ALREADY SET ON SEGMENTS - DANGER TO USE THIS 
-                mRefrigerantProperties = mSegmentData.RefrigerantProperties;
+                mBriterioProps = mSegmentData.RefrigerantProperties;
                 mRefrigerant = mSegmentData.Refrigerant;
                 mAirProperties = mSegmentData.AirProperties;
                 mCorrelations = mSegmentData.Correlations;
@@ -195,13 +195,13 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     voidInp.TubeID = SegmentData.TubePortHydraulicDiameter;
                     voidInp.MassFlowRate = Math.Abs(MassflowRate);
                     voidInp.Quality = qIn;
-                    mRefrigerantProperties.TransfP(PIn, ref p, ref rho, ref muf, ref sigma, mRefrigerant);
+                    mBriterioProps.TransfP(PIn, ref p, ref rho, ref muf, ref sigma, mRefrigerant);
                     voidInp.LiquidDensity = rho;
                     voidInp.LiquidViscosity = muf;
-                    mRefrigerantProperties.TransgP(PIn, ref xout, ref rho, ref mug, ref sigma, mRefrigerant);
+                    mBriterioProps.TransgP(PIn, ref xout, ref rho, ref mug, ref sigma, mRefrigerant);
                     voidInp.VaporDensity = rho;
                     voidInp.VaporViscosity = mug;
-                    voidInp.SurfaceTension = mRefrigerantProperties.SigmaTrho(TIn, voidInp.LiquidDensity, mRefrigerant);
+                    voidInp.SurfaceTension = mBriterioProps.SigmaTrho(TIn, voidInp.LiquidDensity, mRefrigerant);
                     // The charge splits by void fraction alpha: liquid mass (1-alpha)*rhof*V plus
                     // vapor mass alpha*rhog*V. Example: alpha=0.8, rhof=1200, rhog=30, V=1e-6
                     // gives 0.00024 + 0.000024 = 2.64e-4 kg.
@@ -231,11 +231,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     {
                         voidInp.Quality = HeatLoadMin;
                     }
-                    voidInp.LiquidDensity = mRefrigerantProperties.rhofP(mPRef1, mRefrigerant);
-                    voidInp.VaporDensity = mRefrigerantProperties.rhogP(mPRef1, mRefrigerant);
-                    voidInp.LiquidViscosity = mRefrigerantProperties.mufP(mPRef1, mRefrigerant);
-                    voidInp.VaporViscosity = mRefrigerantProperties.mugP(mPRef1, mRefrigerant);
-                    voidInp.SurfaceTension = mRefrigerantProperties.SigmaTrho(mTRef1, voidInp.LiquidDensity, mRefrigerant);
+                    voidInp.LiquidDensity = mBriterioProps.rhofP(mPRef1, mRefrigerant);
+                    voidInp.VaporDensity = mBriterioProps.rhogP(mPRef1, mRefrigerant);
+                    voidInp.LiquidViscosity = mBriterioProps.mufP(mPRef1, mRefrigerant);
+                    voidInp.VaporViscosity = mBriterioProps.mugP(mPRef1, mRefrigerant);
+                    voidInp.SurfaceTension = mBriterioProps.SigmaTrho(mTRef1, voidInp.LiquidDensity, mRefrigerant);
                     xvoid = mCorrelations.GetVoidFraction(voidInp);
                     v = (1 - xvoid) * voidInp.LiquidDensity * mLength2 * mCrossA;
                     v_g = xvoid * voidInp.VaporDensity * mLength2 * mCrossA;
@@ -245,7 +245,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     // leaving the two-phase dome again.
                     if (mLength3 > 0)
                     {
-                        v_vap = mRefrigerantProperties.rhoPh(mPRef2, mhRef2, mRefrigerant);
+                        v_vap = mBriterioProps.rhoPh(mPRef2, mhRef2, mRefrigerant);
                         charge += v_vap * mLength3 * mCrossA;
                     }
                 }
@@ -254,19 +254,19 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     // Subdivided segment with a two-phase inlet: region 1 is two-phase at inlet
                     // quality and region 2 is single phase at state 1.
                     voidInp.Quality = qIn;
-                    mRefrigerantProperties.TransfP(PIn, ref p, ref rhof, ref muf, ref sigma, mRefrigerant);
+                    mBriterioProps.TransfP(PIn, ref p, ref rhof, ref muf, ref sigma, mRefrigerant);
                     voidInp.LiquidDensity = rhof;
                     voidInp.LiquidViscosity = muf;
-                    mRefrigerantProperties.TransgP(PIn, ref xout, ref rhog, ref mug, ref sigma, mRefrigerant);
+                    mBriterioProps.TransgP(PIn, ref xout, ref rhog, ref mug, ref sigma, mRefrigerant);
                     voidInp.VaporDensity = rhog;
                     voidInp.VaporViscosity = mug;
-                    voidInp.SurfaceTension = mRefrigerantProperties.SigmaTrho(TIn, voidInp.LiquidDensity, mRefrigerant);
+                    voidInp.SurfaceTension = mBriterioProps.SigmaTrho(TIn, voidInp.LiquidDensity, mRefrigerant);
                     xvoid = mCorrelations.GetVoidFraction(voidInp);
                     v = (1 - xvoid) * voidInp.LiquidDensity * mLength1 * mCrossA;
                     v_g = xvoid * voidInp.VaporDensity * mLength1 * mCrossA;
                     charge = v + v_g;
                     // pPa holds a density here, not a pressure.
-                    pPa = mRefrigerantProperties.rhoPh(mPRef1, mhRef1, mRefrigerant);
+                    pPa = mBriterioProps.rhoPh(mPRef1, mhRef1, mRefrigerant);
                     charge = charge + pPa * mLength2 * mCrossA;
                 }
             }
@@ -526,7 +526,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 }
                 else // Not Air
                 {
-                    TBulk = mRefrigerantProperties.TPh(POut, hout_inres, mRefrigerant);
+                    TBulk = mBriterioProps.TPh(POut, hout_inres, mRefrigerant);
                 }
 
                 //*********** calcuttion for Twres_err **************
@@ -571,7 +571,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             // Oldcode : It is air for which subdivided segment model is not required
             if(mRefrigerant != (Refrigerant.DryAir) && PIn < mPCrit)
             {
-                qOut = mRefrigerantProperties.xPh(POut, hOut, mRefrigerant);
+                qOut = mBriterioProps.xPh(POut, hOut, mRefrigerant);
                 // Inlet is single phase and the outlet quality crossed into the dome. The 0.99 and
                 // 0.01 limits keep tiny excursions from triggering a split.
                 if ((qIn >= 1 && qOut < 0.99) || (qIn <= 0 && qOut > HeatLoadMin)) // Value used in original code
@@ -606,10 +606,10 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     // Liquid cp is taken 9.99 K below the saturation temperature, so the property
                     // call stays on the liquid side.
                     pr1min = mTRef1 - 9.99;
-                    mRefHTCInputs.LiquidSpecificHeat = mRefrigerantProperties.CpPT(mPRef1, pr1min, mRefrigerant);
+                    mRefHTCInputs.LiquidSpecificHeat = mBriterioProps.CpPT(mPRef1, pr1min, mRefrigerant);
 
                     mRefHTCInputs.SpecificHeat = mRefHTCInputs.LiquidSpecificHeat;
-                    mRefrigerantProperties.TransfP(mPRef1, ref qTmp, ref rhoTmp, ref muTmp, ref kTmp, mRefrigerant);
+                    mBriterioProps.TransfP(mPRef1, ref qTmp, ref rhoTmp, ref muTmp, ref kTmp, mRefrigerant);
                     mRefHTCInputs.LiquidConductivity = (kTmp);
                     mRefHTCInputs.LiquidDensity = (rhoTmp);
                     mRefHTCInputs.LiquidViscosity = (muTmp);
@@ -619,7 +619,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     // The factor 1.5 on Dittus-Boelter is applied only for this first estimate of
                     // the two-phase heat load.
                     mU_ph = 1.5 * RLHTCCorrelations.DittusBoelter(mRefHTCInputs);
-                    double UAqout = GetOverallHTC(mU_ph, mMaterialThermalR, mContactR, mFoulingR, mHa, mFinEfficiency, mFinRatio);
+                    double UAqout = GetOverallHTC(mU_ph, mMaterialThermalR, mContactR, mFoulingR, mAHTC, mFinEfficiency, mFinRatio);
                     h2 = MassflowRateAir * mCpAir / (UAqout * mSegmentAi);
                     // Closed-form trapezoidal solution with the refrigerant held at mTRef1, from
                     // h2 = m*cp/(U*A). Example: h2=2, TAirIn=300, mTRef1=280 gives
@@ -628,11 +628,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     HeatLoad = MassflowRateAir * mCpAir * (TAirIn - tOut);
 
                     mRefHTCInputs.Quality = 0.99;
-                    mRefrigerantProperties.TransgP(mPRef1, ref qTmp, ref rhoTmp, ref muTmp, ref kTmp, mRefrigerant);
+                    mBriterioProps.TransgP(mPRef1, ref qTmp, ref rhoTmp, ref muTmp, ref kTmp, mRefrigerant);
                     mRefHTCInputs.VaporDensity = (rhoTmp);
                     mRefHTCInputs.VaporViscosity = (muTmp);
-                    mRefHTCInputs.SurfaceTension = mRefrigerantProperties.SigmaTrho(TIn, mRefHTCInputs.LiquidDensity, mRefrigerant);
-                    mRefHTCInputs.LatentHeat = mRefrigerantProperties.hPx(mPRef1, 1, mRefrigerant) - mRefrigerantProperties.hPx(mPRef1, 0, mRefrigerant);
+                    mRefHTCInputs.SurfaceTension = mBriterioProps.SigmaTrho(TIn, mRefHTCInputs.LiquidDensity, mRefrigerant);
+                    mRefHTCInputs.LatentHeat = mBriterioProps.hPx(mPRef1, 1, mRefrigerant) - mBriterioProps.hPx(mPRef1, 0, mRefrigerant);
                     inputNTU[0] = (Length - mLength1) / Length;
                     inputNTU[1] = TAirIn;
                     inputNTU[2] = mTRef1;
@@ -651,7 +651,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     // outlet temperatures.
                     TAirOut = q12outdmat * mLength1 / Length + pr1min * mLength2 / Length;
                     HeatLoad = q11outdmat + q13outdmat;
-                    h1 = mRefrigerantProperties.hPx(POut, 0, mRefrigerant); h2 = mRefrigerantProperties.hPx(POut, 1, mRefrigerant);
+                    h1 = mBriterioProps.hPx(POut, 0, mRefrigerant); h2 = mBriterioProps.hPx(POut, 1, mRefrigerant);
                     // The outlet after the two-phase region is checked against the saturation
                     // enthalpies at the new POut. If it lies outside them, a third, single-phase
                     // region exists.
@@ -671,7 +671,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         pr1min = goldpass[1];
                         mhRef2 = goldpass[3];
                         mPRef2 = goldnew[1];
-                        mTRef2 = mRefrigerantProperties.TPh(mPRef2, mhRef2, mRefrigerant);
+                        mTRef2 = mBriterioProps.TPh(mPRef2, mhRef2, mRefrigerant);
                         mLength3 = Length - mLength1 - mLength2;
                         inputNTU[0] = mLength3 / Length;
                         inputNTU[1] = TAirIn;
@@ -681,8 +681,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         if (gmsatid == 1)
                         {
                             // We need to know the conductivity, etc. at a slightly higher temperature to calculate things
-                            mRefrigerantProperties.TransPT(mPRef1, mTRef1 - 1.99, ref rhoTmp, ref muTmp, ref kTmp, mRefrigerant);
-                            double cpr = mRefrigerantProperties.CpPT(mPRef1, mTRef1 - 1.99, mRefrigerant);
+                            mBriterioProps.TransPT(mPRef1, mTRef1 - 1.99, ref rhoTmp, ref muTmp, ref kTmp, mRefrigerant);
+                            double cpr = mBriterioProps.CpPT(mPRef1, mTRef1 - 1.99, mRefrigerant);
                             mCpRef = cpr;
 
                             mRefHTCInputs.ThermalConductivity = ( kTmp);
@@ -693,8 +693,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         }
                         else
                         {
-                            mRefrigerantProperties.TransPT(mPRef2, mTRef2 + 1.99, ref rhoTmp, ref muTmp, ref kTmp, mRefrigerant);
-                                double cpr = mRefrigerantProperties.CpPT(mPRef2, mTRef2 + 1.99, mRefrigerant);
+                            mBriterioProps.TransPT(mPRef2, mTRef2 + 1.99, ref rhoTmp, ref muTmp, ref kTmp, mRefrigerant);
+                                double cpr = mBriterioProps.CpPT(mPRef2, mTRef2 + 1.99, mRefrigerant);
                                 mCpRef = cpr;
                                 mRefHTCInputs.ThermalConductivity = ( kTmp);
                                 mRefHTCInputs.Viscosity = ( muTmp);
@@ -769,8 +769,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
             if (mRefrigerant != Refrigerant.DryAir && PIn < mPCrit )
             {
-                hmin = mRefrigerantProperties.hPx(POut, 0, mRefrigerant);
-                hmax = mRefrigerantProperties.hPx(POut, 1, mRefrigerant);
+                hmin = mBriterioProps.hPx(POut, 0, mRefrigerant);
+                hmax = mBriterioProps.hPx(POut, 1, mRefrigerant);
                 // Inlet is two-phase and the outlet has left the dome. gmsatid 1 means subcooled
                 // liquid and 2 means superheated vapor.
                 if (hOut < hmin) { gmsatid = 1; }
@@ -788,7 +788,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     pr1min = goldpass[1];
                     mhRef1 = goldpass[3];
                     mPRef1 = goldnew[1];
-                    mTRef1 = mRefrigerantProperties.TPh(mPRef1, mhRef1, mRefrigerant);
+                    mTRef1 = mBriterioProps.TPh(mPRef1, mhRef1, mRefrigerant);
                     inputNTU[0] = (Length - mLength1) / Length;
                     inputNTU[1] = TAirIn;
                     inputNTU[2] = mTRef1;
@@ -797,8 +797,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     if (gmsatid == 1)
                     {
 						// We need to know the conductivity, etc. at a slightly higher temperature to calculate things
-	                    mRefrigerantProperties.TransPT(mPRef1, mTRef1 - 1.99, ref hmin, ref hmax, ref CpOut, mRefrigerant);
-	                    double tCpOut = mRefrigerantProperties.CpPT(mPRef1, mTRef1, mRefrigerant);
+	                    mBriterioProps.TransPT(mPRef1, mTRef1 - 1.99, ref hmin, ref hmax, ref CpOut, mRefrigerant);
+	                    double tCpOut = mBriterioProps.CpPT(mPRef1, mTRef1, mRefrigerant);
 	                    mCpRef = tCpOut;
                         mRefHTCInputs.ThermalConductivity = CpOut;
                         mRefHTCInputs.Viscosity =  hmax;
@@ -808,8 +808,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     }
                     else
                     {
-                        mRefrigerantProperties.TransPT(mPRef1, mTRef1 + 1.99, ref hmin, ref hmax, ref CpOut, mRefrigerant);
-	                     double tCpOut = mRefrigerantProperties.CpPT(mPRef1, mTRef1 + 1.99, mRefrigerant);
+                        mBriterioProps.TransPT(mPRef1, mTRef1 + 1.99, ref hmin, ref hmax, ref CpOut, mRefrigerant);
+	                     double tCpOut = mBriterioProps.CpPT(mPRef1, mTRef1 + 1.99, mRefrigerant);
 	                     mCpRef = tCpOut;
 	                     mRefHTCInputs.ThermalConductivity = CpOut;
                         mRefHTCInputs.Viscosity =  hmax;
@@ -908,8 +908,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
             else if (inGold[0] == 3) { p_tmansout = mCorrelations.GetRVDP(tempHTCInputs); }
 
             tmanout_pr = inGold[1] - p_tmansout;
-            if (inGold[2] == 1) { hout_pr = mRefrigerantProperties.hPx(tmanout_pr, 0, mRefrigerant); }
-            else if (inGold[2] == 2) { hout_pr = mRefrigerantProperties.hPx(tmanout_pr, 1, mRefrigerant); }
+            if (inGold[2] == 1) { hout_pr = mBriterioProps.hPx(tmanout_pr, 0, mRefrigerant); }
+            else if (inGold[2] == 2) { hout_pr = mBriterioProps.hPx(tmanout_pr, 1, mRefrigerant); }
             // The residual is the distance in J/kg between the computed outlet enthalpy and the
             // saturation enthalpy at the pressure after the trial length's drop.
             hmin = Math.Abs(outNTU[3] - hout_pr);
@@ -923,8 +923,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
             else if (inGold[0] == 2){p_tmansout = mCorrelations.GetRTPDP(tempHTCInputs);}
             else if (inGold[0] == 3){p_tmansout = mCorrelations.GetRVDP(tempHTCInputs);}
             tmanout_pr = inGold[1] - p_tmansout;
-            if (inGold[2] == 1){hout_pr = mRefrigerantProperties.hPx(tmanout_pr, 0, mRefrigerant);}
-            else if (inGold[2] == 2) { hout_pr = mRefrigerantProperties.hPx(tmanout_pr, 1, mRefrigerant); }
+            if (inGold[2] == 1){hout_pr = mBriterioProps.hPx(tmanout_pr, 0, mRefrigerant);}
+            else if (inGold[2] == 2) { hout_pr = mBriterioProps.hPx(tmanout_pr, 1, mRefrigerant); }
 
 
 
@@ -950,8 +950,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     else if (inGold[0] == 2){p_tmansout = mCorrelations.GetRTPDP(tempHTCInputs);}
                     else if (inGold[0] == 3){p_tmansout = mCorrelations.GetRVDP(tempHTCInputs);}
                     tmanout_pr = inGold[1] - p_tmansout;
-                    if (inGold[2] == 1){hout_pr = mRefrigerantProperties.hPx(tmanout_pr, 0, mRefrigerant);}
-                    else if (inGold[2] == 2) { hout_pr = mRefrigerantProperties.hPx(tmanout_pr, 1, mRefrigerant); }
+                    if (inGold[2] == 1){hout_pr = mBriterioProps.hPx(tmanout_pr, 0, mRefrigerant);}
+                    else if (inGold[2] == 2) { hout_pr = mBriterioProps.hPx(tmanout_pr, 1, mRefrigerant); }
 
 
                     hmax = Math.Abs(outNTU[3] - hout_pr);
@@ -972,8 +972,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     else if (inGold[0] == 2){p_tmansout = mCorrelations.GetRTPDP(tempHTCInputs);}
                     else if (inGold[0] == 3){p_tmansout = mCorrelations.GetRVDP(tempHTCInputs);}
                     tmanout_pr = inGold[1] - p_tmansout;
-                    if (inGold[2] == 1){hout_pr = mRefrigerantProperties.hPx(tmanout_pr, 0, mRefrigerant);}
-                    else if (inGold[2] == 2) { hout_pr = mRefrigerantProperties.hPx(tmanout_pr, 1, mRefrigerant); }
+                    if (inGold[2] == 1){hout_pr = mBriterioProps.hPx(tmanout_pr, 0, mRefrigerant);}
+                    else if (inGold[2] == 2) { hout_pr = mBriterioProps.hPx(tmanout_pr, 1, mRefrigerant); }
 
                     hmin = Math.Abs(outNTU[3] - hout_pr);
                 }
@@ -1029,8 +1029,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
             {
                 double temp = 0;
                 double cp = 0;
-                mRefrigerantProperties.PhFlash(rPin, rh, ref temp, ref rho, ref quality, ref cp, ref xInit, ref xEnd, mRefrigerant);
-                viscosity = mRefrigerantProperties.muTrho(temp, rho, mRefrigerant);
+                mBriterioProps.PhFlash(rPin, rh, ref temp, ref rho, ref quality, ref cp, ref xInit, ref xEnd, mRefrigerant);
+                viscosity = mBriterioProps.muTrho(temp, rho, mRefrigerant);
             }
 
             // Inverts dp = 0.1575*N*L*rho^0.75*mu^0.25*D^-1.25*u^1.75 for the velocity u. The
@@ -1084,7 +1084,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 if (BRITERIOProps.IsGlycol(mRefrigerant) || BRITERIOProps.IsUserRefrigerant(mRefrigerant)) { qOut = -1; }
                 else
                 {
-                    mRefrigerantProperties.PhFlash(POut, hOut, ref _TOut, ref _rhoOut, ref _qout, ref _cpOut, ref _muOut, ref _condOut, mRefrigerant);
+                    mBriterioProps.PhFlash(POut, hOut, ref _TOut, ref _rhoOut, ref _qout, ref _cpOut, ref _muOut, ref _condOut, mRefrigerant);
                     qOut = _qout;
                     TOut = _TOut;
                     DensityOut = _rhoOut;
@@ -1194,7 +1194,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                 if (mRefrigerant != Refrigerant.DryAir)
                 {
-                    mRefrigerantProperties.PhFlash(POut, hOut, ref _h, ref _rhoOut, ref _qout, ref _cpOut, ref _muOut, ref _condOut, mRefrigerant);
+                    mBriterioProps.PhFlash(POut, hOut, ref _h, ref _rhoOut, ref _qout, ref _cpOut, ref _muOut, ref _condOut, mRefrigerant);
                     TOut = _h;
                     qOut = _qout;
                     DensityOut = _rhoOut;
@@ -1211,11 +1211,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 // vaporisation.
                 if (wallTemp < 273.15)
                 {
-                    tLatentHeat = mRefrigerantProperties.hfgWaterSubZero(wallTemp);
+                    tLatentHeat = mBriterioProps.hfgWaterSubZero(wallTemp);
                 }
                 else
                 {
-                    tLatentHeat = mRefrigerantProperties.hTx(wallTemp, 1, MELTEREN.Fluids.Refrigerant.Water) - mRefrigerantProperties.hTx(wallTemp, 0, MELTEREN.Fluids.Refrigerant.Water);
+                    tLatentHeat = mBriterioProps.hTx(wallTemp, 1, MELTEREN.Fluids.Refrigerant.Water) - mBriterioProps.hTx(wallTemp, 0, MELTEREN.Fluids.Refrigerant.Water);
                 }
 
                 LatentHeatLoad = Condensate * tLatentHeat;

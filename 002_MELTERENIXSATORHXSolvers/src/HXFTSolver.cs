@@ -1,9 +1,7 @@
 using System;
 
 using MELTEREN.IXSATOR.Common;
-using MELTEREN.IXSATOR.Correlations.Common;
 
-using MELTEREN.Util;
 using MELTEREN.Fluids;
 
 namespace MELTEREN.IXSATOR.HXSolvers
@@ -76,7 +74,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             this.mFTGeometryData = (HXFlatTubeGeometryData)((HXTubeFinGeometryData)hxData.FlatTubeGeometryData).Clone();
             // The tube count is rows times columns; for example, 4 rows and 3 columns give 12
             // tubes.
-            this.mNTubes = ((HXTubeFinGeometryData)this.mFTGeometryData).NRows * ((HXTubeFinGeometryData)this.mFTGeometryData).NColumns;
+            this.mTotalTubes = ((HXTubeFinGeometryData)this.mFTGeometryData).NRows * ((HXTubeFinGeometryData)this.mFTGeometryData).NColumns;
             this.mTubeVerticalSpacing = ((HXTubeFinGeometryData)this.mFTGeometryData).TubeVerticalSpacing;
             this.mTubeHorizontalSpacing = ((HXTubeFinGeometryData)this.mFTGeometryData).TubeHorizontalSpacing;
             this.mJTA = hxData.JTA;
@@ -144,12 +142,12 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         TubeXj = (Colj - 1) * mTubeHorizontalSpacing;
                         switch (((HXTubeFinGeometryData)mFTGeometryData).Configuration)
                         {
-                            case (int)MELTEREN.IXSATOR.Correlations.Common.TubeConfiguration.Inline:
+                            case (int)TubeConfiguration.Inline:
                                 // Y is measured down from the top row, so row NRows is at 0; for
                                 // example, with NRows = 4 and spacing 0.02, row 1 sits at 0.06.
                                 TubeYj = ((double)(this.NRows) - (double)Rowj) * this.mTubeVerticalSpacing;
                                 break;
-                            case (int)MELTEREN.IXSATOR.Correlations.Common.TubeConfiguration.Horizontal_EvenColumn:
+                            case (int)TubeConfiguration.StaggeredConvergent:
                                 // In this layout, even columns are shifted half a vertical pitch
                                 // down relative to odd columns.
                                 if (Tubes[tij].Col % 2 == 0)//for even columns
@@ -161,7 +159,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                                     TubeYj = ((double)(this.NRows) - (double)Rowj) * this.mTubeVerticalSpacing;
                                 }
                                 break;
-                            case (int)MELTEREN.IXSATOR.Correlations.Common.TubeConfiguration.Horizontal_OddColumn:
+                            case (int)TubeConfiguration.StaggeredDivergent:
                                 // In this layout, even columns are shifted half a vertical pitch
                                 // up instead.
                                 if (Tubes[tij].Col % 2 == 0)//for even columns
@@ -182,10 +180,10 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         TubeXk = (Colk - 1) * mTubeHorizontalSpacing;
                         switch (((HXTubeFinGeometryData)mFTGeometryData).Configuration)
                         {
-                            case (int)MELTEREN.IXSATOR.Correlations.Common.TubeConfiguration.Inline:
+                            case (int)TubeConfiguration.Inline:
                                 TubeYk = ((double)(this.NRows) - (double)Rowk) * this.mTubeVerticalSpacing;
                                 break;
-                            case (int)MELTEREN.IXSATOR.Correlations.Common.TubeConfiguration.Horizontal_EvenColumn:
+                            case (int)TubeConfiguration.StaggeredConvergent:
                                 if (Tubes[tij].Col % 2 == 0)//for even columns
                                 {
                                     TubeYk = ((double)(this.NRows) - (double)Rowk - 0.5) * this.mTubeVerticalSpacing;
@@ -195,7 +193,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                                     TubeYk = ((double)(this.NRows) - (double)Rowk) * this.mTubeVerticalSpacing;
                                 }
                                 break;
-                            case (int)MELTEREN.IXSATOR.Correlations.Common.TubeConfiguration.Horizontal_OddColumn:
+                            case (int)TubeConfiguration.StaggeredDivergent:
                                 if (Tubes[tij].Col % 2 == 0)//for even columns
                                 {
                                     TubeYk = ((double)(this.NRows) - (double)Rowk + 0.5) * this.mTubeVerticalSpacing;
@@ -246,10 +244,10 @@ namespace MELTEREN.IXSATOR.HXSolvers
             TAir[1] = 101.325;
             TAir[2] = this.mRHAir[1, 1];
 
-            rho = this.mAirProperties.rho_TPRH(TAir[0], TAir[1], TAir[2], Units.UnitSystem.SI);
-            CpAir = this.mAirProperties.Cp_TPRH(TAir[0], TAir[1], TAir[2], Units.UnitSystem.SI);
-            k = this.mAirProperties.k_T(TAir[0], Units.UnitSystem.SI);
-            mu = this.mAirProperties.mu_T(TAir[0], Units.UnitSystem.SI);
+            rho = this.mDryAirProps.rho_TPRH(TAir[0], TAir[1], TAir[2], Units.UnitSystem.SI);
+            CpAir = this.mDryAirProps.Cp_TPRH(TAir[0], TAir[1], TAir[2], Units.UnitSystem.SI);
+            k = this.mDryAirProps.k_T(TAir[0], Units.UnitSystem.SI);
+            mu = this.mDryAirProps.mu_T(TAir[0], Units.UnitSystem.SI);
             
             // Setup Data Structure to get Air HTC and DP
 
@@ -283,12 +281,12 @@ namespace MELTEREN.IXSATOR.HXSolvers
             // Fin height, tube area, fin area, average velocity, free-flow area and face area come
             // from CalculateDimensions, so that method must run before this one.
             AirInputData.FinHeight = this.mFinHeight; //Added to support punched and lanced fins
-            AirInputData.TubeArea = this.mTubeArea; //Added to support punched and lanced fins
-            AirInputData.FinArea = this.mFinArea; //Added to support punched and lanced fins
+            AirInputData.TubeArea = this.mAirHTArea; //Added to support punched and lanced fins
+            AirInputData.FinArea = this.mSecondaryHTArea; //Added to support punched and lanced fins
 
-            AirInputData.AirAvgVelocity = this.mAvgAirVelocity;
+            AirInputData.AirAvgVelocity = this.mAvgAirInletV;
             AirInputData.MinimumFreeFlowArea = this.mMinFreeFlowArea;
-            AirInputData.FaceArea = this.mFaceArea;
+            AirInputData.FaceArea = this.mCoilFaceArea;
 
             // End Setup of Data Structure
 
@@ -306,7 +304,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     mDPAir[it, iseg] = this.Tubes[it].Segments[iseg].VAir;
                 }
             }
-            this.mAirDP = this.mCorrelations.GetAirDP(AirInputData, mDPAir);
+            this.mAirADP = this.mCorrelations.GetAirDP(AirInputData, mDPAir);
             this.mCorrelations.GetAirHTC(AirInputData, mDPAir, mHTCAir);
 
             // Only the first tube's first segment is checked as a sanity test for the whole HTC
@@ -329,16 +327,16 @@ namespace MELTEREN.IXSATOR.HXSolvers
             FinInputData.TubeOD = FinInputData.TubeHeight;
             FinInputData.TubeWidth = AirInputData.TubeWidth;
             FinInputData.TubeLength = ((HXTubeFinGeometryData)this.mFTGeometryData).TubeLength;
-            FinInputData.TubeArea = this.mTubeArea;
+            FinInputData.TubeArea = this.mAirHTArea;
             FinInputData.TubeVerticalSpacing = ((HXTubeFinGeometryData)this.mFTGeometryData).TubeVerticalSpacing;
             FinInputData.TubeHorizontalSpacing = ((HXTubeFinGeometryData)this.mFTGeometryData).TubeHorizontalSpacing;
             FinInputData.TubeThermalConductivity = this.mMaterialData.TubeThermalConductivity;
             FinInputData.FinSpacing = this.mFinData.FinSpacing;
             FinInputData.FinThickness = this.mFinData.FinThickness;
-            FinInputData.FinArea = this.mFinArea;
+            FinInputData.FinArea = this.mSecondaryHTArea;
             FinInputData.FinType = this.mFinData.FinType;
             FinInputData.FinThermalConductivity = this.mMaterialData.FinThermalConductivity;
-            FinInputData.Refrigerant = (int)this.mRefrigerant;
+            FinInputData.Refrigerant = (int)this.mTubeFluid;
             // The heat exchanger type code is fixed for this solver.
             FinInputData.HXType = 4;
 
@@ -402,11 +400,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 TubeCrossSectionArea = width * height;
                 // For example, a 0.1 m by 0.04 m plate with 20 tubes of 2 mm by 20 mm: 2 * NFins *
                 // (0.004 - 20 * 0.00004) = 2 * NFins * 0.0032.
-                this.mFinArea = 2.0 * (float)NFins * (this.mFinDepth * this.mFinHeight - (float)NTubes * TubeCrossSectionArea);
+                this.mSecondaryHTArea = 2.0 * (float)NFins * (this.mFinDepth * this.mFinHeight - (float)NTubes * TubeCrossSectionArea);
                 // Tube surface covered by fin roots is excluded by subtracting the total fin
                 // thickness from the tube length.
-                this.mTubeArea = 2 * (height + width) * (Length - (float)NFins * FinThickness) * (float)this.NTubes;
-                this.mFaceArea = this.mFinHeight * Length;
+                this.mAirHTArea = 2 * (height + width) * (Length - (float)NFins * FinThickness) * (float)this.NTubes;
+                this.mCoilFaceArea = this.mFinHeight * Length;
                 this.mCoilVolume = this.mFinHeight * this.mFinDepth * Length;
                 if (((HXTubeFinGeometryData)this.mFTGeometryData).Configuration == (int)TubeConfiguration.Inline)
                 {
@@ -468,13 +466,13 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                 // Fins exist only in the NTubes - 1 gaps between tubes. Each fin counts both faces
                 // of a height-by-depth plate.
-                this.mFinArea = 2.0 * this.mFinHeight * this.mFinDepth * (float)(NFins * (NTubes - 1));
-                this.mTubeArea = ((2.0 * height * Length + 2.0 * width * (Length - (float)NFins * FinThickness)) * (float)NTubes);
+                this.mSecondaryHTArea = 2.0 * this.mFinHeight * this.mFinDepth * (float)(NFins * (NTubes - 1));
+                this.mAirHTArea = ((2.0 * height * Length + 2.0 * width * (Length - (float)NFins * FinThickness)) * (float)NTubes);
                 // Face height runs from the top of the first tube to the bottom of the last: (rows
                 // - 1) pitches plus one tube height.
-                this.mFaceArea = Length * ((float)(NRows - 1) * VertTubeDist + height);
+                this.mCoilFaceArea = Length * ((float)(NRows - 1) * VertTubeDist + height);
                 double width2 = (float)(NCols - 1) * HorizTubeDist + width;
-                this.mCoilVolume = this.mFaceArea * width2;
+                this.mCoilVolume = this.mCoilFaceArea * width2;
                 area = (VertTubeDist - height) * Length - (float)NFins * this.mFinHeight * FinThickness;
                 // The flow passages are the rows - 1 gaps between tubes, so a single-row coil has
                 // zero free-flow area.
@@ -482,12 +480,12 @@ namespace MELTEREN.IXSATOR.HXSolvers
             }
             // Finned surface to total surface ratio.
 
-            this.mTotalArea = this.mTubeArea + this.mFinArea;
+            this.mTotalHTArea = this.mAirHTArea + this.mSecondaryHTArea;
 
             // The ratio divides by the inner tube perimeter times length per tube, so it compares
             // the air-side area with the refrigerant-side area.
             double areaTotal = (2.0 * (h + w) * Length);
-            pitchRatio = this.mTotalArea / ((float)NTubes * areaTotal);
+            pitchRatio = this.mTotalHTArea / ((float)NTubes * areaTotal);
 
             for (j = 1; j <= NTubes; j++)            
             {
@@ -518,16 +516,16 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 }
             }
 
-            mAvgAirVelocity = (double)SumV / (NRows * NSegs); // Avg Velocity; 
-            this.mAvgAirTemperature = SumT / (double)(NRows * NSegs);
-            this.mAvgAirRH = SumR / (double)(NRows * NSegs);
+            mAvgAirInletV = (double)SumV / (NRows * NSegs); // Avg Velocity; 
+            this.mAvgAirInletTemperature = SumT / (double)(NRows * NSegs);
+            this.mAvgAirInletRH = SumR / (double)(NRows * NSegs);
             this.mAirVolumeFlowRate = SumF; // Air Flux
             // Unlike the call above, the SIBase system is used here with pressure in Pa.
-            double rho = this.mAirProperties.rho_TPRH(this.mAvgAirTemperature, 101325.0, this.mAvgAirRH, Units.UnitSystem.SIBase);
+            double rho = this.mDryAirProps.rho_TPRH(this.mAvgAirInletTemperature, 101325.0, this.mAvgAirInletRH, Units.UnitSystem.SIBase);
             // The divisor is the standard air density used to convert actual flow to standard
             // flow.
-            this.mStandardAirFlowRate = this.mAirVolumeFlowRate * rho / (1.19409);
-            this.mAirMassFlowRate = this.mAirVolumeFlowRate * rho;
+            this.mAirStdVolumeFlowRate = this.mAirVolumeFlowRate * rho / (1.19409);
+            this.mAirInletMassFlowRate = this.mAirVolumeFlowRate * rho;
         }
         protected override bool ValidateJTA()
         {
@@ -723,13 +721,13 @@ namespace MELTEREN.IXSATOR.HXSolvers
             double eev;
 
             double EvolutionData = 0.0;
-            MELTEREN.IXSATOR.Correlations.Common.TubeConfiguration TubeConfig = (MELTEREN.IXSATOR.Correlations.Common.TubeConfiguration)((HXTubeFinGeometryData)this.mFTGeometryData).Configuration;
+            TubeConfiguration TubeConfig = (TubeConfiguration)((HXTubeFinGeometryData)this.mFTGeometryData).Configuration;
             try
             {
 
                 switch (TubeConfig)
                 {
-                    case MELTEREN.IXSATOR.Correlations.Common.TubeConfiguration.Inline:
+                    case TubeConfiguration.Inline:
                         for (j = 1; j <= this.NTubes; j++)
                         {
                             // Tubes in the first column take face air from InitializeAirSide and
@@ -764,7 +762,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                         }
                         break;
-                    case MELTEREN.IXSATOR.Correlations.Common.TubeConfiguration.Horizontal_EvenColumn:
+                    case TubeConfiguration.StaggeredConvergent:
                         for (j = 1; j <= this.NTubes; j++)
                         {
                             if (j > MaxRow)
@@ -852,7 +850,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                             }
                         }
                         break;
-                    case MELTEREN.IXSATOR.Correlations.Common.TubeConfiguration.Horizontal_OddColumn:
+                    case TubeConfiguration.StaggeredDivergent:
                         for (j = 1; j <= this.NTubes; j++)
                         {
                             if (j > MaxRow)
@@ -959,7 +957,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             double[,] HRAirIn = new double[this.NRows + 1, this.NSegs + 1];
             double[,] haIn = new double[this.NRows + 1, this.NSegs + 1];
             double TubeLength = ((HXTubeFinGeometryData)this.mFTGeometryData).TubeLength;
-            MELTEREN.IXSATOR.Correlations.Common.TubeConfiguration TubeConfig =(MELTEREN.IXSATOR.Correlations.Common.TubeConfiguration)((HXTubeFinGeometryData)this.mFTGeometryData).Configuration;
+            TubeConfiguration TubeConfig =(TubeConfiguration)((HXTubeFinGeometryData)this.mFTGeometryData).Configuration;
            
             double AirPressure = this.mHXData.AirSideData.Pressure;
             for (z = 1; z <= NTubes; z++)            
@@ -980,9 +978,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     AirT[1] = 101.325;
                     AirT[2] = (double)(this.mRHAir[z, x]);                   
 
-                    HRRow = this.mAirProperties.W_TPRH(AirT[0], AirT[1], AirT[2], Units.UnitSystem.SI);
-                    airEntRow = this.mAirProperties.h_TW(AirT[0], HRRow, Units.UnitSystem.SI);
-                    rho = mAirProperties.rho_TPRH(AirT[0], AirT[1], AirT[2], Units.UnitSystem.SI);
+                    HRRow = this.mDryAirProps.W_TPRH(AirT[0], AirT[1], AirT[2], Units.UnitSystem.SI);
+                    airEntRow = this.mDryAirProps.h_TW(AirT[0], HRRow, Units.UnitSystem.SI);
+                    rho = mDryAirProps.rho_TPRH(AirT[0], AirT[1], AirT[2], Units.UnitSystem.SI);
                     HRAirIn[z, x] = HRRow;
                     // Enthalpy is converted from kJ/kg to J/kg to match the units used in the
                     // segments.
@@ -995,7 +993,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
  
             switch (TubeConfig)
             {
-                case MELTEREN.IXSATOR.Correlations.Common.TubeConfiguration.Inline:
+                case TubeConfiguration.Inline:
                     for (z = 1; z <= this.NTubes; z++)
                     {
                         for (x = 1; x <= this.NSegs; x++)
@@ -1010,7 +1008,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         }
                     }
                     break;
-                case MELTEREN.IXSATOR.Correlations.Common.TubeConfiguration.Horizontal_EvenColumn:
+                case TubeConfiguration.StaggeredConvergent:
                     for (z = 1; z <= this.NTubes; z++)
                     {
                         for (x = 1; x <= this.NSegs; x++)
@@ -1062,7 +1060,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         }
                     }
                     break;
-                case MELTEREN.IXSATOR.Correlations.Common.TubeConfiguration.Horizontal_OddColumn:
+                case TubeConfiguration.StaggeredDivergent:
                     for (z = 1; z <= this.NTubes; z++)
                     {
                         for (x = 1; x <= this.NSegs; x++)
@@ -1208,7 +1206,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                 // Glycol is always treated as single-phase liquid, with quality forced negative so
                 // the liquid branch runs.
-                if (BRITERIOProps.IsGlycol(this.mRefrigerant))
+                if (BRITERIOProps.IsGlycol(this.mTubeFluid))
                 {
                     HI = -1.0;
                     Temperature = HeaderDPInputs.Temperature;
@@ -1217,12 +1215,12 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 {
                     // Only pressure changes along the header. Enthalpy is held constant, so the
                     // phase is re-evaluated at each new pressure.
-                    mRefProps.PhFlash(tempPres, h, ref Temperature, ref density, ref HI, this.mRefrigerant);
+                    mBriterioProps.PhFlash(tempPres, h, ref Temperature, ref density, ref HI, this.mTubeFluid);
                 }
 
                 if (HI <= 0.0)
                 {
-                    if (BRITERIOProps.IsGlycol(this.mRefrigerant))
+                    if (BRITERIOProps.IsGlycol(this.mTubeFluid))
                     {
                         double hCPH = 0.0;
                         double dCPD = 0.0;
@@ -1240,31 +1238,31 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     }
                     else
                     {
-                        HeaderDPInputs.Density = mRefProps.rhoPh(tempPres, h, this.mRefrigerant);
+                        HeaderDPInputs.Density = mBriterioProps.rhoPh(tempPres, h, this.mTubeFluid);
                         HeaderDPInputs.LiquidDensity = HeaderDPInputs.Density;
-                        HeaderDPInputs.Viscosity = mRefProps.muPT(tempPres, Temperature, this.mRefrigerant);
+                        HeaderDPInputs.Viscosity = mBriterioProps.muPT(tempPres, Temperature, this.mTubeFluid);
                         HeaderDPInputs.LiquidViscosity = HeaderDPInputs.Viscosity;
                     }
                     tempPres -= this.mCorrelations.GetRLHeaderDP(HeaderDPInputs);
                 }
                 else if (HI >= 1.0)
                 {
-                    HeaderDPInputs.Density = mRefProps.rhoPh(tempPres, h, this.mRefrigerant);
+                    HeaderDPInputs.Density = mBriterioProps.rhoPh(tempPres, h, this.mTubeFluid);
                     HeaderDPInputs.VaporDensity = HeaderDPInputs.Density;
-                    HeaderDPInputs.Viscosity = mRefProps.muPT(tempPres, Temperature, this.mRefrigerant);
+                    HeaderDPInputs.Viscosity = mBriterioProps.muPT(tempPres, Temperature, this.mTubeFluid);
                     HeaderDPInputs.VaporViscosity = HeaderDPInputs.Viscosity;
                     tempPres -= this.mCorrelations.GetRVHeaderDP(HeaderDPInputs);
                 }
                 else
                 {
                     HeaderDPInputs.Quality = HI;
-                    HeaderDPInputs.LiquidDensity = mRefProps.rhofP(tempPres, this.mRefrigerant);
-                    HeaderDPInputs.VaporDensity = mRefProps.rhogP(tempPres, this.mRefrigerant);
-                    HeaderDPInputs.LiquidViscosity = mRefProps.mufP(tempPres, this.mRefrigerant);
-                    HeaderDPInputs.VaporViscosity = mRefProps.mugP(tempPres, this.mRefrigerant);
+                    HeaderDPInputs.LiquidDensity = mBriterioProps.rhofP(tempPres, this.mTubeFluid);
+                    HeaderDPInputs.VaporDensity = mBriterioProps.rhogP(tempPres, this.mTubeFluid);
+                    HeaderDPInputs.LiquidViscosity = mBriterioProps.mufP(tempPres, this.mTubeFluid);
+                    HeaderDPInputs.VaporViscosity = mBriterioProps.mugP(tempPres, this.mTubeFluid);
                     // Surface tension uses the saturated-liquid density just computed, so that
                     // density must be set first.
-                    HeaderDPInputs.SurfaceTension = mRefProps.SigmaTrho(Temperature, HeaderDPInputs.LiquidDensity, this.mRefrigerant);
+                    HeaderDPInputs.SurfaceTension = mBriterioProps.SigmaTrho(Temperature, HeaderDPInputs.LiquidDensity, this.mTubeFluid);
 
                     tempPres -= this.mCorrelations.GetRTPHeaderDP(HeaderDPInputs);
                 }
@@ -1311,20 +1309,20 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     HeaderDPInputs.MassFlowRate = massflow;
                     HeaderDPInputs.Pressure = tempPres;
 
-                    if (BRITERIOProps.IsGlycol(this.mRefrigerant))
+                    if (BRITERIOProps.IsGlycol(this.mTubeFluid))
                     {
                         HI = -1.0;
                         Temperature = HeaderDPInputs.Temperature;
                     }
                     else
                     {
-                        HI = mRefProps.xPh(tempPres, h, this.mRefrigerant);
-                        Temperature = mRefProps.TPh(tempPres, h, this.mRefrigerant);
+                        HI = mBriterioProps.xPh(tempPres, h, this.mTubeFluid);
+                        Temperature = mBriterioProps.TPh(tempPres, h, this.mTubeFluid);
                     }
 
                     if (HI <= 0.0)
                     {
-                        if (BRITERIOProps.IsGlycol(this.mRefrigerant))
+                        if (BRITERIOProps.IsGlycol(this.mTubeFluid))
                         {
                             double hCPH = 0.0;
                             double dCPD = 0.0;
@@ -1342,9 +1340,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         }
                         else
                         {
-                            HeaderDPInputs.Density = mRefProps.rhoPh(tempPres, h, this.mRefrigerant);
+                            HeaderDPInputs.Density = mBriterioProps.rhoPh(tempPres, h, this.mTubeFluid);
                             HeaderDPInputs.LiquidDensity = HeaderDPInputs.Density;
-                            HeaderDPInputs.Viscosity = mRefProps.muPT(tempPres, Temperature, this.mRefrigerant);
+                            HeaderDPInputs.Viscosity = mBriterioProps.muPT(tempPres, Temperature, this.mTubeFluid);
                             HeaderDPInputs.LiquidViscosity = HeaderDPInputs.Viscosity;
                         }
 
@@ -1352,20 +1350,20 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     }
                     else if (HI >= 1.0)
                     {
-                        HeaderDPInputs.Density = mRefProps.rhoPh(tempPres, h, this.mRefrigerant);
+                        HeaderDPInputs.Density = mBriterioProps.rhoPh(tempPres, h, this.mTubeFluid);
                         HeaderDPInputs.VaporDensity = HeaderDPInputs.Density;
-                        HeaderDPInputs.Viscosity = mRefProps.muPT(tempPres, Temperature, this.mRefrigerant);
+                        HeaderDPInputs.Viscosity = mBriterioProps.muPT(tempPres, Temperature, this.mTubeFluid);
                         HeaderDPInputs.VaporViscosity = HeaderDPInputs.Viscosity;
                         tempPres -= this.mCorrelations.GetRVHeaderDP(HeaderDPInputs);
                     }
                     else
                     {
                         HeaderDPInputs.Quality = HI;
-                        HeaderDPInputs.LiquidDensity = mRefProps.rhofP(tempPres, this.mRefrigerant);
-                        HeaderDPInputs.VaporDensity = mRefProps.rhogP(tempPres, this.mRefrigerant);
-                        HeaderDPInputs.LiquidViscosity = mRefProps.mufP(tempPres, this.mRefrigerant);
-                        HeaderDPInputs.VaporViscosity = mRefProps.mugP(tempPres, this.mRefrigerant);
-                        HeaderDPInputs.SurfaceTension = mRefProps.SigmaTrho(Temperature, HeaderDPInputs.LiquidDensity, this.mRefrigerant);
+                        HeaderDPInputs.LiquidDensity = mBriterioProps.rhofP(tempPres, this.mTubeFluid);
+                        HeaderDPInputs.VaporDensity = mBriterioProps.rhogP(tempPres, this.mTubeFluid);
+                        HeaderDPInputs.LiquidViscosity = mBriterioProps.mufP(tempPres, this.mTubeFluid);
+                        HeaderDPInputs.VaporViscosity = mBriterioProps.mugP(tempPres, this.mTubeFluid);
+                        HeaderDPInputs.SurfaceTension = mBriterioProps.SigmaTrho(Temperature, HeaderDPInputs.LiquidDensity, this.mTubeFluid);
 
 
                         tempPres -= this.mCorrelations.GetRTPHeaderDP(HeaderDPInputs);
@@ -1409,20 +1407,20 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 HeaderDPInputs.SegmentLength = ((HXTubeFinGeometryData)this.mFTGeometryData).TubeVerticalSpacing;
                 HeaderDPInputs.Pressure = tempPres;
 
-                if (BRITERIOProps.IsGlycol(this.mRefrigerant))
+                if (BRITERIOProps.IsGlycol(this.mTubeFluid))
                 {
                     HI = -1.0;
                     Temperature = HeaderDPInputs.Temperature;
                 }
                 else
                 {
-                    HI = mRefProps.xPh(tempPres, h, this.mRefrigerant);
-                    Temperature = mRefProps.TPh(tempPres, h, this.mRefrigerant);
+                    HI = mBriterioProps.xPh(tempPres, h, this.mTubeFluid);
+                    Temperature = mBriterioProps.TPh(tempPres, h, this.mTubeFluid);
                 }
 
                 if (HI <= 0.0)
                 {
-                    if (BRITERIOProps.IsGlycol(this.mRefrigerant))
+                    if (BRITERIOProps.IsGlycol(this.mTubeFluid))
                     {
                         double hCPH = 0.0;
                         double dCPD = 0.0;
@@ -1440,9 +1438,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     }
                     else
                     {
-                        HeaderDPInputs.Density = mRefProps.rhoPh(tempPres, h, this.mRefrigerant);
+                        HeaderDPInputs.Density = mBriterioProps.rhoPh(tempPres, h, this.mTubeFluid);
                         HeaderDPInputs.LiquidDensity = HeaderDPInputs.Density;
-                        HeaderDPInputs.Viscosity = mRefProps.muPT(tempPres, Temperature, this.mRefrigerant);
+                        HeaderDPInputs.Viscosity = mBriterioProps.muPT(tempPres, Temperature, this.mTubeFluid);
                         HeaderDPInputs.LiquidViscosity = HeaderDPInputs.Viscosity;
                     }
 
@@ -1450,20 +1448,20 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 }
                 else if (HI >= 1.0)
                 {
-                    HeaderDPInputs.Density = mRefProps.rhoPh(tempPres, h, this.mRefrigerant);
+                    HeaderDPInputs.Density = mBriterioProps.rhoPh(tempPres, h, this.mTubeFluid);
                     HeaderDPInputs.VaporDensity = HeaderDPInputs.Density;
-                    HeaderDPInputs.Viscosity = mRefProps.muPT(tempPres, Temperature, this.mRefrigerant);
+                    HeaderDPInputs.Viscosity = mBriterioProps.muPT(tempPres, Temperature, this.mTubeFluid);
                     HeaderDPInputs.VaporViscosity = HeaderDPInputs.Viscosity;
                     tempPres -= this.mCorrelations.GetRVHeaderDP(HeaderDPInputs);
                 }
                 else
                 {
                     HeaderDPInputs.Quality = HI;
-                    HeaderDPInputs.LiquidDensity = mRefProps.rhofP(tempPres, this.mRefrigerant);
-                    HeaderDPInputs.VaporDensity = mRefProps.rhogP(tempPres, this.mRefrigerant);
-                    HeaderDPInputs.LiquidViscosity = mRefProps.mufP(tempPres, this.mRefrigerant);
-                    HeaderDPInputs.VaporViscosity = mRefProps.mugP(tempPres, this.mRefrigerant);
-                    HeaderDPInputs.SurfaceTension = mRefProps.SigmaTrho(Temperature, HeaderDPInputs.LiquidDensity, this.mRefrigerant);
+                    HeaderDPInputs.LiquidDensity = mBriterioProps.rhofP(tempPres, this.mTubeFluid);
+                    HeaderDPInputs.VaporDensity = mBriterioProps.rhogP(tempPres, this.mTubeFluid);
+                    HeaderDPInputs.LiquidViscosity = mBriterioProps.mufP(tempPres, this.mTubeFluid);
+                    HeaderDPInputs.VaporViscosity = mBriterioProps.mugP(tempPres, this.mTubeFluid);
+                    HeaderDPInputs.SurfaceTension = mBriterioProps.SigmaTrho(Temperature, HeaderDPInputs.LiquidDensity, this.mTubeFluid);
 
                     
                     tempPres -= this.mCorrelations.GetRTPHeaderDP(HeaderDPInputs);
@@ -1528,20 +1526,20 @@ namespace MELTEREN.IXSATOR.HXSolvers
             HeaderDPInputs.TubeID = Equivalentdiameter;
             HeaderDPInputs.MassFlowRate = mdotpertube;
 
-            if (BRITERIOProps.IsGlycol(this.mRefrigerant))
+            if (BRITERIOProps.IsGlycol(this.mTubeFluid))
             {
                 HI = -1.0;
                 Temperature = HeaderDPInputs.Temperature;
             }
             else
             {
-                HI = mRefProps.xPh(tempPres, h, this.mRefrigerant);
-                Temperature = mRefProps.TPh(tempPres, h, this.mRefrigerant);
+                HI = mBriterioProps.xPh(tempPres, h, this.mTubeFluid);
+                Temperature = mBriterioProps.TPh(tempPres, h, this.mTubeFluid);
             }
 
             if (HI <= 0.0)
             {
-                if (BRITERIOProps.IsGlycol(this.mRefrigerant))
+                if (BRITERIOProps.IsGlycol(this.mTubeFluid))
                 {
                     double hCPH = 0.0;
                     double dCPD = 0.0;
@@ -1556,22 +1554,22 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 }
                 else
                 {
-                    HeaderDPInputs.LiquidDensity = mRefProps.rhoPh(tempPres, h, this.mRefrigerant);
+                    HeaderDPInputs.LiquidDensity = mBriterioProps.rhoPh(tempPres, h, this.mTubeFluid);
                     HeaderDPInputs.Density = HeaderDPInputs.LiquidDensity;
                 }
                 tempPres -= this.mCorrelations.GetRLHeaderContractionDP(HeaderDPInputs);
             }
             else if (HI >= 1.0)
             {
-                HeaderDPInputs.VaporDensity = mRefProps.rhoPh(tempPres, h, this.mRefrigerant);
+                HeaderDPInputs.VaporDensity = mBriterioProps.rhoPh(tempPres, h, this.mTubeFluid);
                 HeaderDPInputs.Density = HeaderDPInputs.VaporDensity;
                 tempPres -= this.mCorrelations.GetRVHeaderContractionDP(HeaderDPInputs);
             }
             else
             {
                 HeaderDPInputs.Quality = HI;
-                HeaderDPInputs.LiquidDensity = mRefProps.rhofP(tempPres, this.mRefrigerant);
-                HeaderDPInputs.VaporDensity = mRefProps.rhogP(tempPres, this.mRefrigerant);
+                HeaderDPInputs.LiquidDensity = mBriterioProps.rhofP(tempPres, this.mTubeFluid);
+                HeaderDPInputs.VaporDensity = mBriterioProps.rhogP(tempPres, this.mTubeFluid);
                 tempPres -= this.mCorrelations.GetRTPHeaderContractionDP(HeaderDPInputs);
             }
 
@@ -1580,5 +1578,17 @@ namespace MELTEREN.IXSATOR.HXSolvers
             return dpconot;
         }
 
+        /// <summary>
+        /// The largest row number of the tubes, that is the number of tubes in a full column.
+        /// </summary>
+        private int GetMaximumRow()
+        {
+            int maxRow = 0;
+            for (int i = 1; i <= NTubes; i++)
+            {
+                maxRow = Math.Max(maxRow, mTubes[i].Row);
+            }
+            return maxRow;
+        }
     }
 }

@@ -4,13 +4,6 @@ using MELTEREN.IXSATOR.Correlations;
 namespace MELTEREN.IXSATOR.HXSolvers
 {
 	/// <summary>
-	/// The IHXFTTube interface defines all the properties and methods that various types of tubes should use.
-	/// </summary>
-	public interface IHXFTTube : IHXTube
-	{
-	}
-
-	/// <summary>
 	/// Base class for flat tubes.
 	/// </summary>
 	public class HXFTTube : HXTube, IHXFTTube
@@ -218,7 +211,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			if(Segments[NSegs].POut < 0)
 				throw(new System.ApplicationException("Energy : Error in pressure drop calculations " + Index.ToString()));
 
-			if(FlowType == MCFlowType.MicrochannelTube)
+			if(FlowType == MCFlowType.Serpentine)
 			{
 				// Deal only with final pressure drop change here
 				RefrigerantHTCDPInputs bendDPIns = new RefrigerantHTCDPInputs();

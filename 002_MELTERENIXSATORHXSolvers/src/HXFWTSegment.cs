@@ -2,11 +2,7 @@ using System;
 using System.Linq;
 using System.Text;
 using System.Diagnostics;
-using HXDimensions;
-using MELTEREN.FenreRix.MathFunctions;
 using MELTEREN.Fluids;
-using MELTEREN.Properties;
-using HX;
 
 namespace MELTEREN.IXSATOR.HXSolvers
 {
@@ -46,8 +42,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			UpdateSegmentInletProperties(ref iPhases, mRefHTCInputs);
 			// Only inlet states at or below quality 0 or at or above 1 set mU_ph here; for a
 			// two-phase inlet it keeps its earlier value until HOut_2ph fills it.
-			if (qIn <= 0) mU_ph = mHTCMethods.GetRLHTC(mRefHTCInputs);
-			if (qIn >= 1) mU_ph = mHTCMethods.GetRVHTC(mRefHTCInputs);
+			if (qIn <= 0) mU_ph = mCorrelations.GetRLHTC(mRefHTCInputs);
+			if (qIn >= 1) mU_ph = mCorrelations.GetRVHTC(mRefHTCInputs);
 			if (iPhases == 1)
 			{
 				mRefHTCInputs.SegmentLength = Length;
@@ -68,11 +64,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
 				// so dPTotal stays 0 and POut equals PIn.
 				if (qIn <= 0)
 				{
-					dPTotal = mHTCMethods.GetRLDP(mRefHTCInputs);
+					dPTotal = mCorrelations.GetRLDP(mRefHTCInputs);
 				}
 				else if (qIn >= 1)
 				{
-					dPTotal = mHTCMethods.GetRVDP(mRefHTCInputs);
+					dPTotal = mCorrelations.GetRVDP(mRefHTCInputs);
 				}
 				POut = PIn - dPTotal;
 				if (POut <= 0)
@@ -104,7 +100,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 				// earlier value until UpdateOutletProperties runs.
 				hOut = xOut[3];
 				//now calculate the outlet pressure
-				double dPTotal = mHTCMethods.GetRTPDP(mRefHTCInputs);
+				double dPTotal = mCorrelations.GetRTPDP(mRefHTCInputs);
 				POut = PIn - dPTotal;
 				if (POut <= 0)
 				{
@@ -151,11 +147,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			//The hydraulic preparation happens before the energy preparation, thus at the time of the hydraulic
 			//preparation mEnthalpyIn = mhETA.hETAin~mhIn, thus, before the subdividing of the segments the energy
 			//preparation should be run in order to get accurate values for the input in this segment.
-			if (mLiquidRefrigerant != Refrigerant.Brine)
+			if (mRefrigerant != Refrigerant.Brine)
 			{
 				// The flash overwrites TIn, mrhoIn and qIn from PIn and hIn, so every phase test
 				// below uses the quality found here, not any earlier value.
-				mFluidEngine.PhFlash(PIn, hIn, ref TFlash, ref rhoFlash, ref qFlash, mLiquidRefrigerant);
+				mBriterioProps.PhFlash(PIn, hIn, ref TFlash, ref rhoFlash, ref qFlash, mRefrigerant);
 				TIn = TFlash;
 				mrhoIn = rhoFlash;
 				qIn = qFlash;
@@ -163,7 +159,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 				mRefHTCInputs.Density = rho;
 				mRefHTCInputs.Temperature = TIn;
 				mRefHTCInputs.Pressure = PIn;
-				mRefHTCInputs.Molar = mFluidEngine.MWRefprop(mLiquidRefrigerant);
+				mRefHTCInputs.Molar = mBriterioProps.MWRefprop(mRefrigerant);
 				// Quality exactly 0 puts TSat 0.5 below TIn, and any other saturated or
 				// single-phase value puts it 0.5 above; in the two-phase case it sits 1.99 below.
 				if (qIn >= 1 || qIn <= 0)
@@ -176,13 +172,13 @@ namespace MELTEREN.IXSATOR.HXSolvers
 					{
 						TSat = TIn + 0.5;
 					}
-					mRefHTCInputs.Viscosity = mFluidEngine.muTrho(TIn, mrhoIn, mLiquidRefrigerant);
+					mRefHTCInputs.Viscosity = mBriterioProps.muTrho(TIn, mrhoIn, mRefrigerant);
 				}
 				else
 				{ //two-phase state
 					TSat = TIn - 1.99;
 					mRefHTCInputs.Quality = qIn;
-					FillTwoPhaseDPProperties(mFluidEngine, mLiquidRefrigerant, PIn, mRefHTCInputs);
+					FillTwoPhaseDPProperties(mBriterioProps, mRefrigerant, PIn, mRefHTCInputs);
 				}
 			}
 			// Without a phase change one correlation covers the whole Length, chosen only from the
@@ -191,15 +187,15 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			{  //the refrigerant is all in the same phase so compute the pressure drop quickly with fewer queries to RefProp
 				if (qIn <= 0)
 				{  //all liquid
-					dP = mHTCMethods.GetRLDP(mRefHTCInputs);
+					dP = mCorrelations.GetRLDP(mRefHTCInputs);
 				}
 				else if (qIn >= 1)
 				{  //all vapor
-					dP = mHTCMethods.GetRVDP(mRefHTCInputs);
+					dP = mCorrelations.GetRVDP(mRefHTCInputs);
 				}
 				else
 				{ //all two - phase
-					dP = mHTCMethods.GetRTPDP(mRefHTCInputs);
+					dP = mCorrelations.GetRTPDP(mRefHTCInputs);
 				}
 			}
 			else
@@ -211,25 +207,25 @@ namespace MELTEREN.IXSATOR.HXSolvers
 				{
 					//all liquid
 					mRefHTCInputs.SegmentLength = mSegLengthLiquid;
-					dPL = mHTCMethods.GetRLDP(mRefHTCInputs);
+					dPL = mCorrelations.GetRLDP(mRefHTCInputs);
 					double dP1 = PIn - dPL;  //pressure downstream of the liquid segment
-					TSat = mFluidEngine.Tsat(dP1, mLiquidRefrigerant);  //saturation temperature downstream of the liquid segment
+					TSat = mBriterioProps.Tsat(dP1, mRefrigerant);  //saturation temperature downstream of the liquid segment
 					mRefHTCInputs.SegmentLength = mSegLength2Phase;
 					// Quality 0.01 places the two-phase properties just past the liquid side of
 					// the dome, since the flow has only just started to evaporate.
 					mRefHTCInputs.Quality = 0.01;
-					FillTwoPhaseDPProperties(mFluidEngine, mLiquidRefrigerant, dP1, mRefHTCInputs);
-					dP2 = mHTCMethods.GetRTPDP(mRefHTCInputs);
+					FillTwoPhaseDPProperties(mBriterioProps, mRefrigerant, dP1, mRefHTCInputs);
+					dP2 = mCorrelations.GetRTPDP(mRefHTCInputs);
 					if (mSegLengthVapor > 0)
 					{
 						dP1 = dP1 - dP2;  //pressure downstream of the two-phase segment
-						TSat = mFluidEngine.Tsat(dP1, mLiquidRefrigerant);  //saturation temperature downstream of the 2-phase segment
+						TSat = mBriterioProps.Tsat(dP1, mRefrigerant);  //saturation temperature downstream of the 2-phase segment
 						// Tsat plus 1 keeps the property lookup inside the vapor region;
 						// evaluating exactly at saturation would give a two-phase state.
 						TSat = TSat + 1;  //shift to superheated territory
 						mRefHTCInputs.SegmentLength = mSegLengthVapor;
-						FillSinglePhaseDPProperties(mFluidEngine, mLiquidRefrigerant, dP1, TSat, qIn, mRefHTCInputs);
-						dPV = mHTCMethods.GetRVDP(mRefHTCInputs);
+						FillSinglePhaseDPProperties(mBriterioProps, mRefrigerant, dP1, TSat, qIn, mRefHTCInputs);
+						dPV = mCorrelations.GetRVDP(mRefHTCInputs);
 					}
 					else
 					{
@@ -240,25 +236,25 @@ namespace MELTEREN.IXSATOR.HXSolvers
 				{
 					//all vapor
 					mRefHTCInputs.SegmentLength = mSegLengthVapor;
-					dPV = mHTCMethods.GetRVDP(mRefHTCInputs);
+					dPV = mCorrelations.GetRVDP(mRefHTCInputs);
 					double dP1 = PIn - dPV;  //pressure downstream of the vapor segment
-					TSat = mFluidEngine.Tsat(dP1, mLiquidRefrigerant);  //saturation temperature downstream of the vapor segment
+					TSat = mBriterioProps.Tsat(dP1, mRefrigerant);  //saturation temperature downstream of the vapor segment
 					mRefHTCInputs.SegmentLength = mSegLength2Phase;
 					// Quality 0.99 places the two-phase properties just inside the vapor side,
 					// since the flow has only just started to condense.
 					mRefHTCInputs.Quality = 0.99;
-					FillTwoPhaseDPProperties(mFluidEngine, mLiquidRefrigerant, dP1, mRefHTCInputs);
-					dP2 = mHTCMethods.GetRTPDP(mRefHTCInputs);
+					FillTwoPhaseDPProperties(mBriterioProps, mRefrigerant, dP1, mRefHTCInputs);
+					dP2 = mCorrelations.GetRTPDP(mRefHTCInputs);
 					if (mSegLengthLiquid > 0)
 					{
 						dP1 = dP1 - dP2;  //pressure downstream of the two-phase segment
-						TSat = mFluidEngine.Tsat(dP1, mLiquidRefrigerant);  //saturation temperature downstream of the 2-phase segment
+						TSat = mBriterioProps.Tsat(dP1, mRefrigerant);  //saturation temperature downstream of the 2-phase segment
 						// Tsat minus 1 keeps the property lookup inside the subcooled liquid
 						// region.
 						TSat = TSat - 1;  //shift to subcooled territory
 						mRefHTCInputs.SegmentLength = mSegLengthLiquid;
-						FillSinglePhaseDPProperties(mFluidEngine, mLiquidRefrigerant, dP1, TSat, qIn, mRefHTCInputs);
-						dPL = mHTCMethods.GetRLDP(mRefHTCInputs);
+						FillSinglePhaseDPProperties(mBriterioProps, mRefrigerant, dP1, TSat, qIn, mRefHTCInputs);
+						dPL = mCorrelations.GetRLDP(mRefHTCInputs);
 					}
 					else
 					{
@@ -269,9 +265,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
 				else
 				{
 					mRefHTCInputs.SegmentLength = mSegLength2Phase;
-					dP2 = mHTCMethods.GetRTPDP(mRefHTCInputs);
+					dP2 = mCorrelations.GetRTPDP(mRefHTCInputs);
 					double dP1 = PIn - dP2;
-					TSat = mFluidEngine.Tsat(dP1, mLiquidRefrigerant);
+					TSat = mBriterioProps.Tsat(dP1, mRefrigerant);
 					// With a two-phase inlet only one single-phase tail is counted: liquid when
 					// mSegLengthLiquid is positive, otherwise vapor, whose correlation still runs
 					// when mSegLengthVapor is zero.
@@ -280,13 +276,13 @@ namespace MELTEREN.IXSATOR.HXSolvers
 						//subcooled territory
 						TSat = TSat - 1;
 						mRefHTCInputs.SegmentLength = mSegLengthLiquid;
-						mFluidEngine.TransPT(dP1, TSat, ref rhol, ref mul, ref kl, ref pl, mLiquidRefrigerant);
+						mBriterioProps.TransPT(dP1, TSat, ref rhol, ref mul, ref kl, ref pl, mRefrigerant);
 						mRefHTCInputs.LiquidDensity = rhol;
 						mRefHTCInputs.LiquidViscosity = mul;
 						mRefHTCInputs.Density = mRefHTCInputs.LiquidDensity;
 						mRefHTCInputs.Viscosity = mRefHTCInputs.LiquidViscosity;
-						mRefHTCInputs.SurfaceTension = mFluidEngine.SigmaTrho(TSat, mRefHTCInputs.LiquidDensity, mLiquidRefrigerant);
-						dPL = mHTCMethods.GetRLDP(mRefHTCInputs);
+						mRefHTCInputs.SurfaceTension = mBriterioProps.SigmaTrho(TSat, mRefHTCInputs.LiquidDensity, mRefrigerant);
+						dPL = mCorrelations.GetRLDP(mRefHTCInputs);
 						dPV = 0.0;
 					}
 					else
@@ -294,15 +290,15 @@ namespace MELTEREN.IXSATOR.HXSolvers
 						dPL = 0.0;
 						TSat = TSat + 1;
 						mRefHTCInputs.SegmentLength = mSegLengthVapor;
-						mFluidEngine.TransPT(dP1, TSat, ref rhov, ref muv, ref kv, ref pv, mLiquidRefrigerant);
+						mBriterioProps.TransPT(dP1, TSat, ref rhov, ref muv, ref kv, ref pv, mRefrigerant);
 						mRefHTCInputs.VaporDensity = rhov;
 						mRefHTCInputs.VaporViscosity = muv;
 						mRefHTCInputs.Density = mRefHTCInputs.VaporDensity;
 						mRefHTCInputs.Viscosity = mRefHTCInputs.VaporViscosity;
 						// Surface tension here is looked up with the LiquidDensity value already
 						// held in mRefHTCInputs, not with the vapor density just computed.
-						mRefHTCInputs.SurfaceTension = mFluidEngine.SigmaTrho(TSat, mRefHTCInputs.LiquidDensity, mLiquidRefrigerant);
-						dPV = mHTCMethods.GetRVDP(mRefHTCInputs);
+						mRefHTCInputs.SurfaceTension = mBriterioProps.SigmaTrho(TSat, mRefHTCInputs.LiquidDensity, mRefrigerant);
+						dPV = mCorrelations.GetRVDP(mRefHTCInputs);
 					}
 				}
 				// Parts with zero length add 0 kPa; for example dPL 2.0, dP2 5.5 and dPV 0 give dP

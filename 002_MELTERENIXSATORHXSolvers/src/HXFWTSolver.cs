@@ -42,32 +42,32 @@ namespace MELTEREN.IXSATOR.HXSolvers
         {
             // The count check uses TotalTubes, but the list is allocated with mNTubes and the loop
             // below runs to mNTubes.
-            int nTubes = mHXTFMCData.TotalTubes;
+            int nTubes = mHXData.TotalTubes;
             if (Tubes == null || Tubes.Count != nTubes)
-                Tubes = new TubeList(mNTubes);
+                mTubes = new TubeList(mTotalTubes);
 
             HXTubeSegmentInputData TWDataTemplate = new HXTubeSegmentInputData();
 
-            TWDataTemplate.AirProperties = mAirProperties;
-            TWDataTemplate.RefrigerantProperties = mRefrigerantProperties;
+            TWDataTemplate.AirProperties = mDryAirProps;
+            TWDataTemplate.RefrigerantProperties = mBriterioProps;
             TWDataTemplate.Correlations = mCorrelations;
-            TWDataTemplate.FinContactResistance = mFinAndTubeData.ContactResistance;
-            TWDataTemplate.FoulingResistance = mHXTFMCData.MaterialData.FoulingResistance;
+            TWDataTemplate.FinContactResistance = mFinData.ContactResistance;
+            TWDataTemplate.FoulingResistance = mHXData.MaterialData.FoulingResistance;
             TWDataTemplate.TubeID = ((HXTubeFinGeometryData)mTWGeometryData).TubeID;
             TWDataTemplate.TubeOD = ((HXTubeFinGeometryData)mTWGeometryData).TubeOD;
-            TWDataTemplate.TubeThermalConductivity = mHXTFMCData.MaterialData.TubeThermalConductivity;
+            TWDataTemplate.TubeThermalConductivity = mHXData.MaterialData.TubeThermalConductivity;
             TWDataTemplate.TubeLength = ((HXTubeFinGeometryData)mTWGeometryData).TubeLength;
             TWDataTemplate.NRows = ((HXTubeFinGeometryData)mTWGeometryData).NRows;
-            TWDataTemplate.WireDiameter = mFinAndTubeData.WireDiameter;
-            TWDataTemplate.WireSpacing = mFinAndTubeData.FinSpacing;
+            TWDataTemplate.WireDiameter = mFinData.WireDiameter;
+            TWDataTemplate.WireSpacing = mFinData.FinSpacing;
             TWDataTemplate.TubeVerticalSpacing = ((HXTubeFinGeometryData)mTWGeometryData).TubeVerticalSpacing;
-            TWDataTemplate.FinThermalConductivity = mHXTFMCData.MaterialData.FinThermalConductivity;
-            TWDataTemplate.Refrigerant = mRefrigerant;
+            TWDataTemplate.FinThermalConductivity = mHXData.MaterialData.FinThermalConductivity;
+            TWDataTemplate.Refrigerant = mTubeFluid;
 
             // Critical properties are looked up once per build and copied into the template, so
             // every cloned tube input carries the same values.
             double PCrit = 0.0, TCrit = 0.0, rhoCrit = 0.0;
-            GetCriticalProperties(mRefrigerantProperties, mRefrigerant, ref PCrit, ref TCrit, ref rhoCrit);
+            GetCriticalProperties(mBriterioProps, mTubeFluid, ref PCrit, ref TCrit, ref rhoCrit);
             TWDataTemplate.PCrit = PCrit;
             TWDataTemplate.rhoCrit = rhoCrit;
             TWDataTemplate.TCrit = TCrit;
@@ -75,7 +75,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             HXFWTTube newTube = null;
             // Tubes are numbered from 1. Index 0 is never filled, and the junction arrays in
             // SuccessiveRefrigerantSide use the same convention.
-            for (int i = 1; i <= mNTubes; i++)
+            for (int i = 1; i <= mTotalTubes; i++)
             {
                 IHXWTSegmentInputData TWInData = (IHXWTSegmentInputData)TWDataTemplate.Clone();
 
@@ -83,15 +83,15 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                 Tubes[i] = newTube;
                 Tubes[i].Index = i;
-                Tubes[i].Initialize(((HXTubeFinGeometryData)mHXTFMCData.WireTubeGeometryData).NSegments, SegmentType);
+                Tubes[i].Initialize(((HXTubeFinGeometryData)mHXData.WireTubeGeometryData).NSegments, SegmentType);
                 newTube.SetTWTubeInputs(TWInData);
                 newTube.TraceDetails = TraceDetails;
-                newTube.TubeType = mHXTFMCData.TubeConnections.GetTubeType(i);
+                newTube.TubeType = mHXData.TubeConnections.GetTubeType(i);
                 // Dummy tubes carry no refrigerant. They are marked backward and inactive, and the
                 // refrigerant pass only calls Energy on them to pass air straight through.
-                if(newTube.TubeType == HXTubeEndHeaderType.Dummy)
+                if(newTube.TubeType == HXTubeEndHeaderType.PluggedUnused)
                 {
-                    newTube.Direction = HXTubeDirection.Backward;
+                    newTube.Direction = HXTubeDirection.InScreen;
                     newTube.IsActive = false;
                 }
             }
@@ -114,7 +114,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             if (!ValidateJTA())
             {
                 // Allow a dimensions only run to bypass JTA validation
-                if (!mHXTFMCData.SolverParameters.RunDimensionsOnly || !mHXTFMCData.SolverParameters.BypassJTAValidation)
+                if (!mHXData.SolverParameters.RunDimensionsOnly || !mHXData.SolverParameters.BypassJTAValidation)
                 {
                     results.SetError(-99, "Invalid JTA");
                     return results;
@@ -148,7 +148,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 throw new System.ObjectDisposedException("HXFWTSolver");
 
             HXCoilResults results = new HXCoilResults();
-            if (mHXTFMCData == null)
+            if (mHXData == null)
             {
                 results.SetError(-999, "No HXData object specified for solver.");
                 return results;
@@ -166,8 +166,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 // the first pass.
                 updatedData[0] = 0.0;
                 updatedData[1] = 0.0;
-                if (mUpdateListener != null)
-                    mUpdateListener(updateVariables, updatedData, null);
+                if (updateHandle != null)
+                    updateHandle(updateVariables, updatedData, null);
 
                 HXCoilResultsOverall resultsInt = RunIntermediate();
                 if (!resultsInt.Success())
@@ -178,17 +178,17 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                 // A dimensions-only run returns after setup and clears the flag, so the next Run
                 // on the same data does a full solve.
-                if (mHXTFMCData.SolverParameters.RunDimensionsOnly)
+                if (mHXData.SolverParameters.RunDimensionsOnly)
                 {
-                    mHXTFMCData.SolverParameters.RunDimensionsOnly = false;
+                    mHXData.SolverParameters.RunDimensionsOnly = false;
                     PopulateOverallResults(results);
                     return results;
                 }
 
                 // Only a tolerance strictly between 1e-4 and 1e-2 is accepted. Anything else,
                 // including 0 or a negative value, falls back to 1e-4.
-                if (mHXTFMCData.SolverParameters.SuccessiveAirTolerance > 0.0001 && mHXTFMCData.SolverParameters.SuccessiveAirTolerance < 0.01)
-                    mSuccessiveAirTolerance = mHXTFMCData.SolverParameters.SuccessiveAirTolerance;
+                if (mHXData.SolverParameters.SuccessiveAirTolerance > 0.0001 && mHXData.SolverParameters.SuccessiveAirTolerance < 0.01)
+                    mSuccessiveAirTolerance = mHXData.SolverParameters.SuccessiveAirTolerance;
                 else
                     mSuccessiveAirTolerance = 0.0001;
 
@@ -207,15 +207,15 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                     // The cancel callback is polled before each half-step. Cancelling throws an
                     // ApplicationException, which ends up as error -7001.
-                    if (mUpdater != null)
-                        if (mUpdater())
+                    if (cancelHandle != null)
+                        if (cancelHandle())
                             throw new ApplicationException("Execution terminated by the user.");
 
                     //================Refrigerant Step
                     SuccessiveRefrigerantSide();
 
-                    if (mUpdater != null)
-                        if (mUpdater())
+                    if (cancelHandle != null)
+                        if (cancelHandle())
                             throw new ApplicationException("Execution terminated by the user.");
 
                     //================Air Side Step
@@ -225,19 +225,19 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     updatedData[0] = (double)iter;
                     updatedData[1] = successiveAirResidual;
 
-                    if (mUpdateListener != null)
-                        mUpdateListener(updateVariables, updatedData, null);
+                    if (updateHandle != null)
+                        updateHandle(updateVariables, updatedData, null);
 
                     Trace.WriteLineIf(TraceDetails.TraceInfo, "HXTWSolver.Run : End Fract Step Iteration - " + iter.ToString());
-                } while (System.Math.Abs(successiveAirResidual) > mSuccessiveAirTolerance && iter <= mSuccessiveAirIterLimit);
+                } while (System.Math.Abs(successiveAirResidual) > mSuccessiveAirTolerance && iter <= mMaxIter);
 
                 results.OverallResults.IterationCount = iter;
                 // Uses >= rather than >, so a run that converges exactly on pass number
                 // mSuccessiveAirIterLimit is still reported as non-converged.
-                if (iter >= mSuccessiveAirIterLimit)
+                if (iter >= mMaxIter)
                 {
                     Trace.WriteLineIf(TraceDetails.TraceWarning, "HXFTWSolver.Run : Fractional Step iteration did not converge.");
-                    if (mHXTFMCData.SolverParameters.ErrorOnOuterIterationLimit)
+                    if (mHXData.SolverParameters.ErrorOnOuterIterationLimit)
                     {
                         results.SetError(-999, "HXFTWSolver fraction step iteration did not converge.");
                         return results;
@@ -318,7 +318,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             // for nothing in the junction readiness checks.
             for (k = 1; k <= NTubes; k++)
             {
-                if (Tubes[k].TubeType == HXTubeEndHeaderType.Dummy)
+                if (Tubes[k].TubeType == HXTubeEndHeaderType.PluggedUnused)
                 {
                     Tubes[k].Energy();
                 }
@@ -330,8 +330,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
             it = 0;
             do
             {
-                if (this.mUpdater != null)
-                    if (mUpdater())
+                if (this.cancelHandle != null)
+                    if (cancelHandle())
                         throw new System.ApplicationException("Execution terminated by the user.");
                 it++;
 
@@ -343,7 +343,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     {
                         for (k = 1; k <= NTubes; k++)
                         {
-                            if (mJunctionConnections[i, k] == -1 && !tubeCalculated[k])
+                            if (mJTA[i, k] == -1 && !tubeCalculated[k])
                             {
                                 // junctionReady is reset to true at the end of each junction's
                                 // turn, so a false here only lasts for the current sweep.
@@ -362,7 +362,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                             countOut = 0;
                             for (k = 1; k <= NTubes; k++)
                             {
-                                if (mJunctionConnections[i, k] == -1)
+                                if (mJTA[i, k] == -1)
                                 {
                                     // Despite their names, TTot collects mass-weighted enthalpy
                                     // and PPrev collects mass-weighted temperature.
@@ -372,7 +372,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                                     PPrev += Tubes[k].MassflowRate * Tubes[k].TOut;
                                     tubeCount++;
                                 }
-                                if (mJunctionConnections[i, k] == 1)
+                                if (mJTA[i, k] == 1)
                                     countOut++;
                             }
 
@@ -391,7 +391,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                             for (k = 1; k <= NTubes; k++)
                             {
-                                if (mJunctionConnections[i, k] == 1)
+                                if (mJTA[i, k] == 1)
                                 {
                                     // The mixed state overwrites each outlet tube's inlet and flow
                                     // rate before Energy runs, so downstream junctions see updated

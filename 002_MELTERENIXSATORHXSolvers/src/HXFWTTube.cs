@@ -50,7 +50,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
             int i;
             // A dummy tube passes air through unchanged and carries no refrigerant or heat load.
-            if (this.TubeType == HXTubeEndHeaderType.Dummy)
+            if (this.TubeType == HXTubeEndHeaderType.PluggedUnused)
             {
                 for (i = 1; i <= NSegs; i++)
                 {

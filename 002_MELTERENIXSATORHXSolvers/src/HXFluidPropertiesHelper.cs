@@ -122,7 +122,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                                     BRITERIOProps cprops, CAIRITF airprops,
                                     Refrigerant secondaryFluid, double P, double T, double RH)
         {
-            if (secondaryFluid == Refrigerant.Air)
+            if (secondaryFluid == Refrigerant.HumidAir)
             {
                 return airprops.h_TPRH(T, P, RH, UnitSystem.SI);
             }

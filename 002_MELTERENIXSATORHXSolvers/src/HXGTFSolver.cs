@@ -4,13 +4,10 @@ using System;
 using System.Threading;
 using System.Diagnostics;
 using System.Text;
-using MELTEREN.IXSATOR.HX;
 using MELTEREN.IXSATOR.Common;
 using MELTEREN.IXSATOR.Correlations;
-using MELTEREN.IXSATOR.Interpolation;
 using MELTEREN.Fluids;
 using MELTEREN.Geometry;
-using MELTEREN.Tubing;
 using MELTEREN.Utils;
 
 #endregion
@@ -107,9 +104,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 wPendingData[0] = 0;
                 wPendingData[1] = 0;
 
-                if (OnRunSimulation != null)
+                if (updateHandle != null)
                 {
-                    OnRunSimulation(wHeader, wPendingData, null);
+                    updateHandle(wHeader, wPendingData, null);
                 }
 
                 wOverallResults = RunIntermediate();
@@ -131,14 +128,14 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     }
 
                     // the user wants out?
-                    if ((OnUserInterrupt != null) && (OnUserInterrupt()))
+                    if ((cancelHandle != null) && (cancelHandle()))
                     {
                         throw (new ApplicationException("Execution terminated by the user."));
                     }
 
                     SolveRefrigerantHydraulic();
 
-                    if ((OnUserInterrupt != null) && (OnUserInterrupt()))
+                    if ((cancelHandle != null) && (cancelHandle()))
                     {
                         throw (new ApplicationException("Execution terminated by the user."));
                     }
@@ -146,7 +143,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     wFriction = SuccessiveRefrigerantSide();
 
 
-                    if ((OnUserInterrupt != null) && (OnUserInterrupt()))
+                    if ((cancelHandle != null) && (cancelHandle()))
                     {
                         throw (new ApplicationException("Execution terminated by the user."));
                     }
@@ -160,20 +157,20 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     wPendingData[0] = wIter;
                     wPendingData[1] = wHT;
 
-                    if (OnRunSimulation != null)
+                    if (updateHandle != null)
                     {
-                        OnRunSimulation(wHeader, wPendingData, null);
+                        updateHandle(wHeader, wPendingData, null);
                     }
 
                     if (TraceDetails != null)
                     {
                         Trace.WriteLineIf(TraceDetails.TraceInfo, "HXGTFSolver.Run : End Fract Step Iteration - " + wIter.ToString());
                     }
-                    if ((Math.Abs(wHT) <= mGlobalErrorTolerance) && (wFriction < mGlobalFrictionTolerance)) break;
+                    if ((Math.Abs(wHT) <= mSuccessiveAirTolerance) && (wFriction < mHydraulicResidualTolerance)) break;
 
-                } while (wIter <= mGlobalMaxIteration);
+                } while (wIter <= mMaxIter);
 
-                if ((wIter >= mGlobalMaxIteration) && (TraceDetails != null))
+                if ((wIter >= mMaxIter) && (TraceDetails != null))
                 {
                     Trace.WriteLineIf(TraceDetails.TraceWarning, "HXFTFSolver.Run : Fractional Step iteration did not converge.");
                 }
@@ -713,9 +710,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 {
                     // Vapor-injection tubes always count as Forward, whatever their stored
                     // direction.
-                    if (Tubes[k].TubeType == HXTubeEndHeaderType.VaporInjection)
+                    if (Tubes[k].TubeType == HXTubeEndHeaderType.PluggedUnused)
                     {
-                        iDir = iDir + Math.Abs((int)(HXTubeDirection.Forward));
+                        iDir = iDir + Math.Abs((int)(HXTubeDirection.OutScreen));
                     }
                     else
                     {
@@ -788,7 +785,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             for (loop_ = 1; loop_ <= NTubes; loop_++)
             {
                 // Vapor-injection tubes are computed up front, independent of the junction order.
-                if (mTubes[loop_].TubeType == HXTubeEndHeaderType.VaporInjection)
+                if (mTubes[loop_].TubeType == HXTubeEndHeaderType.PluggedUnused)
                 {
                     Tubes[loop_].Energy();
                 }
@@ -797,7 +794,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
             do
             {
-                if ((OnUserInterrupt != null) && (OnUserInterrupt()))
+                if ((cancelHandle != null) && (cancelHandle()))
                 {
                     throw (new ApplicationException("Execution terminated by the user."));
                 }

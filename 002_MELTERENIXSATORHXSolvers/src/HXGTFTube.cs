@@ -3,9 +3,7 @@
 using System;
 using System.Diagnostics;
 using MELTEREN.IXSATOR.Common;
-using MELTEREN.IXSATOR.HX;
 using MELTEREN.IXSATOR.Correlations;
-using MELTEREN.IXSATOR.Interpolation;
 using MELTEREN.Fluids;
 
 
@@ -45,7 +43,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
         {
             base.Energy();
 
-            if (TubeType == HXTubeEndHeaderType.VaporInjection)
+            if (TubeType == HXTubeEndHeaderType.PluggedUnused)
             {
                 for (int r = 1; r <= NSegs; r++)
                 {
@@ -67,7 +65,12 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
             for (int r = 2; r <= NSegs; r++)
             {
+                // Only the first segment flashes its inlet state; the others take it from the
+                // segment before.
                 Segments[r].hIn = Segments[r - 1].hOut;
+                Segments[r].TIn = Segments[r - 1].TOut;
+                Segments[r].qIn = Segments[r - 1].qOut;
+                Segments[r].DensityIn = Segments[r - 1].DensityOut;
                 Segments[r].MassflowRate = MassflowRate;
                 Segments[r].Energy();
             }

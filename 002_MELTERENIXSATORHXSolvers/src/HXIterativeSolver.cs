@@ -134,7 +134,7 @@ namespace MELTEREN.IXSATOR.HXSolvers {
             // full refrigerant solve is switched off.
             mFanHXData.SolverParameters.RunDimensionsOnly = true;
             mFanHXData.AirSideData.FlowConfiguration.SetAirFlowRate(
-                AirFlowRateType.DefinedByAirFaceVelocity, AirVelocityDistribution.VelocityDistributionUniform,
+                AirFlowRateType.UseFixedValue, AirVelocityDistribution.UniformVelocities,
                 x[0], mFanHXData.AirSideDimensions);
             // The velocities must be refreshed after the flow rate changes, and before the inputs
             // are handed to the solver. Otherwise the coil run sees the previous velocity.
@@ -207,16 +207,16 @@ namespace MELTEREN.IXSATOR.HXSolvers {
             // The library selection is made in order. A REFPROP library type or a REFPROP user
             // fluid overrides the BRITERIO, CoolProp or CATT choice made just above, and CoolPropWeb
             // then falls back to BRITERIO.
-            if (hxData.ApplicationData.PropertyLibraryType == (int) PropertyLibraryTypes.BRITERIO) {
+            if (hxData.ApplicationData.PropertyLibraryType == (int) LibraryName.BRITERIO) {
                 mBRITERIOProps.Library = LibraryName.BRITERIO;
             }
-            else if (hxData.ApplicationData.PropertyLibraryType == (int) PropertyLibraryTypes.CoolProp) {
+            else if (hxData.ApplicationData.PropertyLibraryType == (int) LibraryName.CoolProp) {
                 mBRITERIOProps.Library = LibraryName.CoolProp;
             }
-            else if (hxData.ApplicationData.PropertyLibraryType == (int)PropertyLibraryTypes.CATT) {
+            else if (hxData.ApplicationData.PropertyLibraryType == (int)LibraryName.CATT) {
                 mBRITERIOProps.Library = LibraryName.CATT;
             }
-            if (hxData.ApplicationData.PropertyLibraryType == (int)PropertyLibraryTypes.Refprop ||
+            if (hxData.ApplicationData.PropertyLibraryType == (int)LibraryName.Refprop ||
                 hxData.FlowData.TubeSideFluid == (int)Refrigerant.RefpropUserFld ||
                 hxData.FlowData.TubeSideFluid == (int)Refrigerant.RefpropUserDef ||
                 hxData.FlowData.TubeSideFluid == (int)Refrigerant.RefpropUserMix ||
@@ -226,23 +226,23 @@ namespace MELTEREN.IXSATOR.HXSolvers {
                 // This choice decides how the user library is queried. Pure user fluids are set up
                 // with T-x inputs and mixtures with P-x inputs. Only the user-defined variants
                 // pass a fluid file path.
-                PropertyInputs inVars = PropertyInputs.InputsAreTx;
+                PropertyInputs inVars = PropertyInputs.PTInputs;
                 switch ((Refrigerant)hxData.FlowData.TubeSideFluid) {
                     case Refrigerant.RefpropUserFld:
                         userFluidFile = "";
-                        inVars = PropertyInputs.InputsAreTx;
+                        inVars = PropertyInputs.PTInputs;
                         break;
                     case Refrigerant.RefpropUserMix:
                         userFluidFile = "";
-                        inVars = PropertyInputs.InputsArePx;
+                        inVars = PropertyInputs.PTxInputs;
                         break;
                     case Refrigerant.RefpropUserDef:
                         userFluidFile = hxData.FlowData.UserFluidFilePath;
-                        inVars = PropertyInputs.InputsAreTx;
+                        inVars = PropertyInputs.PTInputs;
                         break;
                     case Refrigerant.RefpropUserMixture:
                         userFluidFile = hxData.FlowData.UserFluidFilePath;
-                        inVars = PropertyInputs.InputsArePx;
+                        inVars = PropertyInputs.PTxInputs;
                         break;
                     // This is reached when the PropertyLibraryType is Refprop but the fluid is not
                     // one of the four REFPROP user-fluid options.
@@ -256,7 +256,7 @@ namespace MELTEREN.IXSATOR.HXSolvers {
                     throw new ApplicationException(Resources.ERR_INIT_USER_FLUID_LIBRARY);
                 }
             }
-            if (hxData.ApplicationData.PropertyLibraryType == (int)PropertyLibraryTypes.CoolPropWeb) {
+            if (hxData.ApplicationData.PropertyLibraryType == (int)LibraryName.CoolPropWeb) {
                 mBRITERIOProps.Library = LibraryName.BRITERIO;
             }
             mBRITERIOProps.ForceSetupCall = true;
@@ -706,15 +706,15 @@ namespace MELTEREN.IXSATOR.HXSolvers {
             // temperature-based cases, Para1 is read as a dew temperature.
             switch (OutletState)
             {
-                case FluidStateParameter.Pressure_SpecificEnthalpy:
+                case FluidStateParameter.SaturatedPDelta:
                     outP = Para1;
                     SH = Para2;
                     break;
-                case FluidStateParameter.Pressure_Density:
+                case FluidStateParameter.SaturatedTActualT:
                     outP = cp.Pdew(Para1, R);
                     SH = Para2-Para1;
                     break;
-                case FluidStateParameter.Pressure_Temperature:
+                case FluidStateParameter.SaturatedTDelta:
                     outP = cp.Pdew(Para1, R);
                     SH = Para2;
                     break;
@@ -723,23 +723,23 @@ namespace MELTEREN.IXSATOR.HXSolvers {
             }
             switch (InletState)
             {
-                case FluidStateParameter.Pressure_Density:
+                case FluidStateParameter.SaturatedTActualT:
                     Pin = cp.Pbubble(Para3, R);
                     hin = cp.hPT(Pin, Para4, R);
                     break;
-                case FluidStateParameter.Pressure_Temperature:
+                case FluidStateParameter.SaturatedTDelta:
                     Pin = cp.Pbubble(Para3, R);
                     hin= cp.hPT(Pin, Para3 + Para4, R);
                     break;
-                case FluidStateParameter.Pressure_Quality:
+                case FluidStateParameter.SaturatedPx:
                     Pin = Para3;
                     hin =cp.hPx(Pin,Para4,R);
                     break;
                 // This case leaves Pin at 0. Only hin is passed on.
-                case FluidStateParameter.TwoPhaseEnthalpy_Pressure:
+                case FluidStateParameter.SinglePhasePT:
                     hin = cp.hPT(Para3,Para4,R);
                     break;
-                case FluidStateParameter.Pressure_SpecificEnthalpy:
+                case FluidStateParameter.SaturatedPDelta:
                     Pin = Para3;
                     Tin = cp.Tbubble(Pin, R);
                     hin = cp.hPT(Pin, Tin + Para4, R);
@@ -1166,7 +1166,7 @@ namespace MELTEREN.IXSATOR.HXSolvers {
             HXStreamState inletState = new HXStreamState();
             // The inlet is defined by quality at the outlet saturation pressure. That fixes an
             // inlet enthalpy, which stays constant while pressure and flow are iterated.
-            inletState.SetFluidState(FluidStateParameter.Pressure_Quality, outSatPressure, inQuality, 0.0);
+            inletState.SetFluidState(FluidStateParameter.SaturatedPx, outSatPressure, inQuality, 0.0);
             double inletPressure = 0, inletTemperature = 0, inletEnthalpy = 0;
             double inletMdot = 0;
             HXSolver.GetInletStreamProperties(inletState, mBRITERIOProps, (Refrigerant)this.mHXData.FlowData.TubeSideFluid,
@@ -1184,7 +1184,7 @@ namespace MELTEREN.IXSATOR.HXSolvers {
             HXFTFSolver ftf2DSolver;
             HXFMCSolver fmcSolver;
             HXUMCResSolver mcSolver;
-            if (hxData.HXType == HeatExchangerType.FTF)
+            if (hxData.HXType == HeatExchangerType.TubeFin)
             {
                 System.Diagnostics.Debug.WriteLine("HXIterativeSolver.SolveForEvaporatorOutlet: Creating HXFTFSolver");
                 ftf2DSolver = solver as HXFTFSolver;
@@ -1193,8 +1193,8 @@ namespace MELTEREN.IXSATOR.HXSolvers {
                     throw new ApplicationException("Solving for target outlet works only with Fast Solvers.");
                 }
             }
-            else if (hxData.HXType == HeatExchangerType.FMC ||
-                     hxData.HXType == HeatExchangerType.TFMCHXSS)
+            else if (hxData.HXType == HeatExchangerType.MicroChannel ||
+                     hxData.HXType == HeatExchangerType.MicroChannelSerpentine)
             {
                 fmcSolver = solver as HXFMCSolver;
                 if (fmcSolver == null)
@@ -1297,7 +1297,7 @@ namespace MELTEREN.IXSATOR.HXSolvers {
             HXFTFSolver ftf2DSolver;
             HXFMCSolver fmcSolver;
             HXUMCResSolver mcSolver;
-            if (hxData.HXType == HeatExchangerType.FTF)
+            if (hxData.HXType == HeatExchangerType.TubeFin)
             {
                 System.Diagnostics.Debug.WriteLine("HXIterativeSolver.SolveForEvaporatorOutlet: Creating HXFTFSolver");
                 ftf2DSolver = solver as HXFTFSolver;
@@ -1306,8 +1306,8 @@ namespace MELTEREN.IXSATOR.HXSolvers {
                     throw new ApplicationException("Solving for target outlet works only with Fast Solvers.");
                 }
             }
-            else if (hxData.HXType == HeatExchangerType.FMC ||
-                     hxData.HXType == HeatExchangerType.TFMCHXSS)
+            else if (hxData.HXType == HeatExchangerType.MicroChannel ||
+                     hxData.HXType == HeatExchangerType.MicroChannelSerpentine)
             {
                 fmcSolver = solver as HXFMCSolver;
                 if (fmcSolver == null)
@@ -1370,10 +1370,10 @@ namespace MELTEREN.IXSATOR.HXSolvers {
             double outputSatPressure;
             double outSatDelta = outletStateParam2;
             switch (outletState) {
-                case FluidStateParameter.Pressure_SpecificEnthalpy:
+                case FluidStateParameter.SaturatedPDelta:
                     outputSatPressure = outletStateParam1;
                     break;
-                case FluidStateParameter.Pressure_Temperature:
+                case FluidStateParameter.SaturatedTDelta:
                     outputSatPressure = mBRITERIOProps.Pdew(outletStateParam1, (Refrigerant)this.mHXData.FlowData.TubeSideFluid);
                     break;
                 default:
@@ -1413,9 +1413,9 @@ namespace MELTEREN.IXSATOR.HXSolvers {
             double[] yNorm = { 1.0, 1.0 };
 
             //This constrains the solver to solveonly FTF/FMC based solvers.
-            if (!(hxData.HXType == HeatExchangerType.FTF ||
-                hxData.HXType == HeatExchangerType.FMC ||
-                hxData.HXType == HeatExchangerType.TFMCHXSS))
+            if (!(hxData.HXType == HeatExchangerType.TubeFin ||
+                hxData.HXType == HeatExchangerType.MicroChannel ||
+                hxData.HXType == HeatExchangerType.MicroChannelSerpentine))
             {
                 hxCoilResults = new HXCoilResults();
                 hxCoilResults.SetError((int)HXResultsErrorOption.OtherError,
@@ -1486,9 +1486,9 @@ namespace MELTEREN.IXSATOR.HXSolvers {
             double[] yNorm = { 1.0, 1.0 };
 
             //This constrains the solver to solveonly FTF/FMC based solvers.
-            if (!(hxData.HXType == HeatExchangerType.FTF ||
-                hxData.HXType == HeatExchangerType.FMC ||
-                hxData.HXType == HeatExchangerType.TFMCHXSS))
+            if (!(hxData.HXType == HeatExchangerType.TubeFin ||
+                hxData.HXType == HeatExchangerType.MicroChannel ||
+                hxData.HXType == HeatExchangerType.MicroChannelSerpentine))
             {
                 hxCoilResults = new HXCoilResults();
                 hxCoilResults.SetError((int)HXResultsErrorOption.OtherError,
@@ -1545,7 +1545,7 @@ namespace MELTEREN.IXSATOR.HXSolvers {
             this.mCancelDelegate = cancelDelegate;
             double[] yNorm = { 1.0 };
 
-            if (hxData.HXType == HeatExchangerType.FTF)
+            if (hxData.HXType == HeatExchangerType.TubeFin)
             {
                 System.Diagnostics.Debug.WriteLine("HXIterativeSolver.SolveForEvaporatorOutlet: Creating HXFTFSolver");
                 HXFTFSolver ftf2DSolver = solver as HXFTFSolver;
@@ -1568,8 +1568,8 @@ namespace MELTEREN.IXSATOR.HXSolvers {
                     mInletMdot += hxData.InletStreams[i].StreamState.MassFlowRate;
                 }
             }
-            else if (hxData.HXType == HeatExchangerType.FMC || 
-                     hxData.HXType == HeatExchangerType.TFMCHXSS )
+            else if (hxData.HXType == HeatExchangerType.MicroChannel || 
+                     hxData.HXType == HeatExchangerType.MicroChannelSerpentine )
             {
                 HXFMCSolver fmcSolver = solver as HXFMCSolver;
                 if (fmcSolver == null)
@@ -1580,7 +1580,7 @@ namespace MELTEREN.IXSATOR.HXSolvers {
                 mInletMdot = 0;
                 foreach (HXHeader inlet in hxData.Headers)
                 {
-                    if (inlet.HeaderType == HXTubeEndHeaderType.INLET)
+                    if (inlet.HeaderType == HXTubeEndHeaderType.Inlet)
                     {
                         mInletMdot+=inlet.StreamState.MassFlowRate;
                     }
@@ -1637,7 +1637,7 @@ namespace MELTEREN.IXSATOR.HXSolvers {
             {
                // Sets the whole coil inlet from pressure and the fixed inlet enthalpy at the trial
                // flow, before the JTA is rebuilt.
-               mHXData.SetFullCoilInletCondition(FluidStateParameter.Pressure_Enthalpy, currentP, mInletEnthalpy, 0.0, currentMdot);
+               mHXData.SetFullCoilInletCondition(FluidStateParameter.PressureEnthalpy, currentP, mInletEnthalpy, 0.0, currentMdot);
             
                     mSolver = Activator.CreateInstance(mIHXSolverType) as IHXSolver;
 
@@ -1711,8 +1711,8 @@ namespace MELTEREN.IXSATOR.HXSolvers {
 
             try
             {
-                 mHXData.SetFullCoilInletCondition(FluidStateParameter.Pressure_Enthalpy, currentP, mInletEnthalpy, 0.0, currentMdot);
-                if (mHXData.HXType == HeatExchangerType.FTF)
+                 mHXData.SetFullCoilInletCondition(FluidStateParameter.PressureEnthalpy, currentP, mInletEnthalpy, 0.0, currentMdot);
+                if (mHXData.HXType == HeatExchangerType.TubeFin)
                 {
                     mSolver = new HXFTFSolver();
                 }
@@ -1720,7 +1720,7 @@ namespace MELTEREN.IXSATOR.HXSolvers {
                 {
                     // Zigzag extruded-tube microchannel coils need the resolved MC solver. Other
                     // multichannel layouts use the fast MC solver.
-                    if (mHXData.MicrochannelGeometryData.TubeConfiguration == HXMCTubeConfiguration.ExtrudedTubeZigzag)
+                    if (mHXData.MicrochannelGeometryData.TubeConfiguration == HXMCTubeConfiguration.ArbitraryLayout)
                     {
                         mSolver = new HXUMCResSolver();
                     }
@@ -1787,8 +1787,8 @@ namespace MELTEREN.IXSATOR.HXSolvers {
             double currentMdot = x[1] * mNormalValue[1];
 
             try {
-                mHXData.SetFullCoilInletCondition(FluidStateParameter.Pressure_Enthalpy,currentP,mInletEnthalpy,0.0,currentMdot);
-                if (mHXData.HXType == HeatExchangerType.FTF) {
+                mHXData.SetFullCoilInletCondition(FluidStateParameter.PressureEnthalpy,currentP,mInletEnthalpy,0.0,currentMdot);
+                if (mHXData.HXType == HeatExchangerType.TubeFin) {
                     mSolver = new HXFTFSolver();
                 }
                 else {
@@ -1841,7 +1841,7 @@ namespace MELTEREN.IXSATOR.HXSolvers {
             double currentP = x[0] * mNormalValue[0];
             try
             {
-                mHXData.SetFullCoilInletCondition(FluidStateParameter.Pressure_Enthalpy, currentP, mInletEnthalpy, 0.0, mInletMdot);
+                mHXData.SetFullCoilInletCondition(FluidStateParameter.PressureEnthalpy, currentP, mInletEnthalpy, 0.0, mInletMdot);
 
                 string error = "";
                 if (!mHXData.CreateJTA(ref error))
@@ -1921,7 +1921,7 @@ namespace MELTEREN.IXSATOR.HXSolvers {
                 return hxCoilResults;
             }
 
-            if (hxData.HXType == HeatExchangerType.FTF)
+            if (hxData.HXType == HeatExchangerType.TubeFin)
             {
                 System.Diagnostics.Debug.WriteLine("HXIterativeSolver.SolveSubcoolingSuperheat: Creating HXFTFSolver");
                 HXFTFSolver ftf2DSolver = solver as HXFTFSolver;
@@ -1937,8 +1937,8 @@ namespace MELTEREN.IXSATOR.HXSolvers {
                 // multichannel branch throws instead.
                 return SolveTFSubcooling(ftf2DSolver, hxData, subcoolingK, ref guessMdotTotal, nlSolverType, 50, solverTolerance);
             }
-            else if (hxData.HXType == HeatExchangerType.FMC ||
-                     hxData.HXType == HeatExchangerType.TFMCHXSS)
+            else if (hxData.HXType == HeatExchangerType.MicroChannel ||
+                     hxData.HXType == HeatExchangerType.MicroChannelSerpentine)
             {
                 HXFMCSolver fmcSolver = solver as HXFMCSolver;
                 if (fmcSolver == null)
@@ -1983,7 +1983,7 @@ namespace MELTEREN.IXSATOR.HXSolvers {
                 return hxCoilResults;
             }
 
-            if (hxData.HXType == HeatExchangerType.FTF) {
+            if (hxData.HXType == HeatExchangerType.TubeFin) {
                 System.Diagnostics.Debug.WriteLine("HXIterativeSolver.SolveTargetOutletTemperature: Creating HXFTFSolver");
                 HXFTFSolver ftf2DSolver = solver as HXFTFSolver;
                 if (ftf2DSolver == null) {
@@ -1995,8 +1995,8 @@ namespace MELTEREN.IXSATOR.HXSolvers {
                 System.Diagnostics.Debug.WriteLine("HXIterativeSolver.SolveTargetOutletTemperature: Creating HXFTFSolver Done. Calling actual routine.");
                 return SolveTFTargetOutletTemperature(ftf2DSolver, hxData, outletT, ref guessMdotTotal, nlSolverType, 50, solverTolerance);
             }
-            else if (hxData.HXType == HeatExchangerType.FMC ||
-                    hxData.HXType == HeatExchangerType.TFMCHXSS) {
+            else if (hxData.HXType == HeatExchangerType.MicroChannel ||
+                    hxData.HXType == HeatExchangerType.MicroChannelSerpentine) {
                 HXFMCSolver fmcSolver = solver as HXFMCSolver;
                 if (fmcSolver == null) {
                     throw new ApplicationException("Solving for target outlet temperature works only with Fast Solvers.");
@@ -2113,7 +2113,7 @@ namespace MELTEREN.IXSATOR.HXSolvers {
                 return hxCoilResults;
             }
 
-            if (hxData.HXType == HeatExchangerType.FTF) {
+            if (hxData.HXType == HeatExchangerType.TubeFin) {
                 System.Diagnostics.Debug.WriteLine("HXIterativeSolver.SolveTargetOutletQuality: Creating HXFTFSolver");
                 HXFTFSolver ftf2DSolver = solver as HXFTFSolver;
                 if (ftf2DSolver == null) {
@@ -2125,8 +2125,8 @@ namespace MELTEREN.IXSATOR.HXSolvers {
                 System.Diagnostics.Debug.WriteLine("HXIterativeSolver.SolveTargetOutletQuality: Creating HXFTFSolver Done. Calling actual routine.");
                 return SolveTFTargetOutletQuality(ftf2DSolver, hxData, outletX, ref guessMdotTotal, nlSolverType, 50, solverTolerance);
             }
-            else if (hxData.HXType == HeatExchangerType.FMC ||
-                    hxData.HXType == HeatExchangerType.TFMCHXSS) {
+            else if (hxData.HXType == HeatExchangerType.MicroChannel ||
+                    hxData.HXType == HeatExchangerType.MicroChannelSerpentine) {
                 HXFMCSolver fmcSolver = solver as HXFMCSolver;
                 if (fmcSolver == null) {
                     throw new ApplicationException("Solving for target outlet quality works only with Fast Solvers.");

@@ -103,7 +103,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 mSegmentData = value;
 
                 //Store frequently accessed values locally for code readability
-                an			   = mSegmentData.AirProperties;
+                mAirProperties			   = mSegmentData.AirProperties;
                 mTubeHeight    = mSegmentData.TubeHeight;
                 mTubeWidth     = mSegmentData.TubeWidth;
                 mPortHeight    = mSegmentData.PortHeight;
@@ -115,16 +115,16 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 mContactR      = mSegmentData.FinContactResistance;
                 mFoulingR      = mSegmentData.FoulingResistance;
                 FinRatio       = mSegmentData.FinRatio;
-                am = mSegmentData.RefrigerantProperties;
-                ak = mSegmentData.Refrigerant;
-                al = mSegmentData.SecondaryFluid;
-                an = mSegmentData.AirProperties;
-                ao = mSegmentData.Correlations;
+                mBriterioProps = mSegmentData.RefrigerantProperties;
+                mRefrigerant = mSegmentData.Refrigerant;
+                mAirRef = mSegmentData.SecondaryFluid;
+                mAirProperties = mSegmentData.AirProperties;
+                mCorrelations = mSegmentData.Correlations;
                 // Cached so the heat-transfer routines know whether to iterate on the wall
                 // temperature.
-                RVHTC_NeedsTWall = ao.NeedsAdditionalInput(CorrelatedProperty.RVHTC, RCorrelationInputNeeds.TAvgW);
-                RTPHTC_NeedsTWall = ao.NeedsAdditionalInput(CorrelatedProperty.RTPHTC, RCorrelationInputNeeds.TAvgW);
-                RLHTC_NeedsTWall = ao.NeedsAdditionalInput(CorrelatedProperty.RLHTC, RCorrelationInputNeeds.TAvgW);
+                RVHTC_NeedsTWall = mCorrelations.NeedsAdditionalInput(CorrelatedProperty.RVHTC, RCorrelationInputNeeds.NeedsTWallForCalculation);
+                RTPHTC_NeedsTWall = mCorrelations.NeedsAdditionalInput(CorrelatedProperty.RTPHTC, RCorrelationInputNeeds.NeedsTWallForCalculation);
+                RLHTC_NeedsTWall = mCorrelations.NeedsAdditionalInput(CorrelatedProperty.RLHTC, RCorrelationInputNeeds.NeedsTWallForCalculation);
 
                 mrhoCrit = mSegmentData.rhoCrit;
                 mPCrit = mSegmentData.PCrit;
@@ -195,7 +195,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             VoidFractionInputs vfInputs = new VoidFractionInputs();
 
             //Handle refrigerants first
-            if (ak == Refrigerant.Air)
+            if (mRefrigerant == Refrigerant.Air)
             {
                 charge = mrhoIn * mSegmentVolume;
             }
@@ -212,8 +212,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     vfInputs.TubeID = mTubeID;
                     vfInputs.MassFlowRate = System.Math.Abs(MassflowRate);
                     vfInputs.Quality = qIn;
-                    FillTwoPhaseVFProperties(am, ak, PIn, vfInputs);
-                    double voidFraction = ao.GetVoidFraction(vfInputs);
+                    FillTwoPhaseVFProperties(mBriterioProps, mRefrigerant, PIn, vfInputs);
+                    double voidFraction = mCorrelations.GetVoidFraction(vfInputs);
                     double chargeLiquid = (1-voidFraction) * vfInputs.LiquidDensity * mSegmentVolume;
                     double chargeVapor = (voidFraction) * vfInputs.VaporDensity * mSegmentVolume;
                     charge = chargeLiquid + chargeVapor;
@@ -238,8 +238,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     {
                         vfInputs.Quality = HeatLoadMin;
                     }
-                    FillTwoPhaseVFProperties(am, ak, mPRef1, vfInputs);
-                    double voidFraction = ao.GetVoidFraction(vfInputs);
+                    FillTwoPhaseVFProperties(mBriterioProps, mRefrigerant, mPRef1, vfInputs);
+                    double voidFraction = mCorrelations.GetVoidFraction(vfInputs);
                     double chargeLiquid = (1 - voidFraction) * vfInputs.LiquidDensity * mLength2 * mCrossA;
                     double chargeVapor = (voidFraction) * vfInputs.VaporDensity * mLength2 * mCrossA;
                     charge = charge + chargeLiquid + chargeVapor;
@@ -249,7 +249,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     // the segment.
                     if (mLength3 > 0)
                     {
-                        double lastZone = am.rhoPh(mPRef2, mhRef2, ak);
+                        double lastZone = mBriterioProps.rhoPh(mPRef2, mhRef2, mRefrigerant);
                         charge += lastZone * mLength3 * mCrossA;
                     }
                 }
@@ -257,14 +257,14 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 {
                     //Two phase first zone
                     vfInputs.Quality = qIn;
-                    FillTwoPhaseVFProperties(am, ak, PIn, vfInputs);
-                    double voidFraction = ao.GetVoidFraction(vfInputs);
+                    FillTwoPhaseVFProperties(mBriterioProps, mRefrigerant, PIn, vfInputs);
+                    double voidFraction = mCorrelations.GetVoidFraction(vfInputs);
                     double chargeLiquid = (1 - voidFraction) * vfInputs.LiquidDensity * mLength1 * mCrossA;
                     double chargeVapor = (voidFraction) * vfInputs.VaporDensity * mLength1 * mCrossA;
                     charge = chargeLiquid + chargeVapor;
 
                     //Last zone is always single phase vapor or liquid
-                    double lastZone = am.rhoPh(mPRef1, mhRef1, ak);
+                    double lastZone = mBriterioProps.rhoPh(mPRef1, mhRef1, mRefrigerant);
                     charge += lastZone * mLength2 * mCrossA;
                 }
 
@@ -341,7 +341,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             NewRefOutP = LocalRefOutP + (Q_air_calc / MassflowRate);
 
             // A non-positive outlet enthalpy is rejected, except for air, glycols and user fluids.
-            if (ak != Refrigerant.Air && !BRITERIOProps.IsGlycol(ak) && !BRITERIOProps.IsUserRefrigerant(ak) && NewRefOutP <= 0.0)
+            if (mRefrigerant != Refrigerant.Air && !BRITERIOProps.IsGlycol(mRefrigerant) && !BRITERIOProps.IsUserRefrigerant(mRefrigerant) && NewRefOutP <= 0.0)
             {
                 throw new ApplicationException(FormatErrorMessage("Error in HOut_1ph"));
             }
@@ -369,9 +369,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     double exponent = System.Math.Exp(mU_ph * LocalNtu * mSegmentAi / (mCpRef * MassflowRate));
                     Twall = (LocalRefOuth - LocalRefOutT * exponent) / (1 - exponent);
 
-                    HXSegment.CalculateWallRefrigerantProperties(ref mRefHTCInputs, am, ak, PIn, Twall);
+                    HXSegment.CalculateWallRefrigerantProperties(ref mRefHTCInputs, mBriterioProps, mRefrigerant, PIn, Twall);
                     mRefHTCInputs.HeatFlux = System.Math.Abs(Q_air_calc / mSegmentAi);
-                    mU_ph = ao.GetRVHTC(mRefHTCInputs);
+                    mU_ph = mCorrelations.GetRVHTC(mRefHTCInputs);
                     Uai = GetOverallInnerU(mU_ph, mMaterialThermalR, mContactR, mFoulingR);
 
                     //Re-calc
@@ -436,7 +436,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 //Calculate the total heat transfer
                 NewRefOutP = LocalRefOutP + (Q_air_calc / MassflowRate);
 
-                if (ak != Refrigerant.Air && !BRITERIOProps.IsGlycol(ak) && !BRITERIOProps.IsUserRefrigerant(ak) && NewRefOutP <= 0.0)
+                if (mRefrigerant != Refrigerant.Air && !BRITERIOProps.IsGlycol(mRefrigerant) && !BRITERIOProps.IsUserRefrigerant(mRefrigerant) && NewRefOutP <= 0.0)
                 {
                     throw new ApplicationException(FormatErrorMessage("Error in HOut_1ph"));
                 }
@@ -489,7 +489,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                 //Determine required values
                 mRefHTCInputs.HeatFlux = System.Math.Abs(LocalQ) / (LocalNtu * mSegmentAi);
-                mU_ph =ao.GetRTPHTC(mRefHTCInputs);
+                mU_ph =mCorrelations.GetRTPHTC(mRefHTCInputs);
 
                 double Uap = GetOverallInnerU(mU_ph, mMaterialThermalR, mContactR, mFoulingR);
 
@@ -522,7 +522,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             //Calculate required refrigerant enthalpy
             double LocalRefOuth2 = LocalRefOutP + (LocalQ / MassflowRate);
 
-            if (ak != Refrigerant.Air && LocalRefOuth2 <= 0.0)
+            if (mRefrigerant != Refrigerant.Air && LocalRefOuth2 <= 0.0)
             {
                 throw new ApplicationException(FormatErrorMessage("Negative thermophysical properties in HOut2Ph"));
             }
@@ -548,7 +548,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             try
             {
                 double hairin_exp = HXFluidPropertiesHelper.GetSecondaryFluid_hPTRH(
-                    this.am, this.an, this.al, PAirIn, Twguess, 100.0);
+                    this.mBriterioProps, this.mAirProperties, this.mAirRef, PAirIn, Twguess, 100.0);
                 
                 // Air outlet enthalpy from a mean-driving-force balance: hout = ((1 - C/2)·hin +
                 // C·hs)/(1 + C/2), where hs is saturated air at the surface. Example: C = 0.2
@@ -563,7 +563,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 double hr_pout3 = localheattransfer / rMassFlowRate2 + hin2;
 
                 double outputRefTemp;
-                if (ak == Refrigerant.Air)
+                if (mRefrigerant == Refrigerant.Air)
                 {
                     inputs[0] = hr_pout3 / 1000.0;
                     inputs[1] = Pout2 / 100000.0;
@@ -572,8 +572,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     outputRefTemp = results[CEEEAWMIX.BulkT];
                 }
                 else if (
-                    BRITERIOProps.IsGlycol(ak) ||
-                    (HXFluidPropertiesHelper.IsSinglePhaseNonRefpropFluid(ak)))
+                    BRITERIOProps.IsGlycol(mRefrigerant) ||
+                    (HXFluidPropertiesHelper.IsSinglePhaseNonRefpropFluid(mRefrigerant)))
 
                 {
                     outputRefTemp = Tin2 + (localheattransfer / (rMassFlowRate2 * mCpRef));
@@ -581,7 +581,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 else
                 {
                     //Check if this calculation indicates two-phase outlet
-                    outputRefTemp = HXFluidPropertiesHelper.TPh(am, POut, hr_pout3, ak);
+                    outputRefTemp = HXFluidPropertiesHelper.TPh(mBriterioProps, POut, hr_pout3, mRefrigerant);
                 }
                 // Wall temperature is the heat times the refrigerant-side resistance, plus the
                 // mean of the refrigerant inlet and outlet temperatures.
@@ -618,15 +618,15 @@ namespace MELTEREN.IXSATOR.HXSolvers
             double s=0;
             double f=0;
             
-            if (BRITERIOProps.IsGlycol(ak) || BRITERIOProps.IsUserRefrigerant(ak))
+            if (BRITERIOProps.IsGlycol(mRefrigerant) || BRITERIOProps.IsUserRefrigerant(mRefrigerant))
             {
                 return;
             }
             //Check to see if segment changes phase, and subdivide properly if so
-            if (ak != Refrigerant.Air && PIn < mPCrit)
+            if (mRefrigerant != Refrigerant.Air && PIn < mPCrit)
             {
 
-                qOut = HXFluidPropertiesHelper.xPh(am, POut, hOut, ak);
+                qOut = HXFluidPropertiesHelper.xPh(mBriterioProps, POut, hOut, mRefrigerant);
                 // The outlet must move past 0.99 or 0.01 before a split is made. This keeps
                 // near-saturated outlets from producing zones of almost zero length.
                 if (
@@ -668,9 +668,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                     //Get zone 1 HTCs
                     tmp = mTRef1 - 9.99;
-                    mRefHTCInputs.LiquidSpecificHeat = am.CpPT(mPRef1, tmp, ak);
+                    mRefHTCInputs.LiquidSpecificHeat = mBriterioProps.CpPT(mPRef1, tmp, mRefrigerant);
                     mRefHTCInputs.SpecificHeat = mRefHTCInputs.LiquidSpecificHeat;
-                    am.TransfP(mPRef1, ref vapor, ref rho, ref visc, ref cp, ak);
+                    mBriterioProps.TransfP(mPRef1, ref vapor, ref rho, ref visc, ref cp, mRefrigerant);
                     mRefHTCInputs.LiquidConductivity = cp;
                     mRefHTCInputs.LiquidDensity = rho;
                     mRefHTCInputs.LiquidViscosity = visc;
@@ -702,13 +702,13 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     {
                         mRefHTCInputs.Quality = 0.5;
                     }
-                    am.TransgP(mPRef1, ref vapor, ref rho, ref visc, ref cp, ak);
+                    mBriterioProps.TransgP(mPRef1, ref vapor, ref rho, ref visc, ref cp, mRefrigerant);
                     mRefHTCInputs.VaporDensity = rho;
                     mRefHTCInputs.VaporViscosity = visc;
                     mRefHTCInputs.VaporConductivity = cp;
-                    mRefHTCInputs.VaporSpecificHeat = am.CpgP(mPRef1, ak);
-                    mRefHTCInputs.SurfaceTension = am.SigmaTrho(mTRef1, mRefHTCInputs.LiquidDensity, ak);
-                    mRefHTCInputs.LatentHeat = am.hgP(mPRef1, ak) - am.hfP(mPRef1, ak);
+                    mRefHTCInputs.VaporSpecificHeat = mBriterioProps.CpgP(mPRef1, mRefrigerant);
+                    mRefHTCInputs.SurfaceTension = mBriterioProps.SigmaTrho(mTRef1, mRefHTCInputs.LiquidDensity, mRefrigerant);
+                    mRefHTCInputs.LatentHeat = mBriterioProps.hgP(mPRef1, mRefrigerant) - mBriterioProps.hfP(mPRef1, mRefrigerant);
 
                     //Get zone 2 HTCs (use predetermined HTC from above)
                     inputNTU[0] = (Length - mLength1) / Length;
@@ -723,7 +723,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     hOut = result[3];
                     mRefHTCInputs.SegmentLength = (Length - mLength1);
 
-                    fcalc = ao.GetRTPDP(mRefHTCInputs);
+                    fcalc = mCorrelations.GetRTPDP(mRefHTCInputs);
                     if (Double.IsNaN(fcalc))
                     {
                         if (TraceDetails!=null)
@@ -742,8 +742,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     HeatLoad = s + h;
 
                     azone = 0;
-                    shrpout3 = am.hfP(POut, ak);
-                    shrsq3 = am.hgP(POut, ak);
+                    shrpout3 = mBriterioProps.hfP(POut, mRefrigerant);
+                    shrsq3 = mBriterioProps.hgP(POut, mRefrigerant);
 
                     // If the zone 2 outlet enthalpy falls outside the saturation band at the
                     // outlet pressure, the refrigerant leaves two-phase inside the segment. A
@@ -780,7 +780,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         f = result[1];
                         mhRef2 = result[3];
                         mPRef2 = sat_out[1];
-                        mTRef2 = HXFluidPropertiesHelper.TPh(am, mPRef2, mhRef2, ak);
+                        mTRef2 = HXFluidPropertiesHelper.TPh(mBriterioProps, mPRef2, mhRef2, mRefrigerant);
                         sq3 = Length - mLength1 - mLength2;
                         mLength3 = Length - mLength1 - mLength2;
 
@@ -793,23 +793,23 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         inputNTU[3] = mhRef2;
                         if (azone == 1)
                         {
-                            am.ThermTransfP(mPRef1, ref vapor, ref rho, ref hvapor, ref cp, ref visc, ref cond, ak);
+                            mBriterioProps.ThermTransfP(mPRef1, ref vapor, ref rho, ref hvapor, ref cp, ref visc, ref cond, mRefrigerant);
                             mCpRef = cp; //Careful, the correlations may need the Cp of the vapor
                             mRefHTCInputs.ThermalConductivity = cond;
                             mRefHTCInputs.Viscosity = visc;
                             mRefHTCInputs.Density = rho;
                             mRefHTCInputs.SpecificHeat = mCpRef;
-                            mU_ph = ao.GetRLHTC(mRefHTCInputs);
+                            mU_ph = mCorrelations.GetRLHTC(mRefHTCInputs);
                         }
                         else
                         {
-                            am.ThermTransgP(mPRef2, ref vapor, ref rho, ref hvapor, ref cp, ref visc, ref cond, ak);
+                            mBriterioProps.ThermTransgP(mPRef2, ref vapor, ref rho, ref hvapor, ref cp, ref visc, ref cond, mRefrigerant);
                              mCpRef = cp;
                             mRefHTCInputs.ThermalConductivity = cond;
                             mRefHTCInputs.Viscosity = visc;
                             mRefHTCInputs.Density = rho;
                             mRefHTCInputs.SpecificHeat = mCpRef;
-                            mU_ph = ao.GetRVHTC(mRefHTCInputs);
+                            mU_ph = mCorrelations.GetRVHTC(mRefHTCInputs);
                         }
                         HOut_1ph(inputNTU, result);
                         h     = result[1];
@@ -828,11 +828,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                         if (azone == 1)
                         {
-                            tmp = ao.GetRLDP(mRefHTCInputs);
+                            tmp = mCorrelations.GetRLDP(mRefHTCInputs);
                         }
                         else
                         {
-                            tmp = ao.GetRVDP(mRefHTCInputs);
+                            tmp = mCorrelations.GetRVDP(mRefHTCInputs);
                             
 
                         }
@@ -863,11 +863,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         mSegLength2Phase = mLength2;
                         mSegLengthVapor = mLength3;
                     }
-                    SegmentLengthLiquid = mSegLengthLiquid;
-                    SegmentLength2Phase = mSegLength2Phase;
-                    SegmentLengthVapor = mSegLengthVapor;
-                    double diffsum = System.Math.Abs(SegmentLengthLiquid + SegmentLength2Phase +
-                        SegmentLengthVapor - Length);
+                    mRLLength = mSegLengthLiquid;
+                    mRTPLength = mSegLength2Phase;
+                    mRVLength = mSegLengthVapor;
+                    double diffsum = System.Math.Abs(mRLLength + mRTPLength +
+                        mRVLength - Length);
                     if (diffsum > 0.001)
                     {
                         throw new ApplicationException(FormatErrorMessage("Subdivided Segment 1 Phase : Inconsistent subdivision length."));
@@ -894,17 +894,17 @@ namespace MELTEREN.IXSATOR.HXSolvers
             double[] sat_out = new double[10];
             double rho = 0.0, visc = 0.0, vapor = 0.0, hvapor = 0.0, cond = 0.0, cp = 0.0;
 
-            if (BRITERIOProps.IsGlycol(ak))
+            if (BRITERIOProps.IsGlycol(mRefrigerant))
             {
                 return;
             }
         
         
             //Check to see if segment changes phase, and subdivide properly if so
-            if(ak != Refrigerant.Air && PIn < mPCrit)
+            if(mRefrigerant != Refrigerant.Air && PIn < mPCrit)
             {
-                shrspout1 = am.hfP( POut, ak);
-                shrssq1   = am.hgP( POut, ak);
+                shrspout1 = mBriterioProps.hfP( POut, mRefrigerant);
+                shrssq1   = mBriterioProps.hgP( POut, mRefrigerant);
         
                 //Check for two-phase first
                 if (hOut < shrspout1)
@@ -933,7 +933,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     shrpout1 = result[1];
                     mhRef1 = result[3];
                     mPRef1 = sat_out[1];
-                    mTRef1 = HXFluidPropertiesHelper.TPh( am, mPRef1, mhRef1, ak);
+                    mTRef1 = HXFluidPropertiesHelper.TPh( mBriterioProps, mPRef1, mhRef1, mRefrigerant);
 
                     //Store one-phase inputs and return properties from first subdivision calculation
                     inputNTU[0] = (Length - mLength1)/Length;
@@ -946,23 +946,23 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                     if (azone == 1)
                     {
-                        am.ThermTransfP(mPRef1, ref vapor, ref rho, ref hvapor, ref cp, ref visc, ref cond, ak);
+                        mBriterioProps.ThermTransfP(mPRef1, ref vapor, ref rho, ref hvapor, ref cp, ref visc, ref cond, mRefrigerant);
                         mCpRef = cp;
                         mRefHTCInputs.ThermalConductivity = cond;
                         mRefHTCInputs.Viscosity = visc;
                         mRefHTCInputs.Density = rho;
                         mRefHTCInputs.SpecificHeat = mCpRef;
-                        mU_ph = ao.GetRLHTC(mRefHTCInputs);
+                        mU_ph = mCorrelations.GetRLHTC(mRefHTCInputs);
                     }
                     else
                     {
-                        am.ThermTransgP(mPRef1, ref vapor, ref rho, ref hvapor, ref cp, ref visc, ref cond, ak);
+                        mBriterioProps.ThermTransgP(mPRef1, ref vapor, ref rho, ref hvapor, ref cp, ref visc, ref cond, mRefrigerant);
                         mCpRef = cp;
                         mRefHTCInputs.ThermalConductivity = cond;
                         mRefHTCInputs.Viscosity = visc;
                         mRefHTCInputs.Density = rho;
                         mRefHTCInputs.SpecificHeat = mCpRef;
-                        mU_ph = ao.GetRVHTC(mRefHTCInputs);
+                        mU_ph = mCorrelations.GetRVHTC(mRefHTCInputs);
                     }
                     HOut_1ph( inputNTU, result );
                     h = result[0];
@@ -979,11 +979,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     mRefHTCInputs.SegmentLength = mLength2;
                     if (azone == 1)
                     {
-                        fcalc = ao.GetRLDP(mRefHTCInputs);
+                        fcalc = mCorrelations.GetRLDP(mRefHTCInputs);
                     }
                     else
                     {
-                        fcalc = ao.GetRVDP(mRefHTCInputs);
+                        fcalc = mCorrelations.GetRVDP(mRefHTCInputs);
                     }
                     POut = mPRef1 - fcalc;
                     // A non-positive outlet pressure means the pressure drop exceeds the available
@@ -1010,11 +1010,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         mSegLengthVapor = mLength2;
                         mSegLengthLiquid = 0d;
                     }
-                    SegmentLengthLiquid=mSegLengthLiquid;
-                    SegmentLength2Phase = mSegLength2Phase;
-                    SegmentLengthVapor= mSegLengthVapor;
-                    double diffsum = System.Math.Abs(SegmentLengthLiquid + SegmentLength2Phase +
-                        SegmentLengthVapor - Length);
+                    mRLLength=mSegLengthLiquid;
+                    mRTPLength = mSegLength2Phase;
+                    mRVLength= mSegLengthVapor;
+                    double diffsum = System.Math.Abs(mRLLength + mRTPLength +
+                        mRVLength - Length);
                     if (diffsum > 0.001)
                     {
                         throw new ApplicationException(FormatErrorMessage("Subdivided Segment 2 Phase : Inconsistent subdivision length."));
@@ -1062,15 +1062,15 @@ namespace MELTEREN.IXSATOR.HXSolvers
             //Calculate pressure drop in segment and update to calculate saturation pressure
             if(inGold[0] == 1.0)
             { 
-                fcalc = ao.GetRLDP(htcInputs);
+                fcalc = mCorrelations.GetRLDP(htcInputs);
             }
             else if(inGold[0] == 2.0)
             {
-                fcalc = ao.GetRTPDP(htcInputs);
+                fcalc = mCorrelations.GetRTPDP(htcInputs);
             }
             else if(inGold[0] == 3.0)
             {
-                fcalc = ao.GetRVDP(htcInputs);
+                fcalc = mCorrelations.GetRVDP(htcInputs);
             }
             // This value is a pressure: the start pressure minus the drop over the trial length.
             // It is passed to the saturation functions below.
@@ -1079,11 +1079,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
             //Determine saturated liquid or vapor enthalpy at local pressure
             if(inGold[2] == 1.0)
             {//f
-                hr_pout_sat = am.hfP( hr_pout, ak);
+                hr_pout_sat = mBriterioProps.hfP( hr_pout, mRefrigerant);
             }
             else if(inGold[2] == 2.0)
             {//g
-                hr_pout_sat = am.hgP( hr_pout, ak);
+                hr_pout_sat = mBriterioProps.hgP( hr_pout, mRefrigerant);
             }
             // Residual is the distance between the computed outlet enthalpy and the saturation
             // enthalpy at the local pressure. The search minimises it.
@@ -1107,17 +1107,17 @@ namespace MELTEREN.IXSATOR.HXSolvers
             }
 
             //Calculate pressure drop in segment and update to calculate saturation pressure
-            fcalc = HXSegment.GetDPFromPhases((int)inGold[0], ao , htcInputs);
+            fcalc = HXSegment.GetDPFromPhases((int)inGold[0], mCorrelations , htcInputs);
             hr_pout = inGold[1] - fcalc;
 
             //Determine saturated liquid or vapor enthalpy at local pressure
             if(inGold[2] == 1.0) 
             {
-                hr_pout_sat = am.hfP( hr_pout, ak);
+                hr_pout_sat = mBriterioProps.hfP( hr_pout, mRefrigerant);
             }
             else if(inGold[2] == 2.0)
             {
-                hr_pout_sat = am.hgP( hr_pout, ak);
+                hr_pout_sat = mBriterioProps.hgP( hr_pout, mRefrigerant);
             }
             fb = System.Math.Abs(outNTU[3] - hr_pout_sat);
 
@@ -1146,15 +1146,15 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     {
                         HOut_2ph( inNTU, outNTU );
                     }
-                    fcalc = HXSegment.GetDPFromPhases((int)inGold[0], ao, htcInputs);
+                    fcalc = HXSegment.GetDPFromPhases((int)inGold[0], mCorrelations, htcInputs);
                     hr_pout = inGold[1] - fcalc;
                     if(inGold[2] == 1.0)
                     {
-                        hr_pout_sat = am.hfP( hr_pout, ak);
+                        hr_pout_sat = mBriterioProps.hfP( hr_pout, mRefrigerant);
                     }
                     else if(inGold[2] == 2.0)
                     {
-                        hr_pout_sat = am.hgP( hr_pout, ak);
+                        hr_pout_sat = mBriterioProps.hgP( hr_pout, mRefrigerant);
                     }
                     fb = System.Math.Abs(outNTU[3] - hr_pout_sat);
                 }
@@ -1176,15 +1176,15 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     {
                         HOut_2ph( inNTU, outNTU );
                     }
-                    fcalc = HXSegment.GetDPFromPhases((int)inGold[0], ao , htcInputs);
+                    fcalc = HXSegment.GetDPFromPhases((int)inGold[0], mCorrelations , htcInputs);
                     hr_pout = inGold[1] - fcalc;
                     if(inGold[2] == 1.0)
                     {
-                        hr_pout_sat = am.hfP( hr_pout, ak);
+                        hr_pout_sat = mBriterioProps.hfP( hr_pout, mRefrigerant);
                     }
                     else if(inGold[2] == 2.0)
                     {
-                        hr_pout_sat = am.hgP( hr_pout, ak);
+                        hr_pout_sat = mBriterioProps.hgP( hr_pout, mRefrigerant);
                     }
                     fa = System.Math.Abs(outNTU[3] - hr_pout_sat);
                 }
@@ -1212,7 +1212,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             DeltaP = System.Math.Abs(rPin - rPout);
             
 
-            if (ak == Refrigerant.Air)
+            if (mRefrigerant == Refrigerant.Air)
             {
                 x = result[CEEEAWMIX.BulkQ];
                 rRho = result[CEEEAWMIX.BulkRHO];
@@ -1233,8 +1233,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
             else
             {
                 double junk1 = 0, junk7 = 0, st_twophase = 0;
-                am.PhFlash(rPin, rh, ref ammonia_conc, ref rRho, ref x, ref st_twophase, ref junk1, ref junk7, ak);
-                visc = am.muTrho(ammonia_conc, rRho, ak);
+                mBriterioProps.PhFlash(rPin, rh, ref ammonia_conc, ref rRho, ref x, ref st_twophase, ref junk1, ref junk7, mRefrigerant);
+                visc = mBriterioProps.muTrho(ammonia_conc, rRho, mRefrigerant);
             }
             xNewton = System.Math.Pow((DeltaP / (0.1575 * rNseg * Length * System.Math.Pow(rRho, 0.75) * System.Math.Pow(visc, 0.25) * System.Math.Pow(mTubeID, -1.25))), (4.0 / 7.0));
             double RefFlowOut = mCrossA * rRho * xNewton;
@@ -1257,7 +1257,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
         /// </summary>
         protected void PopulateSegmentProperties(RefrigerantHTCDPInputs htcInputs)
         {
-            htcInputs.Refrigerant = (int)ak;
+            htcInputs.Refrigerant = (int)mRefrigerant;
             htcInputs.TubeID = mTubeID;
             // Example: 0.02 kg/s over 10 ports is 0.002 kg/s per port.
             htcInputs.MassFlowRate = MassflowRate / (double)mNPorts;
@@ -1271,7 +1271,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             htcInputs.PortDiameter = (double)SegmentData.TubePortHydraulicDiameter;
             htcInputs.SegmentNumber = Index;
             htcInputs.TubeNumber = TubeIndex;
-            htcInputs.HXType = (int)EvapCondType.Evaporator;
+            htcInputs.HXType = (int)HeatExchangerType.MicroChannel;
         }
 		#region DEHUM UPDATE OUTLET PROPERTIES
         /// <summary>
@@ -1290,12 +1290,12 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
             //Calculate outlet refrigerant properties				
 
-            if (ak != Refrigerant.Air)
+            if (mRefrigerant != Refrigerant.Air)
             {
                 if (
-                    BRITERIOProps.IsGlycol(ak) ||
-                    BRITERIOProps.IsUserRefrigerant(ak) ||
-                    (HXFluidPropertiesHelper.IsSinglePhaseNonRefpropFluid(ak)))
+                    BRITERIOProps.IsGlycol(mRefrigerant) ||
+                    BRITERIOProps.IsUserRefrigerant(mRefrigerant) ||
+                    (HXFluidPropertiesHelper.IsSinglePhaseNonRefpropFluid(mRefrigerant)))
                 {
                     // A quality of -1 marks fluids for which no quality is calculated.
                     qOut = -1.0;
@@ -1304,11 +1304,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 {
                     try
                     {
-                        am.PhFlashCp(POut, hOut, ref temperatureTemp,
+                        mBriterioProps.PhFlashCp(POut, hOut, ref temperatureTemp,
                                             ref densityTemp,
                                             ref qOutTemp,
                                             ref cpTemp,
-                                            ak);
+                                            mRefrigerant);
                     }
                     catch (BRITERIOPropsException cpe1)
                     {
@@ -1323,14 +1323,14 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			
             HRAirOut = HRAirIn;
             hAirOut = hAirIn - HeatLoad / MassflowRateAir;
-            if (al == Refrigerant.Water)
+            if (mAirRef == Refrigerant.Water)
             {
                 // The psychrometric calls here take Celsius and kPa.
                 results[0] = TAirOut - 273.15;
                 results[1] = PAirIn / 1000.0;
                 results[2] = HRAirOut;
 
-                double airRHOut = an.RH_TPW(results[0], results[1], results[2], UnitSystem.SI);
+                double airRHOut = mAirProperties.RH_TPW(results[0], results[1], results[2], UnitSystem.SI);
 
                 RHAirOut = airRHOut;
             }
@@ -1364,14 +1364,14 @@ namespace MELTEREN.IXSATOR.HXSolvers
             mSegmentAo = FinRatio * mSegmentAp;
             // Dehumidification only applies when the surface is at least 1 K below the air dew
             // point and the secondary fluid is water.
-            if ((airTDwb) < (mTAirDew - 1.0) && al == Refrigerant.Water)
+            if ((airTDwb) < (mTAirDew - 1.0) && mAirRef == Refrigerant.Water)
             {
                 switch (mDehumidificationMethod)
                 {
                     case DehumidificationMethod.NoDehumidification:
                         //No dehumidification
                         break;
-                    case DehumidificationMethod.CondensateFractionModel:
+                    case DehumidificationMethod.NoWaterRetention:
                         //Determine heat and humidity transfer
                         try
                         {
@@ -1434,27 +1434,27 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                         results[0] = airTDwb - 273.15;
                         results[2] = 100.0;
-                        double hrtmp2 = an.W_TPRH( results[0], results[1], results[2], UnitSystem.SI);
-                        double enthtmp2 = an.h_TW(results[0], hrtmp2, UnitSystem.SI);
+                        double hrtmp2 = mAirProperties.W_TPRH( results[0], results[1], results[2], UnitSystem.SI);
+                        double enthtmp2 = mAirProperties.h_TW(results[0], hrtmp2, UnitSystem.SI);
                         double enth_tkin = enthtmp2 * 1000.0;
                         double hrautmp = hrtmp2;
                         hAirOut = ((1.0 - 0.5 * Tfcond) * hAirIn + Tfcond * enth_tkin) / (1.0 + 0.5 * Tfcond);
                         HeatLoad = MassflowRateAir * (hAirIn - hAirOut);
                         hOut = HeatLoad / MassflowRate + hIn;
 
-                        if (ak != Refrigerant.Air)
+                        if (mRefrigerant != Refrigerant.Air)
                         {
-                            if (BRITERIOProps.IsGlycol(ak) || HXFluidPropertiesHelper.IsSinglePhaseNonRefpropFluid(ak))
+                            if (BRITERIOProps.IsGlycol(mRefrigerant) || HXFluidPropertiesHelper.IsSinglePhaseNonRefpropFluid(mRefrigerant))
                             {
                                 TOut = TIn + HeatLoad / (MassflowRate * mCpRef);
                                 qOut = -1.0;
                             }
                             else {
-                                am.PhFlashCp(POut, hOut, ref temperatureTemp,
+                                mBriterioProps.PhFlashCp(POut, hOut, ref temperatureTemp,
                                                 ref densityTemp,
                                                 ref qOutTemp,
                                                 ref cpTemp,
-                                                ak);
+                                                mRefrigerant);
                                 TOut = temperatureTemp;
                                 qOut = qOutTemp;
                                 DensityOut = densityTemp;
@@ -1468,12 +1468,12 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         // Below 273.16 K the sub-zero latent heat of water is used.
                         if (airTDwb < 273.16)
                         {
-                            eva1 = am.hfgWaterSubZero(airTDwb);
+                            eva1 = mBriterioProps.hfgWaterSubZero(airTDwb);
                         }
                         else
                         {
-                            eva1 = am.hgT(airTDwb, Refrigerant.Water)
-                                 - am.hfT(airTDwb, Refrigerant.Water);
+                            eva1 = mBriterioProps.hgT(airTDwb, Refrigerant.Water)
+                                 - mBriterioProps.hfT(airTDwb, Refrigerant.Water);
                         }
                         LatentHeatLoad = Condensate * eva1;
                         SensibleHeatLoad = HeatLoad - LatentHeatLoad;
@@ -1484,7 +1484,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     // Solves for the wet-surface temperature with a hybrid solver. Dehum1Ph is
                     // used for single-phase refrigerant and Dehum2Ph for two-phase. The residual
                     // functions also set the outlet fields.
-                    case DehumidificationMethod.SlangenIterationDehumModel:
+                    case DehumidificationMethod.WaterRetention:
 
                         try
                         {
@@ -1522,28 +1522,28 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         
                         results[0] = airTDwb;
                         results[2] = 100.0;
-                        double hrtmp1 = an.W_TPRH(results[0], PAirIn, results[2], UnitSystem.SI);
-                        double enthtmp1 = an.h_TW( results[0], hrtmp1, UnitSystem.SI);
+                        double hrtmp1 = mAirProperties.W_TPRH(results[0], PAirIn, results[2], UnitSystem.SI);
+                        double enthtmp1 = mAirProperties.h_TW( results[0], hrtmp1, UnitSystem.SI);
 
                         HeatLoad = MassflowRateAir * (hAirIn - hAirOut);
                         hOut = HeatLoad / MassflowRate + hIn;
 
-                        if (ak != Refrigerant.Air)
+                        if (mRefrigerant != Refrigerant.Air)
                         {
                             if (
-                                BRITERIOProps.IsGlycol(ak) ||
-                                BRITERIOProps.IsUserRefrigerant(ak) ||
-                                HXFluidPropertiesHelper.IsSinglePhaseNonRefpropFluid(ak))
+                                BRITERIOProps.IsGlycol(mRefrigerant) ||
+                                BRITERIOProps.IsUserRefrigerant(mRefrigerant) ||
+                                HXFluidPropertiesHelper.IsSinglePhaseNonRefpropFluid(mRefrigerant))
                             {
                                 TOut = TIn + HeatLoad / (MassflowRate * mCpRef);
                                 qOut = -1.0;
                             }
                             else {
-                                am.PhFlashCp(POut, hOut, ref temperatureTemp,
+                                mBriterioProps.PhFlashCp(POut, hOut, ref temperatureTemp,
                                                          ref densityTemp,
                                                          ref qOutTemp, 
                                                          ref cpTemp,
-                                                         ak);
+                                                         mRefrigerant);
                                 TOut = temperatureTemp;
                                 qOut = qOutTemp;
                                 DensityOut = densityTemp;
@@ -1552,11 +1552,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         }
 
                         Condensate = MassflowRateAir * (HRAirIn - HRAirOut);
-                        double eva2 = HXFluidPropertiesHelper.Water_hfg(am, airTDwb);
+                        double eva2 = HXFluidPropertiesHelper.Water_hfg(mBriterioProps, airTDwb);
                         LatentHeatLoad = Condensate * eva2;
                         SensibleHeatLoad = HeatLoad - LatentHeatLoad;
                         break;
-                    case DehumidificationMethod.ApparatusDewPointIterationDehumModel:
+                    case DehumidificationMethod.EffectivenessModel:
                         double cond_special = 0.0;
                         double dpFn = 0.0;
                         double eva22 = 0.0;
@@ -1564,7 +1564,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                         // Saturated-air enthalpy at the refrigerant inlet temperature, which is
                         // the reference for the enthalpy-based effectiveness.
-                        mi_s_refin = an.h_TPRH(TIn, PAirIn, 100.0, UnitSystem.SI);
+                        mi_s_refin = mAirProperties.h_TPRH(TIn, PAirIn, 100.0, UnitSystem.SI);
                         mNH3massfrac2 = mNH3MassFraction;
                         if (qIn < 1.0 && qIn > 0.0)
                         {
@@ -1584,7 +1584,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                             mRefTwoPhase = false;
                         }
                         cond_special = MassflowRateAir * mCpAir;
-                        eva22 = ai * FinEffectiveness * FinRatio * mSegmentAp;
+                        eva22 = mAHTC * FinEffectiveness * FinRatio * mSegmentAp;
                         mNtu_air = eva22 / cond_special;
 
                         double junkvar = 0.0;
@@ -1612,20 +1612,20 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                         hAirOut = hAirIn - HeatLoad / MassflowRateAir;
 
-                        if (ak != Refrigerant.Air)
+                        if (mRefrigerant != Refrigerant.Air)
                         {
-                            if (BRITERIOProps.IsGlycol(ak) || BRITERIOProps.IsUserRefrigerant(ak) ||HXFluidPropertiesHelper.IsSinglePhaseNonRefpropFluid(ak) )
+                            if (BRITERIOProps.IsGlycol(mRefrigerant) || BRITERIOProps.IsUserRefrigerant(mRefrigerant) ||HXFluidPropertiesHelper.IsSinglePhaseNonRefpropFluid(mRefrigerant) )
                             {
                                 TOut = TIn+HeatLoad/(MassflowRate*mCpRef);
                                 qOut = -1.0;
                             }
                             else
                             {
-                                am.PhFlashCp(POut, hOut, ref temperatureTemp,
+                                mBriterioProps.PhFlashCp(POut, hOut, ref temperatureTemp,
                                                          ref densityTemp,
                                                          ref qOutTemp,
                                                          ref cpTemp,
-                                                         ak);
+                                                         mRefrigerant);
                                 TOut = temperatureTemp;
                                 qOut = qOutTemp;
                                 DensityOut = densityTemp;
@@ -1649,7 +1649,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         for (int k = 0; tolerance2 <= deltaT1 && k <= imax1; ++k)
                         {
                             airTDwb = 0.5 * (tressin + tressa);
-                            ha_sout_spec = an.h_TPRH(airTDwb, PAirIn, humid_diff, UnitSystem.SI);
+                            ha_sout_spec = mAirProperties.h_TPRH(airTDwb, PAirIn, humid_diff, UnitSystem.SI);
                             if (ha_sout_spec <= ha_sin_calc)
                             {
                                 tressin = airTDwb;
@@ -1676,7 +1676,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         for (int k = 0; tolerance2 <= deltaT1 && k <= imax1; ++k)
                         {
                             wMid = 0.5 * (wHigh + wLow);
-                            hMid = an.h_TW(TAirOut, wMid, UnitSystem.SI);
+                            hMid = mAirProperties.h_TW(TAirOut, wMid, UnitSystem.SI);
                             if (hMid <= hAirOut)
                             {
                                 wLow = wMid;
@@ -1690,7 +1690,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         HRAirOut = wMid;
                         Condensate = (HRAirIn - HRAirOut) * MassflowRateAir;
 
-                        RHAirOut = an.RH_TPW(TAirOut, PAirIn, HRAirOut, UnitSystem.SI);
+                        RHAirOut = mAirProperties.RH_TPW(TAirOut, PAirIn, HRAirOut, UnitSystem.SI);
                         break;
                     default:
                         throw new ApplicationException("Unknown dehumidification method");
@@ -1719,7 +1719,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
             if (mRefTwoPhase)
             {
-                h_refin = an.h_TPRH( LocalTws, 101325.0, 100.0, UnitSystem.SI);
+                h_refin = mAirProperties.h_TPRH( LocalTws, 101325.0, 100.0, UnitSystem.SI);
                 //*********************************************************************
                 // only used for h_refin = h_TS(LocalTws,??,UnitSystem.SI));
                 //*********************************************************************
@@ -1730,7 +1730,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             }
             else
             {
-                h_refin = an.h_TPRH( LocalTws, 101325.0, 100.0, UnitSystem.SI);
+                h_refin = mAirProperties.h_TPRH( LocalTws, 101325.0, 100.0, UnitSystem.SI);
                 //*********************************************************************
                 // only used for h_refin = h_TS(LocalTws,??,UnitSystem.SI)); 
                 //*********************************************************************
@@ -1743,7 +1743,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             tmp = (1.0 - System.Math.Exp(-1.0 * effectiveness * (1.0 - C1))) / (1.0 - C1 * System.Math.Exp(-1.0 * effectiveness * (1.0 - C1)));
             tmp1 = tmp * MassflowRateAir * (hAirIn - mi_s_refin);
             mh_refout = tmp1 / MassflowRate + hIn;
-            if (ak == Refrigerant.Air)
+            if (mRefrigerant == Refrigerant.Air)
             {
                 inputs[0] = mh_refout / 1000.0;
                 inputs[1] = POut / 100000.0;
@@ -1752,8 +1752,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 mT_refout = results[CEEEAWMIX.BulkT];
             }
             else if (
-                BRITERIOProps.IsGlycol(ak) ||
-                (HXFluidPropertiesHelper.IsSinglePhaseNonRefpropFluid(ak)) 
+                BRITERIOProps.IsGlycol(mRefrigerant) ||
+                (HXFluidPropertiesHelper.IsSinglePhaseNonRefpropFluid(mRefrigerant)) 
                 )
             {
                 mT_refout = TIn + tmp1 / (MassflowRate * mCpRef);
@@ -1766,12 +1766,12 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 mT_refout = 0.0;
                 try
                 {
-                    am.PhFlashCp(POut, mh_refout, 
+                    mBriterioProps.PhFlashCp(POut, mh_refout, 
                         ref mT_refout, 
                         ref break_qual,
                         ref fluid_density, 
                         ref fluid_vis,
-                        ak);
+                        mRefrigerant);
                 }
                 catch (BRITERIOPropsException )
                 {
@@ -1788,18 +1788,18 @@ namespace MELTEREN.IXSATOR.HXSolvers
             double hfg;
             if (Tw > 273.16)
             {
-                hfg = am.hgT(Tw, Refrigerant.Water) - am.hfT(Tw, Refrigerant.Water);
+                hfg = mBriterioProps.hgT(Tw, Refrigerant.Water) - mBriterioProps.hfT(Tw, Refrigerant.Water);
             }
             else
             {
-                hfg = am.hfgWaterSubZero(Tw);
+                hfg = mBriterioProps.hfgWaterSubZero(Tw);
             }
             // Outlet humidity follows the same exponential approach as temperature, scaled by
             // mWaterMTCFactor, toward saturation at the wall temperature.
-            double ExitWw1 = an.W_TPRH(Tw, PAirIn, 100.0, UnitSystem.SI);
-            double ExitWw2 = HRAirIn - (HRAirIn - ExitWw1) * (1.0 - System.Math.Exp(-1.0 * mWaterMTCFactor * ai * FinEffectiveness * FinRatio * mSegmentAp /
+            double ExitWw1 = mAirProperties.W_TPRH(Tw, PAirIn, 100.0, UnitSystem.SI);
+            double ExitWw2 = HRAirIn - (HRAirIn - ExitWw1) * (1.0 - System.Math.Exp(-1.0 * mWaterMTCFactor * mAHTC * FinEffectiveness * FinRatio * mSegmentAp /
                 (mCpAir * (double)MassflowRateAir)));
-            double Tout1 = TAirIn - (TAirIn - Tw) * (1.0 - System.Math.Exp(-1.0 * ai * FinEffectiveness * FinRatio * mSegmentAp /
+            double Tout1 = TAirIn - (TAirIn - Tw) * (1.0 - System.Math.Exp(-1.0 * mAHTC * FinEffectiveness * FinRatio * mSegmentAp /
                 (mCpAir * (double)MassflowRateAir)));
             // Total heat is the sensible air cooling plus the condensed water times its latent
             // heat.
@@ -1810,12 +1810,12 @@ namespace MELTEREN.IXSATOR.HXSolvers
             double Wwctmp1 = MassflowRateAir * (HRAirIn - ExitWw2) / (mSegmentAp * FinEffectiveness * FinRatio);
             double Wwctmp2 = mFinDepth;
             double Wwctmp3 = Wwctmp1 / Wwctmp2;
-            double ToutwallTmp = am.mufT(Tw, Refrigerant.Water);
-            double RoutwallTmp = am.rhofT(Tw, Refrigerant.Water);
+            double ToutwallTmp = mBriterioProps.mufT(Tw, Refrigerant.Water);
+            double RoutwallTmp = mBriterioProps.rhofT(Tw, Refrigerant.Water);
             double Tswtmp1 = 1.082 * Math.Pow(ToutwallTmp * Wwctmp3 / (9.81 * Math.Pow(RoutwallTmp, 2.0)), (1.0 / 3.0));
-            double Tswtmp2 = am.kfT(Tw, Refrigerant.Water);
+            double Tswtmp2 = mBriterioProps.kfT(Tw, Refrigerant.Water);
             mRefHTCInputs.HeatFlux = System.Math.Abs(Qout) / mSegmentAi;
-            mU_ph = ao.GetRTPHTC(mRefHTCInputs);
+            mU_ph = mCorrelations.GetRTPHTC(mRefHTCInputs);
             double TRefoutwall = Qout / (mU_ph * mSegmentAi) + TIn;
             double Tsswcalc = Qout* mMaterialThermalR / mSegmentAi + TRefoutwall;
             double calcTsw = Qout * Tswtmp1 / (Tswtmp2 * mSegmentAp * FinEffectiveness * FinRatio) + Tsswcalc;
@@ -1828,8 +1828,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
             hOut = Qout / MassflowRate + hIn;
             Condensate = MassflowRateAir * (HRAirIn - ExitWw2);
             HRAirOut = ExitWw2;
-            RHAirOut = an.RH_TPW(TAirOut, PAirIn, HRAirOut, UnitSystem.SI);
-            hAirOut = an.h_TPRH(TAirOut, PAirIn, RHAirOut, UnitSystem.SI);
+            RHAirOut = mAirProperties.RH_TPW(TAirOut, PAirIn, HRAirOut, UnitSystem.SI);
+            hAirOut = mAirProperties.h_TPRH(TAirOut, PAirIn, RHAirOut, UnitSystem.SI);
             return NLSCompResult.Sucess;
         }
 
@@ -1840,16 +1840,16 @@ namespace MELTEREN.IXSATOR.HXSolvers
             double hfg;
             if (Tw > 273.16)
             {
-                hfg = am.hgT(Tw, Refrigerant.Water) - am.hfT(Tw, Refrigerant.Water);
+                hfg = mBriterioProps.hgT(Tw, Refrigerant.Water) - mBriterioProps.hfT(Tw, Refrigerant.Water);
             }
             else
             {
-                hfg = am.hfgWaterSubZero(Tw);
+                hfg = mBriterioProps.hfgWaterSubZero(Tw);
             }
-            double ExitWw1 = an.W_TPRH(Tw, PAirIn, 100.0, UnitSystem.SI);
-            double ExitWw2 = HRAirIn - (HRAirIn - ExitWw1) * (1.0 - System.Math.Exp(-1.0 * mWaterMTCFactor * ai * FinEffectiveness * FinRatio * mSegmentAp /
+            double ExitWw1 = mAirProperties.W_TPRH(Tw, PAirIn, 100.0, UnitSystem.SI);
+            double ExitWw2 = HRAirIn - (HRAirIn - ExitWw1) * (1.0 - System.Math.Exp(-1.0 * mWaterMTCFactor * mAHTC * FinEffectiveness * FinRatio * mSegmentAp /
                 (mCpAir * (double)MassflowRateAir)));
-            double Tout1 = TAirIn - (TAirIn - Tw) * (1.0 - System.Math.Exp(-1.0 * ai * FinEffectiveness * FinRatio * mSegmentAp /
+            double Tout1 = TAirIn - (TAirIn - Tw) * (1.0 - System.Math.Exp(-1.0 * mAHTC * FinEffectiveness * FinRatio * mSegmentAp /
                 (mCpAir * (double)MassflowRateAir)));
             double Qout = MassflowRateAir * mCpAir * (TAirIn - Tout1) + MassflowRateAir * (HRAirIn - ExitWw2) * hfg;
 
@@ -1857,19 +1857,19 @@ namespace MELTEREN.IXSATOR.HXSolvers
             double Wwctmp1 = MassflowRateAir * (HRAirIn - ExitWw2) / (mSegmentAp * FinEffectiveness * FinRatio);
             double Wwctmp2 = mFinDepth; 
             double Wwctmp3 = Wwctmp1 / Wwctmp2;
-            double ToutwallTmp = am.mufT(Tw, Refrigerant.Water);
-            double RoutwallTmp = am.rhofT(Tw, Refrigerant.Water);
+            double ToutwallTmp = mBriterioProps.mufT(Tw, Refrigerant.Water);
+            double RoutwallTmp = mBriterioProps.rhofT(Tw, Refrigerant.Water);
             double Tswtmp1 = 1.082 * Math.Pow(ToutwallTmp * Wwctmp3 / (9.81 * Math.Pow(RoutwallTmp, 2.0)), (1.0 / 3.0));
-            double Tswtmp2 = am.kfT(Tw, Refrigerant.Water);
+            double Tswtmp2 = mBriterioProps.kfT(Tw, Refrigerant.Water);
 
 			double calcTsw;
 			double Twexp;
-			if(ak == Refrigerant.Ammonia)
+			if(mRefrigerant == Refrigerant.Ammonia)
 			{
-				double enth_tmp1 = an.h_TPRH( TIn, PIn, 100.0, UnitSystem.SI);
-				double enth_tmp2 = an.h_TPRH( TIn - 1.0, PIn, 100.0, UnitSystem.SI);
-				double Ffxh1 = an.W_TPRH( TIn, PIn, 100.0, UnitSystem.SI);
-				double Ffxh2 = an.W_TPRH(TIn - 1.0, PIn, 100.0, UnitSystem.SI);
+				double enth_tmp1 = mAirProperties.h_TPRH( TIn, PIn, 100.0, UnitSystem.SI);
+				double enth_tmp2 = mAirProperties.h_TPRH( TIn - 1.0, PIn, 100.0, UnitSystem.SI);
+				double Ffxh1 = mAirProperties.W_TPRH( TIn, PIn, 100.0, UnitSystem.SI);
+				double Ffxh2 = mAirProperties.W_TPRH(TIn - 1.0, PIn, 100.0, UnitSystem.SI);
                 mCpRef = (MassflowRate * mCpRef + System.Math.Abs(Ffxh2 - Ffxh1) * 2.256e6) / MassflowRate;
                 mCpRef = 21247.0;
 			}
@@ -1889,8 +1889,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
             hOut = Qout / MassflowRate + hIn;
             Condensate =MassflowRateAir * (HRAirIn - ExitWw2);
             HRAirOut = ExitWw2;
-            RHAirOut = an.RH_TPW(TAirOut, PAirIn, HRAirOut, UnitSystem.SI);
-            hAirOut = an.h_TPRH(TAirOut, PAirIn, RHAirOut, UnitSystem.SI);
+            RHAirOut = mAirProperties.RH_TPW(TAirOut, PAirIn, HRAirOut, UnitSystem.SI);
+            hAirOut = mAirProperties.h_TPRH(TAirOut, PAirIn, RHAirOut, UnitSystem.SI);
             return NLSCompResult.Sucess;
         }
 

@@ -1,12 +1,9 @@
 using System;
 using System.Collections.Generic;
 using System.Linq;
-using FenreRix;
 using System.IO;
 using MELTEREN.Fluids;
-using MELTEREN.IXSATOR.MiscUtils;
 using MELTEREN.IXSATOR.Correlations;
-using MELTEREN.IXSATOR.Utils;
 
 namespace MELTEREN.IXSATOR.HXSolvers
 {
@@ -110,10 +107,10 @@ namespace MELTEREN.IXSATOR.HXSolvers
             // The geometry is cloned so that changes during the solve do not reach the caller's
             // HXData.
             mMCGeometryData = (HXMicrochannelGeometryData)hxData.MicrochannelGeometryData.Clone();
-            NTubes = mMCGeometryData.NTubesPerBank * mMCGeometryData.NBanks;
-            Tp = mMCGeometryData.TubeVerticalSpacing;
-            Bp = mMCGeometryData.BankHorizontalSpacing;
-            Jta = hxData.JTA;
+            mTotalTubes = mMCGeometryData.NTubesPerBank * mMCGeometryData.NBanks;
+            mTubeVerticalSpacing = mMCGeometryData.TubeVerticalSpacing;
+            mTubeHorizontalSpacing = mMCGeometryData.BankHorizontalSpacing;
+            mJTA = hxData.JTA;
         }
 
         /// <summary>
@@ -143,7 +140,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
         /// </summary>
         protected override void CalculateBendRadius()
         {
-            if (Jta == null)
+            if (mJTA == null)
             {
                 return;
             }
@@ -177,24 +174,24 @@ namespace MELTEREN.IXSATOR.HXSolvers
             {
                 for (n = 1; n <= NTubes; n++)
                 {
-                    if (Jta[m, n] == -1)
+                    if (mJTA[m, n] == -1)
                     {
                         i = Tubes[n].Row;
                         j = Tubes[n].Col;
-                        f1 = (j - 1) * Bp;
-                        f2 = (NTubesPerBank - i) * Tp;
+                        f1 = (j - 1) * mTubeHorizontalSpacing;
+                        f2 = (NTubesPerBank - i) * mTubeVerticalSpacing;
                     }
-                    if (Jta[m, n] == 1)
+                    if (mJTA[m, n] == 1)
                     {
                         k = Tubes[n].Row;
                         l = Tubes[n].Col;
-                        f3 = (l - 1) * Bp;
-                        f4 = (NTubesPerBank - k) * Tp;
+                        f3 = (l - 1) * mTubeHorizontalSpacing;
+                        f4 = (NTubesPerBank - k) * mTubeVerticalSpacing;
                     }
                 }
                 for (n = 1; n <= NTubes; n++)
                 {
-                    if (Jta[m, n] == -1)
+                    if (mJTA[m, n] == -1)
                     {
                         // The bend radius is half the straight distance between the two tube
                         // positions, e.g. adjacent banks at the same row with Bp = 20 mm give a 10
@@ -207,7 +204,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             // zeroed after the junction pass.
             for (n = 0; n < NOutletStreams; n++)
             {
-                Tubes[mOutletStream[n].TubeNumber].BendRadius = 0;
+                Tubes[mOutletStreams[n].TubeNumber].BendRadius = 0;
             }
         }
 
@@ -216,9 +213,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
             CoilCostInputs costInputs = new CoilCostInputs();
 
             costInputs.UserParameters = mHXData.UserParameters;
-            costInputs.CalculatedTubeMaterialVolume = mTubeMaterialVolume;
-            costInputs.CalculatedFinMaterialVolume = mFinMaterialVolume;
-            costInputs.CalculatedFaceArea = mFaceArea;
+            costInputs.CalculatedTubeMaterialVolume = mTubeMatlVolume;
+            costInputs.CalculatedFinMaterialVolume = mFinMatlVolume;
+            costInputs.CalculatedFaceArea = mCoilFaceArea;
             costInputs.TubeWidth = mHXData.MicrochannelGeometryData.TubeWidth;
             costInputs.HeaderCount = mHXData.Headers.Count;
             costInputs.CalculatedHXHeight = mHXData.GetCoilHeight();
@@ -266,7 +263,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             }
             else
             {
-                HXSegment.FillPressureDropProperties(HeaderDPInputs, mCeeProps, mRefrigerant,
+                HXSegment.FillPressureDropProperties(HeaderDPInputs, mBriterioProps, mTubeFluid,
                     hdr.StreamState.Pressure, hdr.StreamState.Enthalpy, hdr.StreamState.Temperature);
                 HeaderDPInputs.MassFlowRate = hdr.StreamState.MassFlowRate;
                 HeaderDPInputs.ConnectingTubeID = hdr.ConnectingTubeID;
@@ -322,7 +319,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             double T = mTAir[1, 1];
             double P = mAirSideData.Pressure;
             double Rh = mRHAir[1, 1];
-            GetSecondaryFluid_TransTPRH(mSecondaryFluid, T, P, Rh, ref rho, ref specHeat, ref cond, ref mu);
+            GetSecondaryFluid_TransTPRH(mShellFluid, T, P, Rh, ref rho, ref specHeat, ref cond, ref mu);
             correlationInputs.AirConductivity = cond;
             correlationInputs.AirDensity = rho;
             correlationInputs.AirSpecificHeat = specHeat;
@@ -337,37 +334,37 @@ namespace MELTEREN.IXSATOR.HXSolvers
             correlationInputs.TubeVerticalSpacing = mMCGeometryData.TubeVerticalSpacing;
             correlationInputs.BankHorizontalSpacing = mMCGeometryData.BankHorizontalSpacing;
             correlationInputs.TotalTubes = mHXData.TotalTubes;
-            correlationInputs.FinType = (int)mMicrochannelFinData.FinType;
-            correlationInputs.FinSpacing = mMicrochannelFinData.FinSpacing;
-            correlationInputs.FinThickness = mMicrochannelFinData.FinThickness;
-            correlationInputs.FinHeight = mMicrochannelFinData.FinHeight;
-            correlationInputs.FinDepth = mMicrochannelFinData.FinDepth;
-            correlationInputs.LouverAngle = mMicrochannelFinData.LouverAngle;
-            correlationInputs.LouverHeight = mMicrochannelFinData.LouverHeight;
-            correlationInputs.LouverPitch = mMicrochannelFinData.LouverPitch;
-            correlationInputs.LouverLength = mMicrochannelFinData.LouverLength;
-            correlationInputs.LouverSquareVFlatWidth = mMicrochannelFinData.LouverSquareVFlatWidth;
-            correlationInputs.LouverCount = mMicrochannelFinData.LouverCount;
-            correlationInputs.LouverSquareVHalfAngle = mMicrochannelFinData.LouverSquareVHalfAngle;
-            correlationInputs.LouverSquareVInsideRadius = mMicrochannelFinData.LouverSquareVInsideRadius;
-            correlationInputs.LouverSquareVUseEdges = mMicrochannelFinData.LouverSquareVUseEdges;
-            correlationInputs.MCHasExtendedFins = mMicrochannelFinData.MCSHasExtendedFins;
+            correlationInputs.FinType = (int)mFinData.FinType;
+            correlationInputs.FinSpacing = mFinData.FinSpacing;
+            correlationInputs.FinThickness = mFinData.FinThickness;
+            correlationInputs.FinHeight = mFinData.FinHeight;
+            correlationInputs.FinDepth = mFinData.FinDepth;
+            correlationInputs.LouverAngle = mFinData.LouverAngle;
+            correlationInputs.LouverHeight = mFinData.LouverHeight;
+            correlationInputs.LouverPitch = mFinData.LouverPitch;
+            correlationInputs.LouverLength = mFinData.LouverLength;
+            correlationInputs.LouverSquareVFlatWidth = mFinData.LouverSquareVFlatWidth;
+            correlationInputs.LouverCount = mFinData.LouverCount;
+            correlationInputs.LouverSquareVHalfAngle = mFinData.LouverSquareVHalfAngle;
+            correlationInputs.LouverSquareVInsideRadius = mFinData.LouverSquareVInsideRadius;
+            correlationInputs.LouverSquareVUseEdges = mFinData.LouverSquareVUseEdges;
+            correlationInputs.MCHasExtendedFins = mFinData.MCSHasExtendedFins;
             // A multi-punch louver longer than the gap between tubes would not fit, so the run
             // stops instead of using impossible geometry.
-            if (mMicrochannelFinData.FinType == (int)FinType.MultiPunch_Rectangle &&
-                mMicrochannelFinData.LouverLength > mMCGeometryData.TubeVerticalSpacing - mMCGeometryData.TubeHeight)
+            if (mFinData.FinType == (int)FinType.MultiPunch_Rectangle &&
+                mFinData.LouverLength > mMCGeometryData.TubeVerticalSpacing - mMCGeometryData.TubeHeight)
             {
                 throw new ApplicationException("Invalid dimensions. Louver length cannot be greater than the fin height between two tubes.");
             }
             correlationInputs.UserParameters = mHXData.UserParameters;
-            correlationInputs.TubeArea = mTotalTubeArea;
-            correlationInputs.FinArea = mFinArea;
-            correlationInputs.MinimumFreeFlowArea = mMinAirCrossSectionalArea;
-            correlationInputs.FaceArea = mFaceArea;
+            correlationInputs.TubeArea = mAirHTArea;
+            correlationInputs.FinArea = mSecondaryHTArea;
+            correlationInputs.MinimumFreeFlowArea = mMinFreeFlowArea;
+            correlationInputs.FaceArea = mCoilFaceArea;
             HTCAir = new double[NTubes + 1, NSegs + 1];
             DPAir = new double[NTubes + 1, NSegs + 1];
             FinEffAir = new double[NTubes + 1, NSegs + 1];
-            correlationInputs.AirAvgVelocity = mAirAvgVelocity;
+            correlationInputs.AirAvgVelocity = mAvgAirInletV;
             for (i = 1; i <= NTubes; i++)
             {
                 for (j = 1; j <= NSegs; j++)
@@ -377,9 +374,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     DPAir[i, j] = Tubes[i].Segments[j].VAir;
                 }
             }
-            mAirDP = mCorrelations.GetAirDP(correlationInputs, DPAir);
-            mIntRe = correlationInputs.CalculatedRe;
-            mIntf = correlationInputs.CalculatedfFactor;
+            mAirADP = mCorrelations.GetAirDP(correlationInputs, DPAir);
+            mAvgAirDPRe = correlationInputs.CalculatedRe;
+            mAvgAirfFactor = correlationInputs.CalculatedfFactor;
             mCorrelations.GetAirHTC(correlationInputs, DPAir, HTCAir);
             // Only the first segment is checked; a nonpositive or NaN value there stops the run
             // before fin efficiency is computed from it.
@@ -387,8 +384,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
             {
                 throw new ApplicationException(Properties.Resources.ERRMSG_ZERONAN_AIRHTC);
             }
-            mIntj = correlationInputs.CalculatedjFactor;
-            mRe = correlationInputs.CalculatedRe;
+            mAvgAirjFactor = correlationInputs.CalculatedjFactor;
+            mAvgAirHTCRe = correlationInputs.CalculatedRe;
             //  Use data above to calculate finEfficiency
             FinEfficiencyInputs finInputs = new FinEfficiencyInputs();
             finInputs.Rows = mMCGeometryData.NTubesPerBank;
@@ -397,18 +394,18 @@ namespace MELTEREN.IXSATOR.HXSolvers
             finInputs.TubeHeight = mMCGeometryData.TubeHeight;
             finInputs.TubeWidth = mMCGeometryData.TubeWidth;
             finInputs.TubeLength = mMCGeometryData.TubeLength;
-            finInputs.TubeArea = mTotalTubeArea;
+            finInputs.TubeArea = mAirHTArea;
             finInputs.TubeVerticalSpacing = mMCGeometryData.TubeVerticalSpacing;
             finInputs.TubeThermalConductivity = mMaterialData.TubeThermalConductivity;
-            finInputs.FinSpacing = mMicrochannelFinData.FinSpacing;
-            finInputs.FinThickness = mMicrochannelFinData.FinThickness;
-            finInputs.FinArea = mFinArea;
-            finInputs.FinType = mMicrochannelFinData.FinType;
+            finInputs.FinSpacing = mFinData.FinSpacing;
+            finInputs.FinThickness = mFinData.FinThickness;
+            finInputs.FinArea = mSecondaryHTArea;
+            finInputs.FinType = mFinData.FinType;
             finInputs.FinThermalConductivity = mMaterialData.FinThermalConductivity;
-            finInputs.FinDepth = mMicrochannelFinData.FinDepth;
-            finInputs.Refrigerant = (int)mRefrigerant;
-            finInputs.HXType = (int)HeatExchangerType.Microchannel;
-            if (!mCorrelations.InitializeFinEfficiency(mMicrochannelFinData))
+            finInputs.FinDepth = mFinData.FinDepth;
+            finInputs.Refrigerant = (int)mTubeFluid;
+            finInputs.HXType = (int)HeatExchangerType.MicroChannel;
+            if (!mCorrelations.InitializeFinEfficiency(mFinData))
             {
                 throw new ApplicationException("Failed to initialize fin efficiency correlation");
             }
@@ -440,7 +437,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             // A Louver fin spans every bank plus the gaps between them, e.g. 2 banks of 20 mm wide
             // tubes at 25 mm spacing give 20*2 + 5 = 45 mm; the other fin types take their depth
             // directly from the fin data.
-            switch ((FinType)mMicrochannelFinData.FinType)
+            switch ((FinType)mFinData.FinType)
             {
                 case FinType.Louver:
                     {
@@ -449,9 +446,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         break;
                     }
                 case FinType.MultiPunch_Rectangle:
-                case FinType.Louver_SquareV:
+                case FinType.LouverSquareV:
                     {
-                        finDepth = mMicrochannelFinData.FinDepth;
+                        finDepth = mFinData.FinDepth;
                         break;
                     }
                 default:
@@ -462,22 +459,22 @@ namespace MELTEREN.IXSATOR.HXSolvers
             double portHgt = 0;
             switch ((HXMicrochannelPortType)mMCGeometryData.PortType)
             {
-                case HXMicrochannelPortType.ArtificialSquareVRectangular:
-                case HXMicrochannelPortType.Rectangular:
+                case HXMicrochannelPortType.RectangularPortWithDhCS:
+                case HXMicrochannelPortType.RectangularPort:
                     {
                         portWdth = mMCGeometryData.PortWidth;
                         portHgt = mMCGeometryData.PortHeight;
                         portCSArea = portWdth * portHgt;
                         break;
                     }
-                case HXMicrochannelPortType.Round:
+                case HXMicrochannelPortType.CircularPort:
                     {
                         portWdth = mMCGeometryData.PortDiameter;
                         portHgt = mMCGeometryData.PortDiameter;
                         portCSArea = Math.PI * portHgt * portHgt / 4.0;
                         break;
                     }
-                case HXMicrochannelPortType.Other:
+                case HXMicrochannelPortType.DhCSSpecifiedPort:
                     {
                         portWdth = mMCGeometryData.PortHydraulicDiameter;
                         portHgt = mMCGeometryData.PortHydraulicDiameter;
@@ -493,13 +490,13 @@ namespace MELTEREN.IXSATOR.HXSolvers
             portWdth = mMCGeometryData.PortWidth;
             portHgt = mMCGeometryData.PortHeight;
             int nPorts = mMCGeometryData.PortsPerTube;
-            double finInnerThickness = mMicrochannelFinData.FinSpacing;
-            double finOuterThickness = mMicrochannelFinData.FinThickness;
+            double finInnerThickness = mFinData.FinSpacing;
+            double finOuterThickness = mFinData.FinThickness;
             double portVolume = portCSArea * tubeLength * nPorts;
             double tubeVolume = tubeWdth * tubeHt * tubeLength;
             // Tube metal volume is the outer tube block minus the port voids, multiplied by the
             // total tube count.
-            mTubeMaterialVolume = (tubeVolume - portVolume) * (mMCGeometryData.NBanks * mMCGeometryData.NTubesPerBank);
+            mTubeMatlVolume = (tubeVolume - portVolume) * (mMCGeometryData.NBanks * mMCGeometryData.NTubesPerBank);
             double perimeterVolume = 2 * (finHeight + finInnerThickness);
             double finVolume = 2 * (finInnerThickness + finOuterThickness);
             double volumesInSegment = tubeLength / finVolume;
@@ -508,7 +505,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             // Without extended fins the fin layers sit only between adjacent tubes, giving
             // NTubesPerBank - 1 per bank; extended fins add one outside layer at the top and one
             // at the bottom, giving NTubesPerBank + 1.
-            if (mMicrochannelFinData.MCSHasExtendedFins == (int)HXBoolean.False)
+            if (mFinData.MCSHasExtendedFins == (int)HXBoolean.False)
             {
                 temp = (mMCGeometryData.NTubesPerBank - 1) * mMCGeometryData.NBanks;
             }
@@ -516,9 +513,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
             {
                 temp = (mMCGeometryData.NTubesPerBank + 1) * mMCGeometryData.NBanks;
             }
-            mFinMaterialVolume = temp * fincap * tubeWdth * finOuterThickness;
+            mFinMatlVolume = temp * fincap * tubeWdth * finOuterThickness;
             // area between fins.
-            mTubeSpacing = finHeight;
+            mFinHeight = finHeight;
             double tubewiththickness = finInnerThickness + finOuterThickness;
             // Fin count along the tube is rounded down, e.g. a 500 mm tube with 1.2 mm spacing and
             // 0.1 mm thickness holds 384 fins.
@@ -526,33 +523,33 @@ namespace MELTEREN.IXSATOR.HXSolvers
             double portSpacingInTube = (tubeWdth - nPorts * portWdth) / (nPorts + 1);
             // Tube area counts both broad faces over their full length and both narrow faces less
             // the strips covered by fin roots.
-            mTotalTubeArea = (2.0 * tubeHt * tubeLength + 2.0 * tubeWdth * (tubeLength - finNumberInSegment * finOuterThickness)) * NTubes;
-            mFinArea = 2.0 * finNumberInSegment * finHeight * finDepth * (NRows - 1);
-            if (mMicrochannelFinData.MCSHasExtendedFins == (int)HXBoolean.True)
+            mAirHTArea = (2.0 * tubeHt * tubeLength + 2.0 * tubeWdth * (tubeLength - finNumberInSegment * finOuterThickness)) * NTubes;
+            mSecondaryHTArea = 2.0 * finNumberInSegment * finHeight * finDepth * (NRows - 1);
+            if (mFinData.MCSHasExtendedFins == (int)HXBoolean.True)
             {
-                mFinArea += 2.0 * finHeight * finDepth * finNumberInSegment;     // fins on the side where we have air.
-                mFinArea += 2.0 * finHeight * finDepth * finNumberInSegment;     // fins on the side where we are calculating the area from, the vertical side.
+                mSecondaryHTArea += 2.0 * finHeight * finDepth * finNumberInSegment;     // fins on the side where we have air.
+                mSecondaryHTArea += 2.0 * finHeight * finDepth * finNumberInSegment;     // fins on the side where we are calculating the area from, the vertical side.
             }
-            mTotalHeatTransferArea = mTotalTubeArea + mFinArea;
+            mTotalHTArea = mAirHTArea + mSecondaryHTArea;
 
             // frontal area
-            mFaceArea = tubeLength * ((NTubesPerBank - 1) * tubeSpacing + tubeHt);
-            if (mMicrochannelFinData.MCSHasExtendedFins == (int)HXBoolean.True)
+            mCoilFaceArea = tubeLength * ((NTubesPerBank - 1) * tubeSpacing + tubeHt);
+            if (mFinData.MCSHasExtendedFins == (int)HXBoolean.True)
             {
-                mFaceArea += tubeLength * finHeight;
-                mFaceArea += tubeLength * finHeight;
+                mCoilFaceArea += tubeLength * finHeight;
+                mCoilFaceArea += tubeLength * finHeight;
             }
             double bankWidth = (NBanks - 1) * bankSpacing + tubeWdth;
-            mFrontalArea = mFaceArea * bankWidth;
+            mCoilVolume = mCoilFaceArea * bankWidth;
             // Calculate minimum free flow area instide fins.
             double temp1 = (tubeSpacing - tubeHt) * tubeLength - finNumberInSegment * finHeight * finOuterThickness;
-            mMinAirCrossSectionalArea = (NTubesPerBank - 1) * temp1;
-            if (mMicrochannelFinData.MCSHasExtendedFins == (int)HXBoolean.True)
+            mMinFreeFlowArea = (NTubesPerBank - 1) * temp1;
+            if (mFinData.MCSHasExtendedFins == (int)HXBoolean.True)
             {
-                mMinAirCrossSectionalArea += (tubeLength - finNumberInSegment * finOuterThickness) * finHeight;
-                mMinAirCrossSectionalArea += (tubeLength - finNumberInSegment * finOuterThickness) * finHeight;
+                mMinFreeFlowArea += (tubeLength - finNumberInSegment * finOuterThickness) * finHeight;
+                mMinFreeFlowArea += (tubeLength - finNumberInSegment * finOuterThickness) * finHeight;
             }
-            if (mMicrochannelFinData.FinType == (int)FinType.Louver_SquareV)
+            if (mFinData.FinType == (int)FinType.LouverSquareV)
             {
                 double louverLen = 0;
                 double mOriginalMinAirCrossSectionalArea = 0;
@@ -570,11 +567,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 // For Square-V louver fins the helper's results replace the generic areas; its
                 // outputs are mapped one-to-one onto the fields assigned here, so keep this
                 // mapping in step with the helper's parameter order.
-                mMinAirCrossSectionalArea = louverLen;
-                mFaceArea = mOriginalMinAirCrossSectionalArea;
-                mFinArea = mOriginalFinArea;
-                mTotalTubeArea = mOriginalFaceArea;
-                mTotalHeatTransferArea = mFinArea + mTotalTubeArea;
+                mMinFreeFlowArea = louverLen;
+                mCoilFaceArea = mOriginalMinAirCrossSectionalArea;
+                mSecondaryHTArea = mOriginalFinArea;
+                mAirHTArea = mOriginalFaceArea;
+                mTotalHTArea = mSecondaryHTArea + mAirHTArea;
             }
             double refPortHydDiam = 0.0;
             double refPortAreaPerTube = 0.0;
@@ -589,7 +586,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                                                         ref refPortAreaPerTube);
             mRefrigerantHTArea = mcGeom.PortsPerTube * mHXData.TotalTubes * mcGeom.TubeLength * refPortAreaPerTube;
             // Passed on to the bonding correlation
-            double factor = mTotalHeatTransferArea / mTotalTubeArea;
+            double factor = mTotalHTArea / mAirHTArea;
             for (int i = 1; i <= NTubes; i++)
             {
                 for (int j = 1; j <= NSegs; j++)
@@ -625,7 +622,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             }
             // An empty JTA returns false after Row and Col are set, so tube directions stay unset
             // in that case.
-            if (Jta == null || Jta.GetLength(0) == 0)
+            if (mJTA == null || mJTA.GetLength(0) == 0)
             {
                 return false; // no headers connected. Nothing to check either.
             }
@@ -636,7 +633,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 for (n = 1; n <= NTubes; n++)
                 {
                     foundtube[n] = false;
-                    if (Tubes[n].TubeType == HXTubeEndHeaderType.Plugged)
+                    if (Tubes[n].TubeType == HXTubeEndHeaderType.PluggedUnused)
                     {
                         foundtube[n] = true;
                     }
@@ -647,12 +644,12 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 {
                     for (int k = 1; k <= NInletStreams; k++)
                     {
-                        if (n == mInletStream[k - 1].TubeNumber)
+                        if (n == mInletStreams[k - 1].TubeNumber)
                         {
                             Ninlet = 0;
                             for (j = 1; j <= NJunctions; j++)
                             {
-                                if (Jta[j, n] == -1)
+                                if (mJTA[j, n] == -1)
                                 {
                                     Ninlet += 1;
                                 }
@@ -660,7 +657,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                             // An inlet-stream tube must leave exactly one junction unless it is
                             // also an outlet-stream tube, as in a single-pass tube linking inlet
                             // and outlet directly.
-                            if (Ninlet != 1 && !mOutletStream.Contains(n))
+                            if (Ninlet != 1 && !mOutletStreams.Contains(n))
                             {
                                 throw new ApplicationException("Invalid JTA : Inlet streams scan.");
                             }
@@ -669,19 +666,19 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     }
                     for (int k = 1; k <= NOutletStreams; k++)
                     {
-                        if (n == mOutletStream[k - 1].TubeNumber)
+                        if (n == mOutletStreams[k - 1].TubeNumber)
                         {
                             Noutlet = 0;
                             for (j = 1; j <= NJunctions; j++)
                             {
-                                if (Jta[j, n] == 1)
+                                if (mJTA[j, n] == 1)
                                 {
                                     Noutlet += 1;
                                 }
                             }
                             // An outlet-stream tube must enter exactly one junction unless it is
                             // also an inlet-stream tube.
-                            if (Noutlet != 1 && !mInletStream.Contains(n))
+                            if (Noutlet != 1 && !mInletStreams.Contains(n))
                             {
                                 throw new ApplicationException("Invalid JTA. Outlet streams scan.");
                             }
@@ -700,11 +697,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         Ninboth = 0;
                         for (j = 1; j <= NJunctions; j++)
                         {
-                            if (Jta[j, n] == -1)
+                            if (mJTA[j, n] == -1)
                             {
                                 Ninout += 1;
                             }
-                            if (Jta[j, n] == 1)
+                            if (mJTA[j, n] == 1)
                             {
                                 Ninboth += 1;
                             }
@@ -724,11 +721,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     n = 1;
                     for (; n <= NTubes; n++)
                     {
-                        if (Jta[j, n] == -1)
+                        if (mJTA[j, n] == -1)
                         {
                             Ninout += 1;
                         }
-                        if (Jta[j, n] == 1)
+                        if (mJTA[j, n] == 1)
                         {
                             Ninboth += 1;
                         }
@@ -769,14 +766,14 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         {
                             // When several tubes feed one junction, the direction of the last one
                             // found wins.
-                            if (Jta[m, j] == -1) //Tube is an Inlet tube to this junction
+                            if (mJTA[m, j] == -1) //Tube is an Inlet tube to this junction
                             {
                                 DirPass = (int)Tubes[j].Direction;
                             }
                         }
                         for (j = 1; j <= NTubes; j++)
                         {
-                            if (Jta[m, j] == 1)
+                            if (mJTA[m, j] == 1)
                             {
                                 Tubes[j].Direction = (HXTubeDirection)(-DirPass);
                             }
@@ -787,7 +784,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     {
                         // Plugged tubes carry no flow and count as resolved so they never hold the
                         // loop open.
-                        if (Tubes[j].TubeType == HXTubeEndHeaderType.Plugged)
+                        if (Tubes[j].TubeType == HXTubeEndHeaderType.PluggedUnused)
                         {
                             Ntotal += Math.Abs(1);
                         }
@@ -821,24 +818,24 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     {
                         for (j = 1; j <= NSegs; j++)
                         {
-                            jstart = mHXTube[ip].Row + (mHXTube[ip].Col - 2) * NTubesPerBank;
+                            jstart = mTubes[ip].Row + (mTubes[ip].Col - 2) * NTubesPerBank;
                             // Directions are +1 or -1, so a product of 1 means both tubes run the
                             // same way and segment j lines up with segment j; otherwise the
                             // upstream segments are read in reverse.
-                            if ((int)mHXTube[ip].Direction * (int)mHXTube[jstart].Direction == 1)
+                            if ((int)mTubes[ip].Direction * (int)mTubes[jstart].Direction == 1)
                             {
                                 // Double banks together
-                                sum += Math.Abs(mHXTube[ip].Segments[j].hAirIn - mHXTube[jstart].Segments[j].hAirOut);
-                                mHXTube[ip].Segments[j].hAirIn = mHXTube[jstart].Segments[j].hAirOut;
-                                mHXTube[ip].Segments[j].HRAirIn = mHXTube[jstart].Segments[j].HRAirOut;
+                                sum += Math.Abs(mTubes[ip].Segments[j].hAirIn - mTubes[jstart].Segments[j].hAirOut);
+                                mTubes[ip].Segments[j].hAirIn = mTubes[jstart].Segments[j].hAirOut;
+                                mTubes[ip].Segments[j].HRAirIn = mTubes[jstart].Segments[j].HRAirOut;
                             }
                             else
                             {
                                 // Double the banks together. Pay attention to flow arrangement. Single column tubes flowing
                                 // in opposite directions require that we don't start our index j from 1.
-                                sum += Math.Abs(mHXTube[ip].Segments[j].hAirIn - mHXTube[jstart].Segments[NSegs - j + 1].hAirOut);
-                                mHXTube[ip].Segments[j].hAirIn = mHXTube[jstart].Segments[NSegs - j + 1].hAirOut;
-                                mHXTube[ip].Segments[j].HRAirIn = mHXTube[jstart].Segments[NSegs - j + 1].HRAirOut;
+                                sum += Math.Abs(mTubes[ip].Segments[j].hAirIn - mTubes[jstart].Segments[NSegs - j + 1].hAirOut);
+                                mTubes[ip].Segments[j].hAirIn = mTubes[jstart].Segments[NSegs - j + 1].hAirOut;
+                                mTubes[ip].Segments[j].HRAirIn = mTubes[jstart].Segments[NSegs - j + 1].HRAirOut;
                             }
                         }
                     }
@@ -846,7 +843,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 // The summed change is made relative to the enthalpy of the first inlet segment
                 // and averaged over all tube segments, giving a dimensionless residual for the
                 // air-side iteration.
-                res = mHXTube[1].Segments[1].hAirIn;
+                res = mTubes[1].Segments[1].hAirIn;
                 sum /= (res * (Tubes.Count * NSegs));
                 return sum;
             }
@@ -873,7 +870,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             double AExtAir = 0.0;
             // Only humid air carries moisture, so for any other secondary fluid the relative
             // humidity is forced to zero before property calls.
-            if (mSecondaryFluid != Refrigerant.Humid_Air)
+            if (mShellFluid != Refrigerant.Humid_Air)
             {
                 for (int n = 0; n < mRHAir.GetLength(0); n++)
                 {
@@ -903,7 +900,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     // average temperature around the tube, not air inlet temperature alone.
                     RH = mRHAir[i, j];
                     T = mTAir[i, j];
-                    GetSecondaryFluid_ThermTPRH(mSecondaryFluid, T, Pair, RH, ref cond, ref HRR, ref rho, ref hAir);
+                    GetSecondaryFluid_ThermTPRH(mShellFluid, T, Pair, RH, ref cond, ref HRR, ref rho, ref hAir);
                     hAirTube[i, j] = hAir;
                     HRAirTube[i, j] = HRR;
                     // Dry-air mass flow for one segment: face velocity times density times tube
@@ -919,7 +916,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     // Segments are numbered along the refrigerant flow, so a tube running down
                     // stores the air at position j in segment NSegs - j + 1, keeping air data tied
                     // to its physical height.
-                    k = Tubes[i].Direction == HXTubeDirection.up ? j : NSegs - j + 1;
+                    k = Tubes[i].Direction == HXTubeDirection.OutScreen ? j : NSegs - j + 1;
                     Tubes[i].Segments[k].MassflowRateAir = mdotAir[Tubes[i].Row, j];
                     Tubes[i].Segments[k].HRAirIn = HRAirTube[Tubes[i].Row, j];
                     Tubes[i].Segments[k].hAirIn = hAirTube[Tubes[i].Row, j];
@@ -1014,7 +1011,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             h = headerDPInputs.Enthalpy;
             // Single-phase fluids outside the property library skip the flash and are treated as
             // liquid with quality -1.
-            if (HXFluidPropertiesHelper.IsSinglePhaseNonRefpropFluid(mRefrigerant))
+            if (HXFluidPropertiesHelper.IsSinglePhaseNonRefpropFluid(mTubeFluid))
             {
                 x = -1;
                 T = headerDPInputs.Temperature;
@@ -1022,19 +1019,19 @@ namespace MELTEREN.IXSATOR.HXSolvers
             else
             {
                 double cond = 0.0;
-                HXFluidPropertiesHelper.PhFlash(mCeeProps, ip, h, ref T, ref density, ref x, ref cond, mRefrigerant);
+                HXFluidPropertiesHelper.PhFlash(mBriterioProps, ip, h, ref T, ref density, ref x, ref cond, mTubeFluid);
             }
             // Quality picks the correlation: at or below 0 liquid, at or above 1 vapor, otherwise
             // two-phase using the saturated liquid and vapor properties at this pressure.
             if (x <= 0) // single phase liquid
             {
-                if (MELTEREN.Fluids.BRITERIOProps.IsGlycol(mRefrigerant) || HXFluidPropertiesHelper.IsSinglePhaseNonRefpropFluid(mRefrigerant))
+                if (MELTEREN.Fluids.BRITERIOProps.IsGlycol(mTubeFluid) || HXFluidPropertiesHelper.IsSinglePhaseNonRefpropFluid(mTubeFluid))
                 {
                     double ptDensity = 0.0;
                     double enth = 0.0;
                     double visc = 0.0;
                     double cond = 0.0, stens = 0.0;
-                    HXFluidPropertiesHelper.CalculatePTProperties(mCeeProps, mRefrigerant,
+                    HXFluidPropertiesHelper.CalculatePTProperties(mBriterioProps, mTubeFluid,
                         ip, T, ref x, ref ptDensity, ref enth, ref visc, ref cond, ref stens);
                     headerDPInputs.Density = ptDensity;
                     headerDPInputs.LiquidDensity = headerDPInputs.Density;
@@ -1045,7 +1042,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 {
                     headerDPInputs.Density = density;
                     headerDPInputs.LiquidDensity = headerDPInputs.Density;
-                    headerDPInputs.Viscosity = mCeeProps.muTrho(T, density, mRefrigerant);
+                    headerDPInputs.Viscosity = mBriterioProps.muTrho(T, density, mTubeFluid);
                     headerDPInputs.LiquidViscosity = headerDPInputs.Viscosity;
                 }
                 dPSegment = mCorrelations.GetRLHeaderDP(headerDPInputs);
@@ -1054,7 +1051,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             {
                 headerDPInputs.Density = density;
                 headerDPInputs.VaporDensity = headerDPInputs.Density;
-                headerDPInputs.Viscosity = mCeeProps.muTrho(T, density, mRefrigerant);
+                headerDPInputs.Viscosity = mBriterioProps.muTrho(T, density, mTubeFluid);
                 headerDPInputs.VaporViscosity = headerDPInputs.Viscosity;
                 dPSegment = mCorrelations.GetRVHeaderDP(headerDPInputs);
             }
@@ -1063,13 +1060,13 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 headerDPInputs.Quality = x;
                 headerDPInputs.Density = density;
                 double den = 0, vis = 0, qual = 0, p_sat_temp = 0;
-                mCeeProps.TransfP(ip, ref p_sat_temp, ref den, ref vis, ref qual, mRefrigerant);    // get liquid (f) states
+                mBriterioProps.TransfP(ip, ref p_sat_temp, ref den, ref vis, ref qual, mTubeFluid);    // get liquid (f) states
                 headerDPInputs.LiquidDensity = den;
                 headerDPInputs.LiquidViscosity = vis;
-                mCeeProps.TransgP(ip, ref p_sat_temp, ref den, ref vis, ref qual, mRefrigerant);    // get vapor (g) states
+                mBriterioProps.TransgP(ip, ref p_sat_temp, ref den, ref vis, ref qual, mTubeFluid);    // get vapor (g) states
                 headerDPInputs.VaporDensity = den;
                 headerDPInputs.VaporViscosity = vis;
-                headerDPInputs.SurfaceTension = mCeeProps.SigmaTrho(T, headerDPInputs.LiquidDensity, mRefrigerant);
+                headerDPInputs.SurfaceTension = mBriterioProps.SigmaTrho(T, headerDPInputs.LiquidDensity, mTubeFluid);
                 dPSegment = mCorrelations.GetRTPHeaderDP(headerDPInputs);
             }
             // Check results 
@@ -1176,7 +1173,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             // Contraction is taken into a single port, so the flow is split per tube and then per
             // port.
             HeaderDPInputs.MassFlowRate = mdotpertube / mMCGeometryData.PortsPerTube;
-            if (MELTEREN.Fluids.BRITERIOProps.IsGlycol(mRefrigerant) || HXFluidPropertiesHelper.IsSinglePhaseNonRefpropFluid(mRefrigerant))
+            if (MELTEREN.Fluids.BRITERIOProps.IsGlycol(mTubeFluid) || HXFluidPropertiesHelper.IsSinglePhaseNonRefpropFluid(mTubeFluid))
             {
                 x = -1;
                 T = HeaderDPInputs.Temperature;
@@ -1184,18 +1181,18 @@ namespace MELTEREN.IXSATOR.HXSolvers
             else
             {
                 double cond = 0.0;
-                HXFluidPropertiesHelper.PhFlash(mCeeProps, op, enthalpy, ref T, ref density2, ref x, ref cond, mRefrigerant);
+                HXFluidPropertiesHelper.PhFlash(mBriterioProps, op, enthalpy, ref T, ref density2, ref x, ref cond, mTubeFluid);
             }
             if (x <= 0) // single phase liquid
             {
-                if (MELTEREN.Fluids.BRITERIOProps.IsGlycol(mRefrigerant) || HXFluidPropertiesHelper.IsSinglePhaseNonRefpropFluid(mRefrigerant))
+                if (MELTEREN.Fluids.BRITERIOProps.IsGlycol(mTubeFluid) || HXFluidPropertiesHelper.IsSinglePhaseNonRefpropFluid(mTubeFluid))
                 {
                     double density = 0.0;
                     double enth = 0.0;
                     double visc = 0.0;
                     double cond = 0.0;
                     double stens = 0.0;
-                    HXFluidPropertiesHelper.CalculatePTProperties(mCeeProps, mRefrigerant, op, T, ref x, ref density, ref enth,
+                    HXFluidPropertiesHelper.CalculatePTProperties(mBriterioProps, mTubeFluid, op, T, ref x, ref density, ref enth,
                         ref visc, ref cond, ref stens);
 
                     HeaderDPInputs.Density = density;
@@ -1217,8 +1214,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
             else                // 2 phase mixture
             {
                 HeaderDPInputs.Quality = x;
-                HeaderDPInputs.LiquidDensity = mCeeProps.rhofP(op, mRefrigerant);
-                HeaderDPInputs.VaporDensity = mCeeProps.rhogP(op, mRefrigerant);
+                HeaderDPInputs.LiquidDensity = mBriterioProps.rhofP(op, mTubeFluid);
+                HeaderDPInputs.VaporDensity = mBriterioProps.rhogP(op, mTubeFluid);
                 op -= mCorrelations.GetRTPHeaderContractionDP(HeaderDPInputs);
             }
             double dP = entryPressure - op;
@@ -1289,12 +1286,12 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         totMfr += Tubes[(int)headr.DownStreamTubes[i]].MassflowRate;
                     }
                     headerMfr = totMfr;
-                    avgP = mVRefgInletPressure;
+                    avgP = mAvgRefrigerantInletPressure;
                     // The enthalpy and temperature sums are divided by the inlet-stream count, not
                     // by the number of downstream tubes, so they are true averages only when the
                     // two counts match.
-                    avgh = totH / mInletStream.Count;
-                    avgT = totT / mInletStream.Count;
+                    avgh = totH / mInletStreams.Count;
+                    avgT = totT / mInletStreams.Count;
                 }
                 else
                 {
@@ -1313,10 +1310,10 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 }
                 // Glycols and user refrigerants get a density from pressure and temperature; other
                 // fluids use the phase-aware charge calculation.
-                if (MELTEREN.Fluids.BRITERIOProps.IsGlycol(mRefrigerant) || MELTEREN.Fluids.BRITERIOProps.IsUserRefrigerant(mRefrigerant))
+                if (MELTEREN.Fluids.BRITERIOProps.IsGlycol(mTubeFluid) || MELTEREN.Fluids.BRITERIOProps.IsUserRefrigerant(mTubeFluid))
                 {
                     double x = 0, rho = 0, enth = 0, visc = 0, cond = 0, sigma = 0;
-                    HXFluidPropertiesHelper.CalculatePTProperties(mCeeProps, mRefrigerant,
+                    HXFluidPropertiesHelper.CalculatePTProperties(mBriterioProps, mTubeFluid,
                         avgP, avgT, ref x, ref rho, ref enth, ref visc, ref cond, ref sigma);
                     headr.Charge = volume * rho;
                 }
@@ -1334,16 +1331,16 @@ namespace MELTEREN.IXSATOR.HXSolvers
             double rho = 0.0;
             double Qual = 0.0;
             double headercharge = 0.0;
-            if (MELTEREN.Fluids.BRITERIOProps.IsGlycol(mRefrigerant) || HXFluidPropertiesHelper.IsSinglePhaseNonRefpropFluid(mRefrigerant))
+            if (MELTEREN.Fluids.BRITERIOProps.IsGlycol(mTubeFluid) || HXFluidPropertiesHelper.IsSinglePhaseNonRefpropFluid(mTubeFluid))
             {
                 Qual = -1;
             }
             else
             {
-                HXFluidPropertiesHelper.PhFlash(mCeeProps, headeravgP, headeravgh, ref TSat, ref rho, ref Qual, ref cond, mRefrigerant);
+                HXFluidPropertiesHelper.PhFlash(mBriterioProps, headeravgP, headeravgh, ref TSat, ref rho, ref Qual, ref cond, mTubeFluid);
             }
             VoidFractionInputs vfInputs = new VoidFractionInputs();
-            if (mRefrigerant == Refrigerant.DummyFluid)
+            if (mTubeFluid == Refrigerant.DummyFluid)
             {
                 headercharge = rho * headerVol;
             }
@@ -1356,7 +1353,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 vfInputs.TubeID = headerD;
                 vfInputs.MassFlowRate = headermfr;
                 vfInputs.Quality = Qual;
-                HXSegment.FillTwoPhaseVFProperties(mCeeProps, mRefrigerant, headeravgP, vfInputs);
+                HXSegment.FillTwoPhaseVFProperties(mBriterioProps, mTubeFluid, headeravgP, vfInputs);
                 double alpha = mCorrelations.GetVoidFraction(vfInputs);
                 double liquidCharge = (1 - alpha) * vfInputs.LiquidDensity * headerVol;
                 double vapCharge = alpha * vfInputs.VaporDensity * headerVol;
@@ -1376,7 +1373,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             {
                 headerCharge += headr.Charge;
             }
-            mCharge += headerCharge;
+            mChargeSum += headerCharge;
         }
 
         /// <summary>
@@ -1390,7 +1387,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             // Header charge is computed before the Legacy return so it is always available, even
             // when the header state averages below are skipped.
             CalculateAllHeadersCharge();
-            if (mHXData.HXType == HeatExchangerType.Legacy)
+            if (mHXData.HXType == HeatExchangerType.Unknown)
                 return;
             int nLiquid = 0;
             int nVapor = 0;
@@ -1423,25 +1420,25 @@ namespace MELTEREN.IXSATOR.HXSolvers
             }
             // These averages divide by the inlet and outlet header counts and flows, so the coil
             // needs at least one inlet and one outlet header with nonzero flow.
-            mVRefgInletEnthalpy = totVEnthalpy / totVMfr; //         Ref Vapor Side Supply Enthalpy (J/kg)
-            mVRefgInletPressure = totVpressure / nVapor; //          Ref Vapor Side Supply Pressure (Pa)
-            mLRefgOutletHolePressure = totLpressure / nLiquid; //        Ref Liquid Side Supply Pressure (Pa)
-            mLRefgOutletHoleEnthalpy = totLEnthalpy / totLMfr; //        Ref Liquid Side Supply Enthalpy (J/kg)
-            mDeltaPRef = mVRefgInletPressure - mLRefgOutletHolePressure; // Ref. Side Delta dP (Pa)
+            mAvgRefrigerantInletEnthalpy = totVEnthalpy / totVMfr; //         Ref Vapor Side Supply Enthalpy (J/kg)
+            mAvgRefrigerantInletPressure = totVpressure / nVapor; //          Ref Vapor Side Supply Pressure (Pa)
+            mAvgRefrigerantOutletPressure = totLpressure / nLiquid; //        Ref Liquid Side Supply Pressure (Pa)
+            mAvgRefrigerantOutletEnthalpy = totLEnthalpy / totLMfr; //        Ref Liquid Side Supply Enthalpy (J/kg)
+            mRLDP = mAvgRefrigerantInletPressure - mAvgRefrigerantOutletPressure; // Ref. Side Delta dP (Pa)
 
             double TSat = 0, rho2 = 0, Qual = 0, cond = 0;
             // Glycols and user refrigerants return early with the mean header temperature and
             // quality -1, since no flash is done for them.
-            if (MELTEREN.Fluids.BRITERIOProps.IsGlycol(mRefrigerant) || MELTEREN.Fluids.BRITERIOProps.IsUserRefrigerant(mRefrigerant))
+            if (MELTEREN.Fluids.BRITERIOProps.IsGlycol(mTubeFluid) || MELTEREN.Fluids.BRITERIOProps.IsUserRefrigerant(mTubeFluid))
             {
-                mLRefgOutletHoleTemperature = totLT / nLiquid; //         Ref Outlet Temperature (C)
-                mLRefgOutletHoleQuality = -1; //         Ref Outlet Quality
+                mAvgRefrigerantOutletTemperature = totLT / nLiquid; //         Ref Outlet Temperature (C)
+                mAvgRefrigerantOutletQuality = -1; //         Ref Outlet Quality
                 return;
             }
-            HXFluidPropertiesHelper.PhFlash(mCeeProps, mLRefgOutletHolePressure, mLRefgOutletHoleEnthalpy,
-                ref TSat, ref rho2, ref Qual, ref cond, mRefrigerant);
-            mLRefgOutletHoleTemperature = TSat; //         Ref Outlet Temperature (C)
-            mLRefgOutletHoleQuality = Qual; //         Ref Outlet Quality
+            HXFluidPropertiesHelper.PhFlash(mBriterioProps, mAvgRefrigerantOutletPressure, mAvgRefrigerantOutletEnthalpy,
+                ref TSat, ref rho2, ref Qual, ref cond, mTubeFluid);
+            mAvgRefrigerantOutletTemperature = TSat; //         Ref Outlet Temperature (C)
+            mAvgRefrigerantOutletQuality = Qual; //         Ref Outlet Quality
         }
     }   // class HXMCSolver
 }  // namespace

@@ -280,7 +280,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
             // Tubes of this end type carry no refrigerant. Air passes through unchanged, and each
             // segment gets zero load and zero flow so the tube sums come to zero.
-            if (this.TubeType == HXTubeEndHeaderType.InletEndReturnBend)
+            if (this.TubeType == HXTubeEndHeaderType.PluggedUnused)
             {
                 for (j = 1; j <= NSegs; j++)
                 {
@@ -299,7 +299,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             this.Segments[1].TIn = this.TIn;
             this.Segments[1].hIn = this.hIn;
 
-            if (FlowType ==  MCFlowType.Parallel)
+            if (FlowType ==  MCFlowType.ParallelFlow)
             {
                 // Parallel flow passes through the unfinned tube end before the first finned
                 // segment, so that loss is taken off the tube inlet pressure here. A zero or

@@ -67,24 +67,24 @@ namespace MELTEREN.IXSATOR.HXSolvers
         /// </summary>
         protected override void CreateHX()
         {
-            int n = HXData.MicrochannelGeometryData.NTubesPerBank * HXData.MicrochannelGeometryData.NBanks;
+            int n = mHXData.MicrochannelGeometryData.NTubesPerBank * mHXData.MicrochannelGeometryData.NBanks;
             // The tube list is rebuilt only when it is missing or its size no longer matches tubes
             // per bank times banks.
-            if (mTubeList == null || base.Tubes.Count != n)
+            if (mTubes == null || base.Tubes.Count != n)
             {
-                mTubeList = new TubeList(mTubeCount);
+                mTubes = new TubeList(mTotalTubes);
             }
             HXTubeSegmentInputData segmentInput = new HXTubeSegmentInputData();
-            segmentInput.AirProperties = mAirProps;
-            segmentInput.RefrigerantProperties = mRefrigerantProps;
+            segmentInput.AirProperties = mDryAirProps;
+            segmentInput.RefrigerantProperties = mBriterioProps;
             segmentInput.Correlations = mCorrelations;
-            segmentInput.FinContactResistance = mFinContactData.ContactResistance;
-            segmentInput.FoulingResistance = HXData.MaterialData.FoulingResistance;
+            segmentInput.FinContactResistance = mFinData.ContactResistance;
+            segmentInput.FoulingResistance = mHXData.MaterialData.FoulingResistance;
             segmentInput.PortHeight = mMCGeometryData.PortHeight;
             segmentInput.PortWidth = mMCGeometryData.PortWidth;
             segmentInput.NPorts = mMCGeometryData.PortsPerTube;
             segmentInput.PortType = mMCGeometryData.PortType;
-            segmentInput.UsePressureDropApproximation = HXData.SolverParameters.UsePressureDropApproximation;
+            segmentInput.UsePressureDropApproximation = mHXData.SolverParameters.UsePressureDropApproximation;
             double portDh = 0.0;
             double portArea = 0.0;
             HXMicrochannelGeometryData.GetPortDhCS((HXMicrochannelPortType)mMCGeometryData.PortType, mMCGeometryData.PortWidth, mMCGeometryData.PortHeight,
@@ -95,34 +95,34 @@ namespace MELTEREN.IXSATOR.HXSolvers
             segmentInput.TubeHeight = mMCGeometryData.TubeHeight;
             segmentInput.TubeWidth = mMCGeometryData.TubeWidth;
             segmentInput.UnfinnedTubeExtension = mMCGeometryData.UnfinnedTubeExtension;
-            segmentInput.TubeThermalConductivity = HXData.MaterialData.TubeThermalConductivity;
+            segmentInput.TubeThermalConductivity = mHXData.MaterialData.TubeThermalConductivity;
             segmentInput.TubeLength = mMCGeometryData.TubeLength;
-            segmentInput.FinThermalConductivity = HXData.MaterialData.FinThermalConductivity;
-            segmentInput.Refrigerant = mRefrigerant;
-            segmentInput.SecondaryFluid = mSecondaryFluid;
-            segmentInput.DehumidificationMethod = (DehumidificationMethod)HXData.DehumidificationData.DehumidificationMethod;
-            segmentInput.WaterMassTransferCorrectionFactor = HXData.DehumidificationData.MassTransferCoefficientFactor;
-            segmentInput.FinDepth = HXData.FinData.FinDepth;
+            segmentInput.FinThermalConductivity = mHXData.MaterialData.FinThermalConductivity;
+            segmentInput.Refrigerant = mTubeFluid;
+            segmentInput.SecondaryFluid = mShellFluid;
+            segmentInput.DehumidificationMethod = (DehumidificationMethod)mHXData.DehumidificationData.DehumidificationMethod;
+            segmentInput.WaterMassTransferCorrectionFactor = mHXData.DehumidificationData.MassTransferCoefficientFactor;
+            segmentInput.FinDepth = mHXData.FinData.FinDepth;
             double pCrit = 0.0;
             double tCrit = 0.0;
             double rhoCrit = 0.0;
             // Critical properties are read once per build and handed to every segment through the
             // shared input.
-            HXSolver.GetCriticalProperties(mRefrigerantProps, mRefrigerant, ref pCrit, ref tCrit, ref rhoCrit);
+            HXSolver.GetCriticalProperties(mBriterioProps, mTubeFluid, ref pCrit, ref tCrit, ref rhoCrit);
             segmentInput.PCrit = pCrit;
             segmentInput.TCrit = tCrit;
             segmentInput.rhoCrit = rhoCrit;
             mTubeSegmentInputData = segmentInput;
             HXMGMCTube mgTube = null;
             // Tubes are indexed from 1 up to mTubeCount, inclusive.
-            for (int i = 1; i <= mTubeCount; i++)
+            for (int i = 1; i <= mTotalTubes; i++)
             {
                 IHXMCSegmentInputData tubeInput = (IHXMCSegmentInputData)segmentInput.Clone();
                 Tubes[i] = new HXMGMCTube()
                 {
                     Index = i
                 };
-                Tubes[i].Initialize(HXData.MicrochannelGeometryData.NSegments, SegmentType);
+                Tubes[i].Initialize(mHXData.MicrochannelGeometryData.NSegments, SegmentType);
                 mgTube = (HXMGMCTube)Tubes[i];
                 mgTube.SetMCTubeInputs(tubeInput);
                 mgTube.UserData = UserData;
@@ -147,7 +147,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             // RunDimensionsOnly and BypassJTAValidation are both set.
             if (!ValidateJTA())
             {
-                if (!HXData.SolverParameters.RunDimensionsOnly || !HXData.SolverParameters.BypassJTAValidation)
+                if (!mHXData.SolverParameters.RunDimensionsOnly || !mHXData.SolverParameters.BypassJTAValidation)
                 {
                     or.SetError(-99, "Invalid JTA");
                     return or;
@@ -195,17 +195,17 @@ namespace MELTEREN.IXSATOR.HXSolvers
             System.DateTime dt1 = System.DateTime.Now;
             // The speed-up runs only when it is requested and ConfirmMCSpeedUp agrees: one inlet
             // header, one column, and uniform air velocity.
-            mUseMCHXSpeedUp = HXData.SolverParameters.ImplementMCHXSpeedUp && ConfirmMCSpeedUp();
+            mUseMCHXSpeedUp = mHXData.SolverParameters.ImplementMCHXSpeedUp && ConfirmMCSpeedUp();
             try
             {
                 //get all outlet headers
-                int[] inletheaderlist = new int[HXData.Headers.Count];
+                int[] inletheaderlist = new int[mHXData.Headers.Count];
                 int cnt = 0;
                 // Collects the pressure-balance pairs of upstream tubes. It also collects outlet
                 // header numbers, which are compared against the first outlet header.
-                foreach (HXHeader hdr in HXData.Headers)
+                foreach (HXHeader hdr in mHXData.Headers)
                 {
-                    if (hdr.HeaderType == HXTubeEndHeaderType.Outlet || hdr.HeaderType == HXTubeEndHeaderType.IntermediateInletOutlet)
+                    if (hdr.HeaderType == HXTubeEndHeaderType.Outlet || hdr.HeaderType == HXTubeEndHeaderType.Intermediate)
                     {
                         // A header with a single upstream tube has nothing to balance, so it
                         // contributes no pair.
@@ -232,15 +232,15 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     }
                 }
                 //get all inlet headers
-                int[] outletheaderlist = new int[HXData.Headers.Count];
+                int[] outletheaderlist = new int[mHXData.Headers.Count];
                 int ocnt = 0;
                 double totalmdot = 0.0;
                 double mdottube = 0.0;
                 // Gives an even starting split. For a header feeding 4 tubes, tubes 2 to 4 get
                 // 0.25 each and tube 1 later takes the remainder of 1 - 0.75 = 0.25.
-                foreach (HXHeader hdr in HXData.Headers)
+                foreach (HXHeader hdr in mHXData.Headers)
                 {
-                    if (hdr.HeaderType == HXTubeEndHeaderType.Inlet || hdr.HeaderType == HXTubeEndHeaderType.IntermediateInletOutlet)
+                    if (hdr.HeaderType == HXTubeEndHeaderType.Inlet || hdr.HeaderType == HXTubeEndHeaderType.Intermediate)
                     {
                         if (hdr.DownStreamTubes.Count > 1)
                         {
@@ -279,11 +279,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 }
                 paramValue[0] = 0.0;
                 paramValue[1] = 0.0;
-                if (PostIterationUpdate != null)
+                if (updateHandle != null)
                 {
                     // Reports iteration 0 with zero residuals before any solving, so listeners see
                     // the start.
-                    PostIterationUpdate(paramName, paramValue, null);
+                    updateHandle(paramName, paramValue, null);
                 }
                 HXCoilResultsOverall Mininterstage = RunIntermediate();
                 if (!Mininterstage.Success())
@@ -293,13 +293,13 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 }
                 // The dimensions-only flag is cleared after one use, so the next Run on the same
                 // data does a full solve.
-                if (HXData.SolverParameters.RunDimensionsOnly)
+                if (mHXData.SolverParameters.RunDimensionsOnly)
                 {
-                    HXData.SolverParameters.RunDimensionsOnly = false;
+                    mHXData.SolverParameters.RunDimensionsOnly = false;
                     this.PopulateOverallResults(cr);
                     return cr;
                 }
-                int localMaxIterations = mMaxIterations;
+                int localMaxIterations = mMaxIter;
                 int j1 = 0;
                 // j1 returns the number of outer iterations taken. If it reaches the limit, the
                 // run either warns or fails, depending on ErrorOnOuterIterationLimit.
@@ -314,7 +314,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     {
                         System.Diagnostics.Trace.WriteLineIf(TraceDetails.TraceWarning, "HXMGMCSolver.Run : Fractional Step iteration did not converge within " + localMaxIterations.ToString() + " iterations.");
                     }
-                    if (HXData.SolverParameters.ErrorOnOuterIterationLimit)
+                    if (mHXData.SolverParameters.ErrorOnOuterIterationLimit)
                     {
                         cr.SetError(-999, "HXMGMCSolver fraction step iteration did not converge with " + localMaxIterations.ToString() + " iterations.");
                         return cr;
@@ -385,14 +385,14 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 {
                     System.Diagnostics.Trace.WriteLineIf(TraceDetails.TraceInfo, "HXMGMCSolver.Run : Begin Fract Step Iteration - " + iterDC.ToString());
                 }
-                if ((InterruptExecution != null) && (InterruptExecution()))
+                if ((cancelHandle != null) && (cancelHandle()))
                 {
                     throw new System.ApplicationException("Execution terminated by the user.");
                 }
 
                 // Parallel-flow condensers march through the headers. Other coil types march
                 // through the junction map.
-                if (HXData.HXType == HeatExchangerType.ParallelFlowCondenser)
+                if (mHXData.HXType == HeatExchangerType.MicroChannel)
                 {
                     UpdateInletBC();
                     this.SuccessiveRefrigerantSide_ParallelFlow();
@@ -406,7 +406,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 // The residual is taken again after the refrigerant pass, because that pass
                 // changes tube outlet pressures.
                 hydRes = GetTubePairHydraulicResiduals();
-                if ((InterruptExecution != null) && (InterruptExecution()))
+                if ((cancelHandle != null) && (cancelHandle()))
                 {
                     throw new System.ApplicationException("Execution terminated by the user.");
                 }
@@ -424,9 +424,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 paramValue[0] = iterDC;
                 paramValue[1] = deltaTAir;
                 paramValue[2] = hydRes;
-                if (PostIterationUpdate != null)
+                if (updateHandle != null)
                 {
-                    PostIterationUpdate(paramName, paramValue, null);
+                    updateHandle(paramName, paramValue, null);
                 }
                 if (TraceDetails != null)
                 {
@@ -438,11 +438,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 if (iterDC >= localMaxIterations && hydRes > HydraulicResidualTolerance)
                 {
                     throw new System.ApplicationException(string.Format("Failed to converge. res_T/Tol = {0}/{1}, res_Hyd/Tol = {2}/{3}",
-                                                          deltaTAir, mTemperatureTolerance, hydRes, HydraulicResidualTolerance));
+                                                          deltaTAir, mSuccessiveAirTolerance, hydRes, HydraulicResidualTolerance));
                 }
                 // Both the air temperature residual and the hydraulic residual must be within
                 // tolerance to stop.
-                if (System.Math.Abs(deltaTAir) <= mTemperatureTolerance && hydRes <= HydraulicResidualTolerance)
+                if (System.Math.Abs(deltaTAir) <= mSuccessiveAirTolerance && hydRes <= HydraulicResidualTolerance)
                 {
                     break;
                 }
@@ -536,7 +536,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             {
                 double p1 = 0.0;
                 double p2 = 0.0;
-                foreach(HXHeader hdr in HXData.Headers)
+                foreach(HXHeader hdr in mHXData.Headers)
                 {
                     if (hdr.HeaderNumber == mOutletHeaderPairs[i].First)
                     {
@@ -622,7 +622,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             int[] geometricInputs = new int[4] { 0, 0, 0, 0 };
             double P_in = 0.0;
             double hDP = 0.0;
-            foreach (HXHeader hdr in HXData.Headers)
+            foreach (HXHeader hdr in mHXData.Headers)
             {
                 if (hdr.HeaderType == HXTubeEndHeaderType.Inlet)
                 {
@@ -667,16 +667,16 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         P_in = hss.Pressure - Dpc;
                     }
                     HXStreamState h_Is = new HXStreamState();
-                    h_Is.SetFluidState(FluidStateParameter.PH, P_in, hdr.StreamState.Enthalpy, 0);
+                    h_Is.SetFluidState(FluidStateParameter.PressureEnthalpy, P_in, hdr.StreamState.Enthalpy, 0);
                     double T_in = 0.0;
                     double distortion = 0.0;
                     double P_inCalc = P_in;
                     double hInCalc = hdr.StreamState.Enthalpy;
                     // Glycols and user refrigerants skip the property lookup. They use enthalpy 0
                     // and quality -1 as markers, and take the temperature from the header.
-                    if (!MELTEREN.Fluids.BRITERIOProps.IsGlycol(mRefrigerant) && !MELTEREN.Fluids.BRITERIOProps.IsUserRefrigerant(mRefrigerant))
+                    if (!MELTEREN.Fluids.BRITERIOProps.IsGlycol(mTubeFluid) && !MELTEREN.Fluids.BRITERIOProps.IsUserRefrigerant(mTubeFluid))
                     {
-                        HXSolver.GetInletStreamProperties(h_Is, mRefrigerantProps, mRefrigerant, ref P_inCalc, ref T_in, ref distortion, ref hInCalc);
+                        HXSolver.GetInletStreamProperties(h_Is, mBriterioProps, mTubeFluid, ref P_inCalc, ref T_in, ref distortion, ref hInCalc);
                     }
                     else
                     {
@@ -713,9 +713,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
             }
             //hydraulic for outlet tubes
             int nUnsolvedTubes = 0;
-            foreach (HXHeader hdr in HXData.Headers)
+            foreach (HXHeader hdr in mHXData.Headers)
             {
-                if (hdr.HeaderType == HXTubeEndHeaderType.IntermediateInletOutlet)
+                if (hdr.HeaderType == HXTubeEndHeaderType.Intermediate)
                 {
                     nUnsolvedTubes++;
                 }
@@ -726,9 +726,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
             System.Collections.Generic.Dictionary<int, int> tubesDone = new System.Collections.Generic.Dictionary<int, int>();
             do
             {
-                foreach (HXHeader hdr in HXData.Headers)
+                foreach (HXHeader hdr in mHXData.Headers)
                 {
-                    if (!tubesDone.ContainsValue(hdr.HeaderNumber) && hdr.HeaderType == HXTubeEndHeaderType.IntermediateInletOutlet)
+                    if (!tubesDone.ContainsValue(hdr.HeaderNumber) && hdr.HeaderType == HXTubeEndHeaderType.Intermediate)
                     {
                         double h1 = 0.0;
                         double v = 0.0;
@@ -848,7 +848,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             while (nUnsolvedTubes > 0);
             // Outlet header pressure is the mean tube outlet pressure less tube-to-header
             // expansion, header friction, exit contraction and connecting-tube friction.
-            foreach (HXHeader hdr in HXData.Headers)
+            foreach (HXHeader hdr in mHXData.Headers)
             {
                 if (hdr.HeaderType == HXTubeEndHeaderType.Outlet)
                 {
@@ -943,7 +943,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             {
                 double p1 = 0.0;
                 double p2 = 0.0;
-                foreach (HXHeader hdr in HXData.Headers)
+                foreach (HXHeader hdr in mHXData.Headers)
                 {
                     if (hdr.HeaderNumber == mOutletHeaderPairs[i].First)
                     {
@@ -989,7 +989,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             int[] geometricInputs = new int[4] { 0, 0, 0, 0 };            
             double P_in = 0.0;
             double hDP = 0.0;
-            foreach (HXHeader hdr in HXData.Headers)
+            foreach (HXHeader hdr in mHXData.Headers)
             {
                 if (hdr.HeaderType == HXTubeEndHeaderType.Inlet)
                 {
@@ -1027,14 +1027,14 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         P_in = hss.Pressure - Dpc;
                     }
                     HXStreamState h_Is = new HXStreamState();
-                    h_Is.SetFluidState(FluidStateParameter.PH, P_in, hdr.StreamState.Enthalpy, 0);
+                    h_Is.SetFluidState(FluidStateParameter.PressureEnthalpy, P_in, hdr.StreamState.Enthalpy, 0);
                     double T_in = 0.0;
                     double distortion = 0.0;
                     double P_inCalc = P_in;
                     double hInCalc = hdr.StreamState.Enthalpy;
-                    if (!MELTEREN.Fluids.BRITERIOProps.IsGlycol(mRefrigerant) && !MELTEREN.Fluids.BRITERIOProps.IsUserRefrigerant(mRefrigerant))
+                    if (!MELTEREN.Fluids.BRITERIOProps.IsGlycol(mTubeFluid) && !MELTEREN.Fluids.BRITERIOProps.IsUserRefrigerant(mTubeFluid))
                     {
-                        HXSolver.GetInletStreamProperties(h_Is, mRefrigerantProps, mRefrigerant, ref P_inCalc, ref T_in, ref distortion, ref hInCalc);
+                        HXSolver.GetInletStreamProperties(h_Is, mBriterioProps, mTubeFluid, ref P_inCalc, ref T_in, ref distortion, ref hInCalc);
                     }
                     else
                     {
@@ -1071,9 +1071,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 }
             }
             int nUnsolvedTubes = 0;
-            foreach (HXHeader hdr in HXData.Headers)
+            foreach (HXHeader hdr in mHXData.Headers)
             {
-                if (hdr.HeaderType == HXTubeEndHeaderType.IntermediateInletOutlet)
+                if (hdr.HeaderType == HXTubeEndHeaderType.Intermediate)
                 {
                     nUnsolvedTubes++;
                 }
@@ -1083,9 +1083,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
             // get the pressures guesses at the junctions and output manifolds
             do
             {
-                foreach (HXHeader hdr in HXData.Headers)
+                foreach (HXHeader hdr in mHXData.Headers)
                 {
-                    if (!tubesDone.ContainsValue(hdr.HeaderNumber) && hdr.HeaderType == HXTubeEndHeaderType.IntermediateInletOutlet)
+                    if (!tubesDone.ContainsValue(hdr.HeaderNumber) && hdr.HeaderType == HXTubeEndHeaderType.Intermediate)
                     {
                         double h1 = 0.0;
                         double v = 0.0;
@@ -1192,7 +1192,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 }
             }
             while (nUnsolvedTubes > 0);
-            foreach (HXHeader hdr in HXData.Headers)
+            foreach (HXHeader hdr in mHXData.Headers)
             {
                 if (hdr.HeaderType == HXTubeEndHeaderType.Outlet)
                 {
@@ -1292,7 +1292,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             {
                 state = hdr.StreamState;
             }
-            HXSegment.FillPressureDropProperties(htcdpIn, mRefrigerantProps, mRefrigerant, state.Pressure, state.Enthalpy, state.Temperature);
+            HXSegment.FillPressureDropProperties(htcdpIn, mBriterioProps, mTubeFluid, state.Pressure, state.Enthalpy, state.Temperature);
             htcdpIn.MassFlowRate = hdr.StreamState.MassFlowRate;
             htcdpIn.ConnectingTubeID = hdr.ConnectingTubeID;
             htcdpIn.HeaderID = hdr.HeaderDiameter;
@@ -1348,7 +1348,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 htcdpIn.Temperature = Tubes[mInletStreams[0].TubeNumber].TIn;
                 double inletHeaderDiameter = 0.0;
                 bool inletHeadersPresent = false;
-                foreach (HXHeader hdr in HXData.Headers)
+                foreach (HXHeader hdr in mHXData.Headers)
                 {
                     if (hdr.HeaderType == HXTubeEndHeaderType.Inlet)
                     {
@@ -1373,7 +1373,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 geometricInputs[1] = NInletStreams;
                 double inletHeaderDiameter = 0.0;
                 bool inletHeadersPresent = false;
-                foreach (HXHeader hdr in HXData.Headers)
+                foreach (HXHeader hdr in mHXData.Headers)
                 {
                     if (hdr.HeaderType == HXTubeEndHeaderType.Inlet)
                     {
@@ -1400,7 +1400,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             }
             //    Solve the tubes passing over the first junction
             int firstTube = 1;
-            int numOfTubes = HXData.MicrochannelGeometryData.NTubesPerBank;
+            int numOfTubes = mHXData.MicrochannelGeometryData.NTubesPerBank;
             if (!mUseMCHXSpeedUp)
             {
                 for (j = NJ; j < NInletStreams; j++)
@@ -1480,7 +1480,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 curJunction = 0;
                 do
                 {
-                    if ((InterruptExecution != null) && (InterruptExecution()))
+                    if ((cancelHandle != null) && (cancelHandle()))
                     {
                         throw new System.ApplicationException("Execution terminated by the user.");
                     }
@@ -1493,7 +1493,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                             // junctionSolved flag is reset to true after each pass.
                             for (curTube = 1; curTube <= NTubes; curTube++)
                             {
-                                if (mJunctionMap[j, curTube] == -1)
+                                if (mJTA[j, curTube] == -1)
                                 {
                                     if (!Tubes[curTube].IsCalculated)
                                     {
@@ -1514,7 +1514,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                                 int tubeWithJunction1 = 0, tubeWithJunction2 = 0;
                                 for (curTube = 1; curTube <= NTubes; curTube++)
                                 {
-                                    if (mJunctionMap[j, curTube] == -1)
+                                    if (mJTA[j, curTube] == -1)
                                     {
                                         tubeWithJunction1 = curTube;
                                         h_sum += Tubes[curTube].MassflowRate * Tubes[curTube].hOut;
@@ -1527,7 +1527,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                                         // integer division.
                                         geometricInputs[2] = curTube / (NTubesPerBank + 1) + 1;
                                     }
-                                    if (mJunctionMap[j, curTube] == 1)
+                                    if (mJTA[j, curTube] == 1)
                                     {
                                         tubeWithJunction2 = curTube;
                                         nDownstream++;
@@ -1556,9 +1556,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
                                     // intermediate header is used.
                                     if (NBanks > 1)
                                     {
-                                        foreach (HXHeader hdr in HXData.Headers)
+                                        foreach (HXHeader hdr in mHXData.Headers)
                                         {
-                                            if (hdr.HeaderType == HXTubeEndHeaderType.IntermediateInletOutlet && hdr.HasUpStreamTube(tubeWithJunction1) && hdr.HasDownStreamTube(tubeWithJunction2))
+                                            if (hdr.HeaderType == HXTubeEndHeaderType.Intermediate && hdr.HasUpStreamTube(tubeWithJunction1) && hdr.HasDownStreamTube(tubeWithJunction2))
                                             {
                                                 intermediateHeadersPresent = true;
                                                 headerDia = hdr.HeaderDiameter;
@@ -1568,9 +1568,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
                                     }
                                     else
                                     {
-                                        foreach (HXHeader hdr in HXData.Headers)
+                                        foreach (HXHeader hdr in mHXData.Headers)
                                         {
-                                            if (hdr.HeaderType == HXTubeEndHeaderType.IntermediateInletOutlet)
+                                            if (hdr.HeaderType == HXTubeEndHeaderType.Intermediate)
                                             {
                                                 intermediateHeadersPresent = true;
                                                 headerDia = hdr.HeaderDiameter;
@@ -1604,7 +1604,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                                 {
                                     for (curTube = 1; curTube <= NTubes; curTube++)
                                     {
-                                        if (mJunctionMap[j, curTube] == 1)
+                                        if (mJTA[j, curTube] == 1)
                                         {
                                             Tubes[curTube].PIn = P_in[j];
                                             Tubes[curTube].hIn = h_in[j];
@@ -1621,7 +1621,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                                     int tubewithJunction = 0;
                                     for (curTube = 1; curTube <= NTubes; curTube++)
                                     {
-                                        if (mJunctionMap[j, curTube] == 1)
+                                        if (mJTA[j, curTube] == 1)
                                         {
                                             if (!tubeCalculated)
                                             {
@@ -1706,7 +1706,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 htcdpIn.MassFlowRate = v_sum;
                 double outletHeaderDia = 0.0;
                 bool outletHeadersPresent = false;
-                foreach (HXHeader hdr in HXData.Headers)
+                foreach (HXHeader hdr in mHXData.Headers)
                 {
                     if (hdr.HeaderType == HXTubeEndHeaderType.Outlet)
                     {
@@ -1740,7 +1740,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
         {
             //no speedup for multiple inlet headers, multicolumn coils or non-uniform air velocity
             int cnt = 0;
-            foreach (HXHeader hdr in HXData.Headers)
+            foreach (HXHeader hdr in mHXData.Headers)
             {
                 if (hdr.HeaderType == HXTubeEndHeaderType.Inlet)
                 {
@@ -1751,7 +1751,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     return false;
                 }
             }
-            if (HXData.NColumns > 1)
+            if (mHXData.NColumns > 1)
             {
                 return false;
             }
@@ -1768,12 +1768,12 @@ namespace MELTEREN.IXSATOR.HXSolvers
         /// </summary>
         private bool TestForUniformVelocity()
         {
-            double av1 = base.HXData.AirSideData.Velocity[1, 1];
-            for (int i = 1; i <= base.HXData.TotalTubes; i++)
+            double av1 = mHXData.AirSideData.Velocity[1, 1];
+            for (int i = 1; i <= mHXData.TotalTubes; i++)
             {
-                for (int j = 1; j <= base.HXData.NSegments; j++)
+                for (int j = 1; j <= mHXData.NSegments; j++)
                 {
-                    if (base.HXData.AirSideData.Velocity[i, j] > 1.001 * av1 || base.HXData.AirSideData.Velocity[i, j] < 0.999 * av1)
+                    if (mHXData.AirSideData.Velocity[i, j] > 1.001 * av1 || mHXData.AirSideData.Velocity[i, j] < 0.999 * av1)
                     {
                         return false;
                     }
@@ -1794,41 +1794,41 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
             // Inlet header flows are rebuilt each call from the total inlet flow and the current
             // ratios.
-            mTotalMassFlowRate = 0.0;
-            mTotalMassFlowRate = HXData.GetTotalInletStreamState().MassFlowRate;
+            mTotalRefrigerantMassFlowRate = 0.0;
+            mTotalRefrigerantMassFlowRate = mHXData.GetTotalInletStreamState().MassFlowRate;
             double lhsMassFlow = 0.0;
-            foreach (HXHeader hdr in HXData.Headers)
+            foreach (HXHeader hdr in mHXData.Headers)
             {
                 if (hdr.HeaderType == HXTubeEndHeaderType.Inlet)
                 {
                     if (mTubeMdotRatio.ContainsKey(hdr.HeaderNumber + 10000))
                     {
-                        hdr.StreamState.MassFlowRate = mTubeMdotRatio[hdr.HeaderNumber + 10000] * mTotalMassFlowRate;
+                        hdr.StreamState.MassFlowRate = mTubeMdotRatio[hdr.HeaderNumber + 10000] * mTotalRefrigerantMassFlowRate;
                         lhsMassFlow += hdr.StreamState.MassFlowRate;
                     }
                 }
             }
             // An inlet header with no ratio key gets the total flow less the shares of the keyed
             // headers. With total 0.1 and one keyed ratio of 0.4, it gets 0.06.
-            foreach (HXHeader hdr in HXData.Headers)
+            foreach (HXHeader hdr in mHXData.Headers)
             {
                 if (hdr.HeaderType == HXTubeEndHeaderType.Inlet)
                 {
                     if (!mTubeMdotRatio.ContainsKey(hdr.HeaderNumber + 10000))
                     {
-                        hdr.StreamState.MassFlowRate = mTotalMassFlowRate - lhsMassFlow;
+                        hdr.StreamState.MassFlowRate = mTotalRefrigerantMassFlowRate - lhsMassFlow;
                     }
                 }
             }
             mHeaderEntryExpansionDP.Clear();
             mHeaderInletFrictionDP.Clear();
-            foreach (HXHeader hdr in HXData.Headers)
+            foreach (HXHeader hdr in mHXData.Headers)
             {
                 if (hdr.HeaderType == HXTubeEndHeaderType.Inlet)
                 {
-                    if (!MELTEREN.Fluids.BRITERIOProps.IsGlycol(mRefrigerant) && !MELTEREN.Fluids.BRITERIOProps.IsUserRefrigerant(mRefrigerant))
+                    if (!MELTEREN.Fluids.BRITERIOProps.IsGlycol(mTubeFluid) && !MELTEREN.Fluids.BRITERIOProps.IsUserRefrigerant(mTubeFluid))
                     {
-                        HXSolver.GetInletStreamProperties(hdr.StreamState, mRefrigerantProps, mRefrigerant, ref pIn, ref tIn, ref q, ref h);
+                        HXSolver.GetInletStreamProperties(hdr.StreamState, mBriterioProps, mTubeFluid, ref pIn, ref tIn, ref q, ref h);
                         hdr.StreamState.Temperature = tIn;
                         hdr.StreamState.Enthalpy = h;                            
                         hdr.StreamState.Pressure = pIn;                            
@@ -1848,7 +1848,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             // Connecting-tube friction is found first. The entry expansion is then evaluated at
             // the pressure after that friction, using a cloned header so the real header state is
             // left unchanged.
-            foreach (HXHeader hdr in HXData.Headers)
+            foreach (HXHeader hdr in mHXData.Headers)
             {
                 if (hdr.HeaderType == HXTubeEndHeaderType.Inlet)
                 {
@@ -1860,12 +1860,12 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     mHeaderEntryExpansionDP.Add(hdr.HeaderNumber, p2);
                 }
             }
-            if (!MELTEREN.Fluids.BRITERIOProps.IsGlycol(mRefrigerant) && !MELTEREN.Fluids.BRITERIOProps.IsUserRefrigerant(mRefrigerant))
+            if (!MELTEREN.Fluids.BRITERIOProps.IsGlycol(mTubeFluid) && !MELTEREN.Fluids.BRITERIOProps.IsUserRefrigerant(mTubeFluid))
             {
                 for (curInStream = 0; curInStream < NInletStreams; curInStream++)
                 {
                     Tubes[mInletStreams[curInStream].TubeNumber].Direction = mInletStreams[curInStream].Direction;
-                    hNum = HXData.Headers.GetTubeHeader(HXTubeEndHeaderType.Inlet, mInletStreams[curInStream].TubeNumber);
+                    hNum = mHXData.Headers.GetTubeHeader(HXTubeEndHeaderType.Inlet, mInletStreams[curInStream].TubeNumber);
                     if (hNum < 0)
                     {
                         throw new System.ArgumentException("Invalid header-tube assignment");
@@ -1874,7 +1874,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     // Tube inlet state is evaluated after connecting-tube friction and entry
                     // expansion have been taken off the stream pressure.
                     hzSS.Pressure = hzSS.Pressure - (mHeaderInletFrictionDP[hNum] + mHeaderEntryExpansionDP[hNum]);
-                    HXSolver.GetInletStreamProperties(hzSS, mRefrigerantProps, mRefrigerant, ref pIn, ref tIn, ref q, ref h);
+                    HXSolver.GetInletStreamProperties(hzSS, mBriterioProps, mTubeFluid, ref pIn, ref tIn, ref q, ref h);
                     Tubes[mInletStreams[curInStream].TubeNumber].PIn = pIn;
                     Tubes[mInletStreams[curInStream].TubeNumber].hIn = h;
                     Tubes[mInletStreams[curInStream].TubeNumber].qIn = q;
@@ -1890,7 +1890,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 for (curInStream = 0; curInStream < NInletStreams; curInStream++)
                 {
                     Tubes[mInletStreams[curInStream].TubeNumber].Direction = mInletStreams[curInStream].Direction;
-                    hNum = HXData.Headers.GetTubeHeader(HXTubeEndHeaderType.Inlet, mInletStreams[curInStream].TubeNumber);
+                    hNum = mHXData.Headers.GetTubeHeader(HXTubeEndHeaderType.Inlet, mInletStreams[curInStream].TubeNumber);
                     if (hNum < 0)
                     {
                         throw new System.ArgumentException("Invalid header-tube assignment");
@@ -1898,7 +1898,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     hDP = mHeaderEntryExpansionDP[hNum] + mHeaderInletFrictionDP[hNum];
                     // Glycol inlets must be given by temperature and quality. Any other state
                     // parameter throws.
-                    if (mInletStreams[curInStream].StreamState.FluidStateParameter == FluidStateParameter.TQ)
+                    if (mInletStreams[curInStream].StreamState.FluidStateParameter == FluidStateParameter.SaturatedTx)
                     {
                         Tubes[mInletStreams[curInStream].TubeNumber].PIn = mInletStreams[curInStream].StreamState.Pressure - hDP;
                         Tubes[mInletStreams[curInStream].TubeNumber].TIn = mInletStreams[curInStream].StreamState.Temperature;
@@ -1912,7 +1912,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             }
             {
                 int j;
-                foreach (HXHeader hdr in HXData.Headers)
+                foreach (HXHeader hdr in mHXData.Headers)
                 {
                     if (hdr.HeaderType == HXTubeEndHeaderType.Inlet)
                     {
@@ -1956,7 +1956,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
         /// </summary>
         private void DuplicateTubesforMCSpeedUp(int src, int dest)
         {
-            for (int i = 1; i <= HXData.NSegments; i++)
+            for (int i = 1; i <= mHXData.NSegments; i++)
             {
                 Tubes[dest].Segments[i].DensityIn = Tubes[src].Segments[i].DensityIn;
                 Tubes[dest].Segments[i].hAirIn = Tubes[src].Segments[i].hAirIn;

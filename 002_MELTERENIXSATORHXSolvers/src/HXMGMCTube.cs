@@ -63,7 +63,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
             // For an unfinned-tube flow type the unfinned pressure drop is taken off before the
             // first segment as well as after the last one.
-            if (FlowType == MCFlowType.UNFINNEDTUBE)
+            if (FlowType == MCFlowType.ParallelFlow)
             {
                 double unfinnedTubeDP = PIn - CalculateUnfinnedTubeDP(PIn, hIn, TIn, MassflowRate);
                 // An unfinned drop at least as large as PIn would leave a zero or negative inlet
@@ -114,7 +114,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
             // Only one exit loss is applied: a bend drop for BEND tubes, otherwise the
             // unfinned-tube drop.
-            if (FlowType == MCFlowType.BEND)
+            if (FlowType == MCFlowType.Serpentine)
             {
                 MELTEREN.IXSATOR.Correlations.RefrigerantHTCDPInputs bendDPInputs = new MELTEREN.IXSATOR.Correlations.RefrigerantHTCDPInputs();
                 bendDPInputs.Pressure = Segments[NSegs].POut; //admittedly this is not exactly the entrance pressure, but I am assuming using exit pressure here

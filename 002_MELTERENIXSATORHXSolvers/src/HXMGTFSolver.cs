@@ -6,7 +6,6 @@ using System.Text;
 using MELTEREN.Utils;
 using MELTEREN.Fluids;
 
-using HX = MELTEREN.IXSATOR.HXClasses;
 using MELTEREN.FenreRix.NLSolvers;
 using MELTEREN.HX;
 using MELTEREN.FenreRix;
@@ -22,7 +21,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
     /// This class can be used to solve coils with an arbitrary number of tubes per pass. 
     /// The number of the tubes can be different for the different passes.
     /// </remarks>
-    public class HXMGTFSolver : HX.HXTFSolver
+    public class HXMGTFSolver : HXTFSolver
     {
 
         #region private data
@@ -86,12 +85,12 @@ namespace MELTEREN.IXSATOR.HXSolvers
             // below either way.
             if (mTubes == null || this.Tubes.Count != totalTubes)
             {
-                mTubes = new HX.TubeList(this.mTubeCount);
+                mTubes = new TubeList(this.mTotalTubes);
             }
 
-            HX.HXTubeSegmentInputData connectionTubeData = new HX.HXTubeSegmentInputData();
-            connectionTubeData.AirProperties = mAirProperties;
-            connectionTubeData.RefrigerantProperties = mRefrigerantProperties;
+            HXTubeSegmentInputData connectionTubeData = new HXTubeSegmentInputData();
+            connectionTubeData.AirProperties = mDryAirProps;
+            connectionTubeData.RefrigerantProperties = mBriterioProps;
 
             connectionTubeData.Correlations = mCorrelations;
 
@@ -105,18 +104,18 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
             connectionTubeData.PropertyLibraryName = ((MELTEREN.Fluids.LibraryName)mHXData.ApplicationData.PropertyLibraryType);
             connectionTubeData.FinThermalConductivity = mHXData.MaterialData.FinThermalConductivity;
-            connectionTubeData.Refrigerant = mRefrigerant;
-            connectionTubeData.SecondaryFluid = mSecondaryFluid;
+            connectionTubeData.Refrigerant = mTubeFluid;
+            connectionTubeData.SecondaryFluid = mShellFluid;
 
             double PCrit = 0.0;
             double TCrit = 0.0;
             double rhoCrit = 0.0;
-            HXSolver.GetCriticalProperties(mRefrigerantProperties, mRefrigerant, ref PCrit, ref TCrit, ref rhoCrit);
+            HXSolver.GetCriticalProperties(mBriterioProps, mTubeFluid, ref PCrit, ref TCrit, ref rhoCrit);
             connectionTubeData.PCrit = PCrit;
             connectionTubeData.rhoCrit = rhoCrit;
             connectionTubeData.TCrit = TCrit;
 
-            connectionTubeData.DehumidificationMethod = ((MELTEREN.IXSATOR.HXClasses.DehumidificationMethod)(mHXData.DehumidificationData.DehumidificationMethod));
+            connectionTubeData.DehumidificationMethod = ((MELTEREN.IXSATOR.DehumidificationMethod)(mHXData.DehumidificationData.DehumidificationMethod));
             connectionTubeData.WaterMassTransferCorrectionFactor = mHXData.DehumidificationData.MassTransferCoefficientFactor;
             connectionTubeData.FinDepth = this.mHXData.TubeFinGeometryData.TubeHorizontalSpacing;
 
@@ -132,7 +131,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
             // A smooth fin cannot be used with NTU2 dehumidification, so this combination is
             // rejected before any tube is built.
-            if (mHXData.FinData.FinType == (int)HXFinType.Smooth && mHXData.DehumidificationData.DehumidificationMethod == (int)DehumidificationMethod.NTU2)
+            if (mHXData.FinData.FinType == (int)FinType.MicroWindowed && mHXData.DehumidificationData.DehumidificationMethod == (int)DehumidificationMethod.NoWaterRetention)
             {
                 throw new ApplicationException("Invalid fin type for the selected dehumidification routine.");
             }
@@ -144,19 +143,19 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 sideFluids = mHXData.FlowData.GetTubeSideFluids();
             }
 
-            HX.HXMGTFTube newTube = null;
-            for (int i = 1; i <= this.mTubeCount; i++)
+            HXMGTFTube newTube = null;
+            for (int i = 1; i <= this.mTotalTubes; i++)
             {
                 // Each tube gets its own copy of the input data, so setting one tube's refrigerant
                 // for a mixture does not change the others.
-                HX.IHXTFSegmentInputData segmentInputData = (HX.IHXTFSegmentInputData)connectionTubeData.Clone();
+                IHXTFSegmentInputData segmentInputData = (IHXTFSegmentInputData)connectionTubeData.Clone();
 
                 if (sideFluids != null)
                 {
                     segmentInputData.Refrigerant = sideFluids[i];
                 }
 
-                newTube = new HX.HXMGTFTube();
+                newTube = new HXMGTFTube();
                 Tubes[i] = newTube;
                 this.Tubes[i].Index = i;
 
@@ -168,9 +167,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                 // Inactive tubes are set to input direction with no flow path, and the sweeps
                 // treat them as sources that are already solved.
-                if (newTube.TubeType == HXTubeEndHeaderType.Inactive)
+                if (newTube.TubeType == HXTubeEndHeaderType.PluggedUnused)
                 {
-                    newTube.Direction = HXTubeDirection.Input;
+                    newTube.Direction = HXTubeDirection.InScreen;
                     newTube.IsActive = false;
                 }
             }
@@ -237,7 +236,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 throw new ObjectDisposedException("HXMGTFSolver");
             }
 
-            HX.HXCoilResults results = new HX.HXCoilResults();
+            HXCoilResults results = new HXCoilResults();
             if (mHXData == null)
             {
                 results.SetError(-999, Properties.Resources.ERRMSG_HXDATA_NULL);
@@ -250,8 +249,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
             double hydRes = 0;
             DateTime startTime = DateTime.Now;
 
-            mMaxIterationsOuter = 75;
-            int localMaxIterations = mMaxIterationsOuter;
+            mMaxIter = 75;
+            int localMaxIterations = mMaxIter;
             mTubeMdotRatio.Clear();
             mTubeMdotRatioDefault.Clear();
             mTubePairs.Clear();
@@ -262,9 +261,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 parameterValue[1] = 0.0;
 
                 // Pass iteration 0 info to the delegate
-                if (this.mReportProgress != null)
+                if (this.updateHandle != null)
                 {
-                    this.mReportProgress(parameterName, parameterValue, null);
+                    this.updateHandle(parameterName, parameterValue, null);
                 }
 
                 HXCoilResultsOverall rIntermediate = RunIntermediate();
@@ -358,11 +357,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 // other value falls back to 0.0001.
                 if (mHXData.SolverParameters.SuccessiveAirTolerance > 0.0001 && mHXData.SolverParameters.SuccessiveAirTolerance < 0.01)
                 {
-                    mEnergyResidualTolerance = mHXData.SolverParameters.SuccessiveAirTolerance;
+                    mSuccessiveAirTolerance = mHXData.SolverParameters.SuccessiveAirTolerance;
                 }
                 else
                 {
-                    mEnergyResidualTolerance = 0.0001;
+                    mSuccessiveAirTolerance = 0.0001;
                 }
 
                 int iterDC = 0;
@@ -371,7 +370,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 // For a CO2 secondary fluid with a user-given wet air HTC, segments carrying
                 // condensate take the wet HTC. The whole solve is then repeated from zero
                 // iterations with that value.
-                if (mSecondaryFluid == Refrigerant.CarbonDioxide)
+                if (mShellFluid == Refrigerant.CarbonDioxide)
                 {
                     if (mHXData.DPData.AWetCorrelationType != HXCorrelationTypes.NoReport_InputWithValue ||
                         mHXData.HTCData.AWetCorrelationType != HXCorrelationTypes.NoReport_InputWithValue)
@@ -399,15 +398,15 @@ namespace MELTEREN.IXSATOR.HXSolvers
                             deltaTAir = 0.0;
                             parameterValue[0] = 0.0;
                             parameterValue[1] = 0.0;
-                            localMaxIterations = mMaxIterationsOuter;
+                            localMaxIterations = mMaxIter;
                             SolveHeatExchanger(ref iterDC, ref deltaTAir, ref parameterValue, parameterName, ref localMaxIterations, ref hydRes);
                         }
                     }
                 }
 
-                if (deltaTAir > mEnergyResidualTolerance && TraceDetails != null)
+                if (deltaTAir > mSuccessiveAirTolerance && TraceDetails != null)
                 {
-                    Trace.WriteLine(string.Format("HGMGTFSolver.Run: Energy solver did not converge. Res/Tol = {0}/{1}", deltaTAir, mEnergyResidualTolerance));
+                    Trace.WriteLine(string.Format("HGMGTFSolver.Run: Energy solver did not converge. Res/Tol = {0}/{1}", deltaTAir, mSuccessiveAirTolerance));
                 }
                 if (hydRes > mHydraulicResidualTolerance && TraceDetails != null)
                 {
@@ -435,8 +434,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 TimeSpan t = DateTime.Now - startTime;
                 results.OverallResults.TimeRequired = t.TotalSeconds;
 
-                mdQa = deltaTAir;
-                mdQr = hydRes;
+                mSuccessiveAirResidual = deltaTAir;
+                mRefrigerantHydraulicResidual = hydRes;
                 UpdateRefrigerantIOStates();
                 CalculateUserDefinedCost();
                 PopulateResults(results);
@@ -502,8 +501,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
             hydRes = 1e6;
             this.mHydraulicResidualTolerance = hydraulicResidualTolerance;
 
-            totalDryMassFlowRate = 0.0;
-            totalDryMassFlowRate = mHXData.GetTotalInletStreamState().MassFlowRate;
+            mTotalRefrigerantMassFlowRate = 0.0;
+            mTotalRefrigerantMassFlowRate = mHXData.GetTotalInletStreamState().MassFlowRate;
 
             // Fractional Step Loop Start     
             iterDC = 0;
@@ -524,7 +523,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     Trace.WriteLineIf(TraceDetails.TraceInfo, "HXTFSolver.Run : Begin Fract Step Iteration - " + iterDC.ToString());
                 }
 
-                if (this.cancelRun != null && this.cancelRun())
+                if (this.cancelHandle != null && this.cancelHandle())
                 {
                     throw new ApplicationException("Execution terminated by the user.");
                 }
@@ -535,7 +534,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 // solve.
                 hydRes = GetTubePairHydraulicResiduals();
 
-                if (this.cancelRun != null && this.cancelRun())
+                if (this.cancelHandle != null && this.cancelHandle())
                 {
                     throw new ApplicationException("Execution terminated by the user.");
                 }
@@ -552,9 +551,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 paramValue[1] = deltaTAir;
                 paramValue[2] = hydRes;
 
-                if (this.mReportProgress != null)
+                if (this.updateHandle != null)
                 {
-                    this.mReportProgress(paramName, paramValue, null);
+                    this.updateHandle(paramName, paramValue, null);
                 }
 
                 if (TraceDetails != null)
@@ -567,11 +566,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 // Both the energy residual and the hydraulic residual must be within tolerance to
                 // stop. Otherwise the loop runs while iterDC is at most mMaxIterationsOuter, which
                 // allows one pass beyond that limit.
-                if (Math.Abs(deltaTAir) <= mEnergyResidualTolerance && hydRes <= hydraulicResidualTolerance)
+                if (Math.Abs(deltaTAir) <= mSuccessiveAirTolerance && hydRes <= hydraulicResidualTolerance)
                 {
                     break;
                 }
-            } while (iterDC <= mMaxIterationsOuter);
+            } while (iterDC <= mMaxIter);
         }
 
         /// <summary>Successive refrigerant-side solution routine. Calculates the energy balances equation based on temperature exchanged with the air.
@@ -609,7 +608,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             // Mark the solved inlet tube as true.
             bool[] visitedTubes = new bool[mHXData.TotalTubes + 1];
 
-            if (mHXData.FlowData.InletTubeFlowType == HXInletTubeFlowType.Distributor)
+            if (mHXData.FlowData.InletTubeFlowType == HXInletTubeFlowType.UsingDistributor)
             {
                 UpdateInletWithDistributor();
             }
@@ -623,7 +622,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 int inletTube = mHXData.InletStreams[i].TubeNumber;
                 ratio = mTubeMdotRatio[inletTube];
                 mRatioSum += ratio;
-                Tubes[inletTube].MassflowRate = ratio * totalDryMassFlowRate;
+                Tubes[inletTube].MassflowRate = ratio * mTotalRefrigerantMassFlowRate;
                 Tubes[inletTube].Energy();
                 visitedTubes[inletTube] = true;
                 calculatedTubes[inletTube] = true;
@@ -632,7 +631,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             // Set all bypass tubes with massflowrate 0 as inlet tube. Has to call Energy() function so that the result will be set in the tube as Inlet type.
             for (int i = 1; i <= NTubes; i++)
             {
-                if (mTubes[i].TubeType == HXTubeEndHeaderType.Inactive)
+                if (mTubes[i].TubeType == HXTubeEndHeaderType.PluggedUnused)
                 {
                     Tubes[i].Energy();
                     visitedTubes[i] = true;
@@ -641,7 +640,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
             // Inlet 0 takes the remainder of the total mass flow. If the other ratios add to more
             // than 1, this flow becomes negative.
-            Tubes[mHXData.InletStreams[0].TubeNumber].MassflowRate = (1 - mRatioSum) * totalDryMassFlowRate;
+            Tubes[mHXData.InletStreams[0].TubeNumber].MassflowRate = (1 - mRatioSum) * mTotalRefrigerantMassFlowRate;
             Tubes[mHXData.InletStreams[0].TubeNumber].Energy();
             calculatedTubes[mHXData.InletStreams[0].TubeNumber] = true;
             visitedTubes[mHXData.InletStreams[0].TubeNumber] = true;
@@ -767,22 +766,22 @@ namespace MELTEREN.IXSATOR.HXSolvers
             double h = 0.0;
 
             var capillaryDP = new HXTFMCCorrelations(HeatExchangerType.TubeFin);
-            if (!capillaryDP.InitializeDP(mDistributorData.CapillaryDPData))
+            if (!capillaryDP.InitializeDP(mFlowData.CapillaryDPData))
             {
                 throw new ApplicationException("Failed to initialize pressure drop correlations for distributor tubes.");
             }
 
             // Process the inlet stream state and store the wellknown values to the combined p t q h to save the property call later
-            HXSolver.GetInletStreamProperties(mDistributorData.DistributorInletStream.StreamState, mRefrigerantProperties, mRefrigerant, ref P, ref T, ref Q, ref h);
-            mDistributorData.DistributorInletStream.StreamState.Pressure = P;
-            mDistributorData.DistributorInletStream.StreamState.Temperature = T;
-            mDistributorData.DistributorInletStream.StreamState.Quality = Q;
+            HXSolver.GetInletStreamProperties(mFlowData.DistributorInletStream.StreamState, mBriterioProps, mTubeFluid, ref P, ref T, ref Q, ref h);
+            mFlowData.DistributorInletStream.StreamState.Pressure = P;
+            mFlowData.DistributorInletStream.StreamState.Temperature = T;
+            mFlowData.DistributorInletStream.StreamState.Quality = Q;
 
             RefrigerantHTCDPInputs htcdpInputs = new RefrigerantHTCDPInputs();
             htcdpInputs.HXType = (int)HeatExchangerType.TubeFin;
             htcdpInputs.ThermalConductivity = this.mMaterialData.TubeThermalConductivity;
             htcdpInputs.Quality = Q;
-            htcdpInputs.Refrigerant = (int)this.mRefrigerant;
+            htcdpInputs.Refrigerant = (int)this.mTubeFluid;
             htcdpInputs.Pressure = P;
             htcdpInputs.Temperature = T;
 
@@ -795,17 +794,17 @@ namespace MELTEREN.IXSATOR.HXSolvers
             // correlation, based on the distributor inlet state only.
             if (Q <= 0.0)
             {
-                HXSegment.FillSinglePhaseDPProperties(mRefrigerantProperties, mRefrigerant, P, T, Q, htcdpInputs);
+                HXSegment.FillSinglePhaseDPProperties(mBriterioProps, mTubeFluid, P, T, Q, htcdpInputs);
                 hdpCalculationDelegate = capillaryDP.GetRLDP;
             }
             else if (Q >= 1.0)
             {
-                HXSegment.FillSinglePhaseDPProperties(mRefrigerantProperties, mRefrigerant, P, T, Q, htcdpInputs);
+                HXSegment.FillSinglePhaseDPProperties(mBriterioProps, mTubeFluid, P, T, Q, htcdpInputs);
                 hdpCalculationDelegate = capillaryDP.GetRVDP;
             }
             else
             {
-                HXSegment.FillTwoPhaseDPProperties(mRefrigerantProperties, mRefrigerant, P, htcdpInputs);
+                HXSegment.FillTwoPhaseDPProperties(mBriterioProps, mTubeFluid, P, htcdpInputs);
                 hdpCalculationDelegate = capillaryDP.GetRTPDP;
             }
 
@@ -820,7 +819,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 tubeNo = mHXData.InletStreams[i].TubeNumber;
                 ratio = mTubeMdotRatio[tubeNo];
                 ratioSum += ratio;
-                Tubes[tubeNo].MassflowRate = ratio * totalDryMassFlowRate;
+                Tubes[tubeNo].MassflowRate = ratio * mTotalRefrigerantMassFlowRate;
 
                 htcdpInputs.MassFlowRate = Tubes[tubeNo].MassflowRate;
 
@@ -836,13 +835,13 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     throw new ApplicationException("HXTFSolver.UpdateInletBC : NaN pressure drop encountered during calculation for connecting tubes.");
                 }
 
-                newP = mDistributorData.DistributorInletStream.StreamState.Pressure - dP;
+                newP = mFlowData.DistributorInletStream.StreamState.Pressure - dP;
                 // The branch state is rebuilt from the new pressure and the inlet enthalpy. Outlet
                 // values are set equal to the inlet values so that downstream code reading POut
                 // and hOut sees the branch state.
                 mInletStreams[i].StreamState.SetFluidState(FluidStateParameter.Quality, newP, dhIn, 0.0);
 
-                HXSolver.GetInletStreamProperties(mInletStreams[i].StreamState, mRefrigerantProperties, mRefrigerant, ref P, ref T, ref Q, ref h);
+                HXSolver.GetInletStreamProperties(mInletStreams[i].StreamState, mBriterioProps, mTubeFluid, ref P, ref T, ref Q, ref h);
                 Tubes[mInletStreams[i].TubeNumber].PIn = P;
                 Tubes[mInletStreams[i].TubeNumber].hIn = h;
                 Tubes[mInletStreams[i].TubeNumber].qIn = Q;
@@ -854,7 +853,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
             // Inlet 0 gets the remaining fraction of the flow, just as in the refrigerant sweep.
             tubeNo = mHXData.InletStreams[0].TubeNumber;
-            Tubes[tubeNo].MassflowRate = (1 - ratioSum) * totalDryMassFlowRate;
+            Tubes[tubeNo].MassflowRate = (1 - ratioSum) * mTotalRefrigerantMassFlowRate;
 
             htcdpInputs.MassFlowRate = Tubes[tubeNo].MassflowRate;
 
@@ -870,9 +869,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 throw new ApplicationException("HXTFSolver.UpdateInletBC : NaN pressure drop encountered during calculation for connecting tubes.");
             }
 
-            newP = mDistributorData.DistributorInletStream.StreamState.Pressure - dP;
+            newP = mFlowData.DistributorInletStream.StreamState.Pressure - dP;
             mInletStreams[0].StreamState.SetFluidState(FluidStateParameter.Quality, newP, dhIn, 0.0);
-            HXSolver.GetInletStreamProperties(mInletStreams[0].StreamState, mRefrigerantProperties, mRefrigerant, ref P, ref T, ref Q, ref h);
+            HXSolver.GetInletStreamProperties(mInletStreams[0].StreamState, mBriterioProps, mTubeFluid, ref P, ref T, ref Q, ref h);
             Tubes[mInletStreams[0].TubeNumber].PIn = P;
             Tubes[mInletStreams[0].TubeNumber].hIn = h;
             Tubes[mInletStreams[0].TubeNumber].qIn = Q;
@@ -1006,7 +1005,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 mTubeMdotRatio[key] = x[mdotArrayIdx[key]];
             }
 
-            if (mHXData.FlowData.InletTubeFlowType == HXInletTubeFlowType.Distributor)
+            if (mHXData.FlowData.InletTubeFlowType == HXInletTubeFlowType.UsingDistributor)
             {
                 UpdateInletWithDistributor();
             }
@@ -1022,13 +1021,13 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 int inletTube = mHXData.InletStreams[i].TubeNumber;
                 ratio = x[mdotArrayIdx[inletTube]];
                 mRatioSum += ratio;
-                Tubes[inletTube].MassflowRate = ratio * totalDryMassFlowRate;
+                Tubes[inletTube].MassflowRate = ratio * mTotalRefrigerantMassFlowRate;
                 Tubes[inletTube].Hydraulic();
                 visitedTubes[inletTube] = true;
                 calculatedTubes[inletTube] = true;
             }
 
-            Tubes[mHXData.InletStreams[0].TubeNumber].MassflowRate = (1 - mRatioSum) * totalDryMassFlowRate;
+            Tubes[mHXData.InletStreams[0].TubeNumber].MassflowRate = (1 - mRatioSum) * mTotalRefrigerantMassFlowRate;
             Tubes[mHXData.InletStreams[0].TubeNumber].Hydraulic();
             calculatedTubes[mHXData.InletStreams[0].TubeNumber] = true;
             visitedTubes[mHXData.InletStreams[0].TubeNumber] = true;
@@ -1046,7 +1045,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     // Inactive tubes are skipped here. This method never marks them visited, so a
                     // junction fed by an inactive tube would never satisfy IsAllTrue in this
                     // sweep.
-                    if (!visitedTubes[i] && Tubes[i].TubeType != HXTubeEndHeaderType.Inactive)
+                    if (!visitedTubes[i] && Tubes[i].TubeType != HXTubeEndHeaderType.PluggedUnused)
                     {
                         // Find all the tubes that has mupStream tube as it's downstream tube.
                         List<int> upTube = mupsTube[mupStream[i]];

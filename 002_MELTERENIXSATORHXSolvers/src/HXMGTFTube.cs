@@ -1,6 +1,5 @@
 using System;
 using MELTEREN.IXSATOR.Common;
-using FenreRix = MELTEREN.BRITERIODataTypes.FenreRix;
 
 namespace MELTEREN.IXSATOR.HXSolvers
 {
@@ -67,7 +66,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
             // An active U-turn tube passes air through unchanged and carries no heat or
             // refrigerant flow, so the segments are zeroed and the march is skipped.
-            if (TubeType == HXTubeEndHeaderType.TubeUActive)
+            if (TubeType == HXTubeEndHeaderType.PluggedUnused)
             {
                 // Air is checked to be zero
                 for (i = 1; i <= NSegs; i++) {
@@ -176,7 +175,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             // Local variables
             int i;
 
-            if (TubeType == HXTubeEndHeaderType.TubeUActive)
+            if (TubeType == HXTubeEndHeaderType.PluggedUnused)
             {
                 // Air is checked to be zero
                 for (i = 1; i <= NSegs; i++) {

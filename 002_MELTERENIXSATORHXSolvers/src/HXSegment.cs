@@ -114,7 +114,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
         protected HXTFMCCorrelations mCorrelations;
         private string mTubeSegmentString = string.Empty;
         protected double mLast = 1d;
-        protected Refrigerant mAirRef = Refrigerant.AIR;
+        protected Refrigerant mAirRef = Refrigerant.HumidAir;
 
         /// <returns>Returns the description for PIn.</returns>
         /// <param name="value">Provides the description for PIn.</param>
@@ -1306,7 +1306,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             // gives an infinite flux rather than an exception, because this is double arithmetic.
             this.mRMassFlux = Math.Abs(this.MassflowRate / this.mCrossA);
 
-            if (mAirRef == Refrigerant.AIR)
+            if (mAirRef == Refrigerant.HumidAir)
             {
                 // Inverts the moist-air enthalpy relation h = 1.006·t + W·(2501 + 1.805·t), with h
                 // in kJ/kg and t in °C, to get the dry-bulb temperature. hAirIn is scaled by

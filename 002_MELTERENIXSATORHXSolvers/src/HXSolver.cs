@@ -5,12 +5,9 @@ using System.Reflection;
 using MELTEREN.Fluids;
 using MELTEREN.Units;
 using MELTEREN.HX;
-using MELTEREN.HXSegments;
-using MELTEREN.IXSATOR.HXSegments;
 using MELTEREN.IXSATOR.Correlations;
 using MELTEREN.IXSATOR.HXSolvers.Properties;
 using MELTEREN.IXSATOR.Common;
-using MELTEREN.Math;
 
 namespace MELTEREN.IXSATOR.HXSolvers
 {		
@@ -59,6 +56,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
         protected double mSuccessiveAirResidual = 0.0;
         protected double mRefrigerantHydraulicResidual = 0.0;
         protected double mHydraulicResidualTolerance = 0.001;
+        protected double mSuccessiveAirTolerance = 0.0001;
         protected double mSecondaryHTArea = 0.0;
 		protected double mAirHTArea = 0.0;
         /// <summary>
@@ -69,6 +67,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
         protected double mAirInletDryBulbTemperatureK = 0.0;
         protected double mAirInletRelativeHumidity = 0.0;
 		protected double mCoilFaceArea = 0.0;
+		protected double mTubeVerticalSpacing = 0.0;
+		protected double mTubeHorizontalSpacing = 0.0;
+		protected double mFinHeight = 0.0;
+		protected double mFinDepth = 0.0;
+		protected double mMinFreeFlowArea = 0.0;
         protected double mMinAirADP = 0.0;
 		protected double mAirADP = 0.0;
 		protected double mAvgHTC = 0.0;
@@ -133,6 +136,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
         protected double mHXEffectiveness = 0.0;
 		protected double mTubeCondensate = 0.0;
         protected bool mConverged = false;
+		protected bool mInputsAssigned = false;
 
         private HXLibraryPaths mLibraryPaths = null;
         protected double mxf = 0.0;
@@ -734,35 +738,35 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			
 			switch(FName)
 			{										
-				case FluidStateParameter.PPhTxTdewTbubble:
+				case FluidStateParameter.SaturatedPx:
 					hs.StreamState.Temperature = T;
 					hs.StreamState.SaturationTemperature = Tsat;
 					hs.StreamState.SaturationDelta = deltaSaturation;
 					hs.StreamState.Enthalpy = h;
 					break;
 					
-				case FluidStateParameter.TPhPxTdewTbubble:											
+				case FluidStateParameter.SaturatedTx:											
 					hs.StreamState.Pressure = P;				
 					hs.StreamState.SaturationTemperature = Tsat;
 					hs.StreamState.SaturationDelta = deltaSaturation;
 					hs.StreamState.Enthalpy = h;
 					break;
 					
-				case FluidStateParameter.PxPhTTdewTbubble:
+				case FluidStateParameter.SaturatedPDelta:
 					hs.StreamState.Temperature = T;					
 					hs.StreamState.SaturationTemperature = Tsat;
 					hs.StreamState.Quality = q;
 					hs.StreamState.Enthalpy = h;
 					break;
 					
-				case FluidStateParameter.TDeltaPhTxPTdewTbubble:
+				case FluidStateParameter.SaturatedTDelta:
 					hs.StreamState.Pressure = P;					
 					hs.StreamState.SaturationTemperature = Tsat;
 					hs.StreamState.Quality = q;
 					hs.StreamState.Enthalpy = h;					
 					break;
 					
-				case FluidStateParameter.PPhPTdewTbubble:
+				case FluidStateParameter.SinglePhasePT:
 					hs.StreamState.Quality = q;
 					hs.StreamState.SaturationTemperature = Tsat;					
 					hs.StreamState.SaturationDelta = deltaSaturation;					
@@ -772,7 +776,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 				case FluidStateParameter.MixturePTx:
 					throw new ApplicationException("MixturePTx is not yet supported");
 
-				case FluidStateParameter.TxPhTTdewTbubble:
+				case FluidStateParameter.PressureEnthalpy:
 					hs.StreamState.Quality = q;
 					hs.StreamState.Temperature = T;
 					hs.StreamState.SaturationTemperature = Tsat;
@@ -808,7 +812,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             {
                 // Header tubes are excluded, so their segments count neither in the averages nor
                 // in the phase fractions.
-                if (mTubes[i].TubeType != HXTubeEndHeaderType.Header)
+                if (mTubes[i].TubeType != HXTubeEndHeaderType.VirtualTube)
                 {
                     for (int j = 1; j <= mTubes[i].Segments.Count; j++)
                     {
@@ -1389,7 +1393,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             FluidStateParameter FName = streamState.FluidStateParameter;
             switch (FName)
             {
-                case FluidStateParameter.PPhTxTdewTbubble:
+                case FluidStateParameter.SaturatedPx:
                     P = streamState.Pressure;
                     x = streamState.Quality;
 
@@ -1411,7 +1415,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     T = outFlash_T;
                     break;
 
-                case FluidStateParameter.TPhPxTdewTbubble:
+                case FluidStateParameter.SaturatedTx:
                     T = streamState.Temperature;
                     x = streamState.Quality;
                     briterioProps.TxFlash(T, x, ref outTx_P, ref outFlash_rho, ref outFlash_h, ref outTx_mu, ref outTx_k, refrigerant);
@@ -1422,7 +1426,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     h = outFlash_h;
                     break;
 
-                case FluidStateParameter.TxPhTTdewTbubble:
+                case FluidStateParameter.PressureEnthalpy:
                     P = streamState.Pressure;
                     h = streamState.Enthalpy;
 
@@ -1433,7 +1437,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     x = outPh_x;
                     break;
 
-                case FluidStateParameter.PxPhTTdewTbubble:
+                case FluidStateParameter.SaturatedPDelta:
                     P = streamState.Pressure;
 
                     if (P >= Pcrit)
@@ -1465,7 +1469,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     h = briterioProps.hPT(P, T, refrigerant);
                     break;
 
-                case FluidStateParameter.TDeltaPhTxPTdewTbubble:
+                case FluidStateParameter.SaturatedTDelta:
                     Tsat = streamState.SaturationTemperature;
                     Tv = streamState.SaturationDelta;
                     // Saturation temperature is given directly, so pressure comes from the bubble
@@ -1489,7 +1493,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     h = briterioProps.hPT(P, T, refrigerant);
                     break;
 
-                case FluidStateParameter.TxTdewTbubble:
+                case FluidStateParameter.SaturatedTActualT:
                     Tsat = streamState.SaturationTemperature;
                     T = streamState.Temperature;
                     Tdew = Tsat;
@@ -1511,7 +1515,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     x = briterioProps.xPh(P, h, refrigerant);
                     break;
 
-                case FluidStateParameter.PPhPTdewTbubble:
+                case FluidStateParameter.SinglePhasePT:
                     P = streamState.Pressure;
                     T = streamState.Temperature;
 
@@ -1578,7 +1582,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
             switch (streamState.FluidStateParameter)
             {
-                case FluidStateParameter.PPhTxTdewTbubble:
+                case FluidStateParameter.SaturatedPx:
 
                     P = streamState.Pressure;
                     x = streamState.Quality;
@@ -1596,7 +1600,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     T = outFlash_T;
                     break;
 
-                case FluidStateParameter.PxPhTTdewTbubble:
+                case FluidStateParameter.SaturatedPDelta:
                     P = streamState.Pressure;
 
                     if (P >= Pcrit)
@@ -1623,7 +1627,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     h = briterioProps.hPT(P, T, refrigerant);
                     break;
 
-                case FluidStateParameter.TPhPxTdewTbubble:
+                case FluidStateParameter.SaturatedTx:
                     T = streamState.Temperature;
                     x = streamState.Quality;
                     briterioProps.TxFlash(T, x, ref outTx_P, ref outFlash_rho, ref outFlash_h, ref outTx_mu, ref outTx_k, refrigerant);
@@ -1631,7 +1635,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     h = outFlash_h;
                     break;
 
-                case FluidStateParameter.TxPhTTdewTbubble:
+                case FluidStateParameter.PressureEnthalpy:
                     P = streamState.Pressure;
                     h = streamState.Enthalpy;
                     briterioProps.PhFlash(streamState.Pressure, streamState.Enthalpy, ref outPh_Temperature, ref outPh_rho, ref outPh_x, refrigerant);
@@ -1639,7 +1643,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     x = outPh_x;
                     break;
 
-                case FluidStateParameter.TDeltaPhTxPTdewTbubble:
+                case FluidStateParameter.SaturatedTDelta:
                     Tsat = streamState.SaturationTemperature;
                     Tv = streamState.SaturationDelta;
 
@@ -1657,7 +1661,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     h = briterioProps.hPT(P, T, refrigerant);
                     break;
 
-                case FluidStateParameter.TxTdewTbubble:
+                case FluidStateParameter.SaturatedTActualT:
                     Tsat = streamState.SaturationTemperature;
                     T = streamState.Temperature;
 
@@ -1676,7 +1680,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     x = briterioProps.xPh(P, h, refrigerant);
                     break;
 
-                case FluidStateParameter.PPhPTdewTbubble:
+                case FluidStateParameter.SinglePhasePT:
                     P = streamState.Pressure;
                     T = streamState.Temperature;
                     h = briterioProps.hPT(P, T, refrigerant);
@@ -1805,7 +1809,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             coilResultsOverall.SuccessiveAirResidual = this.mSuccessiveAirResidual;
             coilResultsOverall.TubeInternalVolume = HXGeometryCalculator.GetTubeInnerVolume(this.mHXData);
 
-            if (this.mHXData.HXType == HeatExchangerType.Fintube)
+            if (this.mHXData.HXType == HeatExchangerType.TubeFin)
             {
                 // The area enhancement factor is set only for fin-tube coils. For other types it
                 // keeps its default.
@@ -2021,21 +2025,21 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			// The library choice is applied in sequence, and later steps override earlier ones.
 			// Selecting CoolProp or a user CoolProp fluid switches to CoolProp below.
 			// CoolProp_CtoC always ends on REFPROP.
-			if ( hxData.ApplicationData.PropertyLibraryType == (int)BRITERIOPropsLibraryType.REFPROP )
+			if ( hxData.ApplicationData.PropertyLibraryType == (int)LibraryName.REFPROP )
 			{				
 				this.mBriterioProps.Library = LibraryName.REFPROP;
 			}
-			else if ( hxData.ApplicationData.PropertyLibraryType == (int)BRITERIOPropsLibraryType.AIRPROP )
+			else if ( hxData.ApplicationData.PropertyLibraryType == (int)LibraryName.AIRPROP )
 			{				
 				this.mBriterioProps.Library = LibraryName.AIRPROP;
 			}
-			else if ( hxData.ApplicationData.PropertyLibraryType == (int)BRITERIOPropsLibraryType.REFPROP_Aqueous )
+			else if ( hxData.ApplicationData.PropertyLibraryType == (int)LibraryName.REFPROP_AQUEOUS )
 			{				
 				this.mBriterioProps.Library = LibraryName.REFPROP_AQUEOUS;
 			}
 			
 			// If a user defined fluid is going to be used
-			if ( hxData.ApplicationData.PropertyLibraryType == (int)BRITERIOPropsLibraryType.CoolProp ||
+			if ( hxData.ApplicationData.PropertyLibraryType == (int)LibraryName.CoolProp ||
 				 hxData.FlowData.TubeSideFluid == (int)MELTEREN.Fluids.Refrigerant.UserCoolProp ||
 				 hxData.FlowData.TubeSideFluid == (int)MELTEREN.Fluids.Refrigerant.UserCoolPropFile || 
 				 hxData.FlowData.TubeSideFluid == (int)MELTEREN.Fluids.Refrigerant.UserCoolPropMixture ||
@@ -2045,28 +2049,28 @@ namespace MELTEREN.IXSATOR.HXSolvers
 					this.mBriterioProps.Library = LibraryName.CoolProp;
 				
 					string userFluidFile = "";
-					PropertyInputs inputType = PropertyInputs.Pressure;
+					PropertyInputs inputType = PropertyInputs.PTInputs;
 					
 					switch ((Refrigerant)hxData.FlowData.TubeSideFluid)
 					{
 						case Refrigerant.UserCoolProp:
 							userFluidFile = "";
-							inputType = PropertyInputs.Pressure;
+							inputType = PropertyInputs.PTInputs;
 							break;
 							
 						case Refrigerant.UserCoolPropMixture:
 							userFluidFile = "";
-							inputType = PropertyInputs.MassFraction;
+							inputType = PropertyInputs.PTxInputs;
 							break;
 							
 						case Refrigerant.UserCoolPropFile:
 							userFluidFile = hxData.FlowData.UserFluidFilePath;
-							inputType = PropertyInputs.Pressure;
+							inputType = PropertyInputs.PTInputs;
 							break;
 							
 						case Refrigerant.UserCoolPropMixtureFile:							
 							userFluidFile = hxData.FlowData.UserFluidFilePath;
-							inputType = PropertyInputs.MassFraction;
+							inputType = PropertyInputs.PTxInputs;
 							break;
 							
 						// Choosing the CoolProp library with a tube fluid outside the four user
@@ -2083,7 +2087,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 				}
 
 			
-			if ( hxData.ApplicationData.PropertyLibraryType == (int)BRITERIOPropsLibraryType.CoolProp_CtoC )
+			if ( hxData.ApplicationData.PropertyLibraryType == (int)LibraryName.CoolProp_CtoC )
 			{				
 				this.mBriterioProps.Library = LibraryName.REFPROP;
 			}

@@ -101,9 +101,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
             this.SegmentData = segmentInputs;  // set HXTFSegmentInputData
 
             mCorrelations = segmentInputs.Correlations;
-            mRefProps = segmentInputs.RefrigerantProperties;
+            mBriterioProps = segmentInputs.RefrigerantProperties;
             mRefrigerant = segmentInputs.Refrigerant;
-            mSecondaryFluid = segmentInputs.SecondaryFluid;
+            mAirRef = segmentInputs.SecondaryFluid;
             mFoulingR = segmentInputs.FoulingResistance;
             mTubeSurfaceRoughness = segmentInputs.TubeSurfaceRoughness;
 
@@ -142,7 +142,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			{ 
 				this.mSegmentData = value;
 
-                mAirProps = this.mSegmentData.AirProperties;
+                mAirProperties = this.mSegmentData.AirProperties;
 				mTubeID = this.mSegmentData.TubeID;
 				mTubeOD = this.mSegmentData.TubeOD;
 
@@ -150,9 +150,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
 				this.mFoulingR = mSegmentData.FoulingResistance;
 				this.FinRatio = mSegmentData.FinRatio;
 
-                mRefProps = mSegmentData.RefrigerantProperties;
+                mBriterioProps = mSegmentData.RefrigerantProperties;
                 mRefrigerant = mSegmentData.Refrigerant;
-                mAirProps = mSegmentData.AirProperties;
+                mAirProperties = mSegmentData.AirProperties;
                 mCorrelations = mSegmentData.Correlations;
                 mrhoCrit = mSegmentData.rhoCrit;
                 mPCrit = mSegmentData.PCrit;
@@ -207,15 +207,15 @@ namespace MELTEREN.IXSATOR.HXSolvers
 					voidFractionData.TubeID = this.SegmentData.TubeID;
 					voidFractionData.MassFlowRate = System.Math.Abs(this.MassflowRate);
 					voidFractionData.Quality = qIn;
-					HXSegment.CalculateTransfP(mRefProps, mRefrigerant, PIn, ref cpL, ref rhoLiquid, ref muLiquid, ref rhoOut);
+					HXSegment.CalculateTransfP(mBriterioProps, mRefrigerant, PIn, ref cpL, ref rhoLiquid, ref muLiquid, ref rhoOut);
 					voidFractionData.LiquidDensity = rhoLiquid;
 					voidFractionData.LiquidViscosity = muLiquid;
 
-					HXSegment.CalculateTransgP(mRefProps, mRefrigerant, PIn, ref cpL, ref rhoVapor, ref muVapor, ref rhoOut);
+					HXSegment.CalculateTransgP(mBriterioProps, mRefrigerant, PIn, ref cpL, ref rhoVapor, ref muVapor, ref rhoOut);
 					voidFractionData.VaporDensity = rhoVapor;
 					voidFractionData.VaporViscosity = muVapor;
 
-					voidFractionData.SurfaceTension = mRefProps.SigmaTrho(TIn, voidFractionData.LiquidDensity, mRefrigerant);
+					voidFractionData.SurfaceTension = mBriterioProps.SigmaTrho(TIn, voidFractionData.LiquidDensity, mRefrigerant);
 
 					double voidFraction = this.mCorrelations.GetVoidFraction(voidFractionData);
 
@@ -244,11 +244,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
 					else
 						voidFractionData.Quality = 0.01;
 
-					voidFractionData.LiquidDensity = mRefProps.rhofP(mPRef1, mRefrigerant);
-					voidFractionData.VaporDensity = mRefProps.rhogP(mPRef1, mRefrigerant);
-					voidFractionData.LiquidViscosity = mRefProps.mufP(mPRef1, mRefrigerant);
-					voidFractionData.VaporViscosity = mRefProps.mugP(mPRef1, mRefrigerant);
-					voidFractionData.SurfaceTension = mRefProps.SigmaTrho(mTRef1, voidFractionData.LiquidDensity, mRefrigerant);
+					voidFractionData.LiquidDensity = mBriterioProps.rhofP(mPRef1, mRefrigerant);
+					voidFractionData.VaporDensity = mBriterioProps.rhogP(mPRef1, mRefrigerant);
+					voidFractionData.LiquidViscosity = mBriterioProps.mufP(mPRef1, mRefrigerant);
+					voidFractionData.VaporViscosity = mBriterioProps.mugP(mPRef1, mRefrigerant);
+					voidFractionData.SurfaceTension = mBriterioProps.SigmaTrho(mTRef1, voidFractionData.LiquidDensity, mRefrigerant);
 					voidFraction = this.mCorrelations.GetVoidFraction(voidFractionData);
 					liquidCharge = (1 - voidFraction) * voidFractionData.LiquidDensity * mLength2 * mCrossA;
 					vaporCharge = voidFraction * voidFractionData.VaporDensity * mLength2 * mCrossA;
@@ -256,27 +256,27 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
 					if (mLength3 > 0)
 					{
-						double rho = mRefProps.rhoPh(mPRef2,mhRef2, mRefrigerant);
+						double rho = mBriterioProps.rhoPh(mPRef2,mhRef2, mRefrigerant);
 						charge += rho * mLength3 * mCrossA;
 					}
 				}
 				else
 				{
 					voidFractionData.Quality = qIn;
-					mRefProps.TransfP(PIn, ref cpL, ref rhoLiquid, ref muLiquid, ref rhoOut, mRefrigerant);
+					mBriterioProps.TransfP(PIn, ref cpL, ref rhoLiquid, ref muLiquid, ref rhoOut, mRefrigerant);
 					voidFractionData.LiquidDensity = rhoLiquid;
 					voidFractionData.LiquidViscosity = muLiquid;
-					mRefProps.TransgP(PIn, ref cpL, ref rhoVapor, ref muVapor, ref rhoOut, mRefrigerant);
+					mBriterioProps.TransgP(PIn, ref cpL, ref rhoVapor, ref muVapor, ref rhoOut, mRefrigerant);
 					voidFractionData.VaporDensity = rhoVapor;
 					voidFractionData.VaporViscosity = muVapor;
-					voidFractionData.SurfaceTension = mRefProps.SigmaTrho(TIn, voidFractionData.LiquidDensity, mRefrigerant);
+					voidFractionData.SurfaceTension = mBriterioProps.SigmaTrho(TIn, voidFractionData.LiquidDensity, mRefrigerant);
 
 					voidFraction = mCorrelations.GetVoidFraction(voidFractionData);
 					liquidCharge = (1 - voidFraction) * voidFractionData.LiquidDensity * mLength1 * mCrossA;
 					vaporCharge = voidFraction * voidFractionData.VaporDensity * mLength1 * mCrossA;
 					charge = liquidCharge + vaporCharge;
 
-					double rho = mRefProps.rhoPh(mPRef1, mhRef1, mRefrigerant);
+					double rho = mBriterioProps.rhoPh(mPRef1, mhRef1, mRefrigerant);
 					charge += rho * mLength2 * mCrossA;
 				}
 			}
@@ -348,7 +348,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 				double nfin_prime = nWallGiven * 2 * 0.0004874528207519144;
 				double reftWall = mU_ph * ntube_prime;   // Q = U*A(T_rf-Twallin) 
 				double convWall = 2 * Math.PI * WallCondRes * delXPrime / Math.Log(mTubeOD / mTubeID);	// Q = K * A(Tw1in-Tw2in)/L ==> K*l/L
-				double hgainAir = AirInsideHTC * nWall + AirInsideHTC * nfin_prime * feffWall;
+				double hgainAir = mAHTC * nWall + mAHTC * nfin_prime * feffWall;
 
 				double[,] matCondPh  = new double[4,4];
 				for (int s = 0; s < 4; s++)
@@ -508,7 +508,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
 					reftWall = mU_ph * ntube_prime;   // U_ref*A(T_rf-Twallin) 
 					convWall = 2 * Math.PI * WallCondRes * delX / Math.Log(mTubeOD / mTubeID);	// Wall Conduction Resistance
-					dhgainAirdelX = AirInsideHTC * nWall + AirInsideHTC * nfin_prime * feffWall;
+					dhgainAirdelX = mAHTC * nWall + mAHTC * nfin_prime * feffWall;
 
 					// Note: the value reftWall equals U*Area
 
@@ -586,7 +586,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             double deltaT;
             double tOut_2;
 
-			TWS1 = HXFluidPropertiesHelper.GetSecondaryFluid_hPTRH(this.mRefProps, this.mAirProps, this.mSecondaryFluid, this.PAirIn, Twguess, 100);
+			TWS1 = HXFluidPropertiesHelper.GetSecondaryFluid_hPTRH(this.mBriterioProps, this.mAirProperties, this.mAirRef, this.PAirIn, Twguess, 100);
 			// Air-side enthalpy balance toward the saturated enthalpy at the guessed wall
 			// temperature, with C1_2 as the transfer number. This matches the hAirOut formula used
 			// after the search.
@@ -604,7 +604,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             }
             else
             {
-                twOut = this.mRefProps.TPh(this.POut, tOut_2, this.mRefrigerant);
+                twOut = this.mBriterioProps.TPh(this.POut, tOut_2, this.mRefrigerant);
             }
 
             double twGuessActual = (OutWallR2) * deltaT + 0.5 * (Tin2 + twOut);
@@ -658,7 +658,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			// boundary exists.
 			if (mRefrigerant != Fluids.Refrigerant.NH3H2O && PIn < mPCrit)
 			{
-				qOut = this.mRefProps.xPh(POut, hOut, mRefrigerant);
+				qOut = this.mBriterioProps.xPh(POut, hOut, mRefrigerant);
 				// The 0.99 and 0.01 margins keep an outlet that is only just inside the dome from
 				// forcing a split.
 				if (((qIn >= 1) && (qOut < 0.99)) || ((qIn <= 0) && (qOut > 0.01)))
@@ -696,10 +696,10 @@ namespace MELTEREN.IXSATOR.HXSolvers
 					// The liquid specific heat is taken 9.99 K below the boundary temperature so
 					// the property call stays clear of saturation.
 					Tlsat1 = mTRef1 - 9.99;
-					mRefHTCInputs.LiquidSpecificHeat = mRefProps.CpPT(mPRef1, Tlsat1, mRefrigerant);
+					mRefHTCInputs.LiquidSpecificHeat = mBriterioProps.CpPT(mPRef1, Tlsat1, mRefrigerant);
 					mRefHTCInputs.SpecificHeat = mRefHTCInputs.LiquidSpecificHeat;
 
-					mRefProps.TransfP(mPRef1, ref cpf, ref rhoLiquid, ref muLiquid, ref Pdif, mRefrigerant);
+					mBriterioProps.TransfP(mPRef1, ref cpf, ref rhoLiquid, ref muLiquid, ref Pdif, mRefrigerant);
 					mRefHTCInputs.LiquidConductivity = Pdif;
 					mRefHTCInputs.LiquidDensity = rhoLiquid;
 					mRefHTCInputs.LiquidViscosity = muLiquid;
@@ -733,12 +733,12 @@ namespace MELTEREN.IXSATOR.HXSolvers
 						mRefHTCInputs.Quality = .5;
 					}
 
-					mRefProps.TransgP(mPRef1, ref cpf, ref rhoLiquid, ref muLiquid, ref Pdif, mRefrigerant);
+					mBriterioProps.TransgP(mPRef1, ref cpf, ref rhoLiquid, ref muLiquid, ref Pdif, mRefrigerant);
 					mRefHTCInputs.VaporDensity = rhoLiquid;
 					mRefHTCInputs.VaporViscosity = muLiquid;
 
-					mRefHTCInputs.SurfaceTension = mRefProps.SigmaTrho(mTRef1, mRefHTCInputs.LiquidDensity, this.mRefrigerant);
-					mRefHTCInputs.LatentHeat = mRefProps.hPx(mPRef1, 1, this.mRefrigerant) - mRefProps.hPx(mPRef1, 0, this.mRefrigerant);
+					mRefHTCInputs.SurfaceTension = mBriterioProps.SigmaTrho(mTRef1, mRefHTCInputs.LiquidDensity, this.mRefrigerant);
+					mRefHTCInputs.LatentHeat = mBriterioProps.hPx(mPRef1, 1, this.mRefrigerant) - mBriterioProps.hPx(mPRef1, 0, this.mRefrigerant);
 
 					//
 					// input NTU for 2-phase section
@@ -784,8 +784,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
 					TAirOut = Twout * mLength1 / Length + hXCond2 * mLength2 / Length;
 					HeatLoad = modsegNTUOut + hXCondSegmentNumber;
 
-					hsatliq2 = mRefProps.hPx(POut, 0, this.mRefrigerant);
-					hsatvap2 = mRefProps.hPx(POut, 1, this.mRefrigerant);
+					hsatliq2 = mBriterioProps.hPx(POut, 0, this.mRefrigerant);
+					hsatvap2 = mBriterioProps.hPx(POut, 1, this.mRefrigerant);
 
 					if (hOut < hsatliq2)
 					{
@@ -826,7 +826,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
 						mhRef2 = Tsat[3];
 						mPRef2 = outGoldSat[1];
-						mTRef2 = mRefProps.TPh(mPRef2, mhRef2, mRefrigerant);
+						mTRef2 = mBriterioProps.TPh(mPRef2, mhRef2, mRefrigerant);
 
 						mLength3 = Length - mLength1 - mLength2;
 
@@ -838,7 +838,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 						if (phaseConstant == 1)
 						{
 							// region 3 - subcooled liquid
-							mRefProps.TransPT(mPRef1, mTRef1 - 2, ref rhoLiquid, ref muLiquid, ref Pdif, ref ntube, mRefrigerant);
+							mBriterioProps.TransPT(mPRef1, mTRef1 - 2, ref rhoLiquid, ref muLiquid, ref Pdif, ref ntube, mRefrigerant);
 							mRefHTCInputs.ThermalConductivity = Pdif;
 							mRefHTCInputs.Viscosity = muLiquid;
 							mRefHTCInputs.Density = rhoLiquid;
@@ -849,7 +849,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 						else
 						{
 							// supeheated vapor
-							mRefProps.TransPT(mPRef2, mTRef2 + 2, ref rhoLiquid, ref muLiquid, ref Pdif, ref ntube, mRefrigerant);
+							mBriterioProps.TransPT(mPRef2, mTRef2 + 2, ref rhoLiquid, ref muLiquid, ref Pdif, ref ntube, mRefrigerant);
 							mRefHTCInputs.ThermalConductivity = Pdif;
 							mRefHTCInputs.Viscosity = muLiquid;
 							mRefHTCInputs.Density = rhoLiquid;
@@ -975,11 +975,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
 			if (inGold[2] == 1)
 			{
-				gRefr1 = mRefProps.hfP(gRefr, mRefrigerant);
+				gRefr1 = mBriterioProps.hfP(gRefr, mRefrigerant);
 			}
 			else if (inGold[2] == 2)
 			{
-				gRefr1 = mRefProps.hgP(gRefr, mRefrigerant);
+				gRefr1 = mBriterioProps.hgP(gRefr, mRefrigerant);
 			}
 			hugeresult = Math.Abs(outNTU[3] - gRefr1);
 
@@ -1002,11 +1002,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			gRefr = inGold[1] - modPdropref;
 			if (inGold[2] == 1)
 			{
-				gRefr1 = mRefProps.hfP(gRefr, mRefrigerant);
+				gRefr1 = mBriterioProps.hfP(gRefr, mRefrigerant);
 			}
 			else if (inGold[2] == 2)
 			{
-				gRefr1 = mRefProps.hgP(gRefr, mRefrigerant);
+				gRefr1 = mBriterioProps.hgP(gRefr, mRefrigerant);
 			}
 			hugeresult2 = Math.Abs(outNTU[3] - gRefr1);
 
@@ -1044,11 +1044,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     // target consistent if one is changed.
                     if (inGold[2] == 1)
 					{
-						gRefr1 = mRefProps.hPx(gRefr, 0, mRefrigerant);
+						gRefr1 = mBriterioProps.hPx(gRefr, 0, mRefrigerant);
 					}
 					else if (inGold[2] == 2)
 					{
-						gRefr1 = mRefProps.hPx(gRefr, 1, mRefrigerant);
+						gRefr1 = mBriterioProps.hPx(gRefr, 1, mRefrigerant);
 					}
 					hugeresult2 = Math.Abs(outNTU[3] - gRefr1);
 				}
@@ -1076,11 +1076,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
 					gRefr = inGold[1] - modPdropref;
 					if (inGold[2] == 1)
 					{
-						gRefr1 = mRefProps.hfP(gRefr, mRefrigerant);
+						gRefr1 = mBriterioProps.hfP(gRefr, mRefrigerant);
 					}
 					else if (inGold[2] == 2)
 					{
-						gRefr1 = mRefProps.hgP(gRefr, mRefrigerant);
+						gRefr1 = mBriterioProps.hgP(gRefr, mRefrigerant);
 					}
 					hugeresult = Math.Abs(outNTU[3] - gRefr1);
 				}
@@ -1138,8 +1138,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
 			if (mRefrigerant != Fluids.Refrigerant.NH3H2O && PIn < mPCrit)
 			{
-				hsatliq = this.mRefProps.hfP(POut, this.mRefrigerant);
-				hsatvap = this.mRefProps.hgP(POut, this.mRefrigerant);
+				hsatliq = this.mBriterioProps.hfP(POut, this.mRefrigerant);
+				hsatvap = this.mBriterioProps.hgP(POut, this.mRefrigerant);
 				if (hOut < hsatliq)
 				{
 					phaseConstant = 1;
@@ -1177,7 +1177,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 					Twout = Tsat[1];
 					mhRef1 = Tsat[3];
 					mPRef1 = outGoldSat[1];
-					mTRef1 = mRefProps.TPh(mPRef1, mhRef1, this.mRefrigerant);
+					mTRef1 = mBriterioProps.TPh(mPRef1, mhRef1, this.mRefrigerant);
 
 					inputNTU[0] = (Length - mLength1) / Length;
 
@@ -1190,7 +1190,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 					{
 						// Properties are offset 1.99 K from the boundary into the single-phase
 						// region so the correlations are not evaluated at saturation.
-						mRefProps.TransPT(mPRef1, mTRef1 - 1.99, ref rhoLiquid, ref muLiquid, ref Pdif, ref ntube, mRefrigerant);
+						mBriterioProps.TransPT(mPRef1, mTRef1 - 1.99, ref rhoLiquid, ref muLiquid, ref Pdif, ref ntube, mRefrigerant);
 
 						mRefHTCInputs.ThermalConductivity = Pdif;
 						mRefHTCInputs.Viscosity = muLiquid;
@@ -1202,7 +1202,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 					}
 					else
 					{
-						mRefProps.TransPT(mPRef1, mTRef1 + 1.99, ref rhoLiquid, ref muLiquid, ref Pdif, ref ntube, mRefrigerant);
+						mBriterioProps.TransPT(mPRef1, mTRef1 + 1.99, ref rhoLiquid, ref muLiquid, ref Pdif, ref ntube, mRefrigerant);
 						mRefHTCInputs.ThermalConductivity = Pdif;
 						mRefHTCInputs.Viscosity = muLiquid;
 						mRefHTCInputs.Density = rhoLiquid;
@@ -1299,9 +1299,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
 				double hTube = 0;
 				double pressureOut = 0;
 
-				mRefProps.PhFlash(rPin, rh, ref tempRef, ref rho, ref qIn, ref tempOut, ref hTube, ref pressureOut, this.mRefrigerant); // not very efficient
+				mBriterioProps.PhFlash(rPin, rh, ref tempRef, ref rho, ref qIn, ref tempOut, ref hTube, ref pressureOut, this.mRefrigerant); // not very efficient
 
-				mu = mRefProps.muTrho(tempRef, rho, this.mRefrigerant);
+				mu = mBriterioProps.muTrho(tempRef, rho, this.mRefrigerant);
             }
             temp3 = 0.1575;
 
@@ -1349,7 +1349,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 }
                 else
                 {
-                    mRefProps.PhFlash(this.POut,this.hOut, ref TFlash, ref rhoFlash, ref qFlash, ref spOut, ref cpOut, ref cpLIQ, this.mRefrigerant);
+                    mBriterioProps.PhFlash(this.POut,this.hOut, ref TFlash, ref rhoFlash, ref qFlash, ref spOut, ref cpOut, ref cpLIQ, this.mRefrigerant);
                     qOut = qFlash;
                     TOut = TFlash;
                     DensityOut = rhoFlash;
@@ -1361,12 +1361,12 @@ namespace MELTEREN.IXSATOR.HXSolvers
             hAirOut = hAirIn - HeatLoad / this.MassflowRateAir;
 			double HSaturatedWater;
         
-			if (mSecondaryFluid == Fluids.Refrigerant.Air)
+			if (mAirRef == Fluids.Refrigerant.HumidAir)
             {
                 outh[0] = TAirOut-273.15;
                 outh[1] = 101.325;
                 outh[2] = HRAirOut;
-                HSaturatedWater = mAirProps.RH_TPW(TAirOut, PAirIn, HRAirOut, default(MELTEREN.Units.UnitSystem));
+                HSaturatedWater = mAirProperties.RH_TPW(TAirOut, PAirIn, HRAirOut, default(MELTEREN.Units.UnitSystem));
                 RHAirOut = HSaturatedWater;
             }
             else
@@ -1401,7 +1401,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             double HH = 0;
             mSegmentAo = FinRatio * mSegmentAp;
             // Dehumidification is modelled only for air.
-            if ((Twtemp < (mTAirDew - 1) && mSecondaryFluid == Fluids.Refrigerant.Air))
+            if ((Twtemp < (mTAirDew - 1) && mAirRef == Fluids.Refrigerant.HumidAir))
             {
                 try
                 {
@@ -1469,8 +1469,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 // saturated air properties at the wall temperature
                 outh[0] = Twtemp;
                 outh[2] = 100;
-                double WAirSat = mAirProps.W_TPRH(outh[0], PAirIn, outh[2], default(MELTEREN.Units.UnitSystem));
-                double hAirSat = mAirProps.h_TW(outh[0], WAirSat, default(MELTEREN.Units.UnitSystem));
+                double WAirSat = mAirProperties.W_TPRH(outh[0], PAirIn, outh[2], default(MELTEREN.Units.UnitSystem));
+                double hAirSat = mAirProperties.h_TW(outh[0], WAirSat, default(MELTEREN.Units.UnitSystem));
                 
                 double Ha_out = ((1.0 - 0.5 * HH) * this.hAirIn + HH * hAirSat) / (1.0 + 0.5 * HH);
                 hAirOut = Ha_out;
@@ -1489,7 +1489,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     }
                     else
                     {
-                        mRefProps.PhFlash(this.POut,this.hOut, ref TFlash, ref rhoFlash, ref qFlash, ref spOut, ref cpOut, ref cpLIQ, this.mRefrigerant);
+                        mBriterioProps.PhFlash(this.POut,this.hOut, ref TFlash, ref rhoFlash, ref qFlash, ref spOut, ref cpOut, ref cpLIQ, this.mRefrigerant);
                         TOut = TFlash;
                         qOut = qFlash;
                     }
@@ -1501,11 +1501,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 // hfgairsat
                 if (Twtemp < 273.16)
                 {
-                    phseChnEnth = this.mRefProps.hfgWaterSubZero(Twtemp);
+                    phseChnEnth = this.mBriterioProps.hfgWaterSubZero(Twtemp);
                 }
                 else
                 {
-                    phseChnEnth = mRefProps.hTx(Twtemp, 1, Fluids.Refrigerant.Water) - mRefProps.hTx(Twtemp, 0, Fluids.Refrigerant.Water);
+                    phseChnEnth = mBriterioProps.hTx(Twtemp, 1, Fluids.Refrigerant.Water) - mBriterioProps.hTx(Twtemp, 0, Fluids.Refrigerant.Water);
                 }
                 this.LatentHeatLoad = Condensate * phseChnEnth;
                 this.SensibleHeatLoad = HeatLoad - LatentHeatLoad;

@@ -35,7 +35,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
     public bool SetTFTubeInputs(IHXTFSegmentInputData data)
     {
-        SetTubeInputs((IHXTubeSegmentInputData)data);
+        SetTubeInputs(data);
         mTFTubeInputs = data;
         this.TubeID = data.TubeID;
         this.TubeOD = data.TubeOD;

@@ -51,7 +51,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             //playing cards.
 
 
-            if ((TubeConfiguration) coil.TubeFinGeometryData.Configuration == TubeConfiguration.ZigZag)
+            if ((TubeConfiguration) coil.TubeFinGeometryData.Configuration == TubeConfiguration.StaggeredConvergentAlternatingRows)
             {
                 // In zig-zag layout columns alternate between NRows and NRows - 1 tubes. With
                 // NRows = 4, column 2 has tubes 5..7 paired with 1..4, and column 3 has tubes

@@ -1,4 +1,3 @@
-using FenreRix;
 using MELTEREN.IXSATOR.Common;
 using MELTEREN.IXSATOR.HXSolvers;
 using MELTEREN.HX;

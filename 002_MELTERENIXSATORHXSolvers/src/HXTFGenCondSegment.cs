@@ -71,10 +71,10 @@ namespace MELTEREN.IXSATOR.HXSolvers
             SetSegmentInputs(segmentInputs);
             this.SegmentData = segmentInputs;
 
-            this.correlations = segmentInputs.Correlations;
-            refrigerantProperties = segmentInputs.RefrigerantProperties;
-            refrigerant = segmentInputs.Refrigerant;
-            secondaryFluid = segmentInputs.SecondaryFluid;
+            this.mCorrelations = segmentInputs.Correlations;
+            mBriterioProps = segmentInputs.RefrigerantProperties;
+            mRefrigerant = segmentInputs.Refrigerant;
+            mAirRef = segmentInputs.SecondaryFluid;
             this.mFoulingR = segmentInputs.FoulingResistance;
             mTubeSurfaceRoughness = segmentInputs.TubeSurfaceRoughness;
             mTubeID = segmentInputs.TubeID;
@@ -116,7 +116,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
         protected virtual double CalculateCharge()
         {
             double charge = 0;
-            if (refrigerant == Refrigerant.R744)
+            if (mRefrigerant == Refrigerant.R744)
             {
                 charge = mrhoIn * mSegmentVolume;
             }
@@ -139,16 +139,16 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         double v = 0;
 
                         // Liq Density and Viscosity
-                        HXSegment.CalculateTransfP(this.refrigerantProperties, this.refrigerant, PIn, ref hin, ref density, ref v, ref dew);
+                        HXSegment.CalculateTransfP(this.mBriterioProps, this.mRefrigerant, PIn, ref hin, ref density, ref v, ref dew);
                         inputs.LiquidDensity = density;
                         inputs.LiquidViscosity = v;
                         // Vapor Density and Viscosity
-                        HXSegment.CalculateTransgP(this.refrigerantProperties, this.refrigerant, PIn, ref hin, ref density, ref v, ref dew);
+                        HXSegment.CalculateTransgP(this.mBriterioProps, this.mRefrigerant, PIn, ref hin, ref density, ref v, ref dew);
                         inputs.VaporDensity = density;
                         inputs.VaporViscosity = v;
-                        inputs.SurfaceTension = this.refrigerantProperties.SigmaTrho(this.TIn, inputs.LiquidDensity, this.refrigerant);
+                        inputs.SurfaceTension = this.mBriterioProps.SigmaTrho(this.TIn, inputs.LiquidDensity, this.mRefrigerant);
 
-                        double void_fraction = this.correlations.GetVoidFraction(inputs);
+                        double void_fraction = this.mCorrelations.GetVoidFraction(inputs);
                         double liquid_charge = (1 - void_fraction) * inputs.LiquidDensity * mSegmentVolume;
                         double vapor_charge = void_fraction * inputs.VaporDensity * mSegmentVolume;
                         charge = liquid_charge + vapor_charge;
@@ -178,13 +178,13 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         {
                             inputs.Quality = 0.01;
                         }
-                        inputs.LiquidDensity = refrigerantProperties.rhofP(mPRef1, refrigerant);
-                        inputs.VaporDensity = refrigerantProperties.rhogP(mPRef1, refrigerant);
-                        inputs.LiquidViscosity = refrigerantProperties.mufP(mPRef1, refrigerant);
-                        inputs.VaporViscosity = refrigerantProperties.mugP(mPRef1, refrigerant);
-                        inputs.SurfaceTension = refrigerantProperties.SigmaTrho(mTRef1, inputs.LiquidDensity, refrigerant);
+                        inputs.LiquidDensity = mBriterioProps.rhofP(mPRef1, mRefrigerant);
+                        inputs.VaporDensity = mBriterioProps.rhogP(mPRef1, mRefrigerant);
+                        inputs.LiquidViscosity = mBriterioProps.mufP(mPRef1, mRefrigerant);
+                        inputs.VaporViscosity = mBriterioProps.mugP(mPRef1, mRefrigerant);
+                        inputs.SurfaceTension = mBriterioProps.SigmaTrho(mTRef1, inputs.LiquidDensity, mRefrigerant);
 
-                        double void_fraction = this.correlations.GetVoidFraction(inputs);
+                        double void_fraction = this.mCorrelations.GetVoidFraction(inputs);
                         double liquid_charge = (1 - void_fraction) * inputs.LiquidDensity * mLength2 * mCrossA;
                         double vapor_charge = void_fraction * inputs.VaporDensity * mLength2 * mCrossA;
                         charge = charge + liquid_charge + vapor_charge;
@@ -192,7 +192,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                         if (mLength3 > 0.0)
                         {
-                            double rho3 = refrigerantProperties.rhoPh(mPRef2, mhRef2, refrigerant);
+                            double rho3 = mBriterioProps.rhoPh(mPRef2, mhRef2, mRefrigerant);
                             charge += rho3 * mLength3 * mCrossA;
                         }
                     }
@@ -209,21 +209,21 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         double v = 0;
 
                         // Liquid Density and Viscosity
-                        refrigerantProperties.TransfP(PIn, ref hin, ref density, ref v, ref dew, this.refrigerant);
+                        mBriterioProps.TransfP(PIn, ref hin, ref density, ref v, ref dew, this.mRefrigerant);
                         varInVoidFrInputs.LiquidDensity = density;
                         varInVoidFrInputs.LiquidViscosity = v;
 
                         // Vapor Density and Viscosity
-                        refrigerantProperties.TransgP(PIn, ref hin, ref density, ref v, ref dew, this.refrigerant);
+                        mBriterioProps.TransgP(PIn, ref hin, ref density, ref v, ref dew, this.mRefrigerant);
                         varInVoidFrInputs.VaporDensity = density;
                         varInVoidFrInputs.VaporViscosity = v;
-                        varInVoidFrInputs.SurfaceTension = refrigerantProperties.SigmaTrho(TIn, varInVoidFrInputs.LiquidDensity, refrigerant);
+                        varInVoidFrInputs.SurfaceTension = mBriterioProps.SigmaTrho(TIn, varInVoidFrInputs.LiquidDensity, mRefrigerant);
 
-                        double void_fraction = this.correlations.GetVoidFraction(varInVoidFrInputs);
+                        double void_fraction = this.mCorrelations.GetVoidFraction(varInVoidFrInputs);
                         double liquid_charge = (1 - void_fraction) * varInVoidFrInputs.LiquidDensity * mLength1 * mCrossA;
                         double vapor_charge = void_fraction * varInVoidFrInputs.VaporDensity * mLength1 * mCrossA;
                         charge = liquid_charge + vapor_charge;
-                        double rho3 = refrigerantProperties.rhoPh(mPRef1, mhRef1, refrigerant);
+                        double rho3 = mBriterioProps.rhoPh(mPRef1, mhRef1, mRefrigerant);
                         charge += rho3 * mLength2 * mCrossA;
                     }
                 }
@@ -244,17 +244,17 @@ namespace MELTEREN.IXSATOR.HXSolvers
             set
             {
                 mSegmentData = value;
-                airProperties = mSegmentData.AirProperties;                
+                mAirProperties = mSegmentData.AirProperties;                
                 this.mTubeID = mSegmentData.TubeID;
                 this.mTubeOD = mSegmentData.TubeOD;
                 mContactR = mSegmentData.FinContactResistance;
                 this.mFoulingR = mSegmentData.FoulingResistance;
                 this.FinRatio = mSegmentData.FinRatio;
 
-                refrigerantProperties = mSegmentData.RefrigerantProperties;
-                refrigerant = mSegmentData.Refrigerant;
-                airProperties = mSegmentData.AirProperties;
-                correlations = mSegmentData.Correlations;
+                mBriterioProps = mSegmentData.RefrigerantProperties;
+                mRefrigerant = mSegmentData.Refrigerant;
+                mAirProperties = mSegmentData.AirProperties;
+                mCorrelations = mSegmentData.Correlations;
                 mrhoCrit = mSegmentData.rhoCrit;
                 mPCrit = mSegmentData.PCrit;
                 mTCrit = mSegmentData.TCrit;
@@ -360,7 +360,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 // axial cond
                 double NTU_axial_twall = 2 * Math.PI * ktube * length3d / Math.Log(mTubeOD / mTubeID);
                 // air side
-                double NTU_total_outside_air = airSideHTC * area_inside_f + airSideHTC * area_inside_fin * finEffectiveness;  // total NT, air side refernce
+                double NTU_total_outside_air = mAHTC * area_inside_f + mAHTC * area_inside_fin * finEffectiveness;  // total NT, air side refernce
 
                 // view factors between fins, assumed the same from each section of fin to itself and other fins
                 double[] keff = new double[mNaybur.Count];
@@ -519,11 +519,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     mRefHTCInputs.HeatFlux = Math.Abs(oldBigLoadChange) / (NTU_3d * mSegmentAi);
 
                     // two phase local heat transfer coefficient
-                    mU_ph = correlations.GetRTPHTC(mRefHTCInputs);
+                    mU_ph = mCorrelations.GetRTPHTC(mRefHTCInputs);
                     double sh = mU_ph * area_inside_i;
 
                     double sk = 2 * Math.PI * ktube * length3d / Math.Log(mTubeOD / mTubeID);
-                    double sta = airSideHTC * area_inside_f + airSideHTC * area_inside_fin * finEffectiveness;  // total NT
+                    double sta = mAHTC * area_inside_f + mAHTC * area_inside_fin * finEffectiveness;  // total NT
 
                     // view factors between fins, assumed the same from each section of fin to itself and other fins
                     for (int i = 0; i < mNaybur.Count; i++)
@@ -590,7 +590,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             double[] y = new double[15]; // Outputs of the Air property routine
 
             // Based on wall coefficeints and wall temperature, determine Hout-air
-            double walletemphout = HXFluidPropertiesHelper.GetSecondaryFluid_hPTRH(this.refrigerantProperties, this.airProperties, this.secondaryFluid, PAirIn, Twguess, 100.0);
+            double walletemphout = HXFluidPropertiesHelper.GetSecondaryFluid_hPTRH(this.mBriterioProps, this.mAirProperties, this.mAirRef, PAirIn, Twguess, 100.0);
             double wallehout = walletemphout;  // 
             // Trapezoidal blend of inlet air enthalpy and wall enthalpy with NTU C1_2; for example
             // C1_2 = 0.4, hin = 50000 and hwall = 30000 give (0.8*50000 + 0.4*30000)/1.2 = 43333.
@@ -598,20 +598,20 @@ namespace MELTEREN.IXSATOR.HXSolvers
             double aqOut = MFR_air2 * (hairin2 - (NTUairout));
             double nhout = aqOut / rMassFlowRate2 + hin2;
             double ngout = 0;
-            if (refrigerant == Refrigerant.R744)
+            if (mRefrigerant == Refrigerant.R744)
             {
                 x[0] = nhout / 1000.0; // BulkH
                 x[1] = Pout2 / 100000; // BulkP
                 x[2] = NH3massfrac2;   // BulkXNH3
                 ngout = y[(int)CEEEAWMIX.BulkT];
             }
-            else if (BRITERIOProps.IsGlycol(refrigerant))
+            else if (BRITERIOProps.IsGlycol(mRefrigerant))
             {
                 ngout = Tin2 + aqOut / (rMassFlowRate2 * mCpRef);
             }
             else
             {
-                ngout = refrigerantProperties.TPh(POut, nhout, refrigerant);
+                ngout = mBriterioProps.TPh(POut, nhout, mRefrigerant);
             }
             // Wall temperature is the mean refrigerant temperature plus load times the
             // wall-to-refrigerant resistance.
@@ -640,16 +640,16 @@ namespace MELTEREN.IXSATOR.HXSolvers
             double[] OutGold = new double[6];
             double[] allOut = new double[6];
 
-            if (BRITERIOProps.IsGlycol(refrigerant) || BRITERIOProps.IsUserRefrigerant(refrigerant))
+            if (BRITERIOProps.IsGlycol(mRefrigerant) || BRITERIOProps.IsUserRefrigerant(mRefrigerant))
             {
                 return;
             }
 
             // Only subcritical, non-R744 fluids split, because a saturation boundary exists only
             // below the critical pressure.
-            if (refrigerant != Refrigerant.R744 && PIn < mPCrit)
+            if (mRefrigerant != Refrigerant.R744 && PIn < mPCrit)
             {
-                qOut = refrigerantProperties.xPh(POut, hOut, refrigerant);
+                qOut = mBriterioProps.xPh(POut, hOut, mRefrigerant);
 
                 // A split is needed only when the inlet is single-phase and the outlet quality has
                 // moved past the 0.01/0.99 margins into two-phase.
@@ -698,10 +698,10 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                     // calculate a new htc
                     dt = this.mTRef1 - 9.99;
-                    mRefHTCInputs.LiquidSpecificHeat = refrigerantProperties.CpPT(mPRef1, dt, refrigerant);
+                    mRefHTCInputs.LiquidSpecificHeat = mBriterioProps.CpPT(mPRef1, dt, mRefrigerant);
                     mRefHTCInputs.SpecificHeat = mRefHTCInputs.LiquidSpecificHeat;
 
-                    refrigerantProperties.TransfP(this.mPRef1, ref value, ref density, ref viscosity, ref conductivity, refrigerant);
+                    mBriterioProps.TransfP(this.mPRef1, ref value, ref density, ref viscosity, ref conductivity, mRefrigerant);
                     mRefHTCInputs.LiquidConductivity = conductivity;
                     mRefHTCInputs.LiquidDensity = density;
                     mRefHTCInputs.LiquidViscosity = viscosity;
@@ -735,12 +735,12 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         mRefHTCInputs.Quality = 0.5;
                     }
 
-                    refrigerantProperties.TransgP(this.mPRef1, ref value, ref density, ref viscosity, ref conductivity, refrigerant);
+                    mBriterioProps.TransgP(this.mPRef1, ref value, ref density, ref viscosity, ref conductivity, mRefrigerant);
                     mRefHTCInputs.VaporDensity = density;
                     mRefHTCInputs.VaporViscosity = viscosity;
-                    mRefHTCInputs.SurfaceTension = refrigerantProperties.SigmaTrho(this.mTRef1, mRefHTCInputs.LiquidDensity, refrigerant);
-                    mRefHTCInputs.LatentHeat = refrigerantProperties.hPx(this.mPRef1, 1.0, refrigerant) -
-                        refrigerantProperties.hPx(this.mPRef1, 0.0, refrigerant);
+                    mRefHTCInputs.SurfaceTension = mBriterioProps.SigmaTrho(this.mTRef1, mRefHTCInputs.LiquidDensity, mRefrigerant);
+                    mRefHTCInputs.LatentHeat = mBriterioProps.hPx(this.mPRef1, 1.0, mRefrigerant) -
+                        mBriterioProps.hPx(this.mPRef1, 0.0, mRefrigerant);
                     // The two-phase part starts where the entry part ended, at the saturation
                     // state from GoldSat, and covers the rest of the segment.
                     inputNTU[0] = (Length - mLength1) / Length;
@@ -757,7 +757,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     hOut = allOut[3];
 
                     this.mRefHTCInputs.SegmentLength = Length - mLength1; 
-                    dp2 = this.correlations.GetRTPDP(this.mRefHTCInputs);
+                    dp2 = this.mCorrelations.GetRTPDP(this.mRefHTCInputs);
 
                     if (Double.IsNaN(dp2))
                     {
@@ -782,8 +782,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                     HeatLoad = hout + hout2;
 
-                    hlout = refrigerantProperties.hPx(this.POut, 0.0, refrigerant);
-                    hvout = refrigerantProperties.hPx(this.POut, 1.0, refrigerant);
+                    hlout = mBriterioProps.hPx(this.POut, 0.0, mRefrigerant);
+                    hvout = mBriterioProps.hPx(this.POut, 1.0, mRefrigerant);
                     // Checks whether the two-phase part overshoots the dome at the new outlet
                     // pressure; if so, a third single-phase part is cut off.
                     if (hOut < hlout)
@@ -818,7 +818,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         cOut2 = allOut[1];
                         mhRef2 = allOut[3];
                         this.mPRef2 = OutGold[1];
-                        this.mTRef2 = refrigerantProperties.TPh(this.mPRef2, this.mhRef2, this.refrigerant);
+                        this.mTRef2 = mBriterioProps.TPh(this.mPRef2, this.mhRef2, this.mRefrigerant);
 
                         mLength3 = Length - mLength1 - mLength2;
                         inputNTU[0] = mLength3 / Length;
@@ -831,23 +831,23 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         {
                             // Properties are taken 2 K below or above saturation so the
                             // single-phase correlations are evaluated off the saturation line.
-                            refrigerantProperties.TransPT(this.mPRef1, this.mTRef1 - 2.0, ref density, ref viscosity, ref conductivity, ref specificHeat, refrigerant);
+                            mBriterioProps.TransPT(this.mPRef1, this.mTRef1 - 2.0, ref density, ref viscosity, ref conductivity, ref specificHeat, mRefrigerant);
                             mRefHTCInputs.ThermalConductivity = conductivity;
                             mRefHTCInputs.Viscosity = viscosity;
                             mRefHTCInputs.Density = density;
                             mCpRef = specificHeat;
                             mRefHTCInputs.SpecificHeat = this.mCpRef;
-                            mU_ph = this.correlations.GetRLHTC(mRefHTCInputs);
+                            mU_ph = this.mCorrelations.GetRLHTC(mRefHTCInputs);
                         }
                         else
                         {
-                            refrigerantProperties.TransPT(this.mPRef2, this.mTRef2 + 2.0, ref density, ref viscosity, ref conductivity, ref specificHeat, refrigerant);
+                            mBriterioProps.TransPT(this.mPRef2, this.mTRef2 + 2.0, ref density, ref viscosity, ref conductivity, ref specificHeat, mRefrigerant);
                             mRefHTCInputs.ThermalConductivity = conductivity;
                             mRefHTCInputs.Viscosity = viscosity;
                             mRefHTCInputs.Density = density;
                             mCpRef = specificHeat;
                             mRefHTCInputs.SpecificHeat = this.mCpRef;
-                            mU_ph = this.correlations.GetRVHTC(mRefHTCInputs);
+                            mU_ph = this.mCorrelations.GetRVHTC(mRefHTCInputs);
                         }
 
                         this.HOut_1ph(inputNTU, allOut);
@@ -863,11 +863,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         this.mRefHTCInputs.SegmentLength = mLength3;
                         if (secondPhaseState == 1)
                         {
-                            dp3 = this.correlations.GetRLDP(mRefHTCInputs);
+                            dp3 = this.mCorrelations.GetRLDP(mRefHTCInputs);
                         }
                         else
                         {
-                            dp3 = this.correlations.GetRVDP(mRefHTCInputs);
+                            dp3 = this.mCorrelations.GetRVDP(mRefHTCInputs);
                         }
 
                         this.POut = mPRef2 - dp3;
@@ -911,13 +911,13 @@ namespace MELTEREN.IXSATOR.HXSolvers
             switch (i)
             {
                 case 1:
-                    da = correlations.GetRLDP(inputs);
+                    da = mCorrelations.GetRLDP(inputs);
                     break;
                 case 2:
-                    da = correlations.GetRTPDP(inputs);
+                    da = mCorrelations.GetRTPDP(inputs);
                     break;
                 case 3:
-                    da = correlations.GetRVDP(inputs);
+                    da = mCorrelations.GetRVDP(inputs);
                     break;
 
             }
@@ -956,9 +956,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
             DataTemp = inGold[1] - PressDrop;
             if (inGold[2] == 1.0) {
-                hcheck = refrigerantProperties.hfP(DataTemp, refrigerant);
+                hcheck = mBriterioProps.hfP(DataTemp, mRefrigerant);
             } else if (inGold[2] == 2.0) {
-                hcheck = refrigerantProperties.hgP(DataTemp, refrigerant);
+                hcheck = mBriterioProps.hgP(DataTemp, mRefrigerant);
             }
             DiffTerme_b = Math.Abs(outNTU[3] - hcheck);
 
@@ -974,9 +974,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
             DataTemp = inGold[1] - PressDrop;
             if (inGold[2] == 1.0) {
-                hcheck = refrigerantProperties.hfP(DataTemp, refrigerant); 
+                hcheck = mBriterioProps.hfP(DataTemp, mRefrigerant); 
             } else if (inGold[2] == 2.0) {
-                hcheck = refrigerantProperties.hgP(DataTemp, refrigerant);
+                hcheck = mBriterioProps.hgP(DataTemp, mRefrigerant);
             }
             DiffTerme_test = Math.Abs(outNTU[3] - hcheck);
 
@@ -1002,9 +1002,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                     DataTemp = inGold[1] - PressDrop;
                     if (inGold[2] == 1.0) {
-                        hcheck = refrigerantProperties.hPx(DataTemp, 0.0, refrigerant);
+                        hcheck = mBriterioProps.hPx(DataTemp, 0.0, mRefrigerant);
                     } else if (inGold[2] == 2.0) {
-                        hcheck = refrigerantProperties.hPx(DataTemp, 1.0, refrigerant);
+                        hcheck = mBriterioProps.hPx(DataTemp, 1.0, mRefrigerant);
                     }
                     DiffTerme_test = Math.Abs(outNTU[3] - hcheck);
                 }
@@ -1027,9 +1027,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                     DataTemp = inGold[1] - PressDrop;
                     if (inGold[2] == 1.0) {
-                        hcheck = refrigerantProperties.hfP(DataTemp, refrigerant); 
+                        hcheck = mBriterioProps.hfP(DataTemp, mRefrigerant); 
                     } else if (inGold[2] == 2.0) {
-                        hcheck = refrigerantProperties.hgP(DataTemp, refrigerant);
+                        hcheck = mBriterioProps.hgP(DataTemp, mRefrigerant);
                     }
                     DiffTerme_b = Math.Abs(outNTU[3] - hcheck);
                 }
@@ -1063,15 +1063,15 @@ namespace MELTEREN.IXSATOR.HXSolvers
             double cOut1 = 0, cOut2 = 0;
             double specificHeat = 0, density = 0, viscosityl = 0, ktherml = 0;
 
-            if (BRITERIOProps.IsGlycol(refrigerant) || BRITERIOProps.IsUserRefrigerant(refrigerant))
+            if (BRITERIOProps.IsGlycol(mRefrigerant) || BRITERIOProps.IsUserRefrigerant(mRefrigerant))
             {
                 return;
             }
 
-            if ((refrigerant != Refrigerant.R744) && (PIn < mPCrit))
+            if ((mRefrigerant != Refrigerant.R744) && (PIn < mPCrit))
             {
-                hfout = refrigerantProperties.hfP(POut, refrigerant);
-                hgout = refrigerantProperties.hgP(POut, refrigerant);
+                hfout = mBriterioProps.hfP(POut, mRefrigerant);
+                hgout = mBriterioProps.hgP(POut, mRefrigerant);
                 if (hOut < hfout) { secondPhaseState = 1; }
                 else if (hOut > hgout) { secondPhaseState = 2; }
                 if ((secondPhaseState == 1) || (secondPhaseState == 2))
@@ -1094,7 +1094,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     cOut1 = allOut[1];
                     mhRef1 = allOut[3];
                     this.mPRef1 = OutGold[1];
-                    this.mTRef1 = refrigerantProperties.TPh(this.mPRef1, this.mhRef1, this.refrigerant);
+                    this.mTRef1 = mBriterioProps.TPh(this.mPRef1, this.mhRef1, this.mRefrigerant);
 
                     inputNTU[0] = (Length - mLength1) / Length;
                     inputNTU[1] = TAirIn;
@@ -1104,23 +1104,23 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     {
                         // Properties 1.99 K off saturation keep the single-phase correlation on
                         // the correct side of the dome.
-                        refrigerantProperties.TransPT(this.mPRef1, this.mTRef1 - 1.99, ref density, ref viscosityl, ref ktherml, ref specificHeat, refrigerant);
+                        mBriterioProps.TransPT(this.mPRef1, this.mTRef1 - 1.99, ref density, ref viscosityl, ref ktherml, ref specificHeat, mRefrigerant);
                         mRefHTCInputs.ThermalConductivity = ktherml;
                         mRefHTCInputs.Viscosity = viscosityl;
                         mRefHTCInputs.Density = density;
                         mCpRef = specificHeat;
                         mRefHTCInputs.SpecificHeat = this.mCpRef;
-                        mU_ph = correlations.GetRLHTC(mRefHTCInputs);
+                        mU_ph = mCorrelations.GetRLHTC(mRefHTCInputs);
                     }
                     else
                     {
-                        refrigerantProperties.TransPT(this.mPRef1, this.mTRef1 + 1.99, ref density, ref viscosityl, ref ktherml, ref specificHeat, refrigerant);
+                        mBriterioProps.TransPT(this.mPRef1, this.mTRef1 + 1.99, ref density, ref viscosityl, ref ktherml, ref specificHeat, mRefrigerant);
                         mRefHTCInputs.ThermalConductivity = ktherml;
                         mRefHTCInputs.Viscosity = viscosityl;
                         mRefHTCInputs.Density = density;
                         mCpRef = specificHeat;
                         mRefHTCInputs.SpecificHeat = this.mCpRef;
-                        mU_ph = correlations.GetRVHTC(mRefHTCInputs);
+                        mU_ph = mCorrelations.GetRVHTC(mRefHTCInputs);
                     }
 
                     this.HOut_1ph(inputNTU, allOut); // single phase overall performance
@@ -1136,11 +1136,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     mRefHTCInputs.SegmentLength = mLength2;
                     if (secondPhaseState == 1)
                     {
-                        dp2 = correlations.GetRLDP(mRefHTCInputs);
+                        dp2 = mCorrelations.GetRLDP(mRefHTCInputs);
                     }
                     else
                     {
-                        dp2 = correlations.GetRVDP(mRefHTCInputs);
+                        dp2 = mCorrelations.GetRVDP(mRefHTCInputs);
                     }
 
                     // Outlet Pressure
@@ -1183,7 +1183,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             // The absolute value makes the estimate independent of flow direction.
             fluidDP = Math.Abs(rPin - rPout);
             MassFlow_t = 0;
-            if (this.refrigerant == Refrigerant.R744)
+            if (this.mRefrigerant == Refrigerant.R744)
             {
                 quality = n[(int)CEEEAWMIX.BulkQ];
                 rho = n[(int)CEEEAWMIX.BulkRHO];
@@ -1206,8 +1206,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
             {
                 double viscl = 0, x = 0, viscv = 0;
 
-                refrigerantProperties.PhFlash(rPin, rh, ref temperature, ref rho, ref quality, ref x, ref viscv, ref viscl, this.refrigerant);
-                viscosity = refrigerantProperties.muTrho(temperature, rho, this.refrigerant);
+                mBriterioProps.PhFlash(rPin, rh, ref temperature, ref rho, ref quality, ref x, ref viscv, ref viscl, this.mRefrigerant);
+                viscosity = mBriterioProps.muTrho(temperature, rho, this.mRefrigerant);
             }
 
             // For example, if the bracket evaluates to 16, then v = 16^(1/1.75), which is about
@@ -1227,7 +1227,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
 		protected void PopulateSegmentProperties(RefrigerantHTCDPInputs htcInputs)
 		{
-			htcInputs.Refrigerant = (int)this.refrigerant;
+			htcInputs.Refrigerant = (int)this.mRefrigerant;
 			htcInputs.TubeID = this.mTubeID;
 			htcInputs.TubeOD = this.mTubeOD;
 			htcInputs.HXType = 0; // fin-and-tube
@@ -1245,15 +1245,15 @@ namespace MELTEREN.IXSATOR.HXSolvers
             double quality = 0, density = 0;
             double trash1 = 0, trash2 = 0, trash3 = 0;
 
-			if(refrigerant != Refrigerant.R744)
+			if(mRefrigerant != Refrigerant.R744)
 			{
-				if (BRITERIOProps.IsGlycol(refrigerant) || BRITERIOProps.IsUserRefrigerant(refrigerant))
+				if (BRITERIOProps.IsGlycol(mRefrigerant) || BRITERIOProps.IsUserRefrigerant(mRefrigerant))
 				{
 					qOut = -1.0;
                 }
                 else
                 {
-                    refrigerantProperties.PhFlash(POut, hOut, ref Temper, ref density, ref quality, ref trash1, ref trash2, ref trash3, this.refrigerant);
+                    mBriterioProps.PhFlash(POut, hOut, ref Temper, ref density, ref quality, ref trash1, ref trash2, ref trash3, this.mRefrigerant);
                     qOut = quality;
                     TOut = Temper;
                     DensityOut = density;
@@ -1265,13 +1265,13 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			HRAirOut = HRAirIn;
 			hAirOut = hAirIn - (HeatLoad / MassflowRateAir);
 
-            if (secondaryFluid == Refrigerant.Air)
+            if (mAirRef == Refrigerant.HumidAir)
             {
                 inputArray[0] = TAirOut - 273.15;
                 inputArray[1] = 101.325;
                 inputArray[2] = this.HRAirOut;
 
-                double r_rh =  airProperties.RH_TPW(TAirOut, PAirIn, HRAirOut, UnitSystem.SI);
+                double r_rh =  mAirProperties.RH_TPW(TAirOut, PAirIn, HRAirOut, UnitSystem.SI);
                 this.RHAirOut = r_rh;              // Might be compromising speed here, but it is need for other calculations
             }
             else
@@ -1297,7 +1297,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
             // The wet-coil branch runs only for air, and only when the dry wall guess is clearly
             // below the dew point.
-            if (qpwa < mTAirDew - 1.0 && secondaryFluid == Refrigerant.Air)
+            if (qpwa < mTAirDew - 1.0 && mAirRef == Refrigerant.HumidAir)
             {
                 try
                 {
@@ -1366,8 +1366,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 inputArray[0] = Twext;
                 inputArray[2] = 100.0;
 
-                double wallerp = airProperties.W_TPRH(inputArray[0], PAirIn, inputArray[2], UnitSystem.SI); // HumRatio
-                double wallepp = airProperties.h_TW(inputArray[0], wallerp, UnitSystem.SI);
+                double wallerp = mAirProperties.W_TPRH(inputArray[0], PAirIn, inputArray[2], UnitSystem.SI); // HumRatio
+                double wallepp = mAirProperties.h_TW(inputArray[0], wallerp, UnitSystem.SI);
 
                 double ainhoutav = wallepp, 
                     waloutav = wallerp; 
@@ -1380,16 +1380,16 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 // air-side load.
                 hOut = HeatLoad / MassflowRate + hIn;
 
-                if (refrigerant != Refrigerant.R744)
+                if (mRefrigerant != Refrigerant.R744)
                 {
-                    if (BRITERIOProps.IsGlycol(refrigerant) || BRITERIOProps.IsUserRefrigerant(refrigerant))
+                    if (BRITERIOProps.IsGlycol(mRefrigerant) || BRITERIOProps.IsUserRefrigerant(mRefrigerant))
                     {
                         TOut = TIn + HeatLoad / (MassflowRate * mCpRef);
                         qOut = -1.0;
                     }
                     else
                     {
-                        refrigerantProperties.PhFlash(POut, hOut, ref Temper, ref density, ref quality, ref trash1, ref trash2, ref trash3, refrigerant);
+                        mBriterioProps.PhFlash(POut, hOut, ref Temper, ref density, ref quality, ref trash1, ref trash2, ref trash3, mRefrigerant);
                         TOut = Temper;
                         qOut = quality;
                     }
@@ -1403,12 +1403,12 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 // heat is used.
                 if (Twext < 273.16)
                 {
-                    latentH = refrigerantProperties.hfgWaterSubZero(Twext);
+                    latentH = mBriterioProps.hfgWaterSubZero(Twext);
                 }				
                 else
                 {
-                    latentH = refrigerantProperties.hTx(Twext, 1.0, Refrigerant.R134a) -
-                              refrigerantProperties.hTx(Twext, 0.0, Refrigerant.R134a);
+                    latentH = mBriterioProps.hTx(Twext, 1.0, Refrigerant.R134a) -
+                              mBriterioProps.hTx(Twext, 0.0, Refrigerant.R134a);
                 }
 
                 LatentHeatLoad = Condensate * latentH;

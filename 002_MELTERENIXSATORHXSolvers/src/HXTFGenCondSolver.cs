@@ -6,7 +6,6 @@ using System.Diagnostics;
 
 using MELTEREN.Units;
 using MELTEREN.Fluids;
-using MELTEREN.Math;
 using MELTEREN.IXSATOR.Correlations;
 using MELTEREN.IXSATOR.Common;
 using MELTEREN.IXSATOR.HXSolvers.Properties;
@@ -43,35 +42,35 @@ namespace MELTEREN.IXSATOR.HXSolvers
         protected override void CreateHX()
         {
             // Need to check if we have more tubes than the size of the array
-            int totalTubes = av.TubeFinGeometryData.NRows * av.TubeFinGeometryData.NColumns;
+            int totalTubes = mHXData.TubeFinGeometryData.NRows * mHXData.TubeFinGeometryData.NColumns;
             // The tube list is rebuilt only when it is missing or its size no longer matches
-            // NRows*NColumns. In that case it is created with aw entries.
-            if ((au == null) || (Tubes.Count != totalTubes))
+            // NRows*NColumns. In that case it is created with mTotalTubes entries.
+            if ((mTubes == null) || (Tubes.Count != totalTubes))
             {
-                au = new TubeList(aw);
+                mTubes = new TubeList(mTotalTubes);
             }
 
             // Create and initialize the tube segment list
             HXTubeSegmentInputData hxTubeSeg = new HXTubeSegmentInputData();
-            hxTubeSeg.AirProperties = ba;
-            hxTubeSeg.RefrigerantProperties = az;
-            hxTubeSeg.Correlations = bb;
-            hxTubeSeg.FinContactResistance = ax.ContactResistance;
-            hxTubeSeg.FoulingResistance = av.MaterialData.FoulingResistance;
+            hxTubeSeg.AirProperties = mDryAirProps;
+            hxTubeSeg.RefrigerantProperties = mBriterioProps;
+            hxTubeSeg.Correlations = mCorrelations;
+            hxTubeSeg.FinContactResistance = mFinData.ContactResistance;
+            hxTubeSeg.FoulingResistance = mHXData.MaterialData.FoulingResistance;
             hxTubeSeg.TubeID = mTFGeometryData.TubeID;
             hxTubeSeg.TubeOD = mTFGeometryData.TubeOD;
-            hxTubeSeg.TubeThermalConductivity = (double)av.MaterialData.TubeThermalConductivity;
+            hxTubeSeg.TubeThermalConductivity = (double)mHXData.MaterialData.TubeThermalConductivity;
             hxTubeSeg.TubeLength = mTFGeometryData.TubeLength;
-            hxTubeSeg.PropertyLibraryName = (LibraryName)av.ApplicationData.PropertyLibraryType;
-            hxTubeSeg.FinThermalConductivity = (double)av.MaterialData.FinThermalConductivity;            
-            hxTubeSeg.Refrigerant = du;
-            hxTubeSeg.SecondaryFluid = dv;
-            hxTubeSeg.rhoCrit = az.rhoc(du);        // critical density
-            hxTubeSeg.PCrit = az.Pc(du);            // critical pressure
-            hxTubeSeg.TCrit = az.Tc(du);            // critical temperature
+            hxTubeSeg.PropertyLibraryName = (LibraryName)mHXData.ApplicationData.PropertyLibraryType;
+            hxTubeSeg.FinThermalConductivity = (double)mHXData.MaterialData.FinThermalConductivity;            
+            hxTubeSeg.Refrigerant = mTubeFluid;
+            hxTubeSeg.SecondaryFluid = mShellFluid;
+            hxTubeSeg.rhoCrit = mBriterioProps.rhoc(mTubeFluid);        // critical density
+            hxTubeSeg.PCrit = mBriterioProps.Pc(mTubeFluid);            // critical pressure
+            hxTubeSeg.TCrit = mBriterioProps.Tc(mTubeFluid);            // critical temperature
 
             HXGTFTube tempTube = null;
-            for (int i = 1; i <= aw; i++)
+            for (int i = 1; i <= mTotalTubes; i++)
             {
                 // Each tube gets its own clone of the shared segment inputs, so a change to one
                 // tube's inputs does not reach the others.
@@ -79,17 +78,17 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 tempTube = new HXGTFTube();
                 Tubes[i] = tempTube;
                 Tubes[i].Index = i;
-                Tubes[i].Initialize(av.TubeFinGeometryData.NSegments, SegmentType);
+                Tubes[i].Initialize(mHXData.TubeFinGeometryData.NSegments, SegmentType);
                 tempTube.SetTFTubeInputs(seg);
 
                 // Debug mode
                 tempTube.TraceDetails = TraceDetails;
 
                 // Temporarily set, then override
-                tempTube.TubeType = av.TubeConnections.GetTubeType(i);
-                if (tempTube.TubeType == HXTubeEndHeaderType.Capillary)
+                tempTube.TubeType = mHXData.TubeConnections.GetTubeType(i);
+                if (tempTube.TubeType == HXTubeEndHeaderType.PluggedUnused)
                 {
-                    tempTube.Direction = HXTubeDirection.DownToUp;
+                    tempTube.Direction = HXTubeDirection.InScreen;
                     tempTube.IsActive = false;              //  no capillaries yet
                 }
             }
@@ -101,34 +100,34 @@ namespace MELTEREN.IXSATOR.HXSolvers
         public override void SetCoilInputs(IHXData inputs)
         {
             // Destroy old data
-            ed = false;
+            mInputsAssigned = false;
 
-            // ed is cleared first and set again only after all assignment steps succeed. If any
+            // mInputsAssigned is cleared first and set again only after all assignment steps succeed. If any
             // step throws, the solver stays marked as not set up.
-            av = (HXData) inputs;
-            // The geometry must be assigned first. The later steps read mTFGeometryData and aw,
+            mHXData = (HXData) inputs;
+            // The geometry must be assigned first. The later steps read mTFGeometryData and mTotalTubes,
             // which are set here.
-            AssignGeometryData(av);
+            AssignGeometryData(mHXData);
 
             // Set the library path - exception thown on failure
-            if (!AssignLibraryPaths(av))
+            if (!AssignLibraryPaths(mHXData))
             {
                 throw new ApplicationException("Failed to initialize BRITERIOProps with paths : "
-                    + av.LibraryPaths.PropertyLibraryPath + "\n Data Path = " + av.LibraryPaths.PropertyLibraryDataPath);
+                    + mHXData.LibraryPaths.PropertyLibraryPath + "\n Data Path = " + mHXData.LibraryPaths.PropertyLibraryDataPath);
             }
 
-            AssignFinData(av);
-            AssignAirSideData(av);
+            AssignFinData(mHXData);
+            AssignAirSideData(mHXData);
 
             // Initialize the correlations - exception thrown on failure
-            if (!AssignHTCDPVFData(av))
+            if (!AssignHTCDPVFData(mHXData))
             {
                 throw new ApplicationException("Error initializing correlations." + Environment.NewLine + ErrorMessage);
             }
 
-            AssignMaterialData(av);
-            AssignStreams(av);
-            ed = true;
+            AssignMaterialData(mHXData);
+            AssignStreams(mHXData);
+            mInputsAssigned = true;
         }
 
         // AssignGeometryData - Extract the tube fin geometry data into local members
@@ -137,17 +136,17 @@ namespace MELTEREN.IXSATOR.HXSolvers
             // The geometry is cloned, so later changes to the input data do not change this
             // solver.
             mTFGeometryData = (HXTubeFinGeometryData)hxData.TubeFinGeometryData.Clone();
-            aw = hxData.TotalTubes;
+            mTotalTubes = hxData.TotalTubes;
 
-            bh = mTFGeometryData.TubeVerticalSpacing;
-            bi = mTFGeometryData.TubeHorizontalSpacing;
-            bg = hxData.JTA;
+            mTubeVerticalSpacing = mTFGeometryData.TubeVerticalSpacing;
+            mTubeHorizontalSpacing = mTFGeometryData.TubeHorizontalSpacing;
+            mJTA = hxData.JTA;
         }
 
         // AssignAirSideData - Extract the input air side data for initialization
         protected override void AssignAirSideData(HXData hxData)
         {
-            bc = hxData.AirSideData;
+            mAirSideData = hxData.AirSideData;
 
             // Arrays to hold the air side data
             int totalTubes = mTFGeometryData.NRows * mTFGeometryData.NColumns;
@@ -173,7 +172,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
             // When all three bend pressure-drop factors are zero, bend pressure drop is switched
             // off for every tube.
-            if (av.BendDPData.RLFactor == 0.0 && av.BendDPData.RTPFactor == 0.0 && av.BendDPData.RVFactor == 0.0)
+            if (mHXData.BendDPData.RLFactor == 0.0 && mHXData.BendDPData.RTPFactor == 0.0 && mHXData.BendDPData.RVFactor == 0.0)
                 calcbenddp = false;
             else
                 calcbenddp = true;
@@ -185,66 +184,66 @@ namespace MELTEREN.IXSATOR.HXSolvers
             {
                 for (int i = 1; i <= NTubes; i++)	
                 {
-                    // In bg, -1 marks a tube as the feeding side of junction j, and 1 marks it as
+                    // In mJTA, -1 marks a tube as the feeding side of junction j, and 1 marks it as
                     // the receiving side. The bend radius is half the distance between the two
                     // tube centres. If several tubes share a side of the junction, the last one
                     // scanned sets the coordinates.
-                    if (bg[j,i] == -1)
+                    if (mJTA[j,i] == -1)
                     {
                         rownum = Tubes[i].Row;
                         colnum = Tubes[i].Col;
-                        xone = ((double) colnum - 1) * bi;
+                        xone = ((double) colnum - 1) * mTubeHorizontalSpacing;
 
                         switch(mTFGeometryData.Configuration)
                         {
-                            case (int)TubeConfiguration.Linear:
+                            case (int)TubeConfiguration.Inline:
                                 // y is measured from the bottom row, so row 1 is at the top.
-                                // Example: NRows = 4, row 1, bh = 25 gives y = 75.
-                                yone = ((double) NRows - rownum) * bh;
+                                // Example: NRows = 4, row 1, mTubeVerticalSpacing = 25 gives y = 75.
+                                yone = ((double) NRows - rownum) * mTubeVerticalSpacing;
                                 break;
-                            case (int)TubeConfiguration.Jin1:	
-                            case (int)TubeConfiguration.SemiMicrochannel:	
+                            case (int)TubeConfiguration.StaggeredConvergent:	
+                            case (int)TubeConfiguration.StaggeredConvergentAlternatingRows:	
                                 // In staggered layouts, even columns are offset by half a vertical
                                 // pitch: down for Jin1 and SemiMicrochannel, and up for Jin2.
                                 if ((Tubes[i].Col) % 2 == 0) 
-                                    yone = ((double) NRows - rownum - 0.5) * bh;
+                                    yone = ((double) NRows - rownum - 0.5) * mTubeVerticalSpacing;
                                 else
-                                    yone = ((double) NRows - rownum) * bh;
+                                    yone = ((double) NRows - rownum) * mTubeVerticalSpacing;
                                 break;
-                            case (int)TubeConfiguration.Jin2:  // Jins Scheme 2
+                            case (int)TubeConfiguration.StaggeredDivergent:  // Jins Scheme 2
                                 if ((Tubes[i].Col) % 2 == 0) 	
-                                    yone = ((double) NRows - rownum + 0.5) * bh;
+                                    yone = ((double) NRows - rownum + 0.5) * mTubeVerticalSpacing;
                                 else
-                                    yone = ((double) NRows - rownum) * bh;
+                                    yone = ((double) NRows - rownum) * mTubeVerticalSpacing;
                                 break;
                             default:
                                 break;
                         }
                     }
 
-                    if (bg[j,i] == 1)
+                    if (mJTA[j,i] == 1)
                     {
                         rownum2 = Tubes[i].Row;
                         colnum2 = Tubes[i].Col;
-                        xtwo = ((double) colnum2 - 1) * bi;
+                        xtwo = ((double) colnum2 - 1) * mTubeHorizontalSpacing;
 
                         switch(mTFGeometryData.Configuration)
                         {
-                            case (int)TubeConfiguration.Linear:
-                                ytwo = ((double) NRows - rownum2) * bh;
+                            case (int)TubeConfiguration.Inline:
+                                ytwo = ((double) NRows - rownum2) * mTubeVerticalSpacing;
                                 break;
-                            case (int)TubeConfiguration.Jin1:	
-                            case (int)TubeConfiguration.SemiMicrochannel:	
+                            case (int)TubeConfiguration.StaggeredConvergent:	
+                            case (int)TubeConfiguration.StaggeredConvergentAlternatingRows:	
                                 if ((Tubes[i].Col) % 2 == 0) 	
-                                    ytwo = ((double) NRows - rownum2 - 0.5) * bh;
+                                    ytwo = ((double) NRows - rownum2 - 0.5) * mTubeVerticalSpacing;
                                 else
-                                    ytwo = ((double) NRows - rownum2) * bh;
+                                    ytwo = ((double) NRows - rownum2) * mTubeVerticalSpacing;
                                 break;
-                            case (int)TubeConfiguration.Jin2:  // Jins Scheme 2
+                            case (int)TubeConfiguration.StaggeredDivergent:  // Jins Scheme 2
                                 if ((Tubes[i].Col) % 2 == 0) 	
-                                    ytwo = ((double) NRows - rownum2 + 0.5) * bh;
+                                    ytwo = ((double) NRows - rownum2 + 0.5) * mTubeVerticalSpacing;
                                 else
-                                    ytwo = ((double) NRows - rownum2) * bh;
+                                    ytwo = ((double) NRows - rownum2) * mTubeVerticalSpacing;
                                 break;
                             default:
                                 break;
@@ -255,8 +254,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 for (int i = 1; i <= NTubes; i++)
                 {
                     // Only the feeding tube of each junction stores the bend radius. Example: two
-                    // tubes bi = 22 apart horizontally and at the same y give 11.
-                    if (bg[j,i] == -1) 
+                    // tubes mTubeHorizontalSpacing = 22 apart horizontally and at the same y give 11.
+                    if (mJTA[j,i] == -1) 
                         Tubes[i].BendRadius = 0.5 * Math.Sqrt(Math.Pow(xone-xtwo, 2.0) + 
                             Math.Pow(yone-ytwo, 2.0)); 
                 }
@@ -265,7 +264,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             // Outlet tubes have no bend after them. Their radius is reset because the junction
             // loop may have set one.
             for (int i = 0; i < NOutletStreams; i++)
-                Tubes[bf[i].TubeNumber].BendRadius = 0.0;
+                Tubes[mOutletStreams[i].TubeNumber].BendRadius = 0.0;
         }
 
         // CalculateAirHTCDP - Evaluate the air heat transfer coefficient and the pressure drop
@@ -287,9 +286,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
             AirHTCDPInputs inp = new AirHTCDPInputs();
             // calculate for air
             double tdb = mTAir[1,1];
-            double atmpressure = bc.Pressure;
+            double atmpressure = mAirSideData.Pressure;
             double phi = mRHAir[1,1];
-            GetSecondaryFluid_TransTPRH(dv, tdb, atmpressure, phi, ref airdensity, ref airspecificheat, ref airconductivity, ref airviscosity);
+            GetSecondaryFluid_TransTPRH(mShellFluid, tdb, atmpressure, phi, ref airdensity, ref airspecificheat, ref airconductivity, ref airviscosity);
 
             inp.AirConductivity = airconductivity;
             inp.AirDensity = airdensity;
@@ -298,34 +297,34 @@ namespace MELTEREN.IXSATOR.HXSolvers
             inp.Rows = mTFGeometryData.NRows;
             inp.Columns = mTFGeometryData.NColumns;
             inp.Segments = NSegs;
-            inp.TotalTubes = av.TotalTubes;
+            inp.TotalTubes = mHXData.TotalTubes;
             inp.TubeOD = mTFGeometryData.TubeOD;
             inp.TubeLength = mTFGeometryData.TubeLength;
             inp.TubeVerticalSpacing = mTFGeometryData.TubeVerticalSpacing;
             inp.TubeHorizontalSpacing = mTFGeometryData.TubeHorizontalSpacing;
             inp.TubeConfiguration = mTFGeometryData.Configuration;
-            inp.FinType = ax.FinType;
-            inp.FinSpacing = ax.FinSpacing;
-            inp.FinThickness = ax.FinThickness;
-            inp.FinPatternDepth = ax.FinPatternDepth;
-            inp.FinProjectedLength = ax.FinProjectedLength;
-            inp.LouverPitch = ax.LouverPitch;
-            inp.LouverHeight = ax.LouverHeight;
-            inp.SlitCount = ax.SlitCount;
-            inp.SlitHeight = ax.SlitHeight;
-            inp.SlitWidth = ax.SlitWidth;
-            inp.WireDiameter = ax.WireDiameter;
-            inp.FinArea = bo;
-            inp.FinHeight = bq;
-            inp.TubeArea = bp;
-            inp.MinimumFreeFlowArea = bt;
-            inp.FaceArea = bs;
+            inp.FinType = mFinData.FinType;
+            inp.FinSpacing = mFinData.FinSpacing;
+            inp.FinThickness = mFinData.FinThickness;
+            inp.FinPatternDepth = mFinData.FinPatternDepth;
+            inp.FinProjectedLength = mFinData.FinProjectedLength;
+            inp.LouverPitch = mFinData.LouverPitch;
+            inp.LouverHeight = mFinData.LouverHeight;
+            inp.SlitCount = mFinData.SlitCount;
+            inp.SlitHeight = mFinData.SlitHeight;
+            inp.SlitWidth = mFinData.SlitWidth;
+            inp.WireDiameter = mFinData.WireDiameter;
+            inp.FinArea = mSecondaryHTArea;
+            inp.FinHeight = mFinHeight;
+            inp.TubeArea = mAirHTArea;
+            inp.MinimumFreeFlowArea = mMinFreeFlowArea;
+            inp.FaceArea = mCoilFaceArea;
 
             Nu = new double[NTubes + 1, NSegs + 1];
             vAirAvg = new double[NTubes + 1, NSegs + 1];
             MdotAir = new double[NTubes + 1, NSegs + 1];
 
-            inp.AirAvgVelocity = ee;
+            inp.AirAvgVelocity = mAvgAirInletV;
             inp.TubeIDs = mTFGeometryData.TubeIDs;
             inp.TubeODs = mTFGeometryData.TubeODs;
 
@@ -335,8 +334,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     vAirAvg[i,j] = Tubes[i].Segments[j].VAir;
 
             // Can move outside - pressure drop is constant
-            bu = bb.GetAirDP(inp, vAirAvg);
-            bb.GetAirHTC(inp, vAirAvg, Nu);
+            mAirADP = mCorrelations.GetAirDP(inp, vAirAvg);
+            mCorrelations.GetAirHTC(inp, vAirAvg, Nu);
 
             // Only the first segment is checked for a zero or NaN heat transfer coefficient.
             if (Nu[1, 1] <= 0 || double.IsNaN(Nu[1, 1]))
@@ -346,15 +345,15 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
             // Feed into fin efficiency
             FinEfficiencyInputs finffinp = new FinEfficiencyInputs();
-            finffinp.FinCollarType = ax.CollarType;
-            finffinp.FinHasHoles = ax.HasHoles;
+            finffinp.FinCollarType = mFinData.CollarType;
+            finffinp.FinHasHoles = mFinData.HasHoles;
             finffinp.Columns = mTFGeometryData.NColumns;
-            finffinp.FinPatternDepth = ax.FinPatternDepth;
-            finffinp.FinProjectedLength = ax.FinProjectedLength;
-            finffinp.FinSpacing = ax.FinSpacing;
-            finffinp.FinThickness = ax.FinThickness;
-            finffinp.FinType = ax.FinType;
-            finffinp.Refrigerant = (int)du;
+            finffinp.FinPatternDepth = mFinData.FinPatternDepth;
+            finffinp.FinProjectedLength = mFinData.FinProjectedLength;
+            finffinp.FinSpacing = mFinData.FinSpacing;
+            finffinp.FinThickness = mFinData.FinThickness;
+            finffinp.FinType = mFinData.FinType;
+            finffinp.Refrigerant = (int)mTubeFluid;
             finffinp.Rows = mTFGeometryData.NRows;
             finffinp.TubeConfiguration = mTFGeometryData.Configuration;
             finffinp.TubeHorizontalSpacing = mTFGeometryData.TubeHorizontalSpacing;
@@ -365,17 +364,17 @@ namespace MELTEREN.IXSATOR.HXSolvers
             finffinp.HXType = 0;
             finffinp.FinThermalConductivity = mMaterialData.FinThermalConductivity;
             finffinp.TubeThermalConductivity = mMaterialData.TubeThermalConductivity;
-            finffinp.TubeArea = bp;
-            finffinp.FinArea = bo;
+            finffinp.TubeArea = mAirHTArea;
+            finffinp.FinArea = mSecondaryHTArea;
             finffinp.Segments = NSegs;
 
-            if (!bb.InitializeFinEfficiency(ax))
+            if (!mCorrelations.InitializeFinEfficiency(mFinData))
             {
                 throw new ApplicationException("Failed to initialize fin efficiency correlation");
             }
 
             double[,] finefficiency = new double[NTubes + 1, NSegs + 1];
-            bb.GetFinEfficiency(finffinp, Nu, finefficiency);
+            mCorrelations.GetFinEfficiency(finffinp, Nu, finefficiency);
 
             for (i = 1; i <= NTubes; i++)
             {
@@ -404,65 +403,65 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
             double avgtubeID = 0.0;
             for (int count = 1; count <= NTubes; count++)
-                avgtubeID += (av.TubeFinGeometryData.TubeIDs[count] / NTubes);
+                avgtubeID += (mHXData.TubeFinGeometryData.TubeIDs[count] / NTubes);
 
             double avgtubeOD = 0.0;
             for (int count = 1; count <= NTubes; count++)
-                avgtubeOD += (av.TubeFinGeometryData.TubeODs[count] / NTubes);
+                avgtubeOD += (mHXData.TubeFinGeometryData.TubeODs[count] / NTubes);
 
             double avgtubecrosssection = 0.0;
             for (int count = 1; count <= NTubes; count++)
-                avgtubecrosssection += ((0.25 * Math.PI * Math.Pow(av.TubeFinGeometryData.TubeODs[count], 2.0)) / NTubes);
+                avgtubecrosssection += ((0.25 * Math.PI * Math.Pow(mHXData.TubeFinGeometryData.TubeODs[count], 2.0)) / NTubes);
 
             double llength = mTFGeometryData.TubeLength;
             double tubeareaaxial = Math.PI * avgtubeOD * llength;
 
-            double fpd = ax.FinSpacing;
-            double ftk = ax.FinThickness;
+            double fpd = mFinData.FinSpacing;
+            double ftk = mFinData.FinThickness;
             double temp = fpd + ftk;
             // The fin count is truncated. Example: a 500 mm length with 1.8 mm spacing and 0.2 mm
             // thickness gives 250 fins.
             int NumberOfFins = (int)(llength / temp);
             // The bare tube area leaves out the length covered by fin thickness. It uses the
             // average outer diameter for all tubes.
-            bp = Math.PI * avgtubeOD * (llength - (float)NumberOfFins * ftk) * (float)NTubes;
+            mAirHTArea = Math.PI * avgtubeOD * (llength - (float)NumberOfFins * ftk) * (float)NTubes;
 
-            br = (float)NCols * bi;
-            bq = (float)NRows * bh;
-            double facearea = br * bq * llength;
+            mFinDepth = (float)NCols * mTubeHorizontalSpacing;
+            mFinHeight = (float)NRows * mTubeVerticalSpacing;
+            double facearea = mFinDepth * mFinHeight * llength;
 
             // This is the face area of one segment: vertical pitch times segment length.
             double segmentlength = mTFGeometryData.TubeVerticalSpacing * llength / NSegs;
 
             double throughflowarea = 0.0;
-            eh = facearea;
-            bs = llength * NRows *  mTFGeometryData.TubeVerticalSpacing;
+            mCoilVolume = facearea;
+            mCoilFaceArea = llength * NRows *  mTFGeometryData.TubeVerticalSpacing;
 
             for (int count = 1; count <= NTubes; count++)
-                dm += (av.TotalTubes * avgtubeID * Math.PI * 0.5 * (mTFGeometryData.TubeODs[count] - mTFGeometryData.TubeIDs[count]));
+                mTubeMatlVolume += (mHXData.TotalTubes * avgtubeID * Math.PI * 0.5 * (mTFGeometryData.TubeODs[count] - mTFGeometryData.TubeIDs[count]));
 
             // This is the fraction of the tube length taken by fins, times the coil's face area.
-            dl = ax.FinThickness * (1 / (ax.FinThickness + ax.FinSpacing)) * mTFGeometryData.TubeLength * bq * br;
+            mFinMatlVolume = mFinData.FinThickness * (1 / (mFinData.FinThickness + mFinData.FinSpacing)) * mTFGeometryData.TubeLength * mFinHeight * mFinDepth;
 
             double newdiameter = avgtubeOD;
-            double finthickness = ax.FinThickness;
+            double finthickness = mFinData.FinThickness;
             double tubewidth = mTFGeometryData.TubeLength;
-            double pitch = bq;
+            double pitch = mFinHeight;
 
             // The free height is the smaller of two gaps: the diagonal gap to a staggered
             // neighbour and the vertical gap. Both are reduced by the share of length that the
             // fins block.
-            double specificheightdiff = Math.Sqrt(Math.Pow(bh / 2.0, 2.0) + (bi * bi)) - newdiameter - ((bh - newdiameter) * finthickness * NumberOfFins / tubewidth);
-            double specificheightB = (bh - newdiameter - (((bh - newdiameter) * finthickness * NumberOfFins / tubewidth)))/2.0;
+            double specificheightdiff = Math.Sqrt(Math.Pow(mTubeVerticalSpacing / 2.0, 2.0) + (mTubeHorizontalSpacing * mTubeHorizontalSpacing)) - newdiameter - ((mTubeVerticalSpacing - newdiameter) * finthickness * NumberOfFins / tubewidth);
+            double specificheightB = (mTubeVerticalSpacing - newdiameter - (((mTubeVerticalSpacing - newdiameter) * finthickness * NumberOfFins / tubewidth)))/2.0;
             double specificheight =  2.0 * specificheightB < 2.0 * specificheightdiff ? 2.0 * specificheightB : 2.0 * specificheightdiff;
 
-            double specificheight2 = (bh - newdiameter - ((bh - newdiameter) * finthickness * NumberOfFins / tubewidth));
+            double specificheight2 = (mTubeVerticalSpacing - newdiameter - ((mTubeVerticalSpacing - newdiameter) * finthickness * NumberOfFins / tubewidth));
             // The linear layout uses only the vertical gap. Staggered layouts use the narrower gap
             // for all rows except one.
-            if (mTFGeometryData.Configuration == (int)TubeConfiguration.Linear)
-                bt = specificheight2 * tubewidth * pitch / bh;
+            if (mTFGeometryData.Configuration == (int)TubeConfiguration.Inline)
+                mMinFreeFlowArea = specificheight2 * tubewidth * pitch / mTubeVerticalSpacing;
             else
-                bt = (((pitch / bh) - 1) * specificheight + specificheight2) * tubewidth;
+                mMinFreeFlowArea = (((pitch / mTubeVerticalSpacing) - 1) * specificheight + specificheight2) * tubewidth;
 
             double massflow = 0.0;
             double massveldummy = 0.0;
@@ -484,51 +483,51 @@ namespace MELTEREN.IXSATOR.HXSolvers
             }
 
             double inttotal = (NRows * NSegs);
-            ee = massveldummy / inttotal;               // Average air velocity
-            ef = masstempdummy / inttotal;              // Average air temperature
-            eg = massrelhumdummy / inttotal;            // Average air relative humidity.
+            mAvgAirInletV = massveldummy / inttotal;               // Average air velocity
+            mAvgAirInletTemperature = masstempdummy / inttotal;              // Average air temperature
+            mAvgAirInletRH = massrelhumdummy / inttotal;            // Average air relative humidity.
 
-            di = massflow;                              // Actual mass flow rate of air.
+            mAirVolumeFlowRate = massflow;                              // Actual mass flow rate of air.
 
-            if (dv == Refrigerant.Air)
+            if (mShellFluid == Refrigerant.HumidAir)
             {	
                 double rholocal;
-                rholocal = ba.rho_TPRH(ef, 101325.0 , eg, UnitSystem.SI);  
+                rholocal = mDryAirProps.rho_TPRH(mAvgAirInletTemperature, 101325.0 , mAvgAirInletRH, UnitSystem.SI);  
                 // The air flow is scaled to a standard density. For fluids other than air, the
                 // flow is left unscaled.
-                dj = di * rholocal / 1.19409;           // Mass flux of air at standard conditions.
+                mAirStdVolumeFlowRate = mAirVolumeFlowRate * rholocal / 1.19409;           // Mass flux of air at standard conditions.
             }
             else
-                dj = di;                                // Mass flux of air at standard conditions.
+                mAirStdVolumeFlowRate = mAirVolumeFlowRate;                                // Mass flux of air at standard conditions.
 
             double extubeOD, finheight, avgfinspacing, tubelen, length1, length2, length3, tempdist;
             double exheight, tubecrosssectionarea, exheightavg, num1inp, dum;
 
-            if (ax.FinType == (int)FinType.Flat)
+            if (mFinData.FinType == (int)FinType.FlatPlateFins)
             {
                 extubeOD = avgtubeOD;
-                finheight = ax.FinThickness;
+                finheight = mFinData.FinThickness;
                 tubelen = mTFGeometryData.TubeLength;
                 length1 = mTFGeometryData.NColumns * mTFGeometryData.NRows;
                 Ax_temp = length1;
                 length3 = mTFGeometryData.NRows * mTFGeometryData.TubeVerticalSpacing;
                 tempdist = mTFGeometryData.NColumns * mTFGeometryData.TubeHorizontalSpacing;
-                length2 = ax.FinSpacing + ax.FinThickness;
+                length2 = mFinData.FinSpacing + mFinData.FinThickness;
                 num1inp = mTFGeometryData.TubeLength / length2;
 
-                switch (ax.CollarType)
+                switch (mFinData.CollarType)
                 {
-                    case (int)FinCollarType.Normal:
+                    case (int)FinCollarType.NoCollar:
                         exheight = extubeOD / 2.0;
-                        exheightavg = ax.FinThickness;           
+                        exheightavg = mFinData.FinThickness;           
                         break;
-                    case (int)FinCollarType.Extruded:
+                    case (int)FinCollarType.CollarsTouching:
                         exheight = (extubeOD + 2.0 * finheight) / 2.0;
-                        exheightavg = ax.FinSpacing;                         
+                        exheightavg = mFinData.FinSpacing;                         
                         break;
-                    case (int)FinCollarType.Flanged:
+                    case (int)FinCollarType.CollarsNotTouching:
                         exheight = (extubeOD + finheight) / 2.0;
-                        exheightavg = ax.FinSpacing / 2.0;           
+                        exheightavg = mFinData.FinSpacing / 2.0;           
                         break;
                     default:
                         exheight = extubeOD / 2.0;           
@@ -542,74 +541,74 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 dum = length3 * tempdist * 1000000.0/500000.0 - Ax_temp * 1000000.0 *
                     ((extubeOD + 2.0 * finheight) * (extubeOD + 2.0 * finheight))/636688.0 + 
                     (extubeOD + 2.0 * finheight) * (Ax_temp - length1) * exheightavg * 1000000.0 / 318344.0;
-                dr = num1inp * dum;
-                dq = (length1 * extubeOD * tubelen * 1000000.0 - length1 * num1inp * finheight * 
+                mARI410As = num1inp * dum;
+                mARI410Ap = (length1 * extubeOD * tubelen * 1000000.0 - length1 * num1inp * finheight * 
                     1000000.0 * (extubeOD - 2.0 * exheightavg)) / 318344.0;
             }
             else
             {
-                dq = 0.0;
-                dr = 0.0;
+                mARI410Ap = 0.0;
+                mARI410As = 0.0;
             }
 
-            int hasHoles = ax.HasHoles;
-            // If the hole type or fin type has no case here, bo and the fin ratio are not updated,
+            int hasHoles = mFinData.HasHoles;
+            // If the hole type or fin type has no case here, mSecondaryHTArea and the fin ratio are not updated,
             // and the fin ratio is written to segments as 0.
             switch (hasHoles)	
             {
-                case (int)FinHasHoles.False:
-                    switch (ax.FinType)	// fin configuration
+                case (int)FinDogHoles.DogHolesNo:
+                    switch (mFinData.FinType)	// fin configuration
                     {	  
-                        case (int)FinType.Flat: 
+                        case (int)FinType.FlatPlateFins: 
                         case (int)FinType.Wavy:
-                        case (int)FinType.Wire:
+                        case (int)FinType.WireFin:
                             // Fin area counts both faces of every fin, minus the tube holes, using
                             // the average tube cross-section.
-                            bo = 2.0 * ((float)NumberOfFins) * (br * bq - ((float)NTubes) * avgtubecrosssection);		
-                            dh = bp + bo;  
-                            a = dh / ((float)NTubes * tubeareaaxial);	
-                            sectorareatotal = bo;
+                            mSecondaryHTArea = 2.0 * ((float)NumberOfFins) * (mFinDepth * mFinHeight - ((float)NTubes) * avgtubecrosssection);		
+                            mTotalHTArea = mAirHTArea + mSecondaryHTArea;  
+                            a = mTotalHTArea / ((float)NTubes * tubeareaaxial);	
+                            sectorareatotal = mSecondaryHTArea;
                             finareasector = a;
                             break;
                         case (int)FinType.Louvered:		
                             // For louvered fins, the sectors are lengthened by the slope of the
                             // louver pattern. mxf and mpd must be nonzero.
-                            taireq = br / mxf;
+                            taireq = mFinDepth / mxf;
                             intermediate = Math.Sqrt(mxf * mxf + mpd * mpd);
                             sectorareatotal = taireq * intermediate;
-                            bo = 2.0 * ((float)NumberOfFins) * (sectorareatotal * bq - ((float)NTubes) * avgtubecrosssection);		
-                            dh = bp + bo;  
-                            a = dh / ((float)NTubes * tubeareaaxial);	
-                            sectorareatotal = bo;
+                            mSecondaryHTArea = 2.0 * ((float)NumberOfFins) * (sectorareatotal * mFinHeight - ((float)NTubes) * avgtubecrosssection);		
+                            mTotalHTArea = mAirHTArea + mSecondaryHTArea;  
+                            a = mTotalHTArea / ((float)NTubes * tubeareaaxial);	
+                            sectorareatotal = mSecondaryHTArea;
                             finareasector = a;
                             break;
                     }
                     break;
 
-                case (int)FinHasHoles.True:
-                    switch (ax.FinType)	
+                case (int)FinDogHoles.DogHolesYes:
+                    switch (mFinData.FinType)	
                     {
-                        case (int)FinType.Flat:
-                            height = Math.Sqrt(Math.Pow((0.5*bh), 2.0) + (Math.Pow(bi, 2.0)));
+                        case (int)FinType.FlatPlateFins:
+                            height = Math.Sqrt(Math.Pow((0.5*mTubeVerticalSpacing), 2.0) + (Math.Pow(mTubeHorizontalSpacing, 2.0)));
                             IntAreaTube = (height*avgtubeOD) + avgtubecrosssection;	
                             // Only half the hole area is subtracted here, with the diagonal
                             // neighbour gap included.
-                            bo = 2.0*((float)NumberOfFins)*(br * bq - 0.5*((float)NTubes)*IntAreaTube);
-                            dh = bp + bo;  
-                            a = dh / ((float)NTubes * tubeareaaxial);	
-                            sectorareatotal = bo;
+                            mSecondaryHTArea = 2.0*((float)NumberOfFins)*(mFinDepth * mFinHeight - 0.5*((float)NTubes)*IntAreaTube);
+                            mTotalHTArea = mAirHTArea + mSecondaryHTArea;  
+                            a = mTotalHTArea / ((float)NTubes * tubeareaaxial);	
+                            sectorareatotal = mSecondaryHTArea;
                             finareasector = a;
                             break;
                         case (int)FinType.Louvered:	
-                            height = Math.Sqrt(Math.Pow((0.5*bh), 2.0) + (Math.Pow(bi, 2.0)));
+                            height = Math.Sqrt(Math.Pow((0.5*mTubeVerticalSpacing), 2.0) + (Math.Pow(mTubeHorizontalSpacing, 2.0)));
                             IntAreaTube = height * avgtubeOD + avgtubecrosssection;	
-                            taireq = br / mxf;
+                            taireq = mFinDepth / mxf;
                             intermediate = Math.Sqrt(mxf * mxf + mpd * mpd);
                             sectorareatotal = taireq * intermediate;
-                            bo = 2.0*((float)NumberOfFins)*(sectorareatotal*bq - 0.5*((float)NTubes)*IntAreaTube);		
-                            dh = bp + bo;  
-                            a = dh / ((float)NTubes * tubeareaaxial);	
-                            sectorareatotal = bo;
+                            mSecondaryHTArea = 2.0*((float)NumberOfFins)*(sectorareatotal*mFinHeight - 0.5*((float)NTubes)*IntAreaTube);		
+                            mTotalHTArea = mAirHTArea + mSecondaryHTArea;  
+                            a = mTotalHTArea / ((float)NTubes * tubeareaaxial);	
+                            sectorareatotal = mSecondaryHTArea;
                             finareasector = a;
                             break;
                     }
@@ -644,7 +643,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 flag[i] = false;
 
                 // flag is false - NOT done with this tube number, yet...
-                if (Tubes[i].TubeType == HXTubeEndHeaderType.Capillary)
+                if (Tubes[i].TubeType == HXTubeEndHeaderType.PluggedUnused)
                 {
                     flag[i] = true;  // outlet tube, so done 
                 }
@@ -657,12 +656,12 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 for (j = 1; j <= NInletStreams; j++)
                 {
                     // Each inlet tube must feed exactly one junction.
-                    if (i == be[j-1].TubeNumber)
+                    if (i == mInletStreams[j-1].TubeNumber)
                     {
                         dijunctionCount = 0;
 
                         for (int p = 1; p <= NJunctions; p++)
-                            if (bg[p,i] == -1)
+                            if (mJTA[p,i] == -1)
                                 dijunctionCount++;
         
                         if (dijunctionCount != 1)
@@ -676,12 +675,12 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 for (j = 1; j <= NOutletStreams; j++)			
                 {
                     // Each outlet tube must receive from exactly one junction.
-                    if (i == bf[j-1].TubeNumber)
+                    if (i == mOutletStreams[j-1].TubeNumber)
                     {
                         dijunctionCount = 0;
 
                         for (int p = 1; p <= NJunctions; p++)
-                            if (bg[p,i] == 1)
+                            if (mJTA[p,i] == 1)
                                 dijunctionCount++;
 
                         if (dijunctionCount != 1)
@@ -706,9 +705,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                     for (j = 1; j <= NJunctions; j++)		
                     {
-                        if (bg[j, i] == -1) 
+                        if (mJTA[j, i] == -1) 
                             ++oubleft;
-                        else if (bg[j, i] == 1) 
+                        else if (mJTA[j, i] == 1) 
                             ++tworight;
                     } 
 
@@ -726,7 +725,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 dijunctionCount = 0;    
                 for (int i = 1; i <= NTubes; i++)        
                 {
-                    if (bg[j,i] == -1)
+                    if (mJTA[j,i] == -1)
                         dijunctionCount++;
                 }
 
@@ -737,7 +736,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 dijunctionCount = 0;
                 for (int i = 1; i <= NTubes; i++)        
                 {
-                    if (bg[j,i] == 1)
+                    if (mJTA[j,i] == 1)
                         dijunctionCount++;
                 }		
 
@@ -746,7 +745,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             }
 
             // Back end
-            foreach (HXStream s in av.InletStreams)
+            foreach (HXStream s in mHXData.InletStreams)
             {
                 // Only inlet tubes get their direction from the user. TrackTubeDirection derives
                 // the rest.
@@ -771,7 +770,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 }
                 else
                 {
-                    if (mTFGeometryData.Configuration != (int)TubeConfiguration.SemiMicrochannel)
+                    if (mTFGeometryData.Configuration != (int)TubeConfiguration.StaggeredConvergentAlternatingRows)
                     {
                         // Tubes are numbered column by column. Example: NRows = 4 and i = 7 gives
                         // Col 2 and Row 3.
@@ -810,12 +809,12 @@ namespace MELTEREN.IXSATOR.HXSolvers
             double inletPressure = 0.0, inletTemp = 0.0, inletQuality = 0.0, inletSpecificEnthalpy = 0.0;
 
             // For r201 the inlet conditions are left as they are.
-            if (du == Refrigerant.r201)
+            if (mTubeFluid == Refrigerant.r201)
                 return;
 
-            else if (BRITERIOProps.IsGlycol(du) || BRITERIOProps.IsUserRefrigerant(du))
+            else if (BRITERIOProps.IsGlycol(mTubeFluid) || BRITERIOProps.IsUserRefrigerant(mTubeFluid))
             {
-                if (bd.InletTubeFlowType != HXInletTubeFlowType.MassFlow)
+                if (mFlowData.InletTubeFlowType != HXInletTubeFlowType.IndividualTubes)
                 {
                    throw new ApplicationException("This value for InletFlowType is not supported for glycols and singlephase fluids.");
                 }
@@ -824,14 +823,14 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 {
                     // For glycols and user fluids, the state must be given as pressure and
                     // temperature. Enthalpy is set to 0, which leaves it to be computed elsewhere.
-                    Tubes[be[j].TubeNumber].MassflowRate = be[j].StreamState.MassFlowRate;
-                    Tubes[be[j].TubeNumber].Direction = be[j].Direction;
+                    Tubes[mInletStreams[j].TubeNumber].MassflowRate = mInletStreams[j].StreamState.MassFlowRate;
+                    Tubes[mInletStreams[j].TubeNumber].Direction = mInletStreams[j].Direction;
 
-                    if (be[j].StreamState.FluidStateParameter == FluidStateParameter.kPressTemp)
+                    if (mInletStreams[j].StreamState.FluidStateParameter == FluidStateParameter.SinglePhasePT)
                     {
-                        Tubes[be[j].TubeNumber].PIn = be[j].StreamState.Pressure;
-                        Tubes[be[j].TubeNumber].TIn = be[j].StreamState.Temperature;
-                        Tubes[be[j].TubeNumber].hIn = 0.0;
+                        Tubes[mInletStreams[j].TubeNumber].PIn = mInletStreams[j].StreamState.Pressure;
+                        Tubes[mInletStreams[j].TubeNumber].TIn = mInletStreams[j].StreamState.Temperature;
+                        Tubes[mInletStreams[j].TubeNumber].hIn = 0.0;
                     }
                     else 
                     {
@@ -840,57 +839,57 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 }
             }
 
-            else if (bd.InletTubeFlowType == HXInletTubeFlowType.MassFlow)
+            else if (mFlowData.InletTubeFlowType == HXInletTubeFlowType.IndividualTubes)
             {
                 // The inlet stream info is now updated.
 
                 for (int j = 0; j < NInletStreams; j++)
                 {
-                    Tubes[be[j].TubeNumber].MassflowRate = 
-                        be[j].StreamState.MassFlowRate;
-                    Tubes[be[j].TubeNumber].Direction = be[j].Direction;
+                    Tubes[mInletStreams[j].TubeNumber].MassflowRate = 
+                        mInletStreams[j].StreamState.MassFlowRate;
+                    Tubes[mInletStreams[j].TubeNumber].Direction = mInletStreams[j].Direction;
 
-                    GetInletStreamProperties(be[j].StreamState, az, du, 
+                    GetInletStreamProperties(mInletStreams[j].StreamState, mBriterioProps, mTubeFluid, 
                                 ref inletPressure, ref inletTemp, ref inletQuality, ref inletSpecificEnthalpy);
 
-                    Tubes[be[j].TubeNumber].PIn = inletPressure;      
-                    Tubes[be[j].TubeNumber].hIn = inletSpecificEnthalpy; 
-                    Tubes[be[j].TubeNumber].qIn = inletQuality;
+                    Tubes[mInletStreams[j].TubeNumber].PIn = inletPressure;      
+                    Tubes[mInletStreams[j].TubeNumber].hIn = inletSpecificEnthalpy; 
+                    Tubes[mInletStreams[j].TubeNumber].qIn = inletQuality;
 
                     // All inlet tube conditions are set....
-                    be[j].StreamState.Temperature = inletTemp;
-                    be[j].StreamState.Pressure = inletPressure;
+                    mInletStreams[j].StreamState.Temperature = inletTemp;
+                    mInletStreams[j].StreamState.Pressure = inletPressure;
                     // Outlet values equal inlet values, so an inlet tube that is never solved
                     // still passes consistent values downstream.
-                    Tubes[be[j].TubeNumber].POut = inletPressure;       // For consistency PIn = POut for inlet tubes
-                    Tubes[be[j].TubeNumber].hOut = inletSpecificEnthalpy;   // The inlet tubes may never be solved 
+                    Tubes[mInletStreams[j].TubeNumber].POut = inletPressure;       // For consistency PIn = POut for inlet tubes
+                    Tubes[mInletStreams[j].TubeNumber].hOut = inletSpecificEnthalpy;   // The inlet tubes may never be solved 
                 }
             }
-            else if (bd.InletTubeFlowType == HXInletTubeFlowType.DistributorMassFlow)
+            else if (mFlowData.InletTubeFlowType == HXInletTubeFlowType.UsingDistributor)
             {
-                HXTFMCCorrelations tubedpcorr = new HXTFMCCorrelations(HeatExchangerType.FinTube);
-                if (!tubedpcorr.InitializeDP(bd.CapillaryDPData))
+                HXTFMCCorrelations tubedpcorr = new HXTFMCCorrelations(HeatExchangerType.TubeFin);
+                if (!tubedpcorr.InitializeDP(mFlowData.CapillaryDPData))
                 {
                     throw new ApplicationException("Failed to initialize pressure drop correlations for distributor tubes.");
                 }
 
                 // The distributor flow is split evenly across the inlet streams.
-                double inletmassflow = bd.DistributorInletStream.StreamState.MassFlowRate / 
-                    be.Count;
+                double inletmassflow = mFlowData.DistributorInletStream.StreamState.MassFlowRate / 
+                    mInletStreams.Count;
 
                 // The distributor inlet massflow rate is split into multiple capillaries.           
-                GetInletStreamProperties(bd.DistributorInletStream.StreamState, az, du, ref inletPressure, 
+                GetInletStreamProperties(mFlowData.DistributorInletStream.StreamState, mBriterioProps, mTubeFluid, ref inletPressure, 
                     ref inletTemp, ref inletQuality, ref inletSpecificEnthalpy);           
 
-                bd.DistributorInletStream.StreamState.Pressure = inletPressure;
-                bd.DistributorInletStream.StreamState.Temperature = inletTemp;
-                bd.DistributorInletStream.StreamState.Quality = inletQuality;
+                mFlowData.DistributorInletStream.StreamState.Pressure = inletPressure;
+                mFlowData.DistributorInletStream.StreamState.Temperature = inletTemp;
+                mFlowData.DistributorInletStream.StreamState.Quality = inletQuality;
 
                 RefrigerantHTCDPInputs refrigPressureDropProperties = new RefrigerantHTCDPInputs();
-                refrigPressureDropProperties.HXType = (int)HeatExchangerType.FinTube;   // For solver
+                refrigPressureDropProperties.HXType = (int)HeatExchangerType.TubeFin;   // For solver
                 refrigPressureDropProperties.ThermalConductivity = mMaterialData.TubeThermalConductivity;
                 refrigPressureDropProperties.Quality = inletQuality;
-                refrigPressureDropProperties.Refrigerant = (int)du;
+                refrigPressureDropProperties.Refrigerant = (int)mTubeFluid;
                 refrigPressureDropProperties.Pressure = inletPressure;
                
                 // We temporarily measure the length of the capillary tube with 
@@ -907,30 +906,30 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 // choice is made once, from the distributor inlet state.
                 if (inletQuality <= 0)
                 {
-                    HXSegment.FillSinglePhaseDPProperties(az, du, inletPressure, inletTemp, inletQuality,
+                    HXSegment.FillSinglePhaseDPProperties(mBriterioProps, mTubeFluid, inletPressure, inletTemp, inletQuality,
                         refrigPressureDropProperties);
                     delegateDPCalc = tubedpcorr.GetRLDP;
                 }
                 else if (inletQuality >= 1)
                 {
-                    HXSegment.FillSinglePhaseDPProperties(az, du, inletPressure, inletTemp, inletQuality,
+                    HXSegment.FillSinglePhaseDPProperties(mBriterioProps, mTubeFluid, inletPressure, inletTemp, inletQuality,
                         refrigPressureDropProperties);
                     delegateDPCalc = tubedpcorr.GetRVDP;
                 }
                 else
                 {
-                    HXSegment.FillTwoPhaseDPProperties(az, du, inletPressure, refrigPressureDropProperties);
+                    HXSegment.FillTwoPhaseDPProperties(mBriterioProps, mTubeFluid, inletPressure, refrigPressureDropProperties);
                     delegateDPCalc = tubedpcorr.GetRTPDP;
                 }
 
                 for (int i = 0; i < NInletStreams; i++)
                 {
                     // Mass flow rate updating into the tubes.
-                    Tubes[be[i].TubeNumber].MassflowRate = inletmassflow;
-                    Tubes[be[i].TubeNumber].Direction = be[i].Direction;
+                    Tubes[mInletStreams[i].TubeNumber].MassflowRate = inletmassflow;
+                    Tubes[mInletStreams[i].TubeNumber].Direction = mInletStreams[i].Direction;
 
-                    refrigPressureDropProperties.SegmentLength = be[i].ConnectingTubeLength;
-                    refrigPressureDropProperties.TubeID = be[i].ConnectingTubeID;
+                    refrigPressureDropProperties.SegmentLength = mInletStreams[i].ConnectingTubeLength;
+                    refrigPressureDropProperties.TubeID = mInletStreams[i].ConnectingTubeID;
                     // The connecting tube is treated as one round port.
                     refrigPressureDropProperties.TubePortHydraulicDiameter = refrigPressureDropProperties.TubeID;
 
@@ -946,23 +945,23 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                     // Each capillary's inlet pressure is the distributor pressure minus that
                     // capillary's pressure drop. The enthalpy stays the same as the distributor's.
-                    double localInletPressure = bd.DistributorInletStream.StreamState.Pressure - dp;
+                    double localInletPressure = mFlowData.DistributorInletStream.StreamState.Pressure - dp;
 
-                    be[i].StreamState.SetFluidState(FluidStateParameter.kEnthalpyVapQuality, 
+                    mInletStreams[i].StreamState.SetFluidState(FluidStateParameter.PressureEnthalpy, 
                         localInletPressure, inletstreamflowcontrol, 0.0);
 
-                    GetInletStreamProperties(be[i].StreamState, az, du, ref inletPressure, 
+                    GetInletStreamProperties(mInletStreams[i].StreamState, mBriterioProps, mTubeFluid, ref inletPressure, 
                         ref inletTemp, ref inletQuality, ref inletSpecificEnthalpy);
 
-                    Tubes[be[i].TubeNumber].PIn = inletPressure;        
-                    Tubes[be[i].TubeNumber].hIn = inletSpecificEnthalpy;  
-                    Tubes[be[i].TubeNumber].qIn = inletQuality;
+                    Tubes[mInletStreams[i].TubeNumber].PIn = inletPressure;        
+                    Tubes[mInletStreams[i].TubeNumber].hIn = inletSpecificEnthalpy;  
+                    Tubes[mInletStreams[i].TubeNumber].qIn = inletQuality;
 
                     // All inlet tube conditions are set....
-                    be[i].StreamState.Temperature = inletTemp;
-                    be[i].StreamState.Pressure = inletPressure;
-                    Tubes[be[i].TubeNumber].POut = inletPressure;       // For consistency PIn = POut for inlet tubes
-                    Tubes[be[i].TubeNumber].hOut = inletSpecificEnthalpy;   // The inlet tubes may never be solved 
+                    mInletStreams[i].StreamState.Temperature = inletTemp;
+                    mInletStreams[i].StreamState.Pressure = inletPressure;
+                    Tubes[mInletStreams[i].TubeNumber].POut = inletPressure;       // For consistency PIn = POut for inlet tubes
+                    Tubes[mInletStreams[i].TubeNumber].hOut = inletSpecificEnthalpy;   // The inlet tubes may never be solved 
                 }
             }
             else
@@ -977,7 +976,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
         protected override void UpdateOutletBC()
         {
             for (int j = 0; j < NOutletStreams; j++)
-                Tubes[bf[j].TubeNumber].POut = bf[j].StreamState.Pressure;
+                Tubes[mOutletStreams[j].TubeNumber].POut = mOutletStreams[j].StreamState.Pressure;
         }
 
         // SuccessiveAirSide - Calculate the inlet air conditions for the current temperature distribution of tubes
@@ -1002,7 +1001,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                 switch (tube)
                 {		
-                    case TubeConfiguration.Linear :
+                    case TubeConfiguration.Inline :
                         for (row = 1; row <= NTubes; row++)	
                         {						
                             // Tubes 1..NRows are in the first column and keep the inlet air set by
@@ -1044,7 +1043,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         }
                         break;
 
-                    case TubeConfiguration.Jin1:                       
+                    case TubeConfiguration.StaggeredConvergent:                       
                         for (row = 1; row <= Tubes.Count; row++)			
                         {
                             if (row > NRows)
@@ -1156,7 +1155,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 	                    }
                         break;
 
-                    case TubeConfiguration.Jin2:
+                    case TubeConfiguration.StaggeredDivergent:
                         for (row = 1; row <= Tubes.Count; row++)			
                         {
                             if (row > NRows)
@@ -1261,7 +1260,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 	                    }
                         break;
 
-                    case TubeConfiguration.SemiMicrochannel:                       
+                    case TubeConfiguration.StaggeredConvergentAlternatingRows:                       
                         for (row = 1; row <= Tubes.Count; row++)			
                         {
                             if (row > NRows)
@@ -1418,7 +1417,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             double[,] airEnthalpy = new double[NRows + 1, NSegs + 1];
 
             // Force it down to zero
-            if (dv == Refrigerant.Dowtherm_A)
+            if (mShellFluid == Refrigerant.Dowtherm_A)
             {
                 // For this fluid, humidity is forced to zero before any air properties are
                 // evaluated.
@@ -1432,7 +1431,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             // Calculate the moist air stream massflowrate in EACH segment in the moist air stream
             // Assuming air flow in each segment is uniform
             // The air stream enters the tube-fin at the atmospheric conditions dictated by the UI
-            double patmosm = bc.Pressure;
+            double patmosm = mAirSideData.Pressure;
             for (row = 1; row <= NRows; row++)
             {
                 for (seg = 1; seg <= NSegs; seg++)
@@ -1440,12 +1439,12 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     relativehumidity = mRHAir[row, seg];
                     localtemp = mTAir[row, seg];
 
-                    GetSecondaryFluid_ThermTPRH(dv, localtemp, patmosm, relativehumidity, ref d1, ref paira, ref d2, ref pairb);
+                    GetSecondaryFluid_ThermTPRH(mShellFluid, localtemp, patmosm, relativehumidity, ref d1, ref paira, ref d2, ref pairb);
                     airEnthalpy[row, seg] = pairb;
                     airHumidityRatio[row, seg] = paira;
                     // The dry air mass flow per inlet row segment is (1 - humidity ratio) times
                     // velocity times density times segment face area.
-                    airMassflow[row, seg] = (1.0 - paira) * mVAir[row, seg] * d2 * tubevlength * bh / (double)NSegs;
+                    airMassflow[row, seg] = (1.0 - paira) * mVAir[row, seg] * d2 * tubevlength * mTubeVerticalSpacing / (double)NSegs;
                 }
             }
 
@@ -1457,14 +1456,13 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 }
             }
 
-            // The air-side initialization always opens this fixed file path for writing, so the
-            // method throws when the directory is not there; the Jin1 and SemiMicrochannel branch
-            // writes one air velocity per segment into it.
-            System.IO.TextWriter Initial = new System.IO.StreamWriter(@"C:\jdoe\Jdoe\Arbitrary Tubes\STAG\JIN\jincase-GC-CONV-InitOrig.txt");
+            // The air-side initialization writes this file in the working folder; the Jin1 and
+            // SemiMicrochannel branch writes one air velocity per segment into it.
+            System.IO.TextWriter Initial = new System.IO.StreamWriter("jincase-GC-CONV-InitOrig.txt");
             // Use this initial condition to initialize the air inlet conditions for each tube
             switch (mTFGeometryData.Configuration)
             {		
-                case (int)TubeConfiguration.Linear :
+                case (int)TubeConfiguration.Inline :
                     for (tube = 1; tube <= NTubes; tube++)
                     {
                         for (seg = 1; seg <= NSegs; seg++)
@@ -1472,7 +1470,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                             // Tubes flowing DownToUp store segment data in reverse order, so
                             // segment 1 still lines up with the same physical air slice.
                             element = ((int)Tubes[tube].Direction == 
-                                (int)HXTubeDirection.DownToUp) ? NSegs - seg + 1 : seg;
+                                (int)HXTubeDirection.InScreen) ? NSegs - seg + 1 : seg;
                             // For this inlet segment
                             Tubes[tube].Segments[element].MassflowRateAir = airMassflow[Tubes[tube].Row, seg];
                             Tubes[tube].Segments[element].HRAirIn = airHumidityRatio[Tubes[tube].Row, seg];
@@ -1482,8 +1480,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     }
                     break;
 
-                case (int)TubeConfiguration.Jin1:          
-                case (int)TubeConfiguration.SemiMicrochannel:          
+                case (int)TubeConfiguration.StaggeredConvergent:          
+                case (int)TubeConfiguration.StaggeredConvergentAlternatingRows:          
                     for (tube = 1; tube <= NTubes; tube++)
                     {
                         for (seg = 1; seg <= NSegs; seg++)
@@ -1530,7 +1528,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                                 trial2 = mVAir[Tubes[tube].Row, seg];
 					        }
                             element = ((int)Tubes[tube].Direction == 
-                                (int)HXTubeDirection.DownToUp) ? NSegs - seg + 1 : seg;
+                                (int)HXTubeDirection.InScreen) ? NSegs - seg + 1 : seg;
                             Tubes[tube].Segments[element].MassflowRateAir = 0.5 * (mdotA + mdotB);
                             Tubes[tube].Segments[element].HRAirIn = ((mdotA * hrA + mdotB * hrB)/(mdotA + mdotB));
                             Tubes[tube].Segments[element].hAirIn = ((mdotA * hairA + mdotB * hairB)/(mdotA + mdotB));
@@ -1540,7 +1538,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     }
                     break;
                 
-                case (int)TubeConfiguration.Jin2:          
+                case (int)TubeConfiguration.StaggeredDivergent:          
                     for (tube = 1; tube <= NTubes; tube++)
                     {
                         for (seg = 1; seg <= NSegs; seg++)
@@ -1586,7 +1584,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 						        trial2 = mVAir[Tubes[tube].Row, seg];
 					        }
                             element = ((int)Tubes[tube].Direction == 
-                                (int)HXTubeDirection.DownToUp) ? NSegs - seg + 1 : seg;
+                                (int)HXTubeDirection.InScreen) ? NSegs - seg + 1 : seg;
                             Tubes[tube].Segments[element].MassflowRateAir = (0.5 * (mdotA + mdotB));
                             Tubes[tube].Segments[element].HRAirIn = ((mdotA * hrA + mdotB * hrB)/(mdotA + mdotB));
                             Tubes[tube].Segments[element].hAirIn = ((mdotA * hairA + mdotB * hairB)/(mdotA + mdotB));
@@ -1612,10 +1610,10 @@ namespace MELTEREN.IXSATOR.HXSolvers
             // Conduction model solver
             // Passes by references...control given to grid collection
             // Temperatures and distrubution updated on the grid collection
-            grid.AssignTWall(av, au, finRow, av.TubeFinGeometryData.XGridPerSegment, av.TubeFinGeometryData.YGridPerSegment, NSegs);
-            grid.ConductionSolver_JAGGED_CUT_CONTACT(av, au, av.TubeFinGeometryData.XGridPerSegment, av.TubeFinGeometryData.YGridPerSegment, finRow, str_Temp, NSegs, Cuts_Array);
-            grid.GetFlux(av, au, av.TubeFinGeometryData.XGridPerSegment, av.TubeFinGeometryData.YGridPerSegment, finRow, str_flux, NSegs, Cuts_Array);
-            grid.GetFinEfficiency(av, au, Tube, finRow, av.TubeFinGeometryData.XGridPerSegment, av.TubeFinGeometryData.YGridPerSegment);
+            grid.AssignTWall(mHXData, mTubes, finRow, mHXData.TubeFinGeometryData.XGridPerSegment, mHXData.TubeFinGeometryData.YGridPerSegment, NSegs);
+            grid.ConductionSolver_JAGGED_CUT_CONTACT(mHXData, mTubes, mHXData.TubeFinGeometryData.XGridPerSegment, mHXData.TubeFinGeometryData.YGridPerSegment, finRow, str_Temp, NSegs, Cuts_Array);
+            grid.GetFlux(mHXData, mTubes, mHXData.TubeFinGeometryData.XGridPerSegment, mHXData.TubeFinGeometryData.YGridPerSegment, finRow, str_flux, NSegs, Cuts_Array);
+            grid.GetFinEfficiency(mHXData, mTubes, Tube, finRow, mHXData.TubeFinGeometryData.XGridPerSegment, mHXData.TubeFinGeometryData.YGridPerSegment);
         }
     
         protected virtual void TrackTubeDirection()
@@ -1635,7 +1633,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 {
                     for (int j = 1; j <= NTubes; j++)
                     {
-                        if (bg[i, j] == -1)
+                        if (mJTA[i, j] == -1)
                         {
                             // When a junction has several -1 tubes, the last one scanned sets the
                             // reference direction.
@@ -1645,7 +1643,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                     for (int j = 1; j <= NTubes; j++)
                     {
-                        if (bg[i, j] == 1)
+                        if (mJTA[i, j] == 1)
                         {
                             // A tube leaving a junction runs opposite to the tube feeding it,
                             // because connected tubes alternate up and down.
@@ -1657,7 +1655,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 summer = 0;
                 for (int j = 1; j <= NTubes; j++)
                 {
-                    if (Tubes[j].TubeType == HXTubeEndHeaderType.Capillary)
+                    if (Tubes[j].TubeType == HXTubeEndHeaderType.PluggedUnused)
                         summer += System.Math.Abs(1);
                     else
                         summer += System.Math.Abs((int)Tubes[j].Direction);

@@ -64,10 +64,10 @@ namespace MELTEREN.IXSATOR.HXSolvers
         {
             SetSegmentInputs(segmentInputs);
             this.SegmentData = segmentInputs;
-            this.ao = segmentInputs.Correlations;
-            this.am = segmentInputs.RefrigerantProperties;
-            this.ak = segmentInputs.Refrigerant;
-            this.al = segmentInputs.SecondaryFluid;
+            this.mCorrelations = segmentInputs.Correlations;
+            this.mBriterioProps = segmentInputs.RefrigerantProperties;
+            this.mRefrigerant = segmentInputs.Refrigerant;
+            this.mAirRef = segmentInputs.SecondaryFluid;
             this.mFoulingR = segmentInputs.FoulingResistance;
             this.mTubeSurfaceRoughness = segmentInputs.TubeSurfaceRoughness;
             
@@ -108,7 +108,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             set
             {
                 mSegmentData = value;
-                this.an = mSegmentData.AirProperties;
+                this.mAirProperties = mSegmentData.AirProperties;
                 mTubeID = mSegmentData.TubeID;
                 mTubeOD = mSegmentData.TubeOD;
 
@@ -116,10 +116,10 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 mFoulingR = mSegmentData.FoulingResistance;
 
                 FinRatio = mSegmentData.FinRatio;
-                am = mSegmentData.RefrigerantProperties;
-                ak = mSegmentData.Refrigerant;
-                an = mSegmentData.AirProperties;
-                ao = mSegmentData.Correlations;
+                mBriterioProps = mSegmentData.RefrigerantProperties;
+                mRefrigerant = mSegmentData.Refrigerant;
+                mAirProperties = mSegmentData.AirProperties;
+                mCorrelations = mSegmentData.Correlations;
 
                 mrhoCrit = mSegmentData.rhoCrit;
                 mPCrit = mSegmentData.PCrit;
@@ -159,7 +159,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             this.RLCharge = this.RVCharge = this.RTPCharge = 0.0;
             
             // CO2 uses the inlet density over the whole volume, with no void-fraction split.
-            if (this.ak == Refrigerant.CO2)
+            if (this.mRefrigerant == Refrigerant.CO2)
             {
                 segmentMass = this.mrhoIn * this.mSegmentVolume;
             }
@@ -177,14 +177,14 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     vfInputs.MassFlowRate = Math.Abs(this.MassflowRate);
                     vfInputs.Quality = this.qIn;
 
-                    HXSegment.CalculateTransfP(this.am, this.ak, this.PIn, ref xgP, ref lrho, ref lmu, ref specificVol);
+                    HXSegment.CalculateTransfP(this.mBriterioProps, this.mRefrigerant, this.PIn, ref xgP, ref lrho, ref lmu, ref specificVol);
                     vfInputs.LiquidDensity = lrho;
                     vfInputs.LiquidViscosity = lmu;
-                    HXSegment.CalculateTransgP(this.am, this.ak, this.PIn, ref xgP, ref vrho, ref vmu, ref specificVol);
+                    HXSegment.CalculateTransgP(this.mBriterioProps, this.mRefrigerant, this.PIn, ref xgP, ref vrho, ref vmu, ref specificVol);
                     vfInputs.VaporDensity = vrho;
                     vfInputs.VaporViscosity = vmu;
-                    vfInputs.SurfaceTension = this.am.SigmaTrho(this.TIn, vfInputs.LiquidDensity, this.ak);
-                    void_fraction = this.ao.GetVoidFraction(vfInputs);
+                    vfInputs.SurfaceTension = this.mBriterioProps.SigmaTrho(this.TIn, vfInputs.LiquidDensity, this.mRefrigerant);
+                    void_fraction = this.mCorrelations.GetVoidFraction(vfInputs);
                     // Holds liquid mass despite the name, and vrho holds vapor mass.
                     lrho = (1.0 - void_fraction) * vfInputs.LiquidDensity * this.mSegmentVolume;
                     vrho = void_fraction * vfInputs.VaporDensity * this.mSegmentVolume;
@@ -214,19 +214,19 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         vfInputs.Quality = 0.01;
                         this.RLCharge = segmentMass;
                     }
-                    vfInputs.LiquidDensity = this.am.rhofP(this.mPRef1, this.ak);
-                    vfInputs.VaporDensity = this.am.rhogP(this.mPRef1, this.ak);
-                    vfInputs.LiquidViscosity = this.am.mufP(this.mPRef1, this.ak);
-                    vfInputs.VaporViscosity = this.am.mugP(this.mPRef1, this.ak);
-                    vfInputs.SurfaceTension = this.am.SigmaTrho(this.mTRef1, vfInputs.LiquidDensity, this.ak);
-                    void_fraction = this.ao.GetVoidFraction(vfInputs);
+                    vfInputs.LiquidDensity = this.mBriterioProps.rhofP(this.mPRef1, this.mRefrigerant);
+                    vfInputs.VaporDensity = this.mBriterioProps.rhogP(this.mPRef1, this.mRefrigerant);
+                    vfInputs.LiquidViscosity = this.mBriterioProps.mufP(this.mPRef1, this.mRefrigerant);
+                    vfInputs.VaporViscosity = this.mBriterioProps.mugP(this.mPRef1, this.mRefrigerant);
+                    vfInputs.SurfaceTension = this.mBriterioProps.SigmaTrho(this.mTRef1, vfInputs.LiquidDensity, this.mRefrigerant);
+                    void_fraction = this.mCorrelations.GetVoidFraction(vfInputs);
                     lrho = (1.0 - void_fraction) * vfInputs.LiquidDensity * this.mLength2 * this.mCrossA;
                     vrho = void_fraction * vfInputs.VaporDensity * this.mLength2 * this.mCrossA;
                     this.Charge += lrho + vrho;
                     this.RTPCharge = lrho + vrho;
                     if (this.mLength3 > 0.0)
                     {
-                        double liquidrho = this.am.rhoPh(this.mPRef2, this.mhRef2, this.ak);
+                        double liquidrho = this.mBriterioProps.rhoPh(this.mPRef2, this.mhRef2, this.mRefrigerant);
                         double charge2 = liquidrho * this.mLength3 * this.mCrossA;
                         segmentMass += liquidrho * this.mLength3 * this.mCrossA;
                         // A vapor inlet ends as liquid, and a liquid inlet ends as vapor.
@@ -239,21 +239,21 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     // Two-phase inlet: mLength1 is two-phase and mLength2 is single-phase at the
                     // state where saturation was reached.
                     vfInputs.Quality = this.qIn;
-                    this.am.TransfP(this.PIn, ref xgP, ref lrho, ref lmu, ref specificVol, this.ak);
+                    this.mBriterioProps.TransfP(this.PIn, ref xgP, ref lrho, ref lmu, ref specificVol, this.mRefrigerant);
                     vfInputs.LiquidDensity = lrho;
                     vfInputs.LiquidViscosity = lmu;
-                    this.am.TransgP(this.PIn, ref xgP, ref vrho, ref vmu, ref specificVol, this.ak);
+                    this.mBriterioProps.TransgP(this.PIn, ref xgP, ref vrho, ref vmu, ref specificVol, this.mRefrigerant);
                     vfInputs.VaporDensity = vrho;
                     vfInputs.VaporViscosity = vmu;
-                    vfInputs.SurfaceTension = this.am.SigmaTrho(this.TIn, vfInputs.LiquidDensity, this.ak);
-                    void_fraction = this.ao.GetVoidFraction(vfInputs);
+                    vfInputs.SurfaceTension = this.mBriterioProps.SigmaTrho(this.TIn, vfInputs.LiquidDensity, this.mRefrigerant);
+                    void_fraction = this.mCorrelations.GetVoidFraction(vfInputs);
                     lrho = (1.0 - void_fraction) * vfInputs.LiquidDensity * this.mLength1 * this.mCrossA;
                     vrho = void_fraction * vfInputs.VaporDensity * this.mLength1 * this.mCrossA;
                     segmentMass = lrho + vrho;
                     this.RTPCharge = segmentMass;
 
 
-                    double outletrho = this.am.rhoPh(this.mPRef1, this.mhRef1, this.ak);
+                    double outletrho = this.mBriterioProps.rhoPh(this.mPRef1, this.mhRef1, this.mRefrigerant);
                     double charge2 = outletrho * this.mLength2 * this.mCrossA;
                     segmentMass += outletrho * this.mLength2 * this.mCrossA;
                     if (this.qOut >= 1.0) { this.RVCharge = charge2; }
@@ -316,7 +316,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             // Cylindrical-wall conductance 2*pi*k*L/ln(OD/ID). mTubeOD must exceed mTubeID or the
             // log is zero or negative.
             double C_seg = 2 * Math.PI * cond_seg * SegLengthRev / (Math.Log(mTubeOD / mTubeID));
-            double C_EF = ai * SegmentAo + ai * FinsegmentAo * FinEffectiveness;
+            double C_EF = mAHTC * SegmentAo + mAHTC * FinsegmentAo * FinEffectiveness;
             double[] C_Nay = new double[mNaybur.Count];
             double C_Nay_w;
             double Cut,Dist, Circle_Seg=0.0;
@@ -490,12 +490,12 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                 //Update HTC from the last Q guess
                 mRefHTCInputs.HeatFlux = Math.Abs(Qout1) / (Exc * mSegmentAi);
-                mU_ph = this.ao.GetRTPHTC(mRefHTCInputs);
+                mU_ph = this.mCorrelations.GetRTPHTC(mRefHTCInputs);
 
 
                 double C_FF = mU_ph *SegmentAi ;
                 double C_seg = 2 * Math.PI * cond_seg * SegLengthRev / (Math.Log(mTubeOD / mTubeID));
-                double C_EF = ai * SegmentAo + ai * FinsegmentAo * FinEffectiveness;
+                double C_EF = mAHTC * SegmentAo + mAHTC * FinsegmentAo * FinEffectiveness;
 
                 for (int h1 = 0; h1 < mNaybur.Count; h1++)
                 {
@@ -573,7 +573,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
         {
             double[] HAir = new double[15];
             double HairAS, hairm2, Qsw2, hs2, houtside2, resid2;
-            double tempW = HXFluidPropertiesHelper.GetSecondaryFluid_hPTRH(am, an, al, PAirIn, Twguess, 100.0);
+            double tempW = HXFluidPropertiesHelper.GetSecondaryFluid_hPTRH(mBriterioProps, mAirProperties, mAirRef, PAirIn, Twguess, 100.0);
 
             HairAS = tempW;
             // Implicit mean form of the air enthalpy drop. Example: C1 = 0.2 gives hairm =
@@ -581,17 +581,17 @@ namespace MELTEREN.IXSATOR.HXSolvers
             hairm2 = ((1.0 - 0.5 * C1_2) * hairin2 + C1_2 * HairAS) / (1.0 + 0.5 * C1_2);
             Qsw2 = MFR_air2 * (hairin2 - hairm2);
             hs2 = Qsw2 / rMassFlowRate2 + hin2;
-            if (this.ak == Refrigerant.CO2)
+            if (this.mRefrigerant == Refrigerant.CO2)
             {
                 houtside2 = HAir[MELTEREN.Fluids.CEEEAWMIX.BulkT];
             }
-            else if (BRITERIOProps.IsGlycol(this.ak))
+            else if (BRITERIOProps.IsGlycol(this.mRefrigerant))
             {
                 houtside2 = Tin2 + Qsw2 / (rMassFlowRate2 * mCpRef);
             }
             else
             {
-                houtside2 = am.TPh(POut, hs2, ak);
+                houtside2 = mBriterioProps.TPh(POut, hs2, mRefrigerant);
             }
             // houtside2 holds a temperature, not an enthalpy, so hoseg2 is the mean fluid
             // temperature of the segment.
@@ -622,14 +622,14 @@ namespace MELTEREN.IXSATOR.HXSolvers
             double[] goldoutputNTUGEN = new double[6];
             double liquturb_i = 0;
 
-            if (BRITERIOProps.IsGlycol(this.ak) || BRITERIOProps.IsUserRefrigerant(this.ak)) { return; }
+            if (BRITERIOProps.IsGlycol(this.mRefrigerant) || BRITERIOProps.IsUserRefrigerant(this.mRefrigerant)) { return; }
 
             double fhAirOut = 0, TAO1 = 0, tcpmin1 = 0, TAO2 = 0;
             double lhrho_i = 0, lhmu_i = 0, lhtc_i = 0, cp = 0;
 
-            if (this.ak != Refrigerant.CO2 && this.PIn < this.mPCrit)
+            if (this.mRefrigerant != Refrigerant.CO2 && this.PIn < this.mPCrit)
             {
-                this.qOut = am.xPh(POut, hOut, ak);
+                this.qOut = mBriterioProps.xPh(POut, hOut, mRefrigerant);
 
                 // Vapor entering and reaching quality below 0.99, or liquid entering and reaching
                 // quality above 0.01.
@@ -670,9 +670,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     this.mPRef1 = goldoutputNTUGEN[1];
 
                     TRef1 = mTRef1 - 9.99;
-                    this.mRefHTCInputs.LiquidSpecificHeat = this.am.CpPT(this.mPRef1, TRef1, this.ak);
+                    this.mRefHTCInputs.LiquidSpecificHeat = this.mBriterioProps.CpPT(this.mPRef1, TRef1, this.mRefrigerant);
                     this.mRefHTCInputs.SpecificHeat = mRefHTCInputs.LiquidSpecificHeat;
-                    this.am.TransfP(this.mPRef1, ref liquturb_i, ref lhrho_i, ref lhmu_i, ref lhtc_i, this.ak);
+                    this.mBriterioProps.TransfP(this.mPRef1, ref liquturb_i, ref lhrho_i, ref lhmu_i, ref lhtc_i, this.mRefrigerant);
                     this.mRefHTCInputs.LiquidConductivity = lhtc_i;
                     this.mRefHTCInputs.LiquidDensity = lhrho_i;
                     this.mRefHTCInputs.LiquidViscosity = lhmu_i;
@@ -699,11 +699,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     if (qIn >= 1 && qOut <= 0.99) { mRefHTCInputs.Quality = 0.99; }
                     else if (qIn <= 0 && qOut >= 0.001) { mRefHTCInputs.Quality = 0.05; }
                     else { mRefHTCInputs.Quality = 0.5; }
-                    this.am.TransgP(this.mPRef1, ref liquturb_i, ref lhrho_i, ref lhmu_i, ref lhtc_i, this.ak);
+                    this.mBriterioProps.TransgP(this.mPRef1, ref liquturb_i, ref lhrho_i, ref lhmu_i, ref lhtc_i, this.mRefrigerant);
                     this.mRefHTCInputs.VaporDensity = lhrho_i;
                     this.mRefHTCInputs.VaporViscosity = lhmu_i;
-                    this.mRefHTCInputs.SurfaceTension = this.am.SigmaTrho(this.mTRef1, mRefHTCInputs.LiquidDensity, this.ak);
-                    this.mRefHTCInputs.LatentHeat = this.am.hPx(this.mPRef1, 1.0, this.ak) - this.am.hPx(this.mPRef1, 0.0, this.ak);
+                    this.mRefHTCInputs.SurfaceTension = this.mBriterioProps.SigmaTrho(this.mTRef1, mRefHTCInputs.LiquidDensity, this.mRefrigerant);
+                    this.mRefHTCInputs.LatentHeat = this.mBriterioProps.hPx(this.mPRef1, 1.0, this.mRefrigerant) - this.mBriterioProps.hPx(this.mPRef1, 0.0, this.mRefrigerant);
 
 
                     // The two-phase piece covers whatever length the first piece left.
@@ -713,7 +713,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     QTot2 = outputNTUGEN[0];
                     TWall2 = TWall; TAO1 = outputNTUGEN[1]; this.hOut = outputNTUGEN[3];
                     this.mRefHTCInputs.SegmentLength = Length - mLength1;
-                    tcp1_rho = this.ao.GetRTPDP(mRefHTCInputs);
+                    tcp1_rho = this.mCorrelations.GetRTPDP(mRefHTCInputs);
 
                     // A NaN here would spread into every later pressure, so it stops the run.
                     if (double.IsNaN(tcp1_rho))
@@ -738,8 +738,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     TAirOut = fhAirOut * mLength1 / Length + TAO1 * mLength2 / Length;
                     HeatLoad = QTot1 + QTot2;
 
-                    h1 = am.hPx(POut, 0.0, ak);
-                    h2link = am.hPx(POut, 1.0, ak);
+                    h1 = mBriterioProps.hPx(POut, 0.0, mRefrigerant);
+                    h2link = mBriterioProps.hPx(POut, 1.0, mRefrigerant);
                     // 1 means the outlet fell below saturated liquid (subcooled), 2 means it rose
                     // above saturated vapor (superheated). Either one needs a third piece.
                     if (this.hOut < h1) { twotoOne = 1; }
@@ -760,7 +760,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         TAO1 = outputNTUGEN[1];
                         mhRef2 = outputNTUGEN[3];
                         this.mPRef2 = goldoutputNTUGEN[1];
-                        this.mTRef2 = am.TPh(this.mPRef2, this.mhRef2, this.ak);
+                        this.mTRef2 = mBriterioProps.TPh(this.mPRef2, this.mhRef2, this.mRefrigerant);
                         this.mLength3 = Length - mLength1 - mLength2;
 
                         inputNTU[0] = mLength3/Length;
@@ -770,24 +770,24 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         {
                             // Properties are taken 2 K into the single-phase side of mTRef1 or
                             // mTRef2 so the call does not sit on the saturation line.
-                            am.TransPT(mPRef1, mTRef1 - 2.0, ref lhrho_i, ref lhmu_i, ref lhtc_i, ref cp, ak);
+                            mBriterioProps.TransPT(mPRef1, mTRef1 - 2.0, ref lhrho_i, ref lhmu_i, ref lhtc_i, ref cp, mRefrigerant);
                             mRefHTCInputs.ThermalConductivity = lhtc_i;
                             mRefHTCInputs.Viscosity = lhmu_i;
                             mRefHTCInputs.Density = lhrho_i;
                             this.mCpRef = cp;
                             mRefHTCInputs.SpecificHeat = mCpRef;
-                            this.mU_ph = ao.GetRLHTC(mRefHTCInputs);
+                            this.mU_ph = mCorrelations.GetRLHTC(mRefHTCInputs);
                         }
                         else
                         {
-                            am.TransPT(mPRef2, mTRef2 + 2.0, ref lhrho_i, ref lhmu_i, ref lhtc_i, ref cp, ak);
+                            mBriterioProps.TransPT(mPRef2, mTRef2 + 2.0, ref lhrho_i, ref lhmu_i, ref lhtc_i, ref cp, mRefrigerant);
                             mRefHTCInputs.ThermalConductivity = lhtc_i;
                             mRefHTCInputs.Viscosity = lhmu_i;
                             mRefHTCInputs.Density = lhrho_i;
                             this.mCpRef = cp;
                             mRefHTCInputs.SpecificHeat = mCpRef;
 
-                            this.mU_ph = ao.GetRVHTC(mRefHTCInputs);
+                            this.mU_ph = mCorrelations.GetRVHTC(mRefHTCInputs);
                         }
 
                         HOut_1ph(inputNTU, outputNTUGEN);
@@ -804,11 +804,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         mRefHTCInputs.SegmentLength = mLength3;
                         if (twotoOne == 1)
                         {
-                            tcp2 = ao.GetRLDP(mRefHTCInputs);
+                            tcp2 = mCorrelations.GetRLDP(mRefHTCInputs);
                         }
                         else
                         { 
-                            tcp2 = ao.GetRVDP(mRefHTCInputs);                                
+                            tcp2 = mCorrelations.GetRVDP(mRefHTCInputs);                                
                         }
                         POut = mPRef2 - tcp2;                        
                         if (POut <= 0)
@@ -846,13 +846,13 @@ namespace MELTEREN.IXSATOR.HXSolvers
             switch (phase)
             {
                 case 1:
-                    lhdp = this.ao.GetRLDP(inputs);
+                    lhdp = this.mCorrelations.GetRLDP(inputs);
                     break;
                 case 2:
-                    lhdp = this.ao.GetRTPDP(inputs);
+                    lhdp = this.mCorrelations.GetRTPDP(inputs);
                     break;
                 case 3:
-                    lhdp = this.ao.GetRVDP(inputs);
+                    lhdp = this.mCorrelations.GetRVDP(inputs);
                     break;
             }
             return lhdp;
@@ -906,9 +906,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
             leftoverdp = inGold[1] - phdp;
             if (inGold[2] == 1)
-            { phrho = am.hfP(leftoverdp, ak);}
+            { phrho = mBriterioProps.hfP(leftoverdp, mRefrigerant);}
             else if (inGold[2] == 2)
-            { phrho = am.hgP(leftoverdp, ak); }
+            { phrho = mBriterioProps.hgP(leftoverdp, mRefrigerant); }
 
             Err1 = Math.Abs(outNTU[3] - phrho);
 
@@ -926,9 +926,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
             phdp = GetPressureDrop(INTphase, refhtcInput);
             leftoverdp = inGold[1] - phdp;
             if (inGold[2] == 1)
-            { phrho = am.hfP(leftoverdp, ak); }
+            { phrho = mBriterioProps.hfP(leftoverdp, mRefrigerant); }
             else if (inGold[2] == 2)
-            { phrho = am.hgP(leftoverdp, ak); }
+            { phrho = mBriterioProps.hgP(leftoverdp, mRefrigerant); }
             Err2 = Math.Abs(outNTU[3] - phrho);
 
             counter = 0;
@@ -957,9 +957,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     leftoverdp = inGold[1] - phdp;
                     if (inGold[2] == 1)
                     { 
-                        phrho = am.hfP(leftoverdp, ak); }
+                        phrho = mBriterioProps.hfP(leftoverdp, mRefrigerant); }
                     else if (inGold[2] == 2)
-                    { phrho = am.hgP(leftoverdp, ak); }
+                    { phrho = mBriterioProps.hgP(leftoverdp, mRefrigerant); }
                     Err2 = Math.Abs(outNTU[3] - phrho);
                 }
                 else
@@ -983,10 +983,10 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     leftoverdp = inGold[1] - phdp;
                     if (inGold[2] == 1)
                     { 
-                        phrho = am.hfP(leftoverdp, ak); }
+                        phrho = mBriterioProps.hfP(leftoverdp, mRefrigerant); }
                     else if (inGold[2] == 2)
                     { 
-                        phrho = am.hgP(leftoverdp, ak); }
+                        phrho = mBriterioProps.hgP(leftoverdp, mRefrigerant); }
                     Err1 = Math.Abs(outNTU[3] -phrho);
                 }
 
@@ -1022,13 +1022,13 @@ namespace MELTEREN.IXSATOR.HXSolvers
              
             double TAO1 = 0.0, TAO2 = 0.0;
             double cp = 0.0, rho_l = 0.0, mu_l = 0.0, tcp1_visco_vapor = 0.0;
-            if (BRITERIOProps.IsGlycol(this.ak) || BRITERIOProps.IsUserRefrigerant(this.ak)) { return; }
+            if (BRITERIOProps.IsGlycol(this.mRefrigerant) || BRITERIOProps.IsUserRefrigerant(this.mRefrigerant)) { return; }
 
-            if (this.ak != Refrigerant.CO2 && this.PIn < this.mPCrit)
+            if (this.mRefrigerant != Refrigerant.CO2 && this.PIn < this.mPCrit)
             {   
                 //enthalpy check at the outlet
-                h1 = am.hfP(POut, ak);
-                h2 = am.hgP(POut, ak);
+                h1 = mBriterioProps.hfP(POut, mRefrigerant);
+                h2 = mBriterioProps.hgP(POut, mRefrigerant);
                 if (hOut < h1) { twotoOne = 1; }
                 else if (hOut > h2) { twotoOne = 2; }
 
@@ -1049,31 +1049,31 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     TAO1 = outputNTUGEN[1];
                     mhRef1 = outputNTUGEN[3];
                     this.mPRef1 = goldoutputNTUGEN[1];
-                    this.mTRef1 = am.TPh(this.mPRef1, this.mhRef1, this.ak);
+                    this.mTRef1 = mBriterioProps.TPh(this.mPRef1, this.mhRef1, this.mRefrigerant);
                     inputNTU[0] = (Length - mLength1) / Length;
                     inputNTU[1] = TAirIn; inputNTU[2] = mTRef1; inputNTU[3] = mhRef1;
 
                     if (twotoOne == 1)
                     {
                         // Properties are taken 1.99 K into the single-phase side of mTRef1.
-                        am.TransPT(this.mPRef1, this.mTRef1 - 1.99, ref rho_l, ref mu_l, ref tcp1_visco_vapor, ref cp, ak);
+                        mBriterioProps.TransPT(this.mPRef1, this.mTRef1 - 1.99, ref rho_l, ref mu_l, ref tcp1_visco_vapor, ref cp, mRefrigerant);
                         mRefHTCInputs.ThermalConductivity = tcp1_visco_vapor;
                         mRefHTCInputs.Viscosity = mu_l;
                         mRefHTCInputs.Density = rho_l;
                         mCpRef = cp;
                         mRefHTCInputs.SpecificHeat = mCpRef;
                          
-                        this.mU_ph = ao.GetRLHTC(mRefHTCInputs);
+                        this.mU_ph = mCorrelations.GetRLHTC(mRefHTCInputs);
                     }
                     else
                     {
-                        am.TransPT(this.mPRef1, this.mTRef1 + 1.99, ref rho_l, ref mu_l, ref tcp1_visco_vapor, ref cp, ak);
+                        mBriterioProps.TransPT(this.mPRef1, this.mTRef1 + 1.99, ref rho_l, ref mu_l, ref tcp1_visco_vapor, ref cp, mRefrigerant);
                         mRefHTCInputs.ThermalConductivity = tcp1_visco_vapor;
                         mRefHTCInputs.Viscosity = mu_l;
                         mRefHTCInputs.Density = rho_l;
                         mCpRef = cp;
                         mRefHTCInputs.SpecificHeat = mCpRef;
-                        this.mU_ph = ao.GetRVHTC(mRefHTCInputs);
+                        this.mU_ph = mCorrelations.GetRVHTC(mRefHTCInputs);
                     }
 
                     HOut_1ph(inputNTU, outputNTUGEN);
@@ -1088,11 +1088,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     mRefHTCInputs.SegmentLength = mLength2;
                     if (twotoOne == 1)
                     {
-                        tcp1 = ao.GetRLDP(mRefHTCInputs);
+                        tcp1 = mCorrelations.GetRLDP(mRefHTCInputs);
                     }
                     else
                     {
-                        tcp1 = ao.GetRVDP(mRefHTCInputs);
+                        tcp1 = mCorrelations.GetRVDP(mRefHTCInputs);
                     }
                     POut = mPRef1 - tcp1;
 
@@ -1128,7 +1128,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             double[] HAir = new double[15];
             double PHCal = 0.0;
 
-            if (this.ak == Refrigerant.CO2)
+            if (this.mRefrigerant == Refrigerant.CO2)
             {
                 qqIn = HAir[MELTEREN.Fluids.CEEEAWMIX.BulkQ];
                 rho_cal = HAir[MELTEREN.Fluids.CEEEAWMIX.BulkRHO];
@@ -1143,8 +1143,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
             {
                 double aux1 = 0.0, aux2 = 0.0, aux3 = 0.0;
                 // Density and viscosity are taken at the inlet pressure and the given enthalpy.
-                am.PhFlash(rPin, rh, ref PHCal, ref rho_cal, ref qqIn, ref aux1, ref aux2, ref aux3, this.ak);
-                mu_cal = am.muTrho(PHCal, rho_cal, this.ak);
+                mBriterioProps.PhFlash(rPin, rh, ref PHCal, ref rho_cal, ref qqIn, ref aux1, ref aux2, ref aux3, this.mRefrigerant);
+                mu_cal = mBriterioProps.muTrho(PHCal, rho_cal, this.mRefrigerant);
             }
 
             tubeImf = Math.Pow(DP / (0.1575 * rNseg * Length * Math.Pow(rho_cal, 0.75) * Math.Pow(mu_cal, 0.25) *
@@ -1163,7 +1163,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
         protected void PopulateSegmentProperties(RefrigerantHTCDPInputs htcInputs)
         {
-            htcInputs.Refrigerant = (int)this.ak;
+            htcInputs.Refrigerant = (int)this.mRefrigerant;
             htcInputs.TubeID = this.mTubeID;
             htcInputs.TubeOD = this.mTubeOD;
             htcInputs.HXType = 0;
@@ -1179,15 +1179,15 @@ namespace MELTEREN.IXSATOR.HXSolvers
             double sph = 0, visco = 0, tcp1 = 0;
             double TRefNext = 0, qqOut = 0, rrDensityOut = 0;
             #region Refrigerant Side Properties Updating
-            if (this.ak != Refrigerant.CO2)
+            if (this.mRefrigerant != Refrigerant.CO2)
             {
-                if (BRITERIOProps.IsGlycol(this.ak) || BRITERIOProps.IsUserRefrigerant(this.ak))
+                if (BRITERIOProps.IsGlycol(this.mRefrigerant) || BRITERIOProps.IsUserRefrigerant(this.mRefrigerant))
                 {
                     qOut = -1.0;
                 }
                 else
                 {
-                    am.PhFlash(POut, hOut, ref TRefNext, ref rrDensityOut, ref qqOut, ref sph, ref visco, ref tcp1, this.ak);
+                    mBriterioProps.PhFlash(POut, hOut, ref TRefNext, ref rrDensityOut, ref qqOut, ref sph, ref visco, ref tcp1, this.mRefrigerant);
                     this.qOut = qqOut;
                     TOut = TRefNext;
                     this.DensityOut = rrDensityOut;
@@ -1201,9 +1201,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
             // HeatLoad positive means the air loses enthalpy.
             hAirOut = hAirIn - HeatLoad / MassflowRateAir;
 
-            if (this.al == Refrigerant.Dry_Air)
+            if (this.mAirRef == Refrigerant.HumidAir)
             {
-                RHAirOut = this.an.RH_TPW(TAirOut, PAirIn, HRAirOut, UnitSystem.SI);
+                RHAirOut = this.mAirProperties.RH_TPW(TAirOut, PAirIn, HRAirOut, UnitSystem.SI);
             }
             else { RHAirOut = 0.0; }
             LatentHeatLoad = 0.0;
@@ -1224,7 +1224,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             mSegmentAo = FinRatio * mSegmentAp;
             // Condensation is modelled only for humid air and only when the wall is more than 1 K
             // below the dew point.
-            if (Tw2 < (this.mTAirDew - 1.0) && this.al == Refrigerant.Dry_Air)
+            if (Tw2 < (this.mTAirDew - 1.0) && this.mAirRef == Refrigerant.HumidAir)
             {
                 try
                 {
@@ -1281,24 +1281,24 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 Cond_Air[0] = Tw2;
                 // Air at the wall is taken as saturated (100 % RH).
                 Cond_Air[2] = 100.0;
-                double HRAS1 = an.W_TPRH(Cond_Air[0], PAirIn, Cond_Air[2], UnitSystem.SI);
-                double h1 = an.h_TW(Cond_Air[0], HRAS1, UnitSystem.SI);
+                double HRAS1 = mAirProperties.W_TPRH(Cond_Air[0], PAirIn, Cond_Air[2], UnitSystem.SI);
+                double h1 = mAirProperties.h_TW(Cond_Air[0], HRAS1, UnitSystem.SI);
                 double hs1 = h1;
                 double HRAS2 = HRAS1;
                 hAirOut = ((1.0 - 0.5 * C1) * hAirIn + C1 * hs1) / (1.0 + 0.5 * C1);
                 this.HeatLoad = MassflowRateAir * (this.hAirIn - hAirOut);
                 // The fluid outlet is recomputed from the wet-coil load.
                 this.hOut = this.HeatLoad / this.MassflowRate + this.hIn;
-                if (this.ak != Refrigerant.CO2)
+                if (this.mRefrigerant != Refrigerant.CO2)
                 {
-                    if (BRITERIOProps.IsGlycol(ak) || BRITERIOProps.IsUserRefrigerant(ak))
+                    if (BRITERIOProps.IsGlycol(mRefrigerant) || BRITERIOProps.IsUserRefrigerant(mRefrigerant))
                     {
                         TOut = TIn + HeatLoad / (MassflowRate * mCpRef);
                         qOut = -1.0;
                     }
                     else
                     {
-                        am.PhFlash(POut, hOut, ref TRefNext, ref rrDensityOut, ref qqOut, ref sph, ref visco, ref tcp1, ak);
+                        mBriterioProps.PhFlash(POut, hOut, ref TRefNext, ref rrDensityOut, ref qqOut, ref sph, ref visco, ref tcp1, mRefrigerant);
                         TOut = TRefNext;
                         this.qOut = qqOut;
                     }
@@ -1311,8 +1311,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 double hfg_w=0.0;
                 // Below the triple-point temperature the latent heat for ice forming is used
                 // instead of the liquid-vapor value.
-                if (Tw2 < 273.16) { hfg_w = am.hfgWaterSubZero(Tw2); }
-                else { hfg_w =am.hTx(Tw2, 1.0, Refrigerant.H2O) - this.am.hTx(Tw2, 0.0, Refrigerant.H2O); }
+                if (Tw2 < 273.16) { hfg_w = mBriterioProps.hfgWaterSubZero(Tw2); }
+                else { hfg_w =mBriterioProps.hTx(Tw2, 1.0, Refrigerant.H2O) - this.mBriterioProps.hTx(Tw2, 0.0, Refrigerant.H2O); }
                 this.LatentHeatLoad = this.Condensate * hfg_w;
                 this.SensibleHeatLoad = this.HeatLoad - this.LatentHeatLoad;
                 double cpair = 1000.0;

@@ -5,7 +5,6 @@ namespace MELTEREN.IXSATOR.HXSolvers
     using System.Collections.Generic;
 	using System.Diagnostics;
     using System.Resources;
-	using MELTEREN.BRITERIO.BRITERIOProps;
 	using MELTEREN.Fluids;
 	using MELTEREN.IXSATOR.Correlations;
 	using MELTEREN.IXSATOR.HXSolvers;
@@ -44,30 +43,30 @@ namespace MELTEREN.IXSATOR.HXSolvers
         /// </summary>
         protected override void CreateHX()
 		{
-			int nTubes = av.TubeFinGeometryData.NRows*av.TubeFinGeometryData.NColumns;
-			if(au == null || Tubes.Count != nTubes)
+			int nTubes = mHXData.TubeFinGeometryData.NRows*mHXData.TubeFinGeometryData.NColumns;
+			if(mTubes == null || Tubes.Count != nTubes)
 			{
-				au = new TubeList(aw);
+				mTubes = new TubeList(mTotalTubes);
 			}
 			HXTubeSegmentInputData segmentInput = new HXTubeSegmentInputData();
-			segmentInput.AirProperties = ba;
-			segmentInput.RefrigerantProperties = az;
-			segmentInput.Correlations = bb;
-			segmentInput.FinContactResistance = ax.ContactResistance;
-			segmentInput.FoulingResistance = av.MaterialData.FoulingResistance;
+			segmentInput.AirProperties = mDryAirProps;
+			segmentInput.RefrigerantProperties = mBriterioProps;
+			segmentInput.Correlations = mCorrelations;
+			segmentInput.FinContactResistance = mFinData.ContactResistance;
+			segmentInput.FoulingResistance = mHXData.MaterialData.FoulingResistance;
 			segmentInput.TubeID = mTFGeometryData.TubeID;
 			segmentInput.TubeOD = mTFGeometryData.TubeOD;
-			segmentInput.TubeThermalConductivity = av.MaterialData.TubeThermalConductivity;
+			segmentInput.TubeThermalConductivity = mHXData.MaterialData.TubeThermalConductivity;
 			segmentInput.TubeLength = mTFGeometryData.TubeLength;
-			segmentInput.PropertyLibraryName = (MELTEREN.Fluids.LibraryName) av.ApplicationData.PropertyLibraryType;
-			segmentInput.FinThermalConductivity = av.MaterialData.FinThermalConductivity;
-			segmentInput.Refrigerant = du;
-			segmentInput.SecondaryFluid = dv;
-			segmentInput.rhoCrit = az.rhoc(du);
-			segmentInput.PCrit = az.Pc(du);
-			segmentInput.TCrit = az.Tc(du);
+			segmentInput.PropertyLibraryName = (MELTEREN.Fluids.LibraryName) mHXData.ApplicationData.PropertyLibraryType;
+			segmentInput.FinThermalConductivity = mHXData.MaterialData.FinThermalConductivity;
+			segmentInput.Refrigerant = mTubeFluid;
+			segmentInput.SecondaryFluid = mShellFluid;
+			segmentInput.rhoCrit = mBriterioProps.rhoc(mTubeFluid);
+			segmentInput.PCrit = mBriterioProps.Pc(mTubeFluid);
+			segmentInput.TCrit = mBriterioProps.Tc(mTubeFluid);
 			HXGTFTube tubeInstance = null;
-			for (int i=1; i <= aw; i++)
+			for (int i=1; i <= mTotalTubes; i++)
 			{
 				IHXTFSegmentInputData tfSegmentInput;
 				// Each tube gets its own clone so per-tube changes do not leak to other tubes.
@@ -75,15 +74,15 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 tubeInstance = new HXGTFTube();
 				Tubes[i] = tubeInstance;
 				Tubes[i].Index = i;
-				Tubes[i].Initialize(av.TubeFinGeometryData.NSegments, this.SegmentType);
+				Tubes[i].Initialize(mHXData.TubeFinGeometryData.NSegments, this.SegmentType);
 				tubeInstance.SetTFTubeInputs(tfSegmentInput);
 				tubeInstance.TraceDetails = TraceDetails;
-				tubeInstance.TubeType = av.TubeConnections.GetTubeType(i);
+				tubeInstance.TubeType = mHXData.TubeConnections.GetTubeType(i);
 				// Return-bend tubes start negative and inactive; TrackTubeDirection and
 				// ValidateJTA treat them as already resolved.
-				if(tubeInstance.TubeType == HXTubeEndHeaderType.ReturnBend)
+				if(tubeInstance.TubeType == HXTubeEndHeaderType.PluggedUnused)
 				{
-					tubeInstance.Direction = HXTubeDirection.Negative;
+					tubeInstance.Direction = HXTubeDirection.InScreen;
 					tubeInstance.IsActive = false;
 				}
 			}
@@ -91,44 +90,44 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
 		/// <summary>
 		/// Order matters: geometry must be assigned before the air-side arrays are sized from it,
-		/// and library paths before correlations and streams use the property library. ed is false
+		/// and library paths before correlations and streams use the property library. mInputsAssigned is false
 		/// until every step succeeds, so an exception leaves the coil marked not ready.
 		/// </summary>
 		public override void SetCoilInputs(IHXData inputs)
 		{
-            ed = false;
-			av = (HXData)inputs;
-			AssignGeometryData(av);
+            mInputsAssigned = false;
+			mHXData = (HXData)inputs;
+			AssignGeometryData(mHXData);
 			//The user passed strings for the library directories. We need to cache them
 			//and attempt to configure BRITERIOProps with them. Don't do this in 
 			//AssignLibrary because it needs to be done only once.
-			if(AssignLibraryPaths(av) == false)
-				throw new System.ApplicationException("Failed to initialize BRITERIOProps with paths : " + av.LibraryPaths.PropertyLibraryPath + "\n Data Path = " + av.LibraryPaths.PropertyLibraryDataPath);			
+			if(AssignLibraryPaths(mHXData) == false)
+				throw new System.ApplicationException("Failed to initialize BRITERIOProps with paths : " + mHXData.LibraryPaths.PropertyLibraryPath + "\n Data Path = " + mHXData.LibraryPaths.PropertyLibraryDataPath);			
 						
-			AssignFinData(av);
-			AssignAirSideData(av);
+			AssignFinData(mHXData);
+			AssignAirSideData(mHXData);
 			//This function checks for NaN buried deep within it. Needs to be checked for here.
-			if(AssignHTCDPVFData(av) == false)
+			if(AssignHTCDPVFData(mHXData) == false)
 			{
 				throw new System.ApplicationException("Error initializing correlations." + System.Environment.NewLine + ErrorMessage);
 			}
-			AssignMaterialData(av);
-			AssignStreams(av);
-            ed = true;
+			AssignMaterialData(mHXData);
+			AssignStreams(mHXData);
+            mInputsAssigned = true;
 		}
 
 		protected override void AssignGeometryData(HXData hxData)
 		{
 			mTFGeometryData = (HXTubeFinGeometryData) hxData.TubeFinGeometryData.Clone();
-			aw = hxData.TotalTubes;
-			bh = mTFGeometryData.TubeVerticalSpacing;
-			bi = mTFGeometryData.TubeHorizontalSpacing;
-			bg = hxData.JTA;
+			mTotalTubes = hxData.TotalTubes;
+			mTubeVerticalSpacing = mTFGeometryData.TubeVerticalSpacing;
+			mTubeHorizontalSpacing = mTFGeometryData.TubeHorizontalSpacing;
+			mJTA = hxData.JTA;
 		}
 
 		protected override void AssignAirSideData(HXData hxData)
 		{
-			bc = hxData.AirSideData;				//hold on to this for later
+			mAirSideData = hxData.AirSideData;				//hold on to this for later
 			int nTubes = mTFGeometryData.NRows*mTFGeometryData.NColumns;
 			// Arrays are sized one larger in each dimension so rows and segments can be indexed
 			// from 1.
@@ -153,8 +152,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
  
 			//analyze user supplied bend pressure drop multipliers. If they are all zero,
 			//then the return bend pressure drop will not be calculated. 
-			if(av.BendDPData.RLFactor == 0.0 && av.BendDPData.RTPFactor == 0.0 && 
-				av.BendDPData.RVFactor == 0.0)
+			if(mHXData.BendDPData.RLFactor == 0.0 && mHXData.BendDPData.RTPFactor == 0.0 && 
+				mHXData.BendDPData.RVFactor == 0.0)
 			{
 				calculateDP = false;
 			}
@@ -170,79 +169,79 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			{
 				for(int j = 1; j <= NTubes; j++)
 				{
-					if(bg[i,j] == -1)			//the junction ends here
+					if(mJTA[i,j] == -1)			//the junction ends here
 					{
 						row = Tubes[j].Row;			//current tube row position
 						col = Tubes[j].Col;			//current tube column position
 						//compute x-coordinate of current tube
-						D1 = (col - 1)*bi;
+						D1 = (col - 1)*mTubeHorizontalSpacing;
 						switch(mTFGeometryData.Configuration)
 						{
 							case (int)TubeConfiguration.Inline :
 								//compute y-coordinate of current tube
-								D2 = (NRows - row)*bh;
+								D2 = (NRows - row)*mTubeVerticalSpacing;
 								break;
-							case (int)TubeConfiguration.Staggered:
-							case (int)TubeConfiguration.ParallelogramStaggered:
+							case (int)TubeConfiguration.StaggeredConvergent:
+							case (int)TubeConfiguration.StaggeredConvergentAlternatingRows:
 								//need to take into account the vertical stagger 
 								//alternating between columns
 								if(Tubes[j].Col % 2 == 0)
 								{
-									D2 = (NRows - row - 0.5)*bh;
+									D2 = (NRows - row - 0.5)*mTubeVerticalSpacing;
 								}
 								else
 								{
-									D2 = (NRows - row)*bh;
+									D2 = (NRows - row)*mTubeVerticalSpacing;
 								}
 								break;
-							case (int)TubeConfiguration.AlternatingStaggered :
+							case (int)TubeConfiguration.StaggeredDivergent :
 								//need to take into account the vertical stagger 
 								//alternating between columns
 								if(Tubes[j].Col % 2 == 0)
 								{
-									D2 = (NRows - row + 0.5)*bh;
+									D2 = (NRows - row + 0.5)*mTubeVerticalSpacing;
 								}
 								else
 								{
-									D2 = (NRows - row)*bh;
+									D2 = (NRows - row)*mTubeVerticalSpacing;
 								}
 								break;
 						}
 					}
 					//do the same for the other tube
-					if(bg[i,j] == 1)
+					if(mJTA[i,j] == 1)
 					{
 						row2 = Tubes[j].Row;
 						col2 = Tubes[j].Col;
-						d = (col2 - 1)*bi;
+						d = (col2 - 1)*mTubeHorizontalSpacing;
 						switch(mTFGeometryData.Configuration)
 						{
 							case (int)TubeConfiguration.Inline:
-								D3 = (NRows - row2)*bh;
+								D3 = (NRows - row2)*mTubeVerticalSpacing;
 								break;
-							case (int)TubeConfiguration.Staggered:
-							case (int)TubeConfiguration.ParallelogramStaggered:
+							case (int)TubeConfiguration.StaggeredConvergent:
+							case (int)TubeConfiguration.StaggeredConvergentAlternatingRows:
 								//need to take into account the vertical stagger 
 								//alternating between columns
 								if(Tubes[j].Col % 2 == 0)
 								{
-									D3 = (NRows - row2 - 0.5)*bh;
+									D3 = (NRows - row2 - 0.5)*mTubeVerticalSpacing;
 								}
 								else
 								{
-									D3 = (NRows - row2)*bh;
+									D3 = (NRows - row2)*mTubeVerticalSpacing;
 								}
 								break;
-							case (int)TubeConfiguration.AlternatingStaggered :
+							case (int)TubeConfiguration.StaggeredDivergent :
 								//need to take into account the vertical stagger 
 								//alternating between columns
 								if(Tubes[j].Col % 2 == 0)
 								{
-									D3 = (NRows - row2 + 0.5)*bh;
+									D3 = (NRows - row2 + 0.5)*mTubeVerticalSpacing;
 								}
 								else
 								{
-									D3 = (NRows - row2)*bh;
+									D3 = (NRows - row2)*mTubeVerticalSpacing;
 								}
 								break;
 						}
@@ -251,7 +250,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 				//compute bend radius
 				for(int j = 1; j <= NTubes; j++)
 				{
-					if(bg[i,j] == -1)			
+					if(mJTA[i,j] == -1)			
 					{
 						//radius of bend
 						Tubes[j].BendRadius = 0.5 * Math.Sqrt(Math.Pow(D1 - d,2) + Math.Pow(D2 - D3,2));
@@ -262,7 +261,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			// junction pass.
 			for(int j = 0; j < NOutletStreams; j++)
 			{
-				Tubes[bf[j].TubeNumber].BendRadius = 0;
+				Tubes[mOutletStreams[j].TubeNumber].BendRadius = 0;
 			}
 		}
 		
@@ -282,9 +281,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
             // Properties are taken once at the first row and segment boundary state and reused for
             // the whole coil.
             double Tdb = mTAir[1, 1];
-            double pressure = bc.Pressure;
+            double pressure = mAirSideData.Pressure;
             double RH = mRHAir[1, 1];
-            GetSecondaryFluid_TransTPRH(dv, Tdb, pressure, RH, ref density, ref Cp, ref conduct, ref visc);
+            GetSecondaryFluid_TransTPRH(mShellFluid, Tdb, pressure, RH, ref density, ref Cp, ref conduct, ref visc);
             //Air properties are passed to the correlations to avoid multiple low level BRITERIOProps calls
             airInputs.AirConductivity = conduct;
             airInputs.AirDensity = density;
@@ -294,38 +293,38 @@ namespace MELTEREN.IXSATOR.HXSolvers
             airInputs.Rows = mTFGeometryData.NRows;
             airInputs.Columns = mTFGeometryData.NColumns;
             airInputs.Segments = NSegs;
-            airInputs.TotalTubes = av.TotalTubes;
+            airInputs.TotalTubes = mHXData.TotalTubes;
             airInputs.TubeOD = mTFGeometryData.TubeOD;
             airInputs.TubeLength = mTFGeometryData.TubeLength;
             airInputs.TubeVerticalSpacing = mTFGeometryData.TubeVerticalSpacing;
             airInputs.TubeHorizontalSpacing = mTFGeometryData.TubeHorizontalSpacing;
             airInputs.TubeConfiguration = mTFGeometryData.Configuration;
-            airInputs.FinType = ax.FinType;
-            airInputs.FinSpacing = ax.FinSpacing;
-            airInputs.FinThickness = ax.FinThickness;
-            airInputs.FinPatternDepth = ax.FinPatternDepth;
-            airInputs.FinProjectedLength = ax.FinProjectedLength;
+            airInputs.FinType = mFinData.FinType;
+            airInputs.FinSpacing = mFinData.FinSpacing;
+            airInputs.FinThickness = mFinData.FinThickness;
+            airInputs.FinPatternDepth = mFinData.FinPatternDepth;
+            airInputs.FinProjectedLength = mFinData.FinProjectedLength;
             //Louvered fins
-            airInputs.LouverPitch = ax.LouverPitch;
-            airInputs.LouverHeight = ax.LouverHeight;
+            airInputs.LouverPitch = mFinData.LouverPitch;
+            airInputs.LouverHeight = mFinData.LouverHeight;
             //Slit fins
-            airInputs.SlitCount = ax.SlitCount;
-            airInputs.SlitHeight = ax.SlitHeight;
-            airInputs.SlitWidth = ax.SlitWidth;
+            airInputs.SlitCount = mFinData.SlitCount;
+            airInputs.SlitHeight = mFinData.SlitHeight;
+            airInputs.SlitWidth = mFinData.SlitWidth;
             //Wire fins
-            airInputs.WireDiameter = ax.WireDiameter;
+            airInputs.WireDiameter = mFinData.WireDiameter;
 
-            airInputs.FinArea = bo;
-            airInputs.FinHeight = bq;
-            airInputs.TubeArea = bp;
-            airInputs.MinimumFreeFlowArea = bt;
-            airInputs.FaceArea = bs;
+            airInputs.FinArea = mSecondaryHTArea;
+            airInputs.FinHeight = mFinHeight;
+            airInputs.TubeArea = mAirHTArea;
+            airInputs.MinimumFreeFlowArea = mMinFreeFlowArea;
+            airInputs.FaceArea = mCoilFaceArea;
 
             double[,] hairGuess = new double[NTubes + 1, NSegs + 1];
             double[,] vAir = new double[NTubes + 1, NSegs + 1];
             double[,] Eff = new double[NTubes + 1, NSegs + 1];
 
-            airInputs.AirAvgVelocity = ee;
+            airInputs.AirAvgVelocity = mAvgAirInletV;
             airInputs.TubeIDs = mTFGeometryData.TubeIDs;
             airInputs.TubeODs = mTFGeometryData.TubeODs;
 
@@ -338,9 +337,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 vAir[i, j] = Tubes[i].Segments[j].VAir;
               }
             }
-            bu = bb.GetAirDP(airInputs, vAir);
+            mAirADP = mCorrelations.GetAirDP(airInputs, vAir);
 
-            bb.GetAirHTC(airInputs, vAir, hairGuess);
+            mCorrelations.GetAirHTC(airInputs, vAir, hairGuess);
             // Only the first cell is checked; a zero or NaN coefficient there stops the run before
             // fin efficiency divides by it.
             if((hairGuess[1,1] <= 0.0) || Double.IsNaN(hairGuess[1,1]))
@@ -349,15 +348,15 @@ namespace MELTEREN.IXSATOR.HXSolvers
             #region Still dealing with fin eff via Segment
             MELTEREN.IXSATOR.Correlations.FinEfficiencyInputs finInputs = new MELTEREN.IXSATOR.Correlations.FinEfficiencyInputs();
 
-            finInputs.FinCollarType = ax.CollarType;
-            finInputs.FinHasHoles = ax.HasHoles;
+            finInputs.FinCollarType = mFinData.CollarType;
+            finInputs.FinHasHoles = mFinData.HasHoles;
             finInputs.Columns = mTFGeometryData.NColumns;
-            finInputs.FinPatternDepth = ax.FinPatternDepth;
-            finInputs.FinProjectedLength = ax.FinProjectedLength;
-            finInputs.FinSpacing = ax.FinSpacing;
-            finInputs.FinThickness = ax.FinThickness;
-            finInputs.FinType = ax.FinType;
-            finInputs.Refrigerant = (int)du;
+            finInputs.FinPatternDepth = mFinData.FinPatternDepth;
+            finInputs.FinProjectedLength = mFinData.FinProjectedLength;
+            finInputs.FinSpacing = mFinData.FinSpacing;
+            finInputs.FinThickness = mFinData.FinThickness;
+            finInputs.FinType = mFinData.FinType;
+            finInputs.Refrigerant = (int)mTubeFluid;
             finInputs.Rows = mTFGeometryData.NRows;
             finInputs.TubeConfiguration = mTFGeometryData.Configuration;
             finInputs.TubeHorizontalSpacing = mTFGeometryData.TubeHorizontalSpacing;
@@ -368,18 +367,18 @@ namespace MELTEREN.IXSATOR.HXSolvers
             finInputs.HXType = 0; //This is heatexchangertype.Tubefin
             finInputs.FinThermalConductivity = mMaterialData.FinThermalConductivity;
             finInputs.TubeThermalConductivity = mMaterialData.TubeThermalConductivity;
-            finInputs.TubeArea = bp;
-            finInputs.FinArea = bo;
+            finInputs.TubeArea = mAirHTArea;
+            finInputs.FinArea = mSecondaryHTArea;
             finInputs.Segments = NSegs;
-            finInputs.FinDimensions = av.TubeFinGeometryData.FinDimensions;
-            finInputs.TubeODs = av.TubeFinGeometryData.TubeODs;
-            finInputs.TubeIDs = av.TubeFinGeometryData.TubeIDs;
+            finInputs.FinDimensions = mHXData.TubeFinGeometryData.FinDimensions;
+            finInputs.TubeODs = mHXData.TubeFinGeometryData.TubeODs;
+            finInputs.TubeIDs = mHXData.TubeFinGeometryData.TubeIDs;
 
             //Manually call InitializefinEfficiency since this new code is called before the basefinefficiency object is built
-            if (this.bb.InitializeFinEfficiency(ax) == false)
+            if (this.mCorrelations.InitializeFinEfficiency(mFinData) == false)
                 throw new System.ApplicationException("Failed to initialize fin efficiency correlation");
 
-            bb.GetFinEfficiency(finInputs, hairGuess, Eff);
+            mCorrelations.GetFinEfficiency(finInputs, hairGuess, Eff);
 
             // Results are copied per segment; tubes and segments are indexed from 1.
             i = 1;
@@ -422,72 +421,72 @@ namespace MELTEREN.IXSATOR.HXSolvers
             //Average tube outer diameter
             for (int l = 1; l <= NTubes; l++)
             {
-              areatot = areatot + (double)av.TubeFinGeometryData.TubeODs[l] / NTubes;
+              areatot = areatot + (double)mHXData.TubeFinGeometryData.TubeODs[l] / NTubes;
             }
 
             double PiDo2 = 0.0;
             for (int l = 1; l <= NTubes; l++)
             {
-              PiDo2 = PiDo2 + 0.25 * Math.PI * Math.Pow((double)av.TubeFinGeometryData.TubeODs[l], 2) / NTubes;
+              PiDo2 = PiDo2 + 0.25 * Math.PI * Math.Pow((double)mHXData.TubeFinGeometryData.TubeODs[l], 2) / NTubes;
             }
 
             double eid = 0;
             for (int l = 1; l <= NTubes; l++)
             {
-              eid = eid + (double)av.TubeFinGeometryData.TubeIDs[l] / NTubes;
+              eid = eid + (double)mHXData.TubeFinGeometryData.TubeIDs[l] / NTubes;
             }
 
             double TubeLength = mTFGeometryData.TubeLength;
             Ao_tube = Math.PI * areatot * TubeLength;
-            double finSpacing = ax.FinSpacing;
-            double finThickness = ax.FinThickness;
+            double finSpacing = mFinData.FinSpacing;
+            double finThickness = mFinData.FinThickness;
             finPitch = finSpacing + finThickness;
             // Whole fins only: with tube length 1.0 and pitch 0.0018 this gives 555 fins, the
             // remainder dropped by the integer cast.
             nFins = (int)(TubeLength / finPitch);
             // Bare tube area is the outer surface less the strips covered by fin bases.
-            bp = Math.PI * areatot * (TubeLength - nFins * finThickness) * NTubes;
+            mAirHTArea = Math.PI * areatot * (TubeLength - nFins * finThickness) * NTubes;
 
-            br = NCols * bi;
-            bq = NRows * bh;
-            eh = br * bq * TubeLength;
+            mFinDepth = NCols * mTubeHorizontalSpacing;
+            mFinHeight = NRows * mTubeVerticalSpacing;
+            mCoilVolume = mFinDepth * mFinHeight * TubeLength;
             // One segment's face area; used to sum volumetric air flow across the face.
             double segmentFaceArea = mTFGeometryData.TubeVerticalSpacing * TubeLength / NSegs;
-            bs = TubeLength * NRows * mTFGeometryData.TubeVerticalSpacing;
+            mCoilFaceArea = TubeLength * NRows * mTFGeometryData.TubeVerticalSpacing;
 
             for (int l = 1; l <= NTubes; l++)
             {
-              dm = dm + av.TotalTubes * eid * Math.PI * 0.5 *
+              mTubeMatlVolume = mTubeMatlVolume + mHXData.TotalTubes * eid * Math.PI * 0.5 *
                 (mTFGeometryData.TubeODs[l] - mTFGeometryData.TubeIDs[l]);
             }
 
-            dl = ax.FinThickness * (1.0 / (ax.FinThickness + ax.FinSpacing)) *
-              mTFGeometryData.TubeLength * bq * br;
+            mFinMatlVolume = mFinData.FinThickness * (1.0 / (mFinData.FinThickness + mFinData.FinSpacing)) *
+              mTFGeometryData.TubeLength * mFinHeight * mFinDepth;
 
             //Here, tubeOD is really the average that was added up above
             double tubeOD = areatot;
-            double fin_height = bq;
+            double fin_height = mFinHeight;
 
             // Diagonal gap between staggered neighbours less the tube diameter and the fin-blocked
-            // share; example: bh 0.025, bi 0.02, tube 0.01 gives about 0.0236 - 0.01 before the
+            // share; example: mTubeVerticalSpacing 0.025, mTubeHorizontalSpacing 0.02, tube 0.01 gives about 0.0236 - 0.01 before the
             // fin correction.
-            double height = Math.Sqrt(Math.Pow(0.5 * bh, 2) + bi * bi) - tubeOD -
-              (bh - tubeOD) * finThickness
+            double height = Math.Sqrt(Math.Pow(0.5 * mTubeVerticalSpacing, 2) + mTubeHorizontalSpacing * mTubeHorizontalSpacing) - tubeOD -
+              (mTubeVerticalSpacing - tubeOD) * finThickness
               * nFins / TubeLength;
-            double amHelix = (bh - tubeOD - (bh - tubeOD) * finThickness * nFins / TubeLength) / 2.0;
+            double amHelix = (mTubeVerticalSpacing - tubeOD - (mTubeVerticalSpacing - tubeOD) * finThickness * nFins / TubeLength) / 2.0;
             double vortHeight = 2 * amHelix < 2 * height ? 2 * amHelix : 2 * height;
-            double vortArea = bh - tubeOD - (bh - tubeOD) * finThickness * nFins / TubeLength;
+            double vortArea = mTubeVerticalSpacing - tubeOD - (mTubeVerticalSpacing - tubeOD) * finThickness * nFins / TubeLength;
 
             // Free-flow area: inline layouts use the gap between tubes over the whole height;
             // staggered layouts also account for the diagonal passages through vortHeight, the
             // smaller of the vertical and diagonal gaps.
             if (mTFGeometryData.Configuration == (int)TubeConfiguration.Inline)
             {
-              bt = vortArea * TubeLength * fin_height / bh;
+              mMinFreeFlowArea = vortArea * TubeLength * fin_height / mTubeVerticalSpacing;
             }
             else
             {
-              bt = ((fin_height / bh - 1) * vortHeight + vortArea) * TubeLength;
+              mMinFreeFlowArea = ((fin_height / mTubeVerticalSpacing - 1) * vortHeight + vortArea) * TubeLength;
             }
 
             // Only the first NRows entries of the boundary arrays are summed, i.e. the inlet face
@@ -505,21 +504,21 @@ namespace MELTEREN.IXSATOR.HXSolvers
             // Plain arithmetic means over the inlet face; a zero NRows or NSegs would divide by
             // zero here.
             double ntot = NRows * NSegs;
-            ee = veltot / ntot;
-            ef = tottemp / ntot;
-            eg = totRH / ntot;
+            mAvgAirInletV = veltot / ntot;
+            mAvgAirInletTemperature = tottemp / ntot;
+            mAvgAirInletRH = totRH / ntot;
 
-            this.di = hSP;
-            if (dv == MELTEREN.Fluids.Refrigerant.Air)
+            this.mAirVolumeFlowRate = hSP;
+            if (mShellFluid == MELTEREN.Fluids.Refrigerant.HumidAir)
             {
               // Air density at the mean inlet state at standard atmospheric pressure, used to
               // rescale the volumetric flow by density ratio.
-              rhoair = ba.rho_TPRH(ef, 101325, eg, MELTEREN.Units.UnitSystem.SI);
-              dj = di * rhoair / (1.19409);
+              rhoair = mDryAirProps.rho_TPRH(mAvgAirInletTemperature, 101325, mAvgAirInletRH, MELTEREN.Units.UnitSystem.SI);
+              mAirStdVolumeFlowRate = mAirVolumeFlowRate * rhoair / (1.19409);
             }
             else
             {
-              dj = di;
+              mAirStdVolumeFlowRate = mAirVolumeFlowRate;
             }
 
             double rouvelo_var;
@@ -533,29 +532,29 @@ namespace MELTEREN.IXSATOR.HXSolvers
             double numcntvar_var;
             double collarThick_var;
             double vardepth_var;
-            if (ax.FinType == (int)FinType.Plain)
+            if (mFinData.FinType == (int)FinType.Plain)
             {
               rouvelo_var = areatot;
-              tubavedia_var = ax.FinThickness;
+              tubavedia_var = mFinData.FinThickness;
               tubelong_var = mTFGeometryData.TubeLength;
               arrcnt_var = mTFGeometryData.NColumns * mTFGeometryData.NRows;
               arrcnt2_var = arrcnt_var;
               numcol_wspac_var = mTFGeometryData.NRows * mTFGeometryData.TubeVerticalSpacing;
               numrow_wspac_var = mTFGeometryData.NColumns * mTFGeometryData.TubeHorizontalSpacing;
-              numbervar_var = ax.FinSpacing + ax.FinThickness;
+              numbervar_var = mFinData.FinSpacing + mFinData.FinThickness;
               numcntvar_var = mTFGeometryData.TubeLength / numbervar_var;
               // The collar thickness used by the plain-fin area formulas depends on the collar
               // type; unlisted types fall back to the fin thickness.
-              switch ((FinCollarType)ax.CollarType)
+              switch ((FinCollarType)mFinData.CollarType)
               {
-                case FinCollarType.Convex:
-                  collarThick_var = ax.FinThickness;
+                case FinCollarType.NoCollar:
+                  collarThick_var = mFinData.FinThickness;
                   break;
-                case FinCollarType.StepConcave:
-                  collarThick_var = ax.FinSpacing;
+                case FinCollarType.CollarsTouching:
+                  collarThick_var = mFinData.FinSpacing;
                   break;
-                case FinCollarType.Full:
-                  collarThick_var = ax.FinSpacing / 2.0;
+                case FinCollarType.CollarsNotTouching:
+                  collarThick_var = mFinData.FinSpacing / 2.0;
                   break;
                 default:
                   collarThick_var = tubavedia_var;
@@ -566,66 +565,66 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 rouvelo_var + 2*tubavedia_var) * (arrcnt2_var - arrcnt_var) * collarThick_var * 1000000 / 318344;
               // These plain-fin areas are computed only for FinType.Plain; every other fin type
               // sets both to zero.
-              dr = numcntvar_var * vardepth_var;
-              dq = (arrcnt_var * rouvelo_var * tubelong_var * 1000000 - arrcnt_var * numcntvar_var * tubavedia_var * 1000000 * (
+              mARI410As = numcntvar_var * vardepth_var;
+              mARI410Ap = (arrcnt_var * rouvelo_var * tubelong_var * 1000000 - arrcnt_var * numcntvar_var * tubavedia_var * 1000000 * (
                 rouvelo_var - 2 * collarThick_var)) / 318344;
             }
             else
             {
-              dq = 0.0;
-              dr = 0.0;
+              mARI410Ap = 0.0;
+              mARI410As = 0.0;
             }
 
             // Fin area is two faces per fin of the coil face minus the tube holes. With HasHoles
             // set, the subtracted area is half the hole perimeter term instead. Wavy fins stretch
             // the face length by the wave slope, from pitch mxf and depth mpd.
-            if (ax.HasHoles == 0)
+            if (mFinData.HasHoles == 0)
             {
-              // Fin types not listed leave bo, dh and Aratio unchanged, so Aratio stays 0 for
+              // Fin types not listed leave mSecondaryHTArea, mTotalHTArea and Aratio unchanged, so Aratio stays 0 for
               // them.
-              switch ((FinType)ax.FinType)
+              switch ((FinType)mFinData.FinType)
               {
                 case FinType.Plain:
                 case FinType.Slit:
                 case FinType.Louver: 
-                  bo = 2 * (double)nFins * (br * bq - (double)NTubes * PiDo2);
-                  // ax.FinArea: fins with no holes
-                  dh = bp + bo;
-                  Aratio = dh / ((double)NTubes * Ao_tube);
+                  mSecondaryHTArea = 2 * (double)nFins * (mFinDepth * mFinHeight - (double)NTubes * PiDo2);
+                  // mFinData.FinArea: fins with no holes
+                  mTotalHTArea = mAirHTArea + mSecondaryHTArea;
+                  Aratio = mTotalHTArea / ((double)NTubes * Ao_tube);
                   break;
                 case FinType.Wavy:
-                  LookupveldATwo = br / mxf;
+                  LookupveldATwo = mFinDepth / mxf;
                   Aglycol2 = Math.Sqrt(mxf * mxf + mpd * mpd);
                   Aho = LookupveldATwo * Aglycol2;
-                  bo = 2 * (double)nFins * (Aho * bq - (double)NTubes * PiDo2);
-                  // ax.FinArea: fins with no holes
-                  dh = bp + bo;
-                  Aratio = dh / ((double)NTubes * Ao_tube);
+                  mSecondaryHTArea = 2 * (double)nFins * (Aho * mFinHeight - (double)NTubes * PiDo2);
+                  // mFinData.FinArea: fins with no holes
+                  mTotalHTArea = mAirHTArea + mSecondaryHTArea;
+                  Aratio = mTotalHTArea / ((double)NTubes * Ao_tube);
                   break;
               }
             }
-            else if (ax.HasHoles == 1)
+            else if (mFinData.HasHoles == 1)
             {
               // With holes only plain and wavy fins are handled; other types keep Aratio at 0 and
               // later segments get a zero fin ratio.
-              if (ax.FinType == (int)FinType.Plain)
+              if (mFinData.FinType == (int)FinType.Plain)
               {
-                LookupveldAthree = Math.Sqrt(Math.Pow((0.5 * bh), 2) + Math.Pow(bi, 2));
+                LookupveldAthree = Math.Sqrt(Math.Pow((0.5 * mTubeVerticalSpacing), 2) + Math.Pow(mTubeHorizontalSpacing, 2));
                 pw = LookupveldAthree * areatot + PiDo2;
-                bo = 2 * (double)nFins * (br * bq - 0.5 * (double)NTubes * pw);
-                dh = bp + bo;
-                Aratio = dh / ((double)NTubes * Ao_tube);
+                mSecondaryHTArea = 2 * (double)nFins * (mFinDepth * mFinHeight - 0.5 * (double)NTubes * pw);
+                mTotalHTArea = mAirHTArea + mSecondaryHTArea;
+                Aratio = mTotalHTArea / ((double)NTubes * Ao_tube);
               }
-              else if (ax.FinType == (int)FinType.Wavy)
+              else if (mFinData.FinType == (int)FinType.Wavy)
               {
-                LookupveldAthree = Math.Sqrt(Math.Pow((0.5 * bh), 2) + Math.Pow(bi, 2));
+                LookupveldAthree = Math.Sqrt(Math.Pow((0.5 * mTubeVerticalSpacing), 2) + Math.Pow(mTubeHorizontalSpacing, 2));
                 pw = LookupveldAthree * areatot + PiDo2;
-                LookupveldATwo = br / mxf;
+                LookupveldATwo = mFinDepth / mxf;
                 Aglycol2 = Math.Sqrt(mxf * mxf + mpd * mpd);
                 Aho = LookupveldATwo * Aglycol2;
-                bo = 2 * (double)nFins * (Aho * bq - 0.5 * (double)NTubes * pw);
-                dh = bp + bo;
-                Aratio = dh / ((double)NTubes * Ao_tube);
+                mSecondaryHTArea = 2 * (double)nFins * (Aho * mFinHeight - 0.5 * (double)NTubes * pw);
+                mTotalHTArea = mAirHTArea + mSecondaryHTArea;
+                Aratio = mTotalHTArea / ((double)NTubes * Ao_tube);
               }
             }
             // One ratio is applied uniformly to every segment of every tube.
@@ -641,7 +640,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 		}
         #endregion
 		/// <summary>
-		/// Checks the junction-tube table bg for a consistent circuit, seeds and propagates tube
+		/// Checks the junction-tube table mJTA for a consistent circuit, seeds and propagates tube
 		/// directions, then assigns each tube a row and column. Throws ApplicationException on any
 		/// inconsistency; returns true otherwise.
 		/// </summary>
@@ -655,7 +654,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			for(int i = 1; i <= NTubes; i++)
 			{
 				assigned[i] = false;
-				if(Tubes[i].TubeType == HXTubeEndHeaderType.ReturnBend)
+				if(Tubes[i].TubeType == HXTubeEndHeaderType.PluggedUnused)
 				{
 					assigned[i] = true;
 				}
@@ -669,12 +668,12 @@ namespace MELTEREN.IXSATOR.HXSolvers
 				//scan inlet streams
                 for (int dd = 1; dd <= NInletStreams; dd++)
                 {
-                    if (i == be[dd - 1].TubeNumber)
+                    if (i == mInletStreams[dd - 1].TubeNumber)
                     {
                         n = 0;
                         for (int j = 1; j <= NJunctions; j++)
                         {
-                            if (bg[j, i] == -1) n += 1;
+                            if (mJTA[j, i] == -1) n += 1;
                         }
                         if (n != 1) throw new System.ApplicationException("Invalid JTA");
                         assigned[i] = true;
@@ -683,12 +682,12 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 //scan outlet streams
                 for (int dd = 1; dd <= NOutletStreams; dd++)
                 {
-                    if (i == bf[dd - 1].TubeNumber)
+                    if (i == mOutletStreams[dd - 1].TubeNumber)
                     {
                         n = 0;
                         for (int j = 1; j <= NJunctions; j++)
                         {
-                            if (bg[j, i] == 1) n += 1;
+                            if (mJTA[j, i] == 1) n += 1;
                         }
                         if (n != 1) throw new System.ApplicationException("Invalid JTA. Outlet streams scan.");
                         assigned[i] = true;
@@ -705,8 +704,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
 					long nOut = 0;
 					for (int j = 1; j <= NJunctions; j++)
 					{
-						if(bg[j,i] == -1)nIn += 1;
-						else if(bg[j,i] == 1)nOut += 1;
+						if(mJTA[j,i] == -1)nIn += 1;
+						else if(mJTA[j,i] == 1)nOut += 1;
 					}
                     if (nIn != 1 || nOut != 1) throw new System.ApplicationException("Invalid JTA. Second Scan");
 					assigned[i] = true;
@@ -718,20 +717,20 @@ namespace MELTEREN.IXSATOR.HXSolvers
 				n = 0;
 				for(int i = 1; i <= NTubes; i++)
 				{
-					if(bg[j,i] == -1) n++;
+					if(mJTA[j,i] == -1) n++;
 				}
 				if(n < 1) throw new System.ApplicationException("Invalid JTA");
 				n = 0;
 				for(int i = 1; i <= NTubes; i++)
 				{
-					if(bg[j,i] == 1) n++;
+					if(mJTA[j,i] == 1) n++;
 				}
 				if(n < 1) throw new System.ApplicationException("Invalid JTA");
 			}
 
 			// Inlet stream directions seed the propagation; tubes not reached from them keep
 			// whatever direction they already had.
-			foreach(HXStream ss in av.InletStreams)
+			foreach(HXStream ss in mHXData.InletStreams)
 			{
 				Tubes[ss.TubeNumber].Direction = ss.Direction;
 			}
@@ -753,7 +752,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     Tubes[i].Col = 1;
                     Tubes[i].Row = i;
                 }
-                else if (mTFGeometryData.Configuration != (int)TubeConfiguration.ParallelogramStaggered)
+                else if (mTFGeometryData.Configuration != (int)TubeConfiguration.StaggeredConvergentAlternatingRows)
                 {
                     // Plain column-major numbering: with NRows = 4, tube 6 sits at column 2, row
                     // 2.
@@ -804,30 +803,30 @@ namespace MELTEREN.IXSATOR.HXSolvers
             double h = 0;
 
             // With no refrigerant there is nothing to set.
-            if (du == MELTEREN.Fluids.Refrigerant.None)
+            if (mTubeFluid == MELTEREN.Fluids.Refrigerant.None)
             {
               return;
             }
 
-            if (MELTEREN.Fluids.BRITERIOProps.IsGlycol(du) || MELTEREN.Fluids.BRITERIOProps.IsUserRefrigerant(du))
+            if (MELTEREN.Fluids.BRITERIOProps.IsGlycol(mTubeFluid) || MELTEREN.Fluids.BRITERIOProps.IsUserRefrigerant(mTubeFluid))
             {
 
-              if (bd.InletTubeFlowType != HXInletTubeFlowType.NotDistributorTube)
+              if (mFlowData.InletTubeFlowType != HXInletTubeFlowType.IndividualTubes)
               {
                 throw new System.ApplicationException("This value for InletFlowType is not supported for glycols and singlephase fluids.");
               }
 
               for (k = 0; k < NInletStreams; k++)
               {
-                Tubes[be[k].TubeNumber].MassflowRate = be[k].StreamState.MassFlowRate;
-                Tubes[be[k].TubeNumber].Direction = be[k].Direction;
-                if(be[k].StreamState.FluidStateParameter == FluidStateParameter.ExplicitInput)
+                Tubes[mInletStreams[k].TubeNumber].MassflowRate = mInletStreams[k].StreamState.MassFlowRate;
+                Tubes[mInletStreams[k].TubeNumber].Direction = mInletStreams[k].Direction;
+                if(mInletStreams[k].StreamState.FluidStateParameter == FluidStateParameter.SinglePhasePT)
                 {
-                    Tubes[be[k].TubeNumber].PIn = be[k].StreamState.Pressure;
-                    Tubes[be[k].TubeNumber].TIn = be[k].StreamState.Temperature;
+                    Tubes[mInletStreams[k].TubeNumber].PIn = mInletStreams[k].StreamState.Pressure;
+                    Tubes[mInletStreams[k].TubeNumber].TIn = mInletStreams[k].StreamState.Temperature;
                     // Single-phase fluids are specified by pressure and temperature; enthalpy is
                     // left zero here.
-                    Tubes[be[k].TubeNumber].hIn = 0.0;
+                    Tubes[mInletStreams[k].TubeNumber].hIn = 0.0;
                 }
                 else
                 {
@@ -837,53 +836,53 @@ namespace MELTEREN.IXSATOR.HXSolvers
             }
             else
             {
-              if (bd.InletTubeFlowType == HXInletTubeFlowType.NotDistributorTube)
+              if (mFlowData.InletTubeFlowType == HXInletTubeFlowType.IndividualTubes)
               {
                 for (k = 0; k < NInletStreams; k++)
                 {
-                  Tubes[be[k].TubeNumber].MassflowRate = be[k].StreamState.MassFlowRate;
-                  Tubes[be[k].TubeNumber].Direction = be[k].Direction;
+                  Tubes[mInletStreams[k].TubeNumber].MassflowRate = mInletStreams[k].StreamState.MassFlowRate;
+                  Tubes[mInletStreams[k].TubeNumber].Direction = mInletStreams[k].Direction;
                   // This call can change the stream state; the resolved values are written back so
                   // the stream matches the tube inlet.
-                  GetInletStreamProperties(be[k].StreamState, az, du, ref p, ref T, ref x, ref h); //Update properties to account for BC L and V states
+                  GetInletStreamProperties(mInletStreams[k].StreamState, mBriterioProps, mTubeFluid, ref p, ref T, ref x, ref h); //Update properties to account for BC L and V states
 
-                  Tubes[be[k].TubeNumber].PIn = p;
-                  Tubes[be[k].TubeNumber].hIn = h;
-                  Tubes[be[k].TubeNumber].qIn = x;
+                  Tubes[mInletStreams[k].TubeNumber].PIn = p;
+                  Tubes[mInletStreams[k].TubeNumber].hIn = h;
+                  Tubes[mInletStreams[k].TubeNumber].qIn = x;
 
-                  be[k].StreamState.Temperature = T;
-                  be[k].StreamState.Pressure = p;
-                  be[k].StreamState.Enthalpy = h;
+                  mInletStreams[k].StreamState.Temperature = T;
+                  mInletStreams[k].StreamState.Pressure = p;
+                  mInletStreams[k].StreamState.Enthalpy = h;
 
                   // Outlet values start equal to the inlet as an initial guess.
-                  Tubes[be[k].TubeNumber].POut = p;
-                  Tubes[be[k].TubeNumber].hOut = h;
+                  Tubes[mInletStreams[k].TubeNumber].POut = p;
+                  Tubes[mInletStreams[k].TubeNumber].hOut = h;
                 }
               }
-              else if (bd.InletTubeFlowType == HXInletTubeFlowType.CapillaryTube)
+              else if (mFlowData.InletTubeFlowType == HXInletTubeFlowType.UsingDistributor)
               {
-                MELTEREN.IXSATOR.Correlations.HXTFMCCorrelations dpCor = new MELTEREN.IXSATOR.Correlations.HXTFMCCorrelations(MELTEREN.Enums.HeatExchangerType.TubeFin);
+                MELTEREN.IXSATOR.Correlations.HXTFMCCorrelations dpCor = new MELTEREN.IXSATOR.Correlations.HXTFMCCorrelations(HeatExchangerType.TubeFin);
 
-                if (dpCor.InitializeDP(bd.CapillaryDPData) == false)
+                if (dpCor.InitializeDP(mFlowData.CapillaryDPData) == false)
                   throw new System.ApplicationException("Failed to initialize pressure drop correlations for distributor tubes.");
 
                 // Distributor flow is split evenly over all inlet streams, e.g. 0.06 over 6
                 // circuits gives 0.01 per tube.
-                double massFlowRatePerTube = bd.DistributorInletStream.StreamState.MassFlowRate / be.Count;
+                double massFlowRatePerTube = mFlowData.DistributorInletStream.StreamState.MassFlowRate / mInletStreams.Count;
                 //Get fluid properties of the inlet stream
-                GetInletStreamProperties(bd.DistributorInletStream.StreamState, az, du, ref p, ref T, ref x, ref h);
+                GetInletStreamProperties(mFlowData.DistributorInletStream.StreamState, mBriterioProps, mTubeFluid, ref p, ref T, ref x, ref h);
 
-                bd.DistributorInletStream.StreamState.Pressure = p;
-                bd.DistributorInletStream.StreamState.Temperature = T;
-                bd.DistributorInletStream.StreamState.Quality = x;
-                bd.DistributorInletStream.StreamState.Enthalpy = h;
+                mFlowData.DistributorInletStream.StreamState.Pressure = p;
+                mFlowData.DistributorInletStream.StreamState.Temperature = T;
+                mFlowData.DistributorInletStream.StreamState.Quality = x;
+                mFlowData.DistributorInletStream.StreamState.Enthalpy = h;
 
                 MELTEREN.IXSATOR.Correlations.RefrigerantHTCDPInputs input = new RefrigerantHTCDPInputs();
 
                 input.HXType = 0; //This is heatexchangertype.Tubefin
                 input.ThermalConductivity = mMaterialData.TubeThermalConductivity;
                 input.Quality = x;
-                input.Refrigerant = (int)du;
+                input.Refrigerant = (int)mTubeFluid;
                 input.Pressure = p;
                 input.Temperature = T;
                 input.MassFlowRate = massFlowRatePerTube;
@@ -896,28 +895,28 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 // for every connecting tube.
                 if (x <= 0.0)
                 {
-                    HXSegment.FillSinglePhaseDPProperties(az, du, p, T, x, input);
+                    HXSegment.FillSinglePhaseDPProperties(mBriterioProps, mTubeFluid, p, T, x, input);
                     DPMethod = dpCor.GetRLDP;
                 }
                 else if (x >= 1.0)
                 {
-                    HXSegment.FillSinglePhaseDPProperties(az, du, p, T, x, input);
+                    HXSegment.FillSinglePhaseDPProperties(mBriterioProps, mTubeFluid, p, T, x, input);
                     DPMethod = dpCor.GetRVDP;
                 }
                 else
                 {
-                    HXSegment.FillTwoPhaseDPProperties(az, du, p, input);
+                    HXSegment.FillTwoPhaseDPProperties(mBriterioProps, mTubeFluid, p, input);
                     DPMethod = dpCor.GetRTPDP;
                 }
 
                 for (k = 0; k < NInletStreams; k++)
                 {
-                    Tubes[be[k].TubeNumber].MassflowRate = massFlowRatePerTube;
-                    Tubes[be[k].TubeNumber].Direction = be[k].Direction;
+                    Tubes[mInletStreams[k].TubeNumber].MassflowRate = massFlowRatePerTube;
+                    Tubes[mInletStreams[k].TubeNumber].Direction = mInletStreams[k].Direction;
                     // Each connecting tube is a round tube of its own length and diameter, so
                     // hydraulic diameter equals its inner diameter.
-                    input.SegmentLength = be[k].ConnectingTubeLength;
-                    input.TubeID = be[k].ConnectingTubeID;
+                    input.SegmentLength = mInletStreams[k].ConnectingTubeLength;
+                    input.TubeID = mInletStreams[k].ConnectingTubeID;
                     input.TubePortHydraulicDiameter = input.TubeID;
                     input.TubePortCrossSectionArea = Math.PI * input.TubeID * input.TubeID * 0.25;
                     double DP;
@@ -927,23 +926,23 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         throw new System.ApplicationException("HXTFSolver.UpdateInletBC : NaN pressure drop encountered during calculation for connecting tubes.");
 
                     // Enthalpy is held constant across the connecting tube; only pressure drops.
-                    double connectPressure = bd.DistributorInletStream.StreamState.Pressure - DP;
+                    double connectPressure = mFlowData.DistributorInletStream.StreamState.Pressure - DP;
                     //Set the connecting tube outlet state as the tube inlet state
 
-                    be[k].StreamState.SetFluidState(FluidStateParameter.PressureAndEnthalpy,
+                    mInletStreams[k].StreamState.SetFluidState(FluidStateParameter.PressureEnthalpy,
                                                        connectPressure, inletEnthalpy, 0.0);
 
-                    GetInletStreamProperties(be[k].StreamState, az, du, ref p, ref T, ref x, ref h);
+                    GetInletStreamProperties(mInletStreams[k].StreamState, mBriterioProps, mTubeFluid, ref p, ref T, ref x, ref h);
 
-                    Tubes[be[k].TubeNumber].PIn = p;
-                    Tubes[be[k].TubeNumber].hIn = h;
-                    Tubes[be[k].TubeNumber].qIn = x;
+                    Tubes[mInletStreams[k].TubeNumber].PIn = p;
+                    Tubes[mInletStreams[k].TubeNumber].hIn = h;
+                    Tubes[mInletStreams[k].TubeNumber].qIn = x;
 
-                    be[k].StreamState.Temperature = T;
-                    be[k].StreamState.Pressure = p;
+                    mInletStreams[k].StreamState.Temperature = T;
+                    mInletStreams[k].StreamState.Pressure = p;
 
-                    Tubes[be[k].TubeNumber].POut = p;
-                    Tubes[be[k].TubeNumber].hOut = h;
+                    Tubes[mInletStreams[k].TubeNumber].POut = p;
+                    Tubes[mInletStreams[k].TubeNumber].hOut = h;
                 }
               }
               else
@@ -961,7 +960,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             //Set the user specified discharge pressure.
             for (int e = 0; e < NOutletStreams; e++)
             {
-                Tubes[bf[e].TubeNumber].POut = bf[e].StreamState.Pressure;
+                Tubes[mOutletStreams[e].TubeNumber].POut = mOutletStreams[e].StreamState.Pressure;
             }
 		}
 
@@ -1025,7 +1024,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                   }
                 }
                 break;
-              case TubeConfiguration.Staggered:
+              case TubeConfiguration.StaggeredConvergent:
                 //residual / air side energy balance check
                 tube = 1;
                 for (; tube <= Tubes.Count; tube++)
@@ -1133,7 +1132,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                   }
                 }
                 break;
-              case TubeConfiguration.AlternatingStaggered:
+              case TubeConfiguration.StaggeredDivergent:
                 tube = 1;
                 for (; tube <= Tubes.Count; tube++)
                 {
@@ -1230,7 +1229,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 }
                 break;
 
-              case TubeConfiguration.ParallelogramStaggered:
+              case TubeConfiguration.StaggeredConvergentAlternatingRows:
                 //residual / air side energy balance check
                 tube = 1;
                 for (; tube <= Tubes.Count; tube++)
@@ -1382,7 +1381,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
           // With water as the secondary fluid humidity has no meaning, so the boundary humidity
           // array is zeroed before properties are evaluated.
-          if (dv == MELTEREN.Fluids.Refrigerant.Water)
+          if (mShellFluid == MELTEREN.Fluids.Refrigerant.Water)
           {
               for (i = 0; i < mRHAir.GetLength(0); i++)
               {
@@ -1396,21 +1395,21 @@ namespace MELTEREN.IXSATOR.HXSolvers
           CellHeight = mTFGeometryData.TubeLength;
 
           #region Determine inlet air state of the first row
-          double atm = bc.Pressure;
+          double atm = mAirSideData.Pressure;
           for (i = 1; i <= NRows; i++)
           {
             for (j = 1; j <= NSegs; j++)
             {
               ef_var = mRHAir[i, j];
               db_ave = mTAir[i, j];
-              GetSecondaryFluid_ThermTPRH(dv, db_ave, atm, ef_var, ref cpair_dummy, ref HR, ref dAverageDensity, ref bWetAirSpecificEnthalpy);
+              GetSecondaryFluid_ThermTPRH(mShellFluid, db_ave, atm, ef_var, ref cpair_dummy, ref HR, ref dAverageDensity, ref bWetAirSpecificEnthalpy);
 
               hgh[i, j] = bWetAirSpecificEnthalpy;
               hair[i, j] = HR;
               // Dry-air mass flow through one segment face: the (1 - HR) factor removes the
               // moisture share, and the face is tube length times vertical pitch split over NSegs
               // segments.
-              massAir[i, j] = (1 - HR) * mVAir[i, j] * dAverageDensity * CellHeight * bh / NSegs;
+              massAir[i, j] = (1 - HR) * mVAir[i, j] * dAverageDensity * CellHeight * mTubeVerticalSpacing / NSegs;
             }
           }
 
@@ -1439,7 +1438,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 for (; j <= NSegs; j++)
                 {
                   //check the direction and route using segment index accordingly
-                  int segmentIndex = (Tubes[i].Direction == HXTubeDirection.Negative) ? NSegs - j + 1 : j;
+                  int segmentIndex = (Tubes[i].Direction == HXTubeDirection.InScreen) ? NSegs - j + 1 : j;
                   Tubes[i].Segments[segmentIndex].MassflowRateAir = massAir[Tubes[i].Row, j];
                   Tubes[i].Segments[segmentIndex].HRAirIn = hair[Tubes[i].Row, j];
                   Tubes[i].Segments[segmentIndex].hAirIn = hgh[Tubes[i].Row, j];
@@ -1448,8 +1447,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
               }
               break;
 
-            case (int)TubeConfiguration.Staggered:
-            case (int)TubeConfiguration.ParallelogramStaggered:
+            case (int)TubeConfiguration.StaggeredConvergent:
+            case (int)TubeConfiguration.StaggeredConvergentAlternatingRows:
               //now hook them onto the right segments
               i = 1;
               for (; i <= NTubes; i++)
@@ -1500,7 +1499,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     b2var = mVAir[Tubes[i].Row, j];
                     a2var = mVAir[Tubes[i].Row, j];
                   }
-                  int segmentIndex = (Tubes[i].Direction == HXTubeDirection.Negative) ? NSegs - j + 1 : j;
+                  int segmentIndex = (Tubes[i].Direction == HXTubeDirection.InScreen) ? NSegs - j + 1 : j;
                   // Mass flow and velocity are the plain mean of the two source rows, while
                   // humidity and enthalpy are weighted by mass flow.
                   Tubes[i].Segments[segmentIndex].MassflowRateAir = 0.5 * (b21 + c21);
@@ -1511,7 +1510,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
               }
               break;
 
-            case (int)TubeConfiguration.AlternatingStaggered:
+            case (int)TubeConfiguration.StaggeredDivergent:
               //now hook them onto the right segments
               i = 1;
               for (; i <= NTubes; i++)
@@ -1557,7 +1556,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     b2var = mVAir[Tubes[i].Row, j];
                     a2var = mVAir[Tubes[i].Row, j];
                   }
-                  int segmentIndex = (Tubes[i].Direction == HXTubeDirection.Negative) ? NSegs - j + 1 : j;
+                  int segmentIndex = (Tubes[i].Direction == HXTubeDirection.InScreen) ? NSegs - j + 1 : j;
                   Tubes[i].Segments[segmentIndex].MassflowRateAir = 0.5 * (b21 + c21);
                   Tubes[i].Segments[segmentIndex].HRAirIn = (b21 * d22 + c21 * d21) / (b21 + c21);
                   Tubes[i].Segments[segmentIndex].hAirIn = (b21 * dh2 + c21 * dh1) / (b21 + c21);
@@ -1574,11 +1573,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
             // Sets the outer wall boundary conditions.
             {
               int vXTLFin = FinNum;
-              grid.AssignTWall(av, this.au, vXTLFin,av.TubeFinGeometryData.XGridPerSegment,
-                av.TubeFinGeometryData.YGridPerSegment, NSegs);
+              grid.AssignTWall(mHXData, this.mTubes, vXTLFin,mHXData.TubeFinGeometryData.XGridPerSegment,
+                mHXData.TubeFinGeometryData.YGridPerSegment, NSegs);
               //Once the wall temperatures are assigned call the conduction solver
-              grid.ConductionSolver_JAGGED_CUT(av,this.au,av.TubeFinGeometryData.XGridPerSegment,
-                av.TubeFinGeometryData.YGridPerSegment, vXTLFin, str_Temp, NSegs, Cuts_Array);
+              grid.ConductionSolver_JAGGED_CUT(mHXData,this.mTubes,mHXData.TubeFinGeometryData.XGridPerSegment,
+                mHXData.TubeFinGeometryData.YGridPerSegment, vXTLFin, str_Temp, NSegs, Cuts_Array);
             }
 		}
 
@@ -1606,14 +1605,14 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 {
                   // If a junction has several -1 tubes, the last one scanned sets ProdV;
                   // ValidateJTA only requires at least one per junction.
-                  if (bg[j, i] == -1)
+                  if (mJTA[j, i] == -1)
                   {
                     ProdV = (int)Tubes[i].Direction;
                   }
                 }
                 for (i = 1; i <= NTubes; i++)
                 {
-                  if (bg[j, i] == 1)
+                  if (mJTA[j, i] == 1)
                   {
                     // The direction is negated, so a tube entering a junction flows opposite to
                     // the tube leaving it, as a hairpin does.
@@ -1625,7 +1624,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
               vNewNTubes = 0;
               for (i = 1; i <= NTubes; i++)
               {
-                if (Tubes[i].TubeType == HXTubeEndHeaderType.ReturnBend)
+                if (Tubes[i].TubeType == HXTubeEndHeaderType.PluggedUnused)
                 {
                   //always force 1-> - 1-> transitions for return bends
                   vNewNTubes += Math.Abs(1);

@@ -1,9 +1,7 @@
 using System;
 using MELTEREN.IXSATOR.Correlations;
-using MELTEREN.IXSATOR.Data;
 using MELTEREN.IXSATOR.HXSolvers.Properties;
 using MELTEREN.Fluids;
-using MELTEREN.Math;
 
 namespace MELTEREN.IXSATOR.HXSolvers
 {

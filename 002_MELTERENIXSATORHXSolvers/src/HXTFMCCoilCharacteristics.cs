@@ -44,14 +44,14 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     // returned.
                     switch (hx.HXType)
                     {
-                        case HeatExchangerType.FTF:
+                        case HeatExchangerType.TubeFin:
                             Solver = new IXSATOR.HXSolvers.HXFTFSolver();
                             break;
-                        case HeatExchangerType.FMC:
-                        case HeatExchangerType.TFMC:
+                        case HeatExchangerType.MicroChannel:
+                        case HeatExchangerType.MicroChannelSerpentine:
                             Solver = new HXFMCSolver();
                             break;
-                        case HeatExchangerType.FWT:
+                        case HeatExchangerType.WireFinTube:
                             Solver = new HXFWTSolver();
                             break;
                         default:

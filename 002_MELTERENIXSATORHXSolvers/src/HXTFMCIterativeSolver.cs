@@ -561,20 +561,20 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 this.mBRITERIOProps.RefpropUserMixtureFile = mHXData.FlowData.UserFluidFilePath;
             }
 
-            if (hxData.ApplicationData.PropertyLibraryType == (int)PropertyLibrary.REFPROP)
+            if (hxData.ApplicationData.PropertyLibraryType == (int)LibraryName.REFPROP)
             {
                 this.mBRITERIOProps.Library = LibraryName.REFPROP;
             }
-            else if (hxData.ApplicationData.PropertyLibraryType == (int)PropertyLibrary.ASHRAE)
+            else if (hxData.ApplicationData.PropertyLibraryType == (int)LibraryName.ASHRAE)
             {
                 this.mBRITERIOProps.Library = LibraryName.ASHRAE;
             }
-            else if (hxData.ApplicationData.PropertyLibraryType == (int)PropertyLibrary.USER_DEFINED)
+            else if (hxData.ApplicationData.PropertyLibraryType == (int)LibraryName.USERDEFINED)
             {
                 this.mBRITERIOProps.Library = LibraryName.userDefinedFluids;
             }
 
-            if (hxData.ApplicationData.PropertyLibraryType == (int)PropertyLibrary.MASSCO2 ||
+            if (hxData.ApplicationData.PropertyLibraryType == (int)LibraryName.MASSCO2 ||
                 hxData.FlowData.TubeSideFluid == (int)Refrigerant.MassPropsPureFluid ||
                 hxData.FlowData.TubeSideFluid == (int)Refrigerant.MassPropsUserFluid ||
                 hxData.FlowData.TubeSideFluid == (int)Refrigerant.MassPropsMixture ||
@@ -585,24 +585,24 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 // fluids are set up with TP inputs, and mixtures with PH inputs.
                 this.mBRITERIOProps.Library = LibraryName.MASSCO2;
                 string usrFluidPath = "";
-                PropertyInputs tMode = PropertyInputs.TP;
+                PropertyInputs tMode = PropertyInputs.PTInputs;
                 switch ((Refrigerant)hxData.FlowData.TubeSideFluid)
                 {
                     case Refrigerant.MassPropsPureFluid:
                         usrFluidPath = "";
-                        tMode = PropertyInputs.TP;
+                        tMode = PropertyInputs.PTInputs;
                         break;
                     case Refrigerant.MassPropsMixture:
                         usrFluidPath = "";
-                        tMode = PropertyInputs.PH;
+                        tMode = PropertyInputs.PTxInputs;
                         break;
                     case Refrigerant.MassPropsUserFluid:
                         usrFluidPath = hxData.FlowData.UserFluidFilePath;
-                        tMode = PropertyInputs.TP;
+                        tMode = PropertyInputs.PTInputs;
                         break;
                     case Refrigerant.MassPropsUserMixture:
                         usrFluidPath = hxData.FlowData.UserFluidFilePath;
-                        tMode = PropertyInputs.PH;
+                        tMode = PropertyInputs.PTxInputs;
                         break;
                     default:
                         throw new ApplicationException("Invalid user defined fluid option");
@@ -616,7 +616,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 }
             }
 
-            if (hxData.ApplicationData.PropertyLibraryType == (int)PropertyLibrary.ESPR)
+            if (hxData.ApplicationData.PropertyLibraryType == (int)LibraryName.ESPR)
             {
                 // ESPR uses the REFPROP library setting.
                 this.mBRITERIOProps.Library = LibraryName.REFPROP;

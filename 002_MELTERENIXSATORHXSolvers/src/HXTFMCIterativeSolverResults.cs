@@ -1,4 +1,3 @@
-using MELTEREN.IXSATOR.InputCalculators;
 
 namespace MELTEREN.IXSATOR.HXSolvers
 {

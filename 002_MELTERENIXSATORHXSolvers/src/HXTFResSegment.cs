@@ -197,15 +197,15 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			LongMultiplier = segmentInputs.LongMultiplier;
 			TransMultiplier = segmentInputs.TransMultiplier;
 			// Correlation of interest
-			ao = segmentInputs.Correlations;
-			RVHTC_NeedsTWall = ao.NeedsAdditionalInput(CorrelatedProperty.RVHTC, RCorrelationInputNeeds.TWall);
-			RTPHTC_NeedsTWall = ao.NeedsAdditionalInput(CorrelatedProperty.RTPHTC, RCorrelationInputNeeds.TWall);
-			RLHTC_NeedsTWall = ao.NeedsAdditionalInput(CorrelatedProperty.RLHTC, RCorrelationInputNeeds.TWall);
+			mCorrelations = segmentInputs.Correlations;
+			RVHTC_NeedsTWall = mCorrelations.NeedsAdditionalInput(CorrelatedProperty.RVHTC, RCorrelationInputNeeds.NeedsTWallForCalculation);
+			RTPHTC_NeedsTWall = mCorrelations.NeedsAdditionalInput(CorrelatedProperty.RTPHTC, RCorrelationInputNeeds.NeedsTWallForCalculation);
+			RLHTC_NeedsTWall = mCorrelations.NeedsAdditionalInput(CorrelatedProperty.RLHTC, RCorrelationInputNeeds.NeedsTWallForCalculation);
 
 			// Fluids of interest
-			am = segmentInputs.RefrigerantProperties;
-			ak = segmentInputs.Refrigerant;
-			al = segmentInputs.SecondaryFluid;
+			mBriterioProps = segmentInputs.RefrigerantProperties;
+			mRefrigerant = segmentInputs.Refrigerant;
+			mAirRef = segmentInputs.SecondaryFluid;
 
 			mFoulingR = segmentInputs.FoulingResistance;
 			mTubeSurfaceRoughness = segmentInputs.TubeSurfaceRoughness;
@@ -272,18 +272,18 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			{
 				mSegmentData = value;
 				// Fluids of interest
-				an = mSegmentData.AirProperties;
+				mAirProperties = mSegmentData.AirProperties;
 				// Geometric parameters
 				mTubeID = mSegmentData.TubeID;
 				mTubeOD = mSegmentData.TubeOD;
 				mContactR = mSegmentData.FinContactResistance;
 				mFoulingR = mSegmentData.FoulingResistance;
 				FinRatio = mSegmentData.FinRatio;
-				am = mSegmentData.RefrigerantProperties;
-				ak = mSegmentData.Refrigerant;
-				an = mSegmentData.AirProperties;
+				mBriterioProps = mSegmentData.RefrigerantProperties;
+				mRefrigerant = mSegmentData.Refrigerant;
+				mAirProperties = mSegmentData.AirProperties;
 				// Correlation of interest
-				ao = mSegmentData.Correlations;
+				mCorrelations = mSegmentData.Correlations;
 				mrhoCrit = mSegmentData.rhoCrit;
 				mPCrit = mSegmentData.PCrit;
 				mTCrit = mSegmentData.TCrit;
@@ -321,7 +321,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			double trash1 = 0.0;
 			double mSegmentCharge = 0.0;
 			VoidFractionInputs vfInputs = new VoidFractionInputs();
-			if (ak == Fluids.Refrigerant.CO2)
+			if (mRefrigerant == Fluids.Refrigerant.CO2)
 			{
 				// CO2 charge uses the inlet density over the whole volume, with no phase split.
 				mSegmentCharge = mrhoIn * mSegmentVolume;
@@ -339,17 +339,17 @@ namespace MELTEREN.IXSATOR.HXSolvers
 					vfInputs.TubeID = SegmentData.TubeID;
 					vfInputs.MassFlowRate = Math.Abs(MassflowRate);
 					vfInputs.Quality = qIn;
-					HXSegment.CalculateTransfP(am, ak, PIn, ref trash1, ref rhof, ref visf, ref trash2);
+					HXSegment.CalculateTransfP(mBriterioProps, mRefrigerant, PIn, ref trash1, ref rhof, ref visf, ref trash2);
 					vfInputs.LiquidDensity = rhof;
 					vfInputs.LiquidViscosity = visf;
-					HXSegment.CalculateTransgP(am, ak, PIn, ref trash1, ref rhof, ref visf, ref trash2);
+					HXSegment.CalculateTransgP(mBriterioProps, mRefrigerant, PIn, ref trash1, ref rhof, ref visf, ref trash2);
 					vfInputs.VaporDensity = rhof;
 					vfInputs.VaporViscosity = visf;
-					vfInputs.SurfaceTension = am.SigmaTrho(TIn, vfInputs.LiquidDensity, ak);
+					vfInputs.SurfaceTension = mBriterioProps.SigmaTrho(TIn, vfInputs.LiquidDensity, mRefrigerant);
 
 					// Two-phase charge is weighted by void fraction. Liquid fills (1 − α) of the
 					// volume and vapor fills α.
-					double Void = ao.GetVoidFraction(vfInputs);
+					double Void = mCorrelations.GetVoidFraction(vfInputs);
 
 					double MassL = (1.0 - Void) * vfInputs.LiquidDensity * mSegmentVolume;
 					double MassV = Void * vfInputs.VaporDensity * mSegmentVolume;
@@ -379,13 +379,13 @@ namespace MELTEREN.IXSATOR.HXSolvers
 					{
 						vfInputs.Quality = 0.01;
 					}
-					vfInputs.LiquidDensity = am.rhofP(mPRef1, ak);
-					vfInputs.VaporDensity = am.rhogP(mPRef1, ak);
-					vfInputs.LiquidViscosity = am.mufP(mPRef1, ak);
-					vfInputs.VaporViscosity = am.mugP(mPRef1, ak);
-					vfInputs.SurfaceTension = am.SigmaTrho(mTRef1, vfInputs.LiquidDensity, ak);
+					vfInputs.LiquidDensity = mBriterioProps.rhofP(mPRef1, mRefrigerant);
+					vfInputs.VaporDensity = mBriterioProps.rhogP(mPRef1, mRefrigerant);
+					vfInputs.LiquidViscosity = mBriterioProps.mufP(mPRef1, mRefrigerant);
+					vfInputs.VaporViscosity = mBriterioProps.mugP(mPRef1, mRefrigerant);
+					vfInputs.SurfaceTension = mBriterioProps.SigmaTrho(mTRef1, vfInputs.LiquidDensity, mRefrigerant);
 
-					Void = ao.GetVoidFraction(vfInputs);
+					Void = mCorrelations.GetVoidFraction(vfInputs);
 
 					MassL = (1.0 - Void) * vfInputs.LiquidDensity * mLength2 * mCrossA;
 					MassV = Void * vfInputs.VaporDensity * mLength2 * mCrossA;
@@ -395,7 +395,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 					// A third section exists only when the refrigerant left the dome again.
 					if (mLength3 > 0)
 					{
-						double rhoh = am.rhoPh(mPRef2, mhRef2, ak);
+						double rhoh = mBriterioProps.rhoPh(mPRef2, mhRef2, mRefrigerant);
 						mSegmentCharge = mSegmentCharge + rhoh * mLength3 * mCrossA;
 					}
 				}
@@ -404,21 +404,21 @@ namespace MELTEREN.IXSATOR.HXSolvers
 					// A two-phase inlet with a split: section 1 is two phase at the inlet quality,
 					// section 2 is single phase at the split state.
 					vfInputs.Quality = qIn;
-					am.TransfP(PIn, ref trash1, ref rhof, ref visf, ref trash2, ak);
+					mBriterioProps.TransfP(PIn, ref trash1, ref rhof, ref visf, ref trash2, mRefrigerant);
 					vfInputs.LiquidDensity = rhof;
 					vfInputs.LiquidViscosity = visf;
-					am.TransgP(PIn, ref trash1, ref rhof, ref visf, ref trash2, ak);
+					mBriterioProps.TransgP(PIn, ref trash1, ref rhof, ref visf, ref trash2, mRefrigerant);
 					vfInputs.VaporDensity = rhof;
 					vfInputs.VaporViscosity = visf;
-					vfInputs.SurfaceTension = am.SigmaTrho(TIn, vfInputs.LiquidDensity, ak);
+					vfInputs.SurfaceTension = mBriterioProps.SigmaTrho(TIn, vfInputs.LiquidDensity, mRefrigerant);
 
-					Void = ao.GetVoidFraction(vfInputs);
+					Void = mCorrelations.GetVoidFraction(vfInputs);
 
 					MassL = (1.0 - Void) * vfInputs.LiquidDensity * mLength1 * mCrossA;
 					MassV = Void * vfInputs.VaporDensity * mLength1 * mCrossA;
 
 					mSegmentCharge = MassL + MassV;
-					double rhoh = am.rhoPh(mPRef1, mhRef1, ak);
+					double rhoh = mBriterioProps.rhoPh(mPRef1, mhRef1, mRefrigerant);
 					mSegmentCharge = mSegmentCharge + rhoh * mLength2 * mCrossA;
 				}
 			}
@@ -498,7 +498,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			// then inverted.
 			RA = 1.0 / (Math.Log(mTubeOD / mTubeID) / (2 * Math.PI * Cwth * RefLength) + mContactR / AreaTot + mFoulingR / SegmentAreaInside);
 			// Air-side conductance: air coefficient × (bare area + fin area × fin effectiveness).
-			double AreaAir = ai * AreaTot + ai * SegmentAreaOutside * FinEffectiveness;
+			double AreaAir = mAHTC * AreaTot + mAHTC * SegmentAreaOutside * FinEffectiveness;
 			double[] Cfinz = new double[mNaybur.Count];
 			for (int j = 0; j < mNaybur.Count; j++)
 			{
@@ -739,14 +739,14 @@ namespace MELTEREN.IXSATOR.HXSolvers
 				TRefGuess = (TP - PHC * NTUa) / (1.0 - NTUa);
 
 				// UPDATE U
-				HXSegment.CalculateWallRefrigerantProperties(ref mRefHTCInputs, am, ak, PIn, TRefGuess);
+				HXSegment.CalculateWallRefrigerantProperties(ref mRefHTCInputs, mBriterioProps, mRefrigerant, PIn, TRefGuess);
 				// The coefficient is refreshed with the heat flux from the previous pass, so the
 				// load and the coefficient converge together.
 				mRefHTCInputs.HeatFlux = Math.Abs(PreHeatNTU / mSegmentAi);
-				mU_ph = ao.GetRVHTC(mRefHTCInputs);
+				mU_ph = mCorrelations.GetRVHTC(mRefHTCInputs);
 				UA = (mU_ph * SegmentAreaInside);
 				RA = 2.0 * Math.PI * Cwth * RefLength / Math.Log(mTubeOD / mTubeID);
-				AreaAir = ai * AreaTot + ai * SegmentAreaOutside * FinEffectiveness;
+				AreaAir = mAHTC * AreaTot + mAHTC * SegmentAreaOutside * FinEffectiveness;
 				Cfinz = new double[mNaybur.Count];
 				for (int j = 0; j < mNaybur.Count; j++)
 				{
@@ -1051,13 +1051,13 @@ namespace MELTEREN.IXSATOR.HXSolvers
 				// it.
 				if (RTPHTC_NeedsTWall)
 				{
-					mRefHTCInputs.LiquidViscosityTWallInner = am.mufT(TWall, ak);
+					mRefHTCInputs.LiquidViscosityTWallInner = mBriterioProps.mufT(TWall, mRefrigerant);
 				}
-				mU_ph = ao.GetRTPHTC(mRefHTCInputs);
+				mU_ph = mCorrelations.GetRTPHTC(mRefHTCInputs);
 				HEgain2ph = mU_ph * SegmentAreaInside;
 				double R = 1.0 / (Math.Log(mTubeOD / mTubeID) / (2.0 * Math.PI * Cwth * RefLength) + mContactR / AreaTot + mFoulingR / SegmentAreaInside);
 				double AreaTot_tmp;
-				AreaTot_tmp = ai * AreaTot + ai * SegmentAreaOutside * FinEffectiveness;
+				AreaTot_tmp = mAHTC * AreaTot + mAHTC * SegmentAreaOutside * FinEffectiveness;
 
 				for (int j = 0; j < mNaybur.Count; j++)
 				{
@@ -1252,7 +1252,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			double relaxError;
 
 			// Saturated air enthalpy at the guessed wall temperature, at 100 % relative humidity.
-			hSatG = HXFluidPropertiesHelper.GetSecondaryFluid_hPTRH(am, an, al, PAirIn, Twguess, 100);
+			hSatG = HXFluidPropertiesHelper.GetSecondaryFluid_hPTRH(mBriterioProps, mAirProperties, mAirRef, PAirIn, Twguess, 100);
 
 			double FinThermalCond = SegmentData.FinThermalConductivity;
 			double[] Cfinz = new double[mNaybur.Count];
@@ -1270,11 +1270,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
 			double hOut = TAirOut / rMassFlowRate2 + hin2;
 			double TREFOW;
-			if (MELTEREN.Fluids.BRITERIOProps.IsGlycol(ak))
+			if (MELTEREN.Fluids.BRITERIOProps.IsGlycol(mRefrigerant))
 			{
 				TREFOW = Tin2 + TAirOut / (rMassFlowRate2 * mCpRef);
 			}
-			else if (ak == Fluids.Refrigerant.CO2)
+			else if (mRefrigerant == Fluids.Refrigerant.CO2)
 			{
 				inputs[0] = hOut / 1000.0;// REF stream condition, J/kg
 				inputs[1] = Pout2 / 100000.0;// Bar
@@ -1284,7 +1284,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			}
 			else
 			{
-				TREFOW = am.TPh(POut, hOut, ak);
+				TREFOW = mBriterioProps.TPh(POut, hOut, mRefrigerant);
 			}
 
 			// Wall temperature is the mean refrigerant temperature plus load × series resistance.
@@ -1322,7 +1322,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
 			RefrigerantHTCDPInputs refInputs = mRefHTCInputs;
 			// Glycols and user refrigerants are never subdivided.
-			if (MELTEREN.Fluids.BRITERIOProps.IsGlycol(ak) || MELTEREN.Fluids.BRITERIOProps.IsUserRefrigerant(ak))
+			if (MELTEREN.Fluids.BRITERIOProps.IsGlycol(mRefrigerant) || MELTEREN.Fluids.BRITERIOProps.IsUserRefrigerant(mRefrigerant))
 			{
 				return;
 			}
@@ -1337,10 +1337,10 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			double cpRef = 0.0;
 			// CO2, and any inlet at or above the critical pressure, are never subdivided because
 			// there is no saturation dome to split on.
-			if (ak != Fluids.Refrigerant.CO2 && PIn < mPCrit)
+			if (mRefrigerant != Fluids.Refrigerant.CO2 && PIn < mPCrit)
 			{
 				// Subdivision is only performed when the refrigerant changes phase within the segment.
-				qOut = HXFluidPropertiesHelper.xPh(am, POut, hOut, ak);
+				qOut = HXFluidPropertiesHelper.xPh(mBriterioProps, POut, hOut, mRefrigerant);
 				// A split is needed only when a single-phase inlet crosses into two phase. A vapor
 				// inlet must leave below quality 0.99, and a liquid inlet must leave above 0.01.
 				if (((qIn >= 1.0) && (qOut < 0.99)) || ((qIn <= 0.0) && (qOut > 0.01)))
@@ -1382,9 +1382,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
 					// Two phase portion
 					TrefFirstSplit = mTRef1 - 9.99;
-					refInputs.LiquidSpecificHeat = am.CpPT(mPRef1, TrefFirstSplit, ak);
+					refInputs.LiquidSpecificHeat = mBriterioProps.CpPT(mPRef1, TrefFirstSplit, mRefrigerant);
 					refInputs.SpecificHeat = refInputs.LiquidSpecificHeat;
-					am.TransfP(mPRef1, ref TSat, ref rho, ref visc, ref thCond, ak);
+					mBriterioProps.TransfP(mPRef1, ref TSat, ref rho, ref visc, ref thCond, mRefrigerant);
 					refInputs.TBubble = TSat;
 					refInputs.LiquidConductivity = thCond;
 					refInputs.LiquidDensity = rho;
@@ -1415,14 +1415,14 @@ namespace MELTEREN.IXSATOR.HXSolvers
 					{
 						refInputs.Quality = 0.5;
 					}
-					am.TransgP(mPRef1, ref TSat, ref rho, ref visc, ref thCond, ak);
+					mBriterioProps.TransgP(mPRef1, ref TSat, ref rho, ref visc, ref thCond, mRefrigerant);
 					refInputs.VaporDensity = rho;
 					refInputs.VaporViscosity = visc;
 					refInputs.TDew = TSat;
-					refInputs.SurfaceTension = am.SigmaTrho(mTRef1, refInputs.LiquidDensity, ak);
+					refInputs.SurfaceTension = mBriterioProps.SigmaTrho(mTRef1, refInputs.LiquidDensity, mRefrigerant);
 					// Latent heat is the difference between saturated vapor and saturated liquid
 					// enthalpy at the split pressure.
-					refInputs.LatentHeat = am.hPx(mPRef1, 1.0, ak) - am.hPx(mPRef1, 0.0, ak);
+					refInputs.LatentHeat = mBriterioProps.hPx(mPRef1, 1.0, mRefrigerant) - mBriterioProps.hPx(mPRef1, 0.0, mRefrigerant);
 
 					// The two-phase section starts at the split and uses the refrigerant state
 					// found there.
@@ -1440,7 +1440,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 					hOut = outNTU[3];
 
 					refInputs.SegmentLength = Length - mLength1;
-					PresDrop2ph = ao.GetRTPDP(refInputs);
+					PresDrop2ph = mCorrelations.GetRTPDP(refInputs);
 					// A NaN pressure drop would propagate silently into POut, so it is traced and
 					// turned into an exception.
 					if (double.IsNaN(PresDrop2ph))
@@ -1465,8 +1465,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
 					HeatLoad = HeatLoad1 + HeatLoad2;
 
 					// Does the refrigerant leave the two phase region again?
-					hSatL = am.hPx(POut, 0.0, ak);
-					hSatG = am.hPx(POut, 1.0, ak);
+					hSatL = mBriterioProps.hPx(POut, 0.0, mRefrigerant);
+					hSatG = mBriterioProps.hPx(POut, 1.0, mRefrigerant);
 					if (hOut < hSatL)
 					{
 						SegAPhaseStatus = 1;
@@ -1499,7 +1499,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 						TairOut2 = outNTU[1];
 						mhRef2 = outNTU[3];
 						mPRef2 = outGold[1];
-						mTRef2 = am.TPh(mPRef2, mhRef2, ak);
+						mTRef2 = mBriterioProps.TPh(mPRef2, mhRef2, mRefrigerant);
 
 						// Single phase portion after the two phase region
 						mLength3 = Length - mLength1 - mLength2;
@@ -1511,23 +1511,23 @@ namespace MELTEREN.IXSATOR.HXSolvers
 						{
 							// Single-phase properties are taken 2 K off saturation so that the
 							// liquid or vapor correlation is not fed a saturated state.
-							am.TransPT(mPRef1, mTRef1 - 2.0, ref rho, ref visc, ref thCond, ref cpRef, ak);
+							mBriterioProps.TransPT(mPRef1, mTRef1 - 2.0, ref rho, ref visc, ref thCond, ref cpRef, mRefrigerant);
 							refInputs.ThermalConductivity = thCond;
 							refInputs.Viscosity = visc;
 							refInputs.Density = rho;
 							mCpRef = cpRef;
 							refInputs.SpecificHeat = mCpRef;
-							mU_ph = ao.GetRLHTC(refInputs);
+							mU_ph = mCorrelations.GetRLHTC(refInputs);
 						}
 						else
 						{
-							am.TransPT(mPRef2, mTRef2 + 2.0, ref rho, ref visc, ref thCond, ref cpRef, ak);
+							mBriterioProps.TransPT(mPRef2, mTRef2 + 2.0, ref rho, ref visc, ref thCond, ref cpRef, mRefrigerant);
 							refInputs.ThermalConductivity = thCond;
 							refInputs.Viscosity = visc;
 							refInputs.Density = rho;
 							mCpRef = cpRef;
 							refInputs.SpecificHeat = mCpRef;
-							mU_ph = ao.GetRVHTC(refInputs);
+							mU_ph = mCorrelations.GetRVHTC(refInputs);
 						}
 						HOut_1ph(inputNTU, outNTU);
 						TWall3 = TWall;
@@ -1541,11 +1541,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
 						refInputs.SegmentLength = mLength3;
 						if (SegAPhaseStatus == 1)
 						{
-							PresDrop1ph = ao.GetRLDP(refInputs);
+							PresDrop1ph = mCorrelations.GetRLDP(refInputs);
 						}
 						else
 						{
-							PresDrop1ph = ao.GetRVDP(refInputs);
+							PresDrop1ph = mCorrelations.GetRVDP(refInputs);
 						}
 						POut = mPRef2 - PresDrop1ph;
 						if (POut <= 0.0)
@@ -1590,13 +1590,13 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			switch (phaseConstant)
 			{
 				case 1: // liquid
-					retVal = ao.GetRLDP(inputs);
+					retVal = mCorrelations.GetRLDP(inputs);
 					break;
 				case 2: // two phase
-					retVal = ao.GetRTPDP(inputs);
+					retVal = mCorrelations.GetRTPDP(inputs);
 					break;
 				case 3: // vapor
-					retVal = ao.GetRVDP(inputs);
+					retVal = mCorrelations.GetRVDP(inputs);
 					break;
 			}
 			return retVal;
@@ -1656,11 +1656,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			// vapor. The residual is the enthalpy gap to that line at the local pressure.
 			if (inGold[2] == 1.0)
 			{
-				T1 = am.hfP(PresDrop, ak);
+				T1 = mBriterioProps.hfP(PresDrop, mRefrigerant);
 			}
 			else if (inGold[2] == 2.0)
 			{
-				T1 = am.hgP(PresDrop, ak);
+				T1 = mBriterioProps.hgP(PresDrop, mRefrigerant);
 			}
 			// The objective is |h_out − h_sat(P_split)|. The best split length is the one where
 			// the solver's outlet enthalpy just lands on the saturation line.
@@ -1681,11 +1681,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			PresDrop = inGold[1] - PresDrop;
 			if (inGold[2] == 1.0)
 			{
-				T1 = am.hfP(PresDrop, ak);
+				T1 = mBriterioProps.hfP(PresDrop, mRefrigerant);
 			}
 			else if (inGold[2] == 2.0)
 			{
-				T1 = am.hgP(PresDrop, ak);
+				T1 = mBriterioProps.hgP(PresDrop, mRefrigerant);
 			}
 
 			fx1 = Math.Abs(outNTU[3] - T1);
@@ -1719,11 +1719,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
 					PresDrop = inGold[1] - PresDrop;
 					if (inGold[2] == 1.0)
 					{
-						T1 = am.hfP(PresDrop, ak);
+						T1 = mBriterioProps.hfP(PresDrop, mRefrigerant);
 					}
 					else if (inGold[2] == 2.0)
 					{
-						T1 = am.hgP(PresDrop, ak);
+						T1 = mBriterioProps.hgP(PresDrop, mRefrigerant);
 					}
 
 					fx1 = Math.Abs(outNTU[3] - T1);
@@ -1750,11 +1750,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
 					PresDrop = inGold[1] - PresDrop;
 					if (inGold[2] == 1.0)
 					{
-						T1 = am.hfP(PresDrop, ak);
+						T1 = mBriterioProps.hfP(PresDrop, mRefrigerant);
 					}
 					else if (inGold[2] == 2.0)
 					{
-						T1 = am.hgP(PresDrop, ak);
+						T1 = mBriterioProps.hgP(PresDrop, mRefrigerant);
 					}
 
 					fx2 = Math.Abs(outNTU[3] - T1);
@@ -1799,11 +1799,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
 			// Same exclusions as in SubdivideSegmentPhase1: glycols, user refrigerants, CO2 and
 			// supercritical inlets are not split.
-			if (MELTEREN.Fluids.BRITERIOProps.IsGlycol(ak) || MELTEREN.Fluids.BRITERIOProps.IsUserRefrigerant(ak)) return;
-			if (ak != Fluids.Refrigerant.CO2 && PIn < mPCrit)
+			if (MELTEREN.Fluids.BRITERIOProps.IsGlycol(mRefrigerant) || MELTEREN.Fluids.BRITERIOProps.IsUserRefrigerant(mRefrigerant)) return;
+			if (mRefrigerant != Fluids.Refrigerant.CO2 && PIn < mPCrit)
 			{
-				hSatL = am.hfP(POut, ak);
-				hSatG = am.hgP(POut, ak);
+				hSatL = mBriterioProps.hfP(POut, mRefrigerant);
+				hSatG = mBriterioProps.hgP(POut, mRefrigerant);
 				mLength1 = mLength2 = mLength3 = 0.0;
 				// Only an outlet outside the saturation dome, at the outlet pressure, triggers a
 				// split of a two-phase inlet.
@@ -1838,7 +1838,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 					TairOut1 = outNTU[1];
 					mhRef1 = outNTU[3];
 					mPRef1 = outGold[1];
-					mTRef1 = am.TPh(mPRef1, mhRef1, ak);
+					mTRef1 = mBriterioProps.TPh(mPRef1, mhRef1, mRefrigerant);
 
 					// Single phase portion
 					inputNTU[0] = (Length - mLength1) / Length;
@@ -1849,23 +1849,23 @@ namespace MELTEREN.IXSATOR.HXSolvers
 					{
 						// Properties are taken 1.99 K into the single-phase side of the split
 						// state.
-						am.TransPT(mPRef1, mTRef1 - 1.99, ref rho, ref visc, ref thCond, ref cpRef, ak);
+						mBriterioProps.TransPT(mPRef1, mTRef1 - 1.99, ref rho, ref visc, ref thCond, ref cpRef, mRefrigerant);
 						mRefHTCInputs.ThermalConductivity = thCond;
 						mRefHTCInputs.Viscosity = visc;
 						mRefHTCInputs.Density = rho;
 						mCpRef = cpRef;
 						mRefHTCInputs.SpecificHeat = mCpRef;
-						mU_ph = ao.GetRLHTC(mRefHTCInputs);
+						mU_ph = mCorrelations.GetRLHTC(mRefHTCInputs);
 					}
 					else
 					{
-						am.TransPT(mPRef1, mTRef1 + 1.99, ref rho, ref visc, ref thCond, ref cpRef, ak);
+						mBriterioProps.TransPT(mPRef1, mTRef1 + 1.99, ref rho, ref visc, ref thCond, ref cpRef, mRefrigerant);
 						mRefHTCInputs.ThermalConductivity = thCond;
 						mRefHTCInputs.Viscosity = visc;
 						mRefHTCInputs.Density = rho;
 						mCpRef = cpRef;
 						mRefHTCInputs.SpecificHeat = mCpRef;
-						mU_ph = ao.GetRVHTC(mRefHTCInputs);
+						mU_ph = mCorrelations.GetRVHTC(mRefHTCInputs);
 					}
 					HOut_1ph(inputNTU, outNTU);
 					mLength2 = Length - mLength1;
@@ -1878,11 +1878,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
 					mRefHTCInputs.SegmentLength = mLength2;
 					if (SegAPhaseStatus == 1)
 					{
-						PresDrop = ao.GetRLDP(mRefHTCInputs);
+						PresDrop = mCorrelations.GetRLDP(mRefHTCInputs);
 					}
 					else
 					{
-						PresDrop = ao.GetRVDP(mRefHTCInputs);
+						PresDrop = mCorrelations.GetRVDP(mRefHTCInputs);
 					}
 					// Outlet pressure is the split pressure less the single-phase drop over the
 					// remaining length.
@@ -1933,7 +1933,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
 			// Uses the magnitude only, so the pressures may be passed in either order.
 			deltaP = Math.Abs(rPin - rPout);
-			if (ak == Fluids.Refrigerant.CO2)
+			if (mRefrigerant == Fluids.Refrigerant.CO2)
 			{
 				quality = outputs[Fluids.CEEEAWMIX.BulkQ];
 				density = outputs[Fluids.CEEEAWMIX.BulkRHO];
@@ -1958,8 +1958,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
 				// The inlet state comes from pressure and enthalpy. Viscosity is then evaluated at
 				// the flashed temperature and density, so a two-phase inlet gets a mixture value
 				// from the property call.
-				am.PhFlash(rPin, rh, ref temperature, ref density, ref quality, ref trash3, ref trash1, ref trash2, ak);
-				viscosity = am.muTrho(temperature, density, ak);
+				mBriterioProps.PhFlash(rPin, rh, ref temperature, ref density, ref quality, ref trash3, ref trash1, ref trash2, mRefrigerant);
+				viscosity = mBriterioProps.muTrho(temperature, density, mRefrigerant);
 			}
 			// Inverts a pressure-drop law of the form ΔP =
 			// 0.1575·N·L·ρ^0.75·μ^0.25·D^-1.25·G^(7/4), so G = (ΔP/…)^(4/7). For example, doubling
@@ -1988,7 +1988,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 		/// <param name="htcInputs">Correlation inputs to populate</param>
 		protected void PopulateSegmentProperties(RefrigerantHTCDPInputs htcInputs)
 		{
-			htcInputs.Refrigerant = (int)ak;
+			htcInputs.Refrigerant = (int)mRefrigerant;
 			htcInputs.TubeID = mTubeID;
 			htcInputs.TubeOD = mTubeOD;
 			htcInputs.HXType = 0;
@@ -2007,17 +2007,17 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			double quality = 0.0;
 			double density = 0.0;
 			double cp = 0.0;
-			if (ak != Fluids.Refrigerant.CO2)
+			if (mRefrigerant != Fluids.Refrigerant.CO2)
 			{
 				// Glycols and user refrigerants get quality −1 to mark that no saturation state
 				// applies.
-				if (MELTEREN.Fluids.BRITERIOProps.IsGlycol(ak) || MELTEREN.Fluids.BRITERIOProps.IsUserRefrigerant(ak))
+				if (MELTEREN.Fluids.BRITERIOProps.IsGlycol(mRefrigerant) || MELTEREN.Fluids.BRITERIOProps.IsUserRefrigerant(mRefrigerant))
 				{
 					qOut = -1.0;
 				}
 				else
 				{
-					am.PhFlashCp(POut, hOut, ref tOut, ref density, ref quality, ref cp, ak);
+					mBriterioProps.PhFlashCp(POut, hOut, ref tOut, ref density, ref quality, ref cp, mRefrigerant);
 					qOut = quality;
 					TOut = tOut;
 					DensityOut = density;
@@ -2028,12 +2028,12 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			// Air outlet enthalpy comes from the fin-side air load per unit air mass flow.
 			hAirOut = hAirIn + QAirFin / MassflowRateAir;
 			double relHum;
-			if (al == Fluids.Refrigerant.Air)
+			if (mAirRef == Fluids.Refrigerant.HumidAir)
 			{
 				airInputs[0] = TAirOut - 273.15;
 				airInputs[1] = 101.325;
 				airInputs[2] = HRAirOut;
-				relHum = an.RH_TPW(TAirOut, PAirIn, HRAirOut, Units.UnitSystem.SI);
+				relHum = mAirProperties.RH_TPW(TAirOut, PAirIn, HRAirOut, Units.UnitSystem.SI);
 				RHAirOut = relHum;
 			}
 			else
@@ -2061,7 +2061,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			// Dehumidification is only modelled when the wall is more than 1 K below the air dew
 			// point and the secondary fluid is air. Otherwise the coil is treated as dry and the
 			// defaults set above stand.
-			if (tWall < mTAirDew - 1.0 && al == Fluids.Refrigerant.Air)
+			if (tWall < mTAirDew - 1.0 && mAirRef == Fluids.Refrigerant.HumidAir)
 			{
 				try
 				{
@@ -2125,24 +2125,24 @@ namespace MELTEREN.IXSATOR.HXSolvers
 				}
 				airInputs[0] = tWall;
 				airInputs[2] = 100.0;
-				double wSat = an.W_TPRH(airInputs[0], PAirIn, airInputs[2], Units.UnitSystem.SI);
-				double hSat = an.h_TW(airInputs[0], wSat, Units.UnitSystem.SI);
+				double wSat = mAirProperties.W_TPRH(airInputs[0], PAirIn, airInputs[2], Units.UnitSystem.SI);
+				double hSat = mAirProperties.h_TW(airInputs[0], wSat, Units.UnitSystem.SI);
 				// Same trapezoidal balance as in Twres, now with the converged wall temperature.
 				hAirOut = ((1.0 - 0.5 * airRatio) * hAirIn + airRatio * hSat) / (1.0 + 0.5 * airRatio);
 				HeatLoad = MassflowRateAir * (hAirIn - hAirOut);
 				// Refrigerant outlet enthalpy follows from the wet air load, so the refrigerant
 				// state includes the latent part.
 				hOut = HeatLoad / MassflowRate + hIn;
-				if (ak != Fluids.Refrigerant.CO2)
+				if (mRefrigerant != Fluids.Refrigerant.CO2)
 				{
-					if (MELTEREN.Fluids.BRITERIOProps.IsGlycol(ak) || MELTEREN.Fluids.BRITERIOProps.IsUserRefrigerant(ak))
+					if (MELTEREN.Fluids.BRITERIOProps.IsGlycol(mRefrigerant) || MELTEREN.Fluids.BRITERIOProps.IsUserRefrigerant(mRefrigerant))
 					{
 						TOut = TIn + HeatLoad / (MassflowRate * mCpRef);
 						qOut = -1.0;
 					}
 					else
 					{
-						am.PhFlashCp(POut, hOut, ref tOut, ref density, ref quality, ref cp, ak);
+						mBriterioProps.PhFlashCp(POut, hOut, ref tOut, ref density, ref quality, ref cp, mRefrigerant);
 						TOut = tOut;
 						qOut = quality;
 					}
@@ -2156,12 +2156,12 @@ namespace MELTEREN.IXSATOR.HXSolvers
 				// heat is used instead of hg − hf.
 				if (tWall < 273.16)
 				{
-					hfg = am.hfgWaterSubZero(tWall);
+					hfg = mBriterioProps.hfgWaterSubZero(tWall);
 				}
 				else
 				{
-					double hg = am.hgP(tWall, Fluids.Refrigerant.Water);
-					double hf = am.hfP(tWall, Fluids.Refrigerant.Water);
+					double hg = mBriterioProps.hgP(tWall, Fluids.Refrigerant.Water);
+					double hf = mBriterioProps.hfP(tWall, Fluids.Refrigerant.Water);
 					hfg = hg - hf;
 				}
 				HeatLoad = MassflowRate * (hOut - hIn);

@@ -5,9 +5,7 @@ using System.IO;
 using MELTEREN.IXSATOR.Correlations;
 using MELTEREN.Fluids;
 using MELTEREN.FenreRix;
-using MELTEREN.Math;
 using MELTEREN.Units;
-using HX_Paths;
 
 using System.Collections;
 
@@ -39,77 +37,77 @@ namespace MELTEREN.IXSATOR.HXSolvers
         /// </summary>
         protected override void CreateHX() {
 
-            int nTubes = av.TubeFinGeometryData.NRows * av.TubeFinGeometryData.NColumns;
+            int nTubes = mHXData.TubeFinGeometryData.NRows * mHXData.TubeFinGeometryData.NColumns;
 
-            if (au == null || Tubes.Count != nTubes) {
-                au = new TubeList(aw);
+            if (mTubes == null || Tubes.Count != nTubes) {
+                mTubes = new TubeList(mTotalTubes);
             }
 
             HXTubeSegmentInputData myTubeSegInput = new HXTubeSegmentInputData();
-            myTubeSegInput.AirProperties = ba;
-            myTubeSegInput.RefrigerantProperties = az;
-            myTubeSegInput.Correlations = bb;
-            myTubeSegInput.FinContactResistance = ax.ContactResistance;
-            myTubeSegInput.FoulingResistance = av.MaterialData.FoulingResistance;
+            myTubeSegInput.AirProperties = mDryAirProps;
+            myTubeSegInput.RefrigerantProperties = mBriterioProps;
+            myTubeSegInput.Correlations = mCorrelations;
+            myTubeSegInput.FinContactResistance = mFinData.ContactResistance;
+            myTubeSegInput.FoulingResistance = mHXData.MaterialData.FoulingResistance;
             myTubeSegInput.TubeID = mTFGeometryData.TubeID;
             myTubeSegInput.TubeOD = mTFGeometryData.TubeOD;
-            myTubeSegInput.TubeThermalConductivity = av.MaterialData.TubeThermalConductivity;
+            myTubeSegInput.TubeThermalConductivity = mHXData.MaterialData.TubeThermalConductivity;
             myTubeSegInput.TubeLength = mTFGeometryData.TubeLength;
-            myTubeSegInput.PropertyLibraryName = (LibraryName)av.ApplicationData.PropertyLibraryType;
-            myTubeSegInput.FinThermalConductivity = av.MaterialData.FinThermalConductivity;
-            myTubeSegInput.Refrigerant = du;
-            myTubeSegInput.SecondaryFluid = dv;
+            myTubeSegInput.PropertyLibraryName = (LibraryName)mHXData.ApplicationData.PropertyLibraryType;
+            myTubeSegInput.FinThermalConductivity = mHXData.MaterialData.FinThermalConductivity;
+            myTubeSegInput.Refrigerant = mTubeFluid;
+            myTubeSegInput.SecondaryFluid = mShellFluid;
 
             double PCrit = 0.0, TCrit = 0.0, rhoCrit = 0.0;
             // Critical properties are looked up once for the refrigerant and copied into every
             // tube's inputs.
-            az.CritPTrho(ref PCrit, ref TCrit, ref rhoCrit, du);
+            mBriterioProps.CritPTrho(ref PCrit, ref TCrit, ref rhoCrit, mTubeFluid);
             myTubeSegInput.PCrit = PCrit;
             myTubeSegInput.rhoCrit = rhoCrit;
             myTubeSegInput.TCrit = TCrit;
             HXGTFTube myTube = null;
-            for (int i = 1; i <= aw; i++) {
+            for (int i = 1; i <= mTotalTubes; i++) {
                 // Each tube receives its own Clone of the shared segment input rather than the
                 // shared object itself.
                 IHXTFSegmentInputData myData = (IHXTFSegmentInputData)myTubeSegInput.Clone();
                 myTube = new HXGTFTube();
                 this.Tubes[i] = myTube;
                 Tubes[i].Index = i;
-                Tubes[i].Initialize(av.TubeFinGeometryData.NSegments, this.SegmentType);
+                Tubes[i].Initialize(mHXData.TubeFinGeometryData.NSegments, this.SegmentType);
                 myTube.SetTFTubeInputs(myData);
 
                 myTube.TraceDetails = this.TraceDetails;
-                myTube.TubeType = av.TubeConnections.GetTubeType(i);
+                myTube.TubeType = mHXData.TubeConnections.GetTubeType(i);
                 // Cap tubes carry no flow. They are fixed as RETURN and inactive here, and
                 // ValidateJTA and TrackTubeDirection then skip their junction checks.
-                if(myTube.TubeType == HXTubeEndHeaderType.CAP)
+                if(myTube.TubeType == HXTubeEndHeaderType.PluggedUnused)
                     {
-                    myTube.Direction = HXTubeDirection.RETURN;
+                    myTube.Direction = HXTubeDirection.InScreen;
                     myTube.IsActive = false;
                     }
             }
         }
 
         public override void SetCoilInputs(IHXData inputs) {
-            // ed stays false until every step below has succeeded, so a failure partway through
+            // mInputsAssigned stays false until every step below has succeeded, so a failure partway through
             // leaves it false.
-            this.ed = false;
-            this.av = (HXData)inputs;
+            this.mInputsAssigned = false;
+            this.mHXData = (HXData)inputs;
             // Geometry must be assigned first, because AssignAirSideData sizes its arrays from
             // mTFGeometryData.
-            this.AssignGeometryData(this.av);
-            if (!this.AssignLibraryPaths(this.av))
+            this.AssignGeometryData(this.mHXData);
+            if (!this.AssignLibraryPaths(this.mHXData))
                 throw new ApplicationException("Failed to initialize BRITERIOProps with paths : "
-                    + this.av.LibraryPaths.PropertyLibraryPath + "\n Data Path = " + this.av.LibraryPaths.PropertyLibraryDataPath);
+                    + this.mHXData.LibraryPaths.PropertyLibraryPath + "\n Data Path = " + this.mHXData.LibraryPaths.PropertyLibraryDataPath);
 
-            this.AssignFinData(this.av);
-            this.AssignAirSideData(this.av);
-            if (!this.AssignHTCDPVFData(this.av)) {
+            this.AssignFinData(this.mHXData);
+            this.AssignAirSideData(this.mHXData);
+            if (!this.AssignHTCDPVFData(this.mHXData)) {
                 throw new System.ApplicationException("Error initializing correlations." + System.Environment.NewLine + this.ErrorMessage);
             }
-            this.AssignMaterialData(this.av);
-            this.AssignStreams(this.av);
-            this.ed = true;
+            this.AssignMaterialData(this.mHXData);
+            this.AssignStreams(this.mHXData);
+            this.mInputsAssigned = true;
         }
 
         protected override void AssignGeometryData(HXData hxData) {
@@ -117,18 +115,18 @@ namespace MELTEREN.IXSATOR.HXSolvers
             // solver's copy.
             this.mTFGeometryData = (HXTubeFinGeometryData)hxData.TubeFinGeometryData.Clone();
             //assign tubes, id, od, tubelength done in createhx
-            this.aw = hxData.TotalTubes;
+            this.mTotalTubes = hxData.TotalTubes;
             //assign vertical and horizontal spacings
-            this.bh = this.mTFGeometryData.TubeVerticalSpacing;
-            this.bi = this.mTFGeometryData.TubeHorizontalSpacing;
+            this.mTubeVerticalSpacing = this.mTFGeometryData.TubeVerticalSpacing;
+            this.mTubeHorizontalSpacing = this.mTFGeometryData.TubeHorizontalSpacing;
 
             //assign jta
-            this.bg = hxData.JTA;
+            this.mJTA = hxData.JTA;
 
         }// AssignGeometryData
 
         protected override void AssignAirSideData(HXData hxData) {
-            this.bc = hxData.AirSideData;
+            this.mAirSideData = hxData.AirSideData;
             int nTubes = mTFGeometryData.NRows * mTFGeometryData.NColumns;
 
             // The arrays are sized with one extra row and column so they can be indexed from 1,
@@ -154,7 +152,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             bool Bend = false;
             // When all three bend pressure-drop factors are zero, bend losses are turned off for
             // every tube.
-            if (av.BendDPData.RLFactor == 0 && av.BendDPData.RTPFactor == 0 && av.BendDPData.RVFactor == 0) {
+            if (mHXData.BendDPData.RLFactor == 0 && mHXData.BendDPData.RTPFactor == 0 && mHXData.BendDPData.RVFactor == 0) {
                 Bend = false;
             }
             else {
@@ -170,71 +168,71 @@ namespace MELTEREN.IXSATOR.HXSolvers
             // them.
             for (n = 1; n <= this.NJunctions; n++) {
                 for (m = 1; m <= this.NTubes; m++) {
-                    if (bg[n, m] == -1) {
+                    if (mJTA[n, m] == -1) {
                         i1_row = Tubes[m].Row;
                         i1_col = Tubes[m].Col;
-                        // x is measured in columns of bi and z in rows of bh counted from the
+                        // x is measured in columns of mTubeHorizontalSpacing and z in rows of mTubeVerticalSpacing counted from the
                         // bottom row. In staggered layouts, even columns are shifted half a row
                         // down (alternate) or up (inline).
-                        x1 = (i1_col - 1) * bi;
+                        x1 = (i1_col - 1) * mTubeHorizontalSpacing;
 
                         switch (this.mTFGeometryData.Configuration) {
-                            case (int)TubeConfiguration.STRAIGHTTUBES:
+                            case (int)TubeConfiguration.Inline:
 
-                                z1 = (NRows - i1_row) * bh;
+                                z1 = (NRows - i1_row) * mTubeVerticalSpacing;
                                 break;
-                            case (int)TubeConfiguration.DOUBLEROWALTERNATE:
-                            case (int)TubeConfiguration.REVERSECIRCUIT:
+                            case (int)TubeConfiguration.StaggeredConvergent:
+                            case (int)TubeConfiguration.StaggeredConvergentAlternatingRows:
 
                                 if (Tubes[m].Col % 2 == 0) {
-                                    z1 = (NRows - i1_row - 0.5) * bh;
+                                    z1 = (NRows - i1_row - 0.5) * mTubeVerticalSpacing;
                                 }
                                 else {
-                                    z1 = (NRows - i1_row) * bh;
+                                    z1 = (NRows - i1_row) * mTubeVerticalSpacing;
                                 }
                                 break;
-                            case (int)TubeConfiguration.DOUBLEROWINLINE:
+                            case (int)TubeConfiguration.StaggeredDivergent:
 
                                 if (Tubes[m].Col % 2 == 0) {
-                                    z1 = (NRows - i1_row + 0.5) * bh;
+                                    z1 = (NRows - i1_row + 0.5) * mTubeVerticalSpacing;
                                 }
                                 else {
-                                    z1 = (NRows - i1_row) * bh;
+                                    z1 = (NRows - i1_row) * mTubeVerticalSpacing;
                                 }
                                 break;
                         }
                     }
 
-                    if (bg[n, m] == 1) {
+                    if (mJTA[n, m] == 1) {
                         i2_row = Tubes[m].Row;
                         i2_col = Tubes[m].Col;
-                        x2 = (i2_col - 1) * bi;
+                        x2 = (i2_col - 1) * mTubeHorizontalSpacing;
 
                         switch (this.mTFGeometryData.Configuration) {
-                            case (int)TubeConfiguration.STRAIGHTTUBES:
+                            case (int)TubeConfiguration.Inline:
 
-                                z2 = (NRows - i2_row) * bh;
+                                z2 = (NRows - i2_row) * mTubeVerticalSpacing;
                                 break;
 
-                            case (int)TubeConfiguration.DOUBLEROWALTERNATE:
-                            case (int)TubeConfiguration.REVERSECIRCUIT:
+                            case (int)TubeConfiguration.StaggeredConvergent:
+                            case (int)TubeConfiguration.StaggeredConvergentAlternatingRows:
 
 
                                 if (Tubes[m].Col % 2 == 0) {
-                                    z2 = (NRows - i2_row - 0.5) * bh;
+                                    z2 = (NRows - i2_row - 0.5) * mTubeVerticalSpacing;
                                 }
                                 else {
-                                    z2 = (NRows - i2_row) * bh;
+                                    z2 = (NRows - i2_row) * mTubeVerticalSpacing;
                                 }
                                 break;
 
-                            case (int)TubeConfiguration.DOUBLEROWINLINE:
+                            case (int)TubeConfiguration.StaggeredDivergent:
 
                                 if (Tubes[m].Col % 2 == 0) {
-                                    z2 = (NRows - i2_row + 0.5) * bh;
+                                    z2 = (NRows - i2_row + 0.5) * mTubeVerticalSpacing;
                                 }
                                 else {
-                                    z2 = (NRows - i2_row) * bh;
+                                    z2 = (NRows - i2_row) * mTubeVerticalSpacing;
                                 }
                                 break;
                         }
@@ -242,9 +240,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 }
 
                 for (m = 1; m <= NTubes; m++) {
-                    if (bg[n, m] == -1) {
-                        // For example, two tubes in adjacent rows of one straight column are bh
-                        // apart, so the radius is 0.5 * bh. The radius is stored on the tube
+                    if (mJTA[n, m] == -1) {
+                        // For example, two tubes in adjacent rows of one straight column are mTubeVerticalSpacing
+                        // apart, so the radius is 0.5 * mTubeVerticalSpacing. The radius is stored on the tube
                         // marked -1, the one that feeds the bend.
                         Tubes[m].BendRadius = 0.5 * Math.Sqrt(Math.Pow((x1 - x2), 2) + Math.Pow((z1 - z2), 2));
                     }
@@ -255,7 +253,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             // Outlet tubes end at a header rather than a bend, so any radius a junction scan gave
             // them is cleared here.
             for (m = 0; m < NOutletStreams; m++) {
-                Tubes[bf[m].TubeNumber].BendRadius = 0.0;
+                Tubes[mOutletStreams[m].TubeNumber].BendRadius = 0.0;
             }
         }//CalculateBendRadius
 
@@ -270,12 +268,12 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
             double[,] tAirTemp = this.mTAir;
 
-            double rAir = bc.Pressure;
+            double rAir = mAirSideData.Pressure;
             double[,] rhAir = this.mRHAir;
 
             // Air properties are evaluated once, at the temperature and humidity of tube 1,
             // segment 1, and then applied to the whole bank.
-            GetSecondaryFluid_TransTPRH(dv, tAirTemp[1, 1], rAir, rhAir[1, 1], ref sigma, ref cp, ref CondAir, ref mu_air);
+            GetSecondaryFluid_TransTPRH(mShellFluid, tAirTemp[1, 1], rAir, rhAir[1, 1], ref sigma, ref cp, ref CondAir, ref mu_air);
 
             AirHtcDp.AirConductivity = CondAir;
 
@@ -286,32 +284,32 @@ namespace MELTEREN.IXSATOR.HXSolvers
             AirHtcDp.Rows = this.mTFGeometryData.NRows;
             AirHtcDp.Columns = this.mTFGeometryData.NColumns;
             AirHtcDp.Segments = this.NSegs;
-            AirHtcDp.TotalTubes = av.TotalTubes;           //total tubes for the entire bank
+            AirHtcDp.TotalTubes = mHXData.TotalTubes;           //total tubes for the entire bank
             AirHtcDp.TubeOD = this.mTFGeometryData.TubeOD;
             AirHtcDp.TubeLength = this.mTFGeometryData.TubeLength;
             AirHtcDp.TubeVerticalSpacing = this.mTFGeometryData.TubeVerticalSpacing;
             AirHtcDp.TubeHorizontalSpacing = this.mTFGeometryData.TubeHorizontalSpacing;
             AirHtcDp.TubeConfiguration = this.mTFGeometryData.Configuration;
-            AirHtcDp.FinType = ax.FinType;
-            AirHtcDp.FinSpacing = ax.FinSpacing;
-            AirHtcDp.FinThickness = ax.FinThickness;
-            AirHtcDp.FinPatternDepth = ax.FinPatternDepth;
-            AirHtcDp.FinProjectedLength = ax.FinProjectedLength;
-            AirHtcDp.LouverPitch = ax.LouverPitch;
-            AirHtcDp.LouverHeight = ax.LouverHeight;
-            AirHtcDp.SlitCount = ax.SlitCount;
-            AirHtcDp.SlitHeight = ax.SlitHeight;
-            AirHtcDp.SlitWidth = ax.SlitWidth;
-            AirHtcDp.WireDiameter = ax.WireDiameter;
-            AirHtcDp.FinArea = bo;
-            AirHtcDp.FinHeight = bq;
-            AirHtcDp.TubeArea = bp;
-            AirHtcDp.MinimumFreeFlowArea = bt;
-            AirHtcDp.FaceArea = bs;
+            AirHtcDp.FinType = mFinData.FinType;
+            AirHtcDp.FinSpacing = mFinData.FinSpacing;
+            AirHtcDp.FinThickness = mFinData.FinThickness;
+            AirHtcDp.FinPatternDepth = mFinData.FinPatternDepth;
+            AirHtcDp.FinProjectedLength = mFinData.FinProjectedLength;
+            AirHtcDp.LouverPitch = mFinData.LouverPitch;
+            AirHtcDp.LouverHeight = mFinData.LouverHeight;
+            AirHtcDp.SlitCount = mFinData.SlitCount;
+            AirHtcDp.SlitHeight = mFinData.SlitHeight;
+            AirHtcDp.SlitWidth = mFinData.SlitWidth;
+            AirHtcDp.WireDiameter = mFinData.WireDiameter;
+            AirHtcDp.FinArea = mSecondaryHTArea;
+            AirHtcDp.FinHeight = mFinHeight;
+            AirHtcDp.TubeArea = mAirHTArea;
+            AirHtcDp.MinimumFreeFlowArea = mMinFreeFlowArea;
+            AirHtcDp.FaceArea = mCoilFaceArea;
             htc_a = new double[NTubes + 1, NSegs + 1];
             finEff = new double[NTubes + 1, NSegs + 1];
             VAirArr = new double[NTubes + 1, NSegs + 1];
-            AirHtcDp.AirAvgVelocity = ee;
+            AirHtcDp.AirAvgVelocity = mAvgAirInletV;
             AirHtcDp.TubeIDs = mTFGeometryData.TubeIDs;
             AirHtcDp.TubeODs = mTFGeometryData.TubeODs;
             AirHtcDp.FinDimensions = mTFGeometryData.FinDimensions;
@@ -325,23 +323,23 @@ namespace MELTEREN.IXSATOR.HXSolvers
             // The pressure drop and the heat transfer coefficient both use the per-segment
             // velocities set by InitializeAirSide. Because of this, this method must run after
             // InitializeAirSide.
-            this.bu = bb.GetAirDP(AirHtcDp, VAirArr);
-            bb.GetAirHTC(AirHtcDp, VAirArr, htc_a);
+            this.mAirADP = mCorrelations.GetAirDP(AirHtcDp, VAirArr);
+            mCorrelations.GetAirHTC(AirHtcDp, VAirArr, htc_a);
             // Only the first entry is checked. A zero or NaN elsewhere in htc_a passes this test.
             if (htc_a[1, 1] <= 0 || Double.IsNaN(htc_a[1, 1])) {
                 throw new System.ApplicationException(Properties.Resources.ERRMSG_ZERONAN_AIRHTC);
             }
             FinEfficiencyInputs FinEffInput = new FinEfficiencyInputs();
 
-            FinEffInput.FinCollarType = this.ax.CollarType;
-            FinEffInput.FinHasHoles = ax.HasHoles;
+            FinEffInput.FinCollarType = this.mFinData.CollarType;
+            FinEffInput.FinHasHoles = mFinData.HasHoles;
             FinEffInput.Columns = this.mTFGeometryData.NColumns;
-            FinEffInput.FinPatternDepth = this.ax.FinPatternDepth;
-            FinEffInput.FinProjectedLength = this.ax.FinProjectedLength;
-            FinEffInput.FinSpacing = this.ax.FinSpacing;
-            FinEffInput.FinThickness = this.ax.FinThickness;
-            FinEffInput.FinType = this.ax.FinType;
-            FinEffInput.Refrigerant = (int)this.du;
+            FinEffInput.FinPatternDepth = this.mFinData.FinPatternDepth;
+            FinEffInput.FinProjectedLength = this.mFinData.FinProjectedLength;
+            FinEffInput.FinSpacing = this.mFinData.FinSpacing;
+            FinEffInput.FinThickness = this.mFinData.FinThickness;
+            FinEffInput.FinType = this.mFinData.FinType;
+            FinEffInput.Refrigerant = (int)this.mTubeFluid;
             FinEffInput.Rows = this.mTFGeometryData.NRows;
             FinEffInput.TubeConfiguration = this.mTFGeometryData.Configuration;
             FinEffInput.TubeHorizontalSpacing = this.mTFGeometryData.TubeHorizontalSpacing;
@@ -349,23 +347,23 @@ namespace MELTEREN.IXSATOR.HXSolvers
             FinEffInput.TubeLength = this.mTFGeometryData.TubeLength;
             FinEffInput.TubeOD = this.mTFGeometryData.TubeOD;
             FinEffInput.TubeVerticalSpacing = this.mTFGeometryData.TubeVerticalSpacing;
-            FinEffInput.HXType = (int)HeatExchangerType.TUBEFIN;
+            FinEffInput.HXType = (int)HeatExchangerType.TubeFin;
             FinEffInput.FinThermalConductivity = this.mMaterialData.FinThermalConductivity;
             FinEffInput.TubeThermalConductivity = this.mMaterialData.TubeThermalConductivity;
-            FinEffInput.TubeArea = this.bp;
-            FinEffInput.FinArea = this.bo;
+            FinEffInput.TubeArea = this.mAirHTArea;
+            FinEffInput.FinArea = this.mSecondaryHTArea;
             FinEffInput.Segments = this.NSegs;
-            FinEffInput.FinDimensions = av.TubeFinGeometryData.FinDimensions;
-            FinEffInput.TubeIDs = av.TubeFinGeometryData.TubeIDs;
-            FinEffInput.TubeODs = av.TubeFinGeometryData.TubeODs;
+            FinEffInput.FinDimensions = mHXData.TubeFinGeometryData.FinDimensions;
+            FinEffInput.TubeIDs = mHXData.TubeFinGeometryData.TubeIDs;
+            FinEffInput.TubeODs = mHXData.TubeFinGeometryData.TubeODs;
 
 
-            if (!bb.InitializeFinEfficiency(ax)) {
+            if (!mCorrelations.InitializeFinEfficiency(mFinData)) {
                 throw new System.ApplicationException("Failed to initialize fin efficiency correlation");
             }
             // Fin efficiency depends on the air-side coefficients, so it has to be computed after
             // GetAirHTC has filled htc_a.
-            bb.GetFinEfficiency(FinEffInput, htc_a, finEff);
+            mCorrelations.GetFinEfficiency(FinEffInput, htc_a, finEff);
 
             for (i = 1; i <= NTubes; i++) {
                 for (int j = 1; j <= NSegs; j++) {
@@ -385,25 +383,25 @@ namespace MELTEREN.IXSATOR.HXSolvers
             // fin_od is the mean outside diameter over all tubes, so a bank with mixed diameters
             // is treated as uniform in the area formulas below.
             for (n = 1; n <= NTubes; n++) {
-                fin_od += av.TubeFinGeometryData.TubeODs[n] / NTubes;
+                fin_od += mHXData.TubeFinGeometryData.TubeODs[n] / NTubes;
             }
 
             double tube_od_area = 0.0;
             for (n = 1; n <= NTubes; n++) {
-                tube_od_area += (Math.PI / 4) * Math.Pow(av.TubeFinGeometryData.TubeODs[n], 2) / NTubes;
+                tube_od_area += (Math.PI / 4) * Math.Pow(mHXData.TubeFinGeometryData.TubeODs[n], 2) / NTubes;
             }
 
             double tube_id_area = 0.0;
             for (n = 1; n <= NTubes; n++) {
-                tube_id_area += av.TubeFinGeometryData.TubeIDs[n] / NTubes;
+                tube_id_area += mHXData.TubeFinGeometryData.TubeIDs[n] / NTubes;
             }
 
             double Tube_Length = this.mTFGeometryData.TubeLength;
 
             double rot_area = Math.PI * fin_od * Tube_Length;
 
-            double fin_t = this.ax.FinThickness;
-            double fin_p = this.ax.FinSpacing;
+            double fin_t = this.mFinData.FinThickness;
+            double fin_p = this.mFinData.FinSpacing;
             double fin_pitch = fin_t + fin_p;
             // n_f is the whole number of fins that fit in the tube length. For example, L = 1.0 m
             // with a 0.1 mm fin and 1.9 mm spacing gives a 2 mm pitch and n_f = 500.
@@ -413,56 +411,56 @@ namespace MELTEREN.IXSATOR.HXSolvers
             // 500 * 0.0001 = 0.95 m of each tube stays exposed.
             tube_area = Math.PI * fin_od * (Tube_Length - n_f * fin_t) * NTubes;
 
-            this.bp = tube_area;
+            this.mAirHTArea = tube_area;
 
-            this.br = this.NCols * this.bi;
-            this.bq = this.NRows * this.bh;
+            this.mFinDepth = this.NCols * this.mTubeHorizontalSpacing;
+            this.mFinHeight = this.NRows * this.mTubeVerticalSpacing;
 
-            this.eh = this.br * this.bq * (Tube_Length);
+            this.mCoilVolume = this.mFinDepth * this.mFinHeight * (Tube_Length);
 
             double dx = this.mTFGeometryData.TubeVerticalSpacing
                 * this.mTFGeometryData.TubeLength / this.NSegs;
 
-            this.bs = this.mTFGeometryData.TubeLength * this.NRows
+            this.mCoilFaceArea = this.mTFGeometryData.TubeLength * this.NRows
                 * this.mTFGeometryData.TubeVerticalSpacing;
 
             //For TotalTube Area
-            this.dm = 0;
+            this.mTubeMatlVolume = 0;
             double sum = 0;
             for (int nInt = 1; nInt <= NTubes; nInt++) {
                 sum = this.mTFGeometryData.TubeLength *
-                   (HXMath.GetCrossSectionArea(this.mTFGeometryData.TubeODs[nInt]) - HXMath.GetCrossSectionArea(this.mTFGeometryData.TubeIDs[nInt]));
+                   (CorrelationUtilities.GetCrossSectionArea(this.mTFGeometryData.TubeODs[nInt]) - CorrelationUtilities.GetCrossSectionArea(this.mTFGeometryData.TubeIDs[nInt]));
 
-                this.dm += sum;
+                this.mTubeMatlVolume += sum;
             }
 
-            this.dl = (this.ax.FinThickness / (this.ax.FinThickness + this.ax.FinSpacing)) *
-                this.mTFGeometryData.TubeLength * this.bq * this.br;
+            this.mFinMatlVolume = (this.mFinData.FinThickness / (this.mFinData.FinThickness + this.mFinData.FinSpacing)) *
+                this.mTFGeometryData.TubeLength * this.mFinHeight * this.mFinDepth;
 
 
             double gap_od = fin_od;
-            double gap_t = this.ax.FinThickness;
+            double gap_t = this.mFinData.FinThickness;
             double gap_t_e = this.mTFGeometryData.TubeLength;
-            double b1 = this.bq;
-            double perD = this.br;
+            double b1 = this.mFinHeight;
+            double perD = this.mFinDepth;
 
             // pr and xf are the free gaps between tubes along the diagonal and the vertical, each
             // reduced by the share of the gap blocked by fin thickness. The smaller of the two
             // sets the minimum free-flow width xfMin.
-            double pr = (double)Math.Sqrt(Math.Pow((this.bh / 2.0), 2) + Math.Pow(this.bi, 2)) - gap_od -
-                (this.bh - gap_od) * gap_t * n_f / gap_t_e;
+            double pr = (double)Math.Sqrt(Math.Pow((this.mTubeVerticalSpacing / 2.0), 2) + Math.Pow(this.mTubeHorizontalSpacing, 2)) - gap_od -
+                (this.mTubeVerticalSpacing - gap_od) * gap_t * n_f / gap_t_e;
 
-            double xf = (this.bh - gap_od - (this.bh - gap_od) * gap_t * n_f / gap_t_e) / 2.0;
+            double xf = (this.mTubeVerticalSpacing - gap_od - (this.mTubeVerticalSpacing - gap_od) * gap_t * n_f / gap_t_e) / 2.0;
             double xfMin = 2 * xf < 2 * pr ? 2 * xf : 2 * pr;
-            double pdMin = this.bh - gap_od - (this.bh - gap_od) * gap_t * n_f / gap_t_e;
+            double pdMin = this.mTubeVerticalSpacing - gap_od - (this.mTubeVerticalSpacing - gap_od) * gap_t * n_f / gap_t_e;
 
             // Configuration 0 takes only the vertical gap pdMin across all rows. Every other
             // layout uses xfMin for all but one row.
             if (this.mTFGeometryData.Configuration == 0) {
-                this.bt = pdMin * gap_t_e * b1 / this.bh;
+                this.mMinFreeFlowArea = pdMin * gap_t_e * b1 / this.mTubeVerticalSpacing;
             }
             else {
-                this.bt = ((b1 / this.bh - 1) * xfMin + pdMin) * gap_t_e;
+                this.mMinFreeFlowArea = ((b1 / this.mTubeVerticalSpacing - 1) * xfMin + pdMin) * gap_t_e;
             }
             double totVel = 0.0, totTemp = 0.0, aveRhAir = 0.0, totm = 0;
 
@@ -481,30 +479,30 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
             // If NRows or NSegs is zero, these averages divide by zero.
             int n_rows_times_segments = NRows * NSegs;
-            this.ee = totVel / n_rows_times_segments;
-            this.ef = totTemp / n_rows_times_segments;
-            this.eg = aveRhAir / n_rows_times_segments;
+            this.mAvgAirInletV = totVel / n_rows_times_segments;
+            this.mAvgAirInletTemperature = totTemp / n_rows_times_segments;
+            this.mAvgAirInletRH = aveRhAir / n_rows_times_segments;
 
-            this.di = totm;
+            this.mAirVolumeFlowRate = totm;
 
             //p from Dp
             double sgma = 0;
 
             // Only the User114 secondary fluid has its volumetric total rescaled by a computed
-            // density. For every other fluid, dj equals di.
-            if (this.dv == Refrigerant.User114) {
-                sgma = this.ba.rho_TPRH(this.ef, 101325,
-                    this.eg, UnitSystem.SI);
-                this.dj = (this.di * sgma / 1.19409);
+            // density. For every other fluid, mAirStdVolumeFlowRate equals mAirVolumeFlowRate.
+            if (this.mShellFluid == Refrigerant.User114) {
+                sgma = this.mDryAirProps.rho_TPRH(this.mAvgAirInletTemperature, 101325,
+                    this.mAvgAirInletRH, UnitSystem.SI);
+                this.mAirStdVolumeFlowRate = (this.mAirVolumeFlowRate * sgma / 1.19409);
             }
             else {
-                this.dj = this.di;
+                this.mAirStdVolumeFlowRate = this.mAirVolumeFlowRate;
             }
 
             //needed for linked-list, expressed in terms of meters.
-            if (this.ax.FinType == (int)FinType.PLATE) {
+            if (this.mFinData.FinType == (int)FinType.FlatPlateFins) {
                 double gae_od = fin_od;
-                double gae_t = this.ax.FinThickness;
+                double gae_t = this.mFinData.FinThickness;
                 double gap_le = this.mTFGeometryData.TubeLength;
                 double n_r = this.mTFGeometryData.NColumns *
                     this.mTFGeometryData.NRows;
@@ -512,7 +510,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                 double fin_height = this.mTFGeometryData.NRows * this.mTFGeometryData.TubeVerticalSpacing;
                 double fin_depth = this.mTFGeometryData.NColumns * this.mTFGeometryData.TubeHorizontalSpacing;
-                double gape_p = this.ax.FinSpacing + this.ax.FinThickness;
+                double gape_p = this.mFinData.FinSpacing + this.mFinData.FinThickness;
                 double gape_le = this.mTFGeometryData.TubeLength / gape_p;
 
                 //This calculates (Af)
@@ -520,18 +518,18 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 double gape_t;
                 // The collar type decides the radius counted into the collar and the thickness
                 // used for the collar wall in the plate-fin area terms below.
-                switch (this.ax.CollarType) {
-                    case (int)FinCollarType.VARIABLECONTOURED:
+                switch (this.mFinData.CollarType) {
+                    case (int)FinCollarType.NoCollar:
                         gape_collar_t = gae_od / 2;
-                        gape_t = this.ax.FinThickness;
+                        gape_t = this.mFinData.FinThickness;
                         break;
-                    case (int)FinCollarType.CONTOURED:
+                    case (int)FinCollarType.CollarsTouching:
                         gape_collar_t = (gae_od + 2 * gae_t) / 2;
-                        gape_t = this.ax.FinSpacing;
+                        gape_t = this.mFinData.FinSpacing;
                         break;
-                    case (int)FinCollarType.STRAIGHT:
+                    case (int)FinCollarType.CollarsNotTouching:
                         gape_collar_t = (gae_od + gae_t) / 2;
-                        gape_t = this.ax.FinSpacing / 2;
+                        gape_t = this.mFinData.FinSpacing / 2;
                         break;
                     default:
                         gape_collar_t = gae_od / 2;
@@ -547,61 +545,61 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     - n_r_new * 1e6 * (gae_od + 2 * gae_t) * (gae_od + 2 * gae_t) / 636688
                     + (gae_od + 2 * gae_t) * (n_r_new - n_r) * gape_t * 1e6 / 318344;
 
-                this.dr = gape_le * gape_area;
+                this.mARI410As = gape_le * gape_area;
 
-                this.dq = (n_r * gae_od * gap_le * 1e6
+                this.mARI410Ap = (n_r * gae_od * gap_le * 1e6
                     - n_r * gape_le * gae_t * 1e6 * (gae_od - 2 * gape_t)) / 318344;
             }
             else {
-                this.dq = 0.0;
-                this.dr = 0.0;
+                this.mARI410Ap = 0.0;
+                this.mARI410As = 0.0;
             }
 
-            // Only HasHoles values 0 and 1 and the listed fin types set bo and t. Any other
+            // Only HasHoles values 0 and 1 and the listed fin types set mSecondaryHTArea and t. Any other
             // combination leaves t at 0, and that 0 is then written to every segment.
-            switch (this.ax.HasHoles) {
+            switch (this.mFinData.HasHoles) {
                 case 0:
 
-                    switch (this.ax.FinType) {
+                    switch (this.mFinData.FinType) {
 
-                        case (int)FinType.PLATE:
-                        case (int)FinType.HERRINGBONE:
-                        case (int)FinType.DIMPLED:
+                        case (int)FinType.FlatPlateFins:
+                        case (int)FinType.WavyHerringbone:
+                        case (int)FinType.Corrugated:
 
 
                             // Each fin has two faces, so its area is twice the face area minus the
                             // tube holes. For example, 500 fins on a 0.5 m2 face with 0.05 m2 of
                             // holes give 2 * 500 * 0.45 = 450 m2.
-                            this.bo = 2 * n_f * (this.br * this.bq - NTubes * tube_od_area);
+                            this.mSecondaryHTArea = 2 * n_f * (this.mFinDepth * this.mFinHeight - NTubes * tube_od_area);
 
-                            this.dh = this.bp + this.bo;
+                            this.mTotalHTArea = this.mAirHTArea + this.mSecondaryHTArea;
                             // The fin ratio is total air-side area over bare tube outside area.
                             // Every segment gets this same value in the loop at the end of the
                             // method.
-                            double f = this.dh / (NTubes * rot_area);
-                            fin_area = this.bo;
+                            double f = this.mTotalHTArea / (NTubes * rot_area);
+                            fin_area = this.mSecondaryHTArea;
 
                             t = f;
 
                             break;
-                        case (int)FinType.WAVY:
-                        case (int)FinType.SLIT:
+                        case (int)FinType.WavySmooth:
+                        case (int)FinType.SlitFin:
 
-                            // For wavy and slit fins, the flat depth br is replaced by the length
-                            // along the corrugation. The path is br / mxf pitches, each of length
+                            // For wavy and slit fins, the flat depth mFinDepth is replaced by the length
+                            // along the corrugation. The path is mFinDepth / mxf pitches, each of length
                             // sqrt(mxf^2 + mpd^2).
-                            ar = this.br / mxf;
+                            ar = this.mFinDepth / mxf;
 
                             b2 = Math.Sqrt(mxf * mxf + mpd * mpd);
 
                             double strip_v_area = ar * b2;
 
-                            fin_area = 2 * n_f * (strip_v_area * this.bq - NTubes * tube_od_area);
+                            fin_area = 2 * n_f * (strip_v_area * this.mFinHeight - NTubes * tube_od_area);
 
-                            this.bo = fin_area;
-                            this.dh = this.bp + fin_area;
+                            this.mSecondaryHTArea = fin_area;
+                            this.mTotalHTArea = this.mAirHTArea + fin_area;
 
-                            t = this.dh / (NTubes * rot_area);
+                            t = this.mTotalHTArea / (NTubes * rot_area);
 
                             break;
 
@@ -611,29 +609,29 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                 case 1: // fin has holes
 
-                    switch (this.ax.FinType) {
-                        case (int)FinType.PLATE:
+                    switch (this.mFinData.FinType) {
+                        case (int)FinType.FlatPlateFins:
 
-                            pr = Math.Sqrt(Math.Pow((0.5 * this.bh), 2) + Math.Pow((this.bi), 2));
+                            pr = Math.Sqrt(Math.Pow((0.5 * this.mTubeVerticalSpacing), 2) + Math.Pow((this.mTubeHorizontalSpacing), 2));
                             // With holes, each tube removes only half of the collar-plus-diagonal
                             // band, pr * fin_od, plus half of its hole area from the fin.
-                            fin_area = 2 * n_f * (this.br * this.bq - 1 / 2.0 * NTubes * (pr * fin_od + tube_od_area));
+                            fin_area = 2 * n_f * (this.mFinDepth * this.mFinHeight - 1 / 2.0 * NTubes * (pr * fin_od + tube_od_area));
 
-                            this.bo = fin_area;
-                            this.dh = this.bp + fin_area;
-                            t = this.dh / (NTubes * rot_area);
+                            this.mSecondaryHTArea = fin_area;
+                            this.mTotalHTArea = this.mAirHTArea + fin_area;
+                            t = this.mTotalHTArea / (NTubes * rot_area);
                             break;
-                        case (int)FinType.WAVY:
+                        case (int)FinType.WavySmooth:
 
-                            pr = Math.Sqrt(Math.Pow((0.5 * this.bh), 2) + Math.Pow((this.bi), 2));
-                            ar = this.br / mxf;
+                            pr = Math.Sqrt(Math.Pow((0.5 * this.mTubeVerticalSpacing), 2) + Math.Pow((this.mTubeHorizontalSpacing), 2));
+                            ar = this.mFinDepth / mxf;
 
                             b2 = Math.Sqrt(mxf * mxf + mpd * mpd);
                             double a1 = ar * b2;
-                            fin_area = 2 * n_f * (a1 * this.bq - 1 / 2.0 * NTubes * (pr * fin_od + tube_od_area));
-                            this.bo = fin_area;
-                            this.dh = this.bp + fin_area;
-                            t = this.dh / (NTubes * rot_area);
+                            fin_area = 2 * n_f * (a1 * this.mFinHeight - 1 / 2.0 * NTubes * (pr * fin_od + tube_od_area));
+                            this.mSecondaryHTArea = fin_area;
+                            this.mTotalHTArea = this.mAirHTArea + fin_area;
+                            t = this.mTotalHTArea / (NTubes * rot_area);
 
                             break;
                     }//end switch on fin type
@@ -657,12 +655,12 @@ namespace MELTEREN.IXSATOR.HXSolvers
             for (n = 1; n <= NTubes; n++) {
                 IsValid[n] = false;
 
-                if (Tubes[n].TubeType == HXTubeEndHeaderType.CAP)
+                if (Tubes[n].TubeType == HXTubeEndHeaderType.PluggedUnused)
                     {
                     IsValid[n] = true;
                     }
 
-                if (this.av.InletStreams.Contains(n) && this.av.OutletStreams.Contains(n)) {
+                if (this.mHXData.InletStreams.Contains(n) && this.mHXData.OutletStreams.Contains(n)) {
                     IsValid[n] = true;
                 }
             }
@@ -671,11 +669,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 for (int m = 1; m <= NInletStreams; m++) {
                     // The stream lists are indexed from zero while m runs from 1, which is why m -
                     // 1 is used here.
-                    if (n == be[m - 1].TubeNumber) {
+                    if (n == mInletStreams[m - 1].TubeNumber) {
                         temp_anoter = 0;
 
                         for (j_index = 1; j_index <= NJunctions; j_index++) {
-                            if (bg[j_index, n] == -1) {
+                            if (mJTA[j_index, n] == -1) {
                                 temp_anoter += 1;
                             }
                         }
@@ -685,7 +683,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         // a tube that is also an outlet, which may have none.
                         if (temp_anoter != 1) {
                             //general capillary capability
-                            if (!av.OutletStreams.Contains(n)) {
+                            if (!mHXData.OutletStreams.Contains(n)) {
                                 throw new System.ApplicationException("Invalid JTA");
                             }
                         }
@@ -694,11 +692,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 }
 
                 for (int m = 1; m <= NOutletStreams; m++) {
-                    if (n == bf[m - 1].TubeNumber) {
+                    if (n == mOutletStreams[m - 1].TubeNumber) {
                         temp_anoter = 0;
 
                         for (j_index = 1; j_index <= NJunctions; j_index++) {
-                            if (bg[j_index, n] == 1) {
+                            if (mJTA[j_index, n] == 1) {
                                 temp_anoter += 1;
                             }
                         }
@@ -707,7 +705,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         // also an inlet.
                         if (temp_anoter != 1) {
                             //general capillary capability
-                            if (!av.InletStreams.Contains(n)) {
+                            if (!mHXData.InletStreams.Contains(n)) {
                                 throw new System.ApplicationException("Invalid JTA. Outlet streams scan.");
                             }
                         }
@@ -720,10 +718,10 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 if (!IsValid[n]) {
                     long a = 0, b = 0;
                     for (j_index = 1; j_index <= NJunctions; j_index++) {
-                        if (bg[j_index, n] == -1) {
+                        if (mJTA[j_index, n] == -1) {
                             a++;
                         }
-                        else if (bg[j_index, n] == 1) {
+                        else if (mJTA[j_index, n] == 1) {
                             b++;
                         }
                     }
@@ -744,7 +742,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             for (j_index = 1; j_index <= NJunctions; j_index++) {
                 temp_anoter = 0;
                 for (n = 1; n <= NTubes; n++) {
-                    if (bg[j_index, n] == -1)
+                    if (mJTA[j_index, n] == -1)
                         temp_anoter = temp_anoter + 1;
                 }
                 if (temp_anoter < 1)
@@ -752,7 +750,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                 temp_anoter = 0;
                 for (n = 1; n <= NTubes; n++) {
-                    if (bg[j_index, n] == 1)
+                    if (mJTA[j_index, n] == 1)
                         temp_anoter += 1;
                 }
                 if (temp_anoter < 1) {
@@ -763,7 +761,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
             // Inlet tube directions must be seeded before TrackTubeDirection runs, because that
             // method only propagates directions outward from tubes that already have one.
-            foreach (HXStream stream in this.av.InletStreams) {
+            foreach (HXStream stream in this.mHXData.InletStreams) {
                 this.Tubes[stream.TubeNumber].Direction = stream.Direction;
             }
 
@@ -785,7 +783,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     Tubes[n].Row = n;
                 }
                 else {
-                    if (this.mTFGeometryData.Configuration != (int)TubeConfiguration.REVERSECIRCUIT) {
+                    if (this.mTFGeometryData.Configuration != (int)TubeConfiguration.StaggeredConvergentAlternatingRows) {
                         Tubes[n].Col = ((n - 1) / NRows) + 1;
                         Tubes[n].Row = n - (NRows * (Tubes[n].Col - 1));
                     }
@@ -817,25 +815,25 @@ namespace MELTEREN.IXSATOR.HXSolvers
             int n;
 
             // A Vacuum fluid has no inlet state, so no tube inlet conditions are set.
-            if (this.du == Refrigerant.Vacuum) {
+            if (this.mTubeFluid == Refrigerant.Vacuum) {
                 return;
             }
 
             // Glycols and user fluids accept only direct per-stream inlets given as pressure and
             // temperature. hIn is set to zero here rather than taken from property calls.
-            if (MELTEREN.Fluids.BRITERIOProps.IsGlycol(this.du)
-                || MELTEREN.Fluids.BRITERIOProps.IsUserRefrigerant(this.du)) {
-                if (this.bd.InletTubeFlowType != HXInletTubeFlowType.BCINLET) {
+            if (MELTEREN.Fluids.BRITERIOProps.IsGlycol(this.mTubeFluid)
+                || MELTEREN.Fluids.BRITERIOProps.IsUserRefrigerant(this.mTubeFluid)) {
+                if (this.mFlowData.InletTubeFlowType != HXInletTubeFlowType.IndividualTubes) {
                     throw new ApplicationException("This value for InletFlowType is not supported for glycols and singlephase fluids.");
                 }
                 //Set Up Circuit Inlets
                 for (n = 0; n < NInletStreams; n++) {
-                    this.Tubes[this.be[n].TubeNumber].MassflowRate = this.be[n].StreamState.MassFlowRate;
-                    this.Tubes[this.be[n].TubeNumber].Direction = this.be[n].Direction;
-                    if (this.be[n].StreamState.FluidStateParameter == FluidStateParameter.PT_INPUTS) {
-                        this.Tubes[this.be[n].TubeNumber].PIn = this.be[n].StreamState.Pressure;
-                        this.Tubes[this.be[n].TubeNumber].TIn = this.be[n].StreamState.Temperature;
-                        this.Tubes[this.be[n].TubeNumber].hIn = 0.0;
+                    this.Tubes[this.mInletStreams[n].TubeNumber].MassflowRate = this.mInletStreams[n].StreamState.MassFlowRate;
+                    this.Tubes[this.mInletStreams[n].TubeNumber].Direction = this.mInletStreams[n].Direction;
+                    if (this.mInletStreams[n].StreamState.FluidStateParameter == FluidStateParameter.SinglePhasePT) {
+                        this.Tubes[this.mInletStreams[n].TubeNumber].PIn = this.mInletStreams[n].StreamState.Pressure;
+                        this.Tubes[this.mInletStreams[n].TubeNumber].TIn = this.mInletStreams[n].StreamState.Temperature;
+                        this.Tubes[this.mInletStreams[n].TubeNumber].hIn = 0.0;
                     }
                     else {
                         throw new ApplicationException("Glycols must have inlet state as single phase.");
@@ -847,48 +845,48 @@ namespace MELTEREN.IXSATOR.HXSolvers
             // With direct inlets, each inlet stream is resolved to pressure, temperature, quality
             // and enthalpy, and these are written back to the stream. POut and hOut are seeded
             // with the inlet values so that the first iteration starts from a zero drop.
-            if (this.bd.InletTubeFlowType == HXInletTubeFlowType.BCINLET) {
+            if (this.mFlowData.InletTubeFlowType == HXInletTubeFlowType.IndividualTubes) {
                 //Set Up Circuit Inlets
                 for (n = 0; n < NInletStreams; n++) {
 
-                    Tubes[this.be[n].TubeNumber].MassflowRate = be[n].StreamState.MassFlowRate;
-                    Tubes[this.be[n].TubeNumber].Direction = be[n].Direction;
-                    HXSolver.GetInletStreamProperties(be[n].StreamState, az, du,
+                    Tubes[this.mInletStreams[n].TubeNumber].MassflowRate = mInletStreams[n].StreamState.MassFlowRate;
+                    Tubes[this.mInletStreams[n].TubeNumber].Direction = mInletStreams[n].Direction;
+                    HXSolver.GetInletStreamProperties(mInletStreams[n].StreamState, mBriterioProps, mTubeFluid,
                         ref p_in, ref t_in, ref q_in, ref h_in);
-                    this.Tubes[this.be[n].TubeNumber].PIn = p_in;
-                    this.Tubes[this.be[n].TubeNumber].hIn = h_in;
-                    this.Tubes[this.be[n].TubeNumber].qIn = q_in;
-                    this.be[n].StreamState.Temperature = t_in;
-                    this.be[n].StreamState.Pressure = p_in;
-                    this.be[n].StreamState.Enthalpy = h_in;
-                    this.Tubes[this.be[n].TubeNumber].POut = p_in;
-                    this.Tubes[this.be[n].TubeNumber].hOut = h_in;
+                    this.Tubes[this.mInletStreams[n].TubeNumber].PIn = p_in;
+                    this.Tubes[this.mInletStreams[n].TubeNumber].hIn = h_in;
+                    this.Tubes[this.mInletStreams[n].TubeNumber].qIn = q_in;
+                    this.mInletStreams[n].StreamState.Temperature = t_in;
+                    this.mInletStreams[n].StreamState.Pressure = p_in;
+                    this.mInletStreams[n].StreamState.Enthalpy = h_in;
+                    this.Tubes[this.mInletStreams[n].TubeNumber].POut = p_in;
+                    this.Tubes[this.mInletStreams[n].TubeNumber].hOut = h_in;
                 }
             }
-            else if (bd.InletTubeFlowType == HXInletTubeFlowType.CHAIN_M_DISTRIBUTORS) {//chain of distributors
-                HXTFMCCorrelations rlDPCorrelations = new HXTFMCCorrelations(HeatExchangerType.TUBEFIN);
-                if (!rlDPCorrelations.InitializeDP(bd.CapillaryDPData)) {
+            else if (mFlowData.InletTubeFlowType == HXInletTubeFlowType.UsingDistributor) {//chain of distributors
+                HXTFMCCorrelations rlDPCorrelations = new HXTFMCCorrelations(HeatExchangerType.TubeFin);
+                if (!rlDPCorrelations.InitializeDP(mFlowData.CapillaryDPData)) {
                     throw new System.ApplicationException("Failed to initialize pressure drop correlations for distributor tubes.");
                 }
 
                 // The distributor flow is split evenly over all inlet streams. For example, 0.06
                 // kg/s over 6 feed tubes gives 0.01 kg/s per tube.
-                double massFlowRatePerconnTube = bd.DistributorInletStream.StreamState.MassFlowRate / be.Count;
+                double massFlowRatePerconnTube = mFlowData.DistributorInletStream.StreamState.MassFlowRate / mInletStreams.Count;
 
-                HXSolver.GetInletStreamProperties(bd.DistributorInletStream.StreamState,
-                    this.az,this.du,
+                HXSolver.GetInletStreamProperties(mFlowData.DistributorInletStream.StreamState,
+                    this.mBriterioProps,this.mTubeFluid,
                     ref p_in,ref t_in,ref q_in,ref h_in);
 
-                this.bd.DistributorInletStream.StreamState.Pressure = p_in;
-                this.bd.DistributorInletStream.StreamState.Temperature = t_in;
-                this.bd.DistributorInletStream.StreamState.Quality = q_in;
-                this.bd.DistributorInletStream.StreamState.Enthalpy = h_in;
+                this.mFlowData.DistributorInletStream.StreamState.Pressure = p_in;
+                this.mFlowData.DistributorInletStream.StreamState.Temperature = t_in;
+                this.mFlowData.DistributorInletStream.StreamState.Quality = q_in;
+                this.mFlowData.DistributorInletStream.StreamState.Enthalpy = h_in;
 
                 RefrigerantHTCDPInputs approx_htc_dp = new RefrigerantHTCDPInputs();
-                approx_htc_dp.HXType = (int)HeatExchangerType.TUBEFIN;
+                approx_htc_dp.HXType = (int)HeatExchangerType.TubeFin;
                 approx_htc_dp.ThermalConductivity = mMaterialData.TubeThermalConductivity;
                 approx_htc_dp.Quality = q_in;
-                approx_htc_dp.Refrigerant = (int)this.du;
+                approx_htc_dp.Refrigerant = (int)this.mTubeFluid;
                 approx_htc_dp.Pressure = p_in;
                 approx_htc_dp.Temperature = t_in;
                 approx_htc_dp.MassFlowRate = massFlowRatePerconnTube;
@@ -897,30 +895,30 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 //Call different routines depending upon inlet quality. 
                 if (q_in <= 0) //subcooled
                     {
-                    HXSegment.FillSinglePhaseDPProperties(az, du, (double)p_in, (double)t_in, (double)q_in, approx_htc_dp);
+                    HXSegment.FillSinglePhaseDPProperties(mBriterioProps, mTubeFluid, (double)p_in, (double)t_in, (double)q_in, approx_htc_dp);
                     approx_htc_dp_pt = new RefrigerantHTCDPDelegate(rlDPCorrelations.GetRLDP);
                     }
                 else if (q_in >= 1) //superheated
                     {
-                    HXSegment.FillSinglePhaseDPProperties(az, du, (double)p_in, (double)t_in, (double)q_in, approx_htc_dp);
+                    HXSegment.FillSinglePhaseDPProperties(mBriterioProps, mTubeFluid, (double)p_in, (double)t_in, (double)q_in, approx_htc_dp);
                     approx_htc_dp_pt = new RefrigerantHTCDPDelegate(rlDPCorrelations.GetRVDP);
                     }
                 else //two-phase
                     {
-                    HXSegment.FillTwoPhaseDPProperties(az, du, p_in, approx_htc_dp);
+                    HXSegment.FillTwoPhaseDPProperties(mBriterioProps, mTubeFluid, p_in, approx_htc_dp);
                     approx_htc_dp_pt = new RefrigerantHTCDPDelegate(rlDPCorrelations.GetRTPDP);
                     }
 
                 //Set Up Circuit Inlets
                 for (n = 0; n < NInletStreams; n++) {
-                    Tubes[this.be[n].TubeNumber].MassflowRate = massFlowRatePerconnTube;
-                    Tubes[this.be[n].TubeNumber].Direction = be[n].Direction;
+                    Tubes[this.mInletStreams[n].TubeNumber].MassflowRate = massFlowRatePerconnTube;
+                    Tubes[this.mInletStreams[n].TubeNumber].Direction = mInletStreams[n].Direction;
 
                     // Each feed tube has its own length and diameter and is treated as a round
                     // tube, so its hydraulic diameter equals its bore. A 5 mm bore gives an area
                     // of pi * 0.005^2 / 4, about 1.96e-5 m2.
-                    approx_htc_dp.SegmentLength = be[n].ConnectingTubeLength;
-                    approx_htc_dp.TubeID = be[n].ConnectingTubeID;
+                    approx_htc_dp.SegmentLength = mInletStreams[n].ConnectingTubeLength;
+                    approx_htc_dp.TubeID = mInletStreams[n].ConnectingTubeID;
                     approx_htc_dp.TubePortHydraulicDiameter = approx_htc_dp.TubeID;
                     approx_htc_dp.TubePortCrossSectionArea = Math.PI * approx_htc_dp.TubeID * approx_htc_dp.TubeID * 0.25;
 
@@ -931,20 +929,20 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     }
                     // A feed tube's inlet pressure is the distributor pressure minus that tube's
                     // drop. Enthalpy is carried over unchanged from the distributor inlet.
-                    double inlet_p = bd.DistributorInletStream.StreamState.Pressure - tubeDP;
-                    be[n].StreamState.SetFluidState(FluidStateParameter.QP_INPUTS,inlet_p,
+                    double inlet_p = mFlowData.DistributorInletStream.StreamState.Pressure - tubeDP;
+                    mInletStreams[n].StreamState.SetFluidState(FluidStateParameter.PressureEnthalpy,inlet_p,
                         enth_in, 0);
-                    HXSolver.GetInletStreamProperties(be[n].StreamState,az,this.du,
+                    HXSolver.GetInletStreamProperties(mInletStreams[n].StreamState,mBriterioProps,this.mTubeFluid,
                         ref p_in,ref t_in,ref q_in,ref h_in);
 
-                    this.Tubes[this.be[n].TubeNumber].PIn = p_in;
-                    this.Tubes[this.be[n].TubeNumber].hIn = h_in;
-                    this.Tubes[this.be[n].TubeNumber].qIn = q_in;
-                    be[n].StreamState.Temperature = t_in;
-                    be[n].StreamState.Pressure = p_in;
-                    be[n].StreamState.Enthalpy = h_in;
-                    this.Tubes[this.be[n].TubeNumber].POut = p_in;
-                    this.Tubes[this.be[n].TubeNumber].hOut = h_in;
+                    this.Tubes[this.mInletStreams[n].TubeNumber].PIn = p_in;
+                    this.Tubes[this.mInletStreams[n].TubeNumber].hIn = h_in;
+                    this.Tubes[this.mInletStreams[n].TubeNumber].qIn = q_in;
+                    mInletStreams[n].StreamState.Temperature = t_in;
+                    mInletStreams[n].StreamState.Pressure = p_in;
+                    mInletStreams[n].StreamState.Enthalpy = h_in;
+                    this.Tubes[this.mInletStreams[n].TubeNumber].POut = p_in;
+                    this.Tubes[this.mInletStreams[n].TubeNumber].hOut = h_in;
                 }
             }
             else {
@@ -957,7 +955,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             for (int n = 0; n < this.NOutletStreams; n++) {
                 // Only outlet pressure is fixed at the outlets. The other outlet conditions come
                 // from the solution.
-                this.Tubes[this.bf[n].TubeNumber].POut = this.bf[n].StreamState.Pressure;
+                this.Tubes[this.mOutletStreams[n].TubeNumber].POut = this.mOutletStreams[n].StreamState.Pressure;
             }
         }
 
@@ -972,7 +970,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
             try {
                 switch (tubetype) {
-                    case (int)TubeConfiguration.STRAIGHTTUBES:
+                    case (int)TubeConfiguration.Inline:
                         for (i = 1; i <= NTubes; i++) {
                             if (i > NRows) {
                                 for (j = 1; j <= NSegs; j++) {
@@ -981,103 +979,103 @@ namespace MELTEREN.IXSATOR.HXSolvers
                                     // from tube 2 + (3 - 2) * 4 = 6. This index holds only because
                                     // ValidateJTA numbers tubes column by column for this
                                     // configuration.
-                                    p = au[i].Row + (au[i].Col - 2) * NRows;
+                                    p = mTubes[i].Row + (mTubes[i].Col - 2) * NRows;
 
                                     // The product of the two Direction values is 1 only when both
                                     // tubes run the same way, so segment j lines up with segment j
                                     // upstream. Otherwise the upstream segment is mirrored: with
                                     // NSegs = 10, segment 3 takes its air from upstream segment 8.
-                                    if ((int)au[i].Direction * (int)au[p].Direction == 1) {
-                                        residual += Math.Abs(au[i].Segments[j].hAirIn - au[p].Segments[j].hAirOut);
-                                        au[i].Segments[j].hAirIn = au[p].Segments[j].hAirOut;
-                                        au[i].Segments[j].HRAirIn = au[p].Segments[j].HRAirOut;
+                                    if ((int)mTubes[i].Direction * (int)mTubes[p].Direction == 1) {
+                                        residual += Math.Abs(mTubes[i].Segments[j].hAirIn - mTubes[p].Segments[j].hAirOut);
+                                        mTubes[i].Segments[j].hAirIn = mTubes[p].Segments[j].hAirOut;
+                                        mTubes[i].Segments[j].HRAirIn = mTubes[p].Segments[j].HRAirOut;
                                     }
                                     else {
-                                        residual += Math.Abs(au[i].Segments[j].hAirIn -
-                                            au[p].Segments[NSegs - j + 1].hAirOut);
-                                        au[i].Segments[j].hAirIn = au[p].Segments[NSegs - j + 1].hAirOut;
-                                        au[i].Segments[j].HRAirIn = au[p].Segments[NSegs - j + 1].HRAirOut;
+                                        residual += Math.Abs(mTubes[i].Segments[j].hAirIn -
+                                            mTubes[p].Segments[NSegs - j + 1].hAirOut);
+                                        mTubes[i].Segments[j].hAirIn = mTubes[p].Segments[NSegs - j + 1].hAirOut;
+                                        mTubes[i].Segments[j].HRAirIn = mTubes[p].Segments[NSegs - j + 1].HRAirOut;
                                     }
                                 }
                             }
                         }
                         break;
 
-                    case (int)TubeConfiguration.DOUBLEROWALTERNATE:
+                    case (int)TubeConfiguration.StaggeredConvergent:
 
                         for (i = 1; i <= Tubes.Count; i++) {
                             // Check to see if it is at least the second tube of it's col
 
                             if (i > NRows) {
                                 for (j = 1; j <= NSegs; j++) {
-                                    if (au[i].Col % 2 == 0)
+                                    if (mTubes[i].Col % 2 == 0)
                                     {
-                                        if (au[i].Row < NRows) {
-                                            p = au[i].Row + (au[i].Col - 2) * NRows;
-                                            q = au[i].Row + (au[i].Col - 2) * NRows + 1;
+                                        if (mTubes[i].Row < NRows) {
+                                            p = mTubes[i].Row + (mTubes[i].Col - 2) * NRows;
+                                            q = mTubes[i].Row + (mTubes[i].Col - 2) * NRows + 1;
                                         }
                                         else  // p is the last tube of Col
                                         {
-                                            p = au[i].Row + (au[i].Col - 2) * NRows;
-                                            q = au[i].Row + (au[i].Col - 2) * NRows;
+                                            p = mTubes[i].Row + (mTubes[i].Col - 2) * NRows;
+                                            q = mTubes[i].Row + (mTubes[i].Col - 2) * NRows;
                                         }
 
 
-                                        if ((int)au[i].Direction * (int)au[p].Direction == 1) {
-                                            m1 = au[p].Segments[j].MassflowRateAir;
-                                            h1 = au[p].Segments[j].HRAirOut;
-                                            t1 = au[p].Segments[j].hAirOut;
+                                        if ((int)mTubes[i].Direction * (int)mTubes[p].Direction == 1) {
+                                            m1 = mTubes[p].Segments[j].MassflowRateAir;
+                                            h1 = mTubes[p].Segments[j].HRAirOut;
+                                            t1 = mTubes[p].Segments[j].hAirOut;
                                         }
                                         else {
-                                            m1 = au[p].Segments[NSegs - j + 1].MassflowRateAir;
-                                            h1 = au[p].Segments[NSegs - j + 1].HRAirOut;
-                                            t1 = au[p].Segments[NSegs - j + 1].hAirOut;
+                                            m1 = mTubes[p].Segments[NSegs - j + 1].MassflowRateAir;
+                                            h1 = mTubes[p].Segments[NSegs - j + 1].HRAirOut;
+                                            t1 = mTubes[p].Segments[NSegs - j + 1].hAirOut;
                                         }
 
-                                        if ((int)au[i].Direction * (int)au[q].Direction == 1) {
-                                            m2 = au[q].Segments[j].MassflowRateAir;
-                                            h2 = au[q].Segments[j].HRAirOut;
-                                            t2 = au[q].Segments[j].hAirOut;
+                                        if ((int)mTubes[i].Direction * (int)mTubes[q].Direction == 1) {
+                                            m2 = mTubes[q].Segments[j].MassflowRateAir;
+                                            h2 = mTubes[q].Segments[j].HRAirOut;
+                                            t2 = mTubes[q].Segments[j].hAirOut;
                                         }
                                         else {
-                                            m2 = au[q].Segments[NSegs - j + 1].MassflowRateAir;
-                                            h2 = au[q].Segments[NSegs - j + 1].HRAirOut;
-                                            t2 = au[q].Segments[NSegs - j + 1].hAirOut;
+                                            m2 = mTubes[q].Segments[NSegs - j + 1].MassflowRateAir;
+                                            h2 = mTubes[q].Segments[NSegs - j + 1].HRAirOut;
+                                            t2 = mTubes[q].Segments[NSegs - j + 1].hAirOut;
                                         }
                                     }
                                     else
                                     {
-                                        if (au[i].Row > 1) {
-                                            p = au[i].Row + (au[i].Col - 2) * NRows - 1;
-                                            q = au[i].Row + (au[i].Col - 2) * NRows;
+                                        if (mTubes[i].Row > 1) {
+                                            p = mTubes[i].Row + (mTubes[i].Col - 2) * NRows - 1;
+                                            q = mTubes[i].Row + (mTubes[i].Col - 2) * NRows;
                                         }
                                         else // p is in the first row of Col
                                         {
-                                            p = au[i].Row + (au[i].Col - 2) * NRows;
-                                            q = au[i].Row + (au[i].Col - 2) * NRows;
+                                            p = mTubes[i].Row + (mTubes[i].Col - 2) * NRows;
+                                            q = mTubes[i].Row + (mTubes[i].Col - 2) * NRows;
 
                                         }
 
-                                        if ((int)au[i].Direction * (int)au[p].Direction == 1) {
-                                            m1 = au[p].Segments[j].MassflowRateAir;
-                                            h1 = au[p].Segments[j].HRAirOut;
-                                            t1 = au[p].Segments[j].hAirOut;
+                                        if ((int)mTubes[i].Direction * (int)mTubes[p].Direction == 1) {
+                                            m1 = mTubes[p].Segments[j].MassflowRateAir;
+                                            h1 = mTubes[p].Segments[j].HRAirOut;
+                                            t1 = mTubes[p].Segments[j].hAirOut;
                                         }
                                         else {
-                                            m1 = au[p].Segments[NSegs - j + 1].MassflowRateAir;
-                                            h1 = au[p].Segments[NSegs - j + 1].HRAirOut;
-                                            t1 = au[p].Segments[NSegs - j + 1].hAirOut;
+                                            m1 = mTubes[p].Segments[NSegs - j + 1].MassflowRateAir;
+                                            h1 = mTubes[p].Segments[NSegs - j + 1].HRAirOut;
+                                            t1 = mTubes[p].Segments[NSegs - j + 1].hAirOut;
                                         }
 
-                                        if ((int)au[i].Direction * (int)au[q].Direction == 1) {
-                                            m2 = au[q].Segments[j].MassflowRateAir;
-                                            h2 = au[q].Segments[j].HRAirOut;
-                                            t2 = au[q].Segments[j].hAirOut;
+                                        if ((int)mTubes[i].Direction * (int)mTubes[q].Direction == 1) {
+                                            m2 = mTubes[q].Segments[j].MassflowRateAir;
+                                            h2 = mTubes[q].Segments[j].HRAirOut;
+                                            t2 = mTubes[q].Segments[j].hAirOut;
                                         }
                                         else {
-                                            m2 = au[q].Segments[NSegs - j + 1].MassflowRateAir;
-                                            h2 = au[q].Segments[NSegs - j + 1].HRAirOut;
-                                            t2 = au[q].Segments[NSegs - j + 1].hAirOut;
+                                            m2 = mTubes[q].Segments[NSegs - j + 1].MassflowRateAir;
+                                            h2 = mTubes[q].Segments[NSegs - j + 1].HRAirOut;
+                                            t2 = mTubes[q].Segments[NSegs - j + 1].hAirOut;
                                         }
                                     }
 
@@ -1086,145 +1084,145 @@ namespace MELTEREN.IXSATOR.HXSolvers
                                     // the mix reduces to that single tube's outlet values. The
                                     // residual is computed before the assignment below so that it
                                     // measures the change made in this pass.
-                                    residual += Math.Abs(au[i].Segments[j].hAirIn - (m1 * t1 + m2 * t2) / (m1 + m2));
+                                    residual += Math.Abs(mTubes[i].Segments[j].hAirIn - (m1 * t1 + m2 * t2) / (m1 + m2));
 
                                     // Assigns
 
-                                    au[i].Segments[j].MassflowRateAir = 0.5 * (m1 + m2);
-                                    au[i].Segments[j].hAirIn = (m1 * t1 + m2 * t2) / (m1 + m2);
-                                    au[i].Segments[j].HRAirIn = (m1 * h1 + m2 * h2) / (m1 + m2);
+                                    mTubes[i].Segments[j].MassflowRateAir = 0.5 * (m1 + m2);
+                                    mTubes[i].Segments[j].hAirIn = (m1 * t1 + m2 * t2) / (m1 + m2);
+                                    mTubes[i].Segments[j].HRAirIn = (m1 * h1 + m2 * h2) / (m1 + m2);
                                 }
                             }
                         }
                         break;
 
-                    case (int)TubeConfiguration.DOUBLEROWINLINE:
+                    case (int)TubeConfiguration.StaggeredDivergent:
 
                         for (i = 1; i <= Tubes.Count; i++) {
                             // Check to see if it is at least the second tube of it's col
 
                             if (i > NRows) {
                                 for (j = 1; j <= NSegs; j++) {
-                                    if (au[i].Col % 2 == 0)
+                                    if (mTubes[i].Col % 2 == 0)
                                     {
-                                        if (au[i].Row > 1) {
-                                            p = au[i].Row + (au[i].Col - 2) * NRows - 1;
-                                            q = au[i].Row + (au[i].Col - 2) * NRows;
+                                        if (mTubes[i].Row > 1) {
+                                            p = mTubes[i].Row + (mTubes[i].Col - 2) * NRows - 1;
+                                            q = mTubes[i].Row + (mTubes[i].Col - 2) * NRows;
                                         }
                                         else  // p is the 1st tube of Col
                                         {
-                                            p = au[i].Row + (au[i].Col - 2) * NRows;
-                                            q = au[i].Row + (au[i].Col - 2) * NRows;
+                                            p = mTubes[i].Row + (mTubes[i].Col - 2) * NRows;
+                                            q = mTubes[i].Row + (mTubes[i].Col - 2) * NRows;
                                         }
 
 
-                                        if ((int)au[i].Direction * (int)au[p].Direction == 1) {
-                                            m1 = au[p].Segments[j].MassflowRateAir;
-                                            h1 = au[p].Segments[j].HRAirOut;
-                                            t1 = au[p].Segments[j].hAirOut;
+                                        if ((int)mTubes[i].Direction * (int)mTubes[p].Direction == 1) {
+                                            m1 = mTubes[p].Segments[j].MassflowRateAir;
+                                            h1 = mTubes[p].Segments[j].HRAirOut;
+                                            t1 = mTubes[p].Segments[j].hAirOut;
                                         }
                                         else {
-                                            m1 = au[p].Segments[NSegs - j + 1].MassflowRateAir;
-                                            h1 = au[p].Segments[NSegs - j + 1].HRAirOut;
-                                            t1 = au[p].Segments[NSegs - j + 1].hAirOut;
+                                            m1 = mTubes[p].Segments[NSegs - j + 1].MassflowRateAir;
+                                            h1 = mTubes[p].Segments[NSegs - j + 1].HRAirOut;
+                                            t1 = mTubes[p].Segments[NSegs - j + 1].hAirOut;
                                         }
 
-                                        if ((int)au[i].Direction * (int)au[q].Direction == 1) {
-                                            m2 = au[q].Segments[j].MassflowRateAir;
-                                            h2 = au[q].Segments[j].HRAirOut;
-                                            t2 = au[q].Segments[j].hAirOut;
+                                        if ((int)mTubes[i].Direction * (int)mTubes[q].Direction == 1) {
+                                            m2 = mTubes[q].Segments[j].MassflowRateAir;
+                                            h2 = mTubes[q].Segments[j].HRAirOut;
+                                            t2 = mTubes[q].Segments[j].hAirOut;
                                         }
                                         else {
-                                            m2 = au[q].Segments[NSegs - j + 1].MassflowRateAir;
-                                            h2 = au[q].Segments[NSegs - j + 1].HRAirOut;
-                                            t2 = au[q].Segments[NSegs - j + 1].hAirOut;
+                                            m2 = mTubes[q].Segments[NSegs - j + 1].MassflowRateAir;
+                                            h2 = mTubes[q].Segments[NSegs - j + 1].HRAirOut;
+                                            t2 = mTubes[q].Segments[NSegs - j + 1].hAirOut;
                                         }
                                     }
                                     else
                                     {
-                                        if (au[i].Row < NRows) {
-                                            p = au[i].Row + (au[i].Col - 2) * NRows;
-                                            q = au[i].Row + (au[i].Col - 2) * NRows + 1;
+                                        if (mTubes[i].Row < NRows) {
+                                            p = mTubes[i].Row + (mTubes[i].Col - 2) * NRows;
+                                            q = mTubes[i].Row + (mTubes[i].Col - 2) * NRows + 1;
                                         }
                                         else // p is in the last row of Col
                                         {
-                                            p = au[i].Row + (au[i].Col - 2) * NRows;
-                                            q = au[i].Row + (au[i].Col - 2) * NRows;
+                                            p = mTubes[i].Row + (mTubes[i].Col - 2) * NRows;
+                                            q = mTubes[i].Row + (mTubes[i].Col - 2) * NRows;
 
                                         }
 
-                                        if ((int)au[i].Direction * (int)au[p].Direction == 1) {
-                                            m1 = au[p].Segments[j].MassflowRateAir;
-                                            h1 = au[p].Segments[j].HRAirOut;
-                                            t1 = au[p].Segments[j].hAirOut;
+                                        if ((int)mTubes[i].Direction * (int)mTubes[p].Direction == 1) {
+                                            m1 = mTubes[p].Segments[j].MassflowRateAir;
+                                            h1 = mTubes[p].Segments[j].HRAirOut;
+                                            t1 = mTubes[p].Segments[j].hAirOut;
                                         }
                                         else {
-                                            m1 = au[p].Segments[NSegs - j + 1].MassflowRateAir;
-                                            h1 = au[p].Segments[NSegs - j + 1].HRAirOut;
-                                            t1 = au[p].Segments[NSegs - j + 1].hAirOut;
+                                            m1 = mTubes[p].Segments[NSegs - j + 1].MassflowRateAir;
+                                            h1 = mTubes[p].Segments[NSegs - j + 1].HRAirOut;
+                                            t1 = mTubes[p].Segments[NSegs - j + 1].hAirOut;
                                         }
 
-                                        if ((int)au[i].Direction * (int)au[q].Direction == 1) {
-                                            m2 = au[q].Segments[j].MassflowRateAir;
-                                            h2 = au[q].Segments[j].HRAirOut;
-                                            t2 = au[q].Segments[j].hAirOut;
+                                        if ((int)mTubes[i].Direction * (int)mTubes[q].Direction == 1) {
+                                            m2 = mTubes[q].Segments[j].MassflowRateAir;
+                                            h2 = mTubes[q].Segments[j].HRAirOut;
+                                            t2 = mTubes[q].Segments[j].hAirOut;
                                         }
                                         else {
-                                            m2 = au[q].Segments[NSegs - j + 1].MassflowRateAir;
-                                            h2 = au[q].Segments[NSegs - j + 1].HRAirOut;
-                                            t2 = au[q].Segments[NSegs - j + 1].hAirOut;
+                                            m2 = mTubes[q].Segments[NSegs - j + 1].MassflowRateAir;
+                                            h2 = mTubes[q].Segments[NSegs - j + 1].HRAirOut;
+                                            t2 = mTubes[q].Segments[NSegs - j + 1].hAirOut;
                                         }
                                     }
 
-                                    residual += Math.Abs(au[i].Segments[j].hAirIn - (m1 * t1 + m2 * t2) / (m1 + m2));
+                                    residual += Math.Abs(mTubes[i].Segments[j].hAirIn - (m1 * t1 + m2 * t2) / (m1 + m2));
 
                                     // Assigns
 
-                                    au[i].Segments[j].MassflowRateAir = 0.5 * (m1 + m2);
-                                    au[i].Segments[j].hAirIn = (m1 * t1 + m2 * t2) / (m1 + m2);
-                                    au[i].Segments[j].HRAirIn = (m1 * h1 + m2 * h2) / (m1 + m2);
+                                    mTubes[i].Segments[j].MassflowRateAir = 0.5 * (m1 + m2);
+                                    mTubes[i].Segments[j].hAirIn = (m1 * t1 + m2 * t2) / (m1 + m2);
+                                    mTubes[i].Segments[j].HRAirIn = (m1 * h1 + m2 * h2) / (m1 + m2);
                                 }
                             }
                         }
                         break;
-                    case (int)TubeConfiguration.REVERSECIRCUIT:
+                    case (int)TubeConfiguration.StaggeredConvergentAlternatingRows:
 
                         for (i = 1; i <= Tubes.Count; i++) {
                             // Check to see if it is at least the second tube of it's col
 
                             if (i > NRows) {
                                 for (j = 1; j <= NSegs; j++) {
-                                    if (au[i].Col % 2 == 0)
+                                    if (mTubes[i].Col % 2 == 0)
                                     {
                                         // In the reverse-circuit layout, odd columns hold NRows
                                         // tubes and even columns hold NRows - 1, so each pair of
                                         // columns is a block of 2 * NRows - 1 tubes. For example,
                                         // with NRows = 4, the tube at column 2, row 1 draws from
                                         // tubes 1 and 2, which are rows 1 and 2 of column 1.
-                                        p = au[i].Row + (2 * NRows - 1) * ((au[i].Col - 2) / 2);
+                                        p = mTubes[i].Row + (2 * NRows - 1) * ((mTubes[i].Col - 2) / 2);
                                         q = p + 1;
 
 
-                                        if ((int)au[i].Direction * (int)au[p].Direction == 1) {
-                                            m1 = au[p].Segments[j].MassflowRateAir;
-                                            h1 = au[p].Segments[j].HRAirOut;
-                                            t1 = au[p].Segments[j].hAirOut;
+                                        if ((int)mTubes[i].Direction * (int)mTubes[p].Direction == 1) {
+                                            m1 = mTubes[p].Segments[j].MassflowRateAir;
+                                            h1 = mTubes[p].Segments[j].HRAirOut;
+                                            t1 = mTubes[p].Segments[j].hAirOut;
                                         }
                                         else {
-                                            m1 = au[p].Segments[NSegs - j + 1].MassflowRateAir;
-                                            h1 = au[p].Segments[NSegs - j + 1].HRAirOut;
-                                            t1 = au[p].Segments[NSegs - j + 1].hAirOut;
+                                            m1 = mTubes[p].Segments[NSegs - j + 1].MassflowRateAir;
+                                            h1 = mTubes[p].Segments[NSegs - j + 1].HRAirOut;
+                                            t1 = mTubes[p].Segments[NSegs - j + 1].hAirOut;
                                         }
 
-                                        if ((int)au[i].Direction * (int)au[q].Direction == 1) {
-                                            m2 = au[q].Segments[j].MassflowRateAir;
-                                            h2 = au[q].Segments[j].HRAirOut;
-                                            t2 = au[q].Segments[j].hAirOut;
+                                        if ((int)mTubes[i].Direction * (int)mTubes[q].Direction == 1) {
+                                            m2 = mTubes[q].Segments[j].MassflowRateAir;
+                                            h2 = mTubes[q].Segments[j].HRAirOut;
+                                            t2 = mTubes[q].Segments[j].hAirOut;
                                         }
                                         else {
-                                            m2 = au[q].Segments[NSegs - j + 1].MassflowRateAir;
-                                            h2 = au[q].Segments[NSegs - j + 1].HRAirOut;
-                                            t2 = au[q].Segments[NSegs - j + 1].hAirOut;
+                                            m2 = mTubes[q].Segments[NSegs - j + 1].MassflowRateAir;
+                                            h2 = mTubes[q].Segments[NSegs - j + 1].HRAirOut;
+                                            t2 = mTubes[q].Segments[NSegs - j + 1].hAirOut;
                                         }
                                     }
                                     else
@@ -1234,53 +1232,53 @@ namespace MELTEREN.IXSATOR.HXSolvers
                                         // one neighbour. With NRows = 4 and column 3: row 1 takes
                                         // tube 5 alone, row 2 takes tubes 5 and 6, and row 4 takes
                                         // tube 7 alone, which is the last tube of column 2.
-                                        if (au[i].Row == 1) // 1 & 4 connected, 4 Row1 Col = 3
+                                        if (mTubes[i].Row == 1) // 1 & 4 connected, 4 Row1 Col = 3
                                         {
-                                            p = au[i].Row + (2 * NRows - 1) * ((au[i].Col - 3) / 2) + NRows;
+                                            p = mTubes[i].Row + (2 * NRows - 1) * ((mTubes[i].Col - 3) / 2) + NRows;
                                             q = p;
                                         }
-                                        else if (au[i].Row == NRows) {
+                                        else if (mTubes[i].Row == NRows) {
                                             // This evaluates to the index of the last tube of the
                                             // preceding even column. With NRows = 4 and column 3,
                                             // it is 7 * 1 = 7.
-                                            p = (2 * NRows - 1) * ((au[i].Col - 1) / 2);
+                                            p = (2 * NRows - 1) * ((mTubes[i].Col - 1) / 2);
                                             q = p;
                                         }
                                         else {
-                                            p = au[i].Row + (2 * NRows - 1) * ((au[i].Col - 3) / 2) + (NRows - 1);
+                                            p = mTubes[i].Row + (2 * NRows - 1) * ((mTubes[i].Col - 3) / 2) + (NRows - 1);
                                             q = p + 1;
                                         }
 
-                                        if ((int)au[i].Direction * (int)au[p].Direction == 1) {
-                                            m1 = au[p].Segments[j].MassflowRateAir;
-                                            h1 = au[p].Segments[j].HRAirOut;
-                                            t1 = au[p].Segments[j].hAirOut;
+                                        if ((int)mTubes[i].Direction * (int)mTubes[p].Direction == 1) {
+                                            m1 = mTubes[p].Segments[j].MassflowRateAir;
+                                            h1 = mTubes[p].Segments[j].HRAirOut;
+                                            t1 = mTubes[p].Segments[j].hAirOut;
                                         }
                                         else {
-                                            m1 = au[p].Segments[NSegs - j + 1].MassflowRateAir;
-                                            h1 = au[p].Segments[NSegs - j + 1].HRAirOut;
-                                            t1 = au[p].Segments[NSegs - j + 1].hAirOut;
+                                            m1 = mTubes[p].Segments[NSegs - j + 1].MassflowRateAir;
+                                            h1 = mTubes[p].Segments[NSegs - j + 1].HRAirOut;
+                                            t1 = mTubes[p].Segments[NSegs - j + 1].hAirOut;
                                         }
 
-                                        if ((int)au[i].Direction * (int)au[q].Direction == 1) {
-                                            m2 = au[q].Segments[j].MassflowRateAir;
-                                            h2 = au[q].Segments[j].HRAirOut;
-                                            t2 = au[q].Segments[j].hAirOut;
+                                        if ((int)mTubes[i].Direction * (int)mTubes[q].Direction == 1) {
+                                            m2 = mTubes[q].Segments[j].MassflowRateAir;
+                                            h2 = mTubes[q].Segments[j].HRAirOut;
+                                            t2 = mTubes[q].Segments[j].hAirOut;
                                         }
                                         else {
-                                            m2 = au[q].Segments[NSegs - j + 1].MassflowRateAir;
-                                            h2 = au[q].Segments[NSegs - j + 1].HRAirOut;
-                                            t2 = au[q].Segments[NSegs - j + 1].hAirOut;
+                                            m2 = mTubes[q].Segments[NSegs - j + 1].MassflowRateAir;
+                                            h2 = mTubes[q].Segments[NSegs - j + 1].HRAirOut;
+                                            t2 = mTubes[q].Segments[NSegs - j + 1].hAirOut;
                                         }
                                     }
 
-                                    residual += Math.Abs(au[i].Segments[j].hAirIn - (m1 * t1 + m2 * t2) / (m1 + m2));
+                                    residual += Math.Abs(mTubes[i].Segments[j].hAirIn - (m1 * t1 + m2 * t2) / (m1 + m2));
 
                                     // Assigns
 
-                                    au[i].Segments[j].MassflowRateAir = 0.5 * (m1 + m2);
-                                    au[i].Segments[j].hAirIn = (m1 * t1 + m2 * t2) / (m1 + m2);
-                                    au[i].Segments[j].HRAirIn = (m1 * h1 + m2 * h2) / (m1 + m2);
+                                    mTubes[i].Segments[j].MassflowRateAir = 0.5 * (m1 + m2);
+                                    mTubes[i].Segments[j].hAirIn = (m1 * t1 + m2 * t2) / (m1 + m2);
+                                    mTubes[i].Segments[j].HRAirIn = (m1 * h1 + m2 * h2) / (m1 + m2);
                                 }
                             }
                         }
@@ -1289,7 +1287,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 
                 Trace.WriteLineIf(TraceDetails.TraceInfo,"HXTFSolver.SuccessiveAirSide : Raw Residual = " + residual.ToString());
 
-                double firstHXAirH = au[1].Segments[1].hAirIn;
+                double firstHXAirH = mTubes[1].Segments[1].hAirIn;
               
                 // Normalises the raw residual by the inlet air enthalpy of segment 1 of tube 1
                 // times the number of tube segments. For example, a raw sum of 50 with hAirIn =
@@ -1321,7 +1319,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
             // When the secondary fluid is Water, humidity is forced to zero everywhere so that no
             // moisture terms enter the property calls.
-            if (this.dv == Refrigerant.Water) {
+            if (this.mShellFluid == Refrigerant.Water) {
                 for (int k1 = 0; k1 < this.mRHAir.GetLength(0); k1++) {
                     for (int k2 = 0; k2 < this.mRHAir.GetLength(1); k2++) {
                         this.mRHAir[k1, k2] = 0;
@@ -1331,7 +1329,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
             double area_h = this.mTFGeometryData.TubeLength;
 
-            double p0 = this.bc.Pressure;
+            double p0 = this.mAirSideData.Pressure;
             double mw_air;
 
             double SigmaShared = 0; double HRShared = 0; double RhoShared = 0; double HShared = 0;
@@ -1340,16 +1338,16 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     mw_air = mRHAir[i, j];
                     M = this.mTAir[i, j];
 
-                    GetSecondaryFluid_ThermTPRH(this.dv, M, p0, mw_air, ref SigmaShared, ref HRShared, ref RhoShared, ref HShared);
+                    GetSecondaryFluid_ThermTPRH(this.mShellFluid, M, p0, mw_air, ref SigmaShared, ref HRShared, ref RhoShared, ref HShared);
 
                     aM_HAir[i, j] = HShared;
                     aM_HrAir[i, j] = HRShared;
                     // The per-segment air mass flow is counted on a dry basis: velocity times
-                    // density times segment face area (tube length times bh, divided by NSegs),
-                    // times (1 - humidity ratio). For example, 2 m/s, 1.2 kg/m3, L = 1 m, bh =
+                    // density times segment face area (tube length times mTubeVerticalSpacing, divided by NSegs),
+                    // times (1 - humidity ratio). For example, 2 m/s, 1.2 kg/m3, L = 1 m, mTubeVerticalSpacing =
                     // 0.025 m, 10 segments and HR = 0.01 give about 0.00594 kg/s.
                     aM_FecAir[i, j] = ( 1 - HRShared )
-                        * mVAir[i, j] * RhoShared * area_h * this.bh / NSegs;
+                        * mVAir[i, j] * RhoShared * area_h * this.mTubeVerticalSpacing / NSegs;
                 }
             }
             #endregion
@@ -1365,13 +1363,13 @@ namespace MELTEREN.IXSATOR.HXSolvers
             }
 
             switch (this.mTFGeometryData.Configuration) {
-                case (int)TubeConfiguration.STRAIGHTTUBES:
+                case (int)TubeConfiguration.Inline:
                     for (i = 1; i <= this.NTubes; i++) {
                         for (j = 1; j <= this.NSegs; j++) {
                             // The face-air arrays are indexed by position along the coil face. A
                             // RETURN tube numbers its segments from the other end, so position j
                             // maps to segment NSegs - j + 1.
-                            if (this.Tubes[i].Direction == HXTubeDirection.RETURN) {
+                            if (this.Tubes[i].Direction == HXTubeDirection.InScreen) {
                                 j1 = this.NSegs - j + 1;
                             }
                             else {
@@ -1385,8 +1383,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         }
                     }
                     break;
-                case (int)TubeConfiguration.DOUBLEROWALTERNATE:
-                case (int)TubeConfiguration.REVERSECIRCUIT:
+                case (int)TubeConfiguration.StaggeredConvergent:
+                case (int)TubeConfiguration.StaggeredConvergentAlternatingRows:
                     for (i = 1; i <= this.NTubes; i++) {
                         for (j = 1; j <= this.NSegs; j++) {
                             double M1, M2, m_mass1, m_mass2, h1, h2, vel1, vel2;
@@ -1424,7 +1422,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                                 vel1 = this.mVAir[this.Tubes[i].Row, j];
                                 vel2 = this.mVAir[this.Tubes[i].Row, j];
                             }
-                            if (this.Tubes[i].Direction == HXTubeDirection.RETURN) {
+                            if (this.Tubes[i].Direction == HXTubeDirection.InScreen) {
                                 j1 = this.NSegs - j + 1;
                             }
                             else {
@@ -1442,7 +1440,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         }
                     }
                     break;
-                case (int)TubeConfiguration.DOUBLEROWINLINE:
+                case (int)TubeConfiguration.StaggeredDivergent:
                     for (i = 1; i <= this.NTubes; i++) {
                         for (j = 1; j <= this.NSegs; j++) {
                             double M1, M2, m_mass1, m_mass2, h1, h2, vel1, vel2;
@@ -1482,7 +1480,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                                 vel1 = this.mVAir[this.Tubes[i].Row, j];
                                 vel2 = this.mVAir[this.Tubes[i].Row, j];
                             }
-                            if (this.Tubes[i].Direction == HXTubeDirection.RETURN) {
+                            if (this.Tubes[i].Direction == HXTubeDirection.InScreen) {
                                 j1 = this.NSegs - j + 1;
                             }
                             else {
@@ -1510,11 +1508,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
             // The wall temperatures are assigned to the grid before the conduction solve, which
             // reads them.
-            grid.AssignTWall(av, au, nt, av.TubeFinGeometryData.XGridPerSegment,
-                av.TubeFinGeometryData.YGridPerSegment, this.NSegs);
+            grid.AssignTWall(mHXData, mTubes, nt, mHXData.TubeFinGeometryData.XGridPerSegment,
+                mHXData.TubeFinGeometryData.YGridPerSegment, this.NSegs);
 
-            grid.ConductionSolver_JAGGED_CUT(av, au,
-                av.TubeFinGeometryData.XGridPerSegment, av.TubeFinGeometryData.YGridPerSegment,
+            grid.ConductionSolver_JAGGED_CUT(mHXData, mTubes,
+                mHXData.TubeFinGeometryData.XGridPerSegment, mHXData.TubeFinGeometryData.YGridPerSegment,
                 nt, str_Temp, this.NSegs, Cuts_Array);
 
         }
@@ -1540,13 +1538,13 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 for (k = 1; k <= this.NJunctions; k++) {
 
                     for (i = 1; i <= NTubes; i++) {
-                        if (this.bg[k, i] == -1) {
+                        if (this.mJTA[k, i] == -1) {
                             junctionFlowDirection = (int)Tubes[i].Direction;
                         }
                     }
 
                     for (i = 1; i <= NTubes; i++) {
-                        if (this.bg[k, i] == 1) {
+                        if (this.mJTA[k, i] == 1) {
                             Tubes[i].Direction = (HXTubeDirection)(-1 * junctionFlowDirection);
                         }
                     }
@@ -1557,7 +1555,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 // has been reached.
                 tubesDone = 0;
                 for (i = 1; i <= NTubes; i++) {
-                    if (Tubes[i].TubeType == HXTubeEndHeaderType.CAP)
+                    if (Tubes[i].TubeType == HXTubeEndHeaderType.PluggedUnused)
                         {
                         tubesDone += Math.Abs(1);
                         }

@@ -5,7 +5,6 @@ using MELTEREN.Units;
 using MELTEREN.FenreRix;
 using MELTEREN.FenreRix.NLSolvers;
 using MELTEREN.IXSATOR.Correlations;
-using MELTEREN.IXSATOR.Solvers;
 using System.Diagnostics;
 
 namespace MELTEREN.IXSATOR.HXSolvers
@@ -61,6 +60,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
         protected double mTCrit;                    // Refrigerant Critical Temperature
         protected double mRhoCrit;                  // Refrigerant Critical Density
         protected bool mChargeEnabled = true;
+        protected double mWaterMassTransferCorrectionFactor = 1.0; // Correction applied to the air-side mass transfer coefficient
 
         protected bool mRefTwoPhase;
         protected double mi_s_refin, mNtu_air, mNtu_ref, mh_refout, mNH3massfrac2, mT_refout;
@@ -85,12 +85,12 @@ namespace MELTEREN.IXSATOR.HXSolvers
             SegmentData = segmentInputs;
             
             mCorrelations = segmentInputs.Correlations;
-            RVHTC_NeedsTWall = mCorrelations.NeedsAdditionalInput(CorrelatedProperty.RVHTC, RCorrelationInputNeeds.TwallInner);
-            RTPHTC_NeedsTWall = mCorrelations.NeedsAdditionalInput(CorrelatedProperty.RTPHTC, RCorrelationInputNeeds.TwallInner);
-            RLHTC_NeedsTWall = mCorrelations.NeedsAdditionalInput(CorrelatedProperty.RLHTC, RCorrelationInputNeeds.TwallInner);
-            mrefprops = segmentInputs.RefrigerantProperties;
+            RVHTC_NeedsTWall = mCorrelations.NeedsAdditionalInput(CorrelatedProperty.RVHTC, RCorrelationInputNeeds.NeedsTWallForCalculation);
+            RTPHTC_NeedsTWall = mCorrelations.NeedsAdditionalInput(CorrelatedProperty.RTPHTC, RCorrelationInputNeeds.NeedsTWallForCalculation);
+            RLHTC_NeedsTWall = mCorrelations.NeedsAdditionalInput(CorrelatedProperty.RLHTC, RCorrelationInputNeeds.NeedsTWallForCalculation);
+            mBriterioProps = segmentInputs.RefrigerantProperties;
             mRefrigerant = segmentInputs.Refrigerant;
-            mSecondaryFluid = segmentInputs.SecondaryFluid;
+            mAirRef = segmentInputs.SecondaryFluid;
             mFoulingR = segmentInputs.FoulingResistance;
 
             mTubeRoughness = segmentInputs.TubeSurfaceRoughness;
@@ -148,15 +148,15 @@ namespace MELTEREN.IXSATOR.HXSolvers
             {
                 //Populating variable references for use in other functions
                 mSegmentInputs = value;
-                mAirProps = mSegmentInputs.AirProperties;
+                mAirProperties = mSegmentInputs.AirProperties;
                 mTubeID = mSegmentInputs.TubeID;
                 mTubeOD = mSegmentInputs.TubeOD;
                 mContactR = mSegmentInputs.FinContactResistance;
                 mFoulingR = mSegmentInputs.FoulingResistance;
                 FinRatio = mSegmentInputs.FinRatio;
-                mrefprops = mSegmentInputs.RefrigerantProperties;
+                mBriterioProps = mSegmentInputs.RefrigerantProperties;
                 mRefrigerant = mSegmentInputs.Refrigerant;
-                mAirProps = mSegmentInputs.AirProperties;
+                mAirProperties = mSegmentInputs.AirProperties;
                 mCorrelations = mSegmentInputs.Correlations;
 
                 mRhoCrit = mSegmentInputs.rhoCrit;
@@ -228,16 +228,16 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     voidInputs.MassFlowRate = Math.Abs(MassflowRate);
                     voidInputs.Quality = qIn;
 
-                    HXSegment.CalculateTransfP(mrefprops, mRefrigerant, PIn, ref tSatTemperature, ref tDensity, ref tViscosity, ref tConductivity);
+                    HXSegment.CalculateTransfP(mBriterioProps, mRefrigerant, PIn, ref tSatTemperature, ref tDensity, ref tViscosity, ref tConductivity);
 
                     voidInputs.LiquidDensity = tDensity;
                     voidInputs.LiquidViscosity = tViscosity;
 
-                    HXSegment.CalculateTransgP(mrefprops, mRefrigerant, PIn, ref tSatTemperature, ref tDensity, ref tViscosity, ref tConductivity);
+                    HXSegment.CalculateTransgP(mBriterioProps, mRefrigerant, PIn, ref tSatTemperature, ref tDensity, ref tViscosity, ref tConductivity);
 
                     voidInputs.VaporDensity = tDensity;
                     voidInputs.VaporViscosity = tViscosity;
-                    voidInputs.SurfaceTension = mrefprops.SigmaTrho(TIn, voidInputs.LiquidDensity, mRefrigerant);
+                    voidInputs.SurfaceTension = mBriterioProps.SigmaTrho(TIn, voidInputs.LiquidDensity, mRefrigerant);
 
                     tVoidFraction = mCorrelations.GetVoidFraction(voidInputs);
                     // A negative or NaN void fraction from the correlation throws, since the
@@ -276,11 +276,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         RLCharge = tCharge;
                     }	//	else
 
-                    voidInputs.LiquidDensity = mrefprops.rhofP(mBoundaryPressure1, mRefrigerant);
-                    voidInputs.VaporDensity = mrefprops.rhogP(mBoundaryPressure1, mRefrigerant);
-                    voidInputs.LiquidViscosity = mrefprops.mufP(mBoundaryPressure1, mRefrigerant);
-                    voidInputs.VaporViscosity = mrefprops.mugP(mBoundaryPressure1, mRefrigerant);
-                    voidInputs.SurfaceTension = mrefprops.SigmaTrho(mBoundaryTemperature1, voidInputs.LiquidDensity, mRefrigerant);
+                    voidInputs.LiquidDensity = mBriterioProps.rhofP(mBoundaryPressure1, mRefrigerant);
+                    voidInputs.VaporDensity = mBriterioProps.rhogP(mBoundaryPressure1, mRefrigerant);
+                    voidInputs.LiquidViscosity = mBriterioProps.mufP(mBoundaryPressure1, mRefrigerant);
+                    voidInputs.VaporViscosity = mBriterioProps.mugP(mBoundaryPressure1, mRefrigerant);
+                    voidInputs.SurfaceTension = mBriterioProps.SigmaTrho(mBoundaryTemperature1, voidInputs.LiquidDensity, mRefrigerant);
 
                     tVoidFraction = mCorrelations.GetVoidFraction(voidInputs);
                     lvFraction = tVoidFraction;
@@ -295,7 +295,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     // segment.
                     if (mSubLength3 > 0.0)
                     {
-                        tDensity = mrefprops.rhoPh(mBoundaryPressure2, mBoundaryEnthalpy2, mRefrigerant);
+                        tDensity = mBriterioProps.rhoPh(mBoundaryPressure2, mBoundaryEnthalpy2, mRefrigerant);
                         tCharge3 = tDensity * mSubLength3 * mCrossA;
                         tCharge += tCharge3;
 
@@ -311,13 +311,13 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 {
                     voidInputs.Quality = qIn;
 
-                    mrefprops.ThermTransfP(PIn, ref tSatTemperature, ref tDensity, ref tEnthalpy, ref tEnthalpy, ref tViscosity, ref tConductivity, mRefrigerant);
+                    mBriterioProps.ThermTransfP(PIn, ref tSatTemperature, ref tDensity, ref tEnthalpy, ref tEnthalpy, ref tViscosity, ref tConductivity, mRefrigerant);
                     voidInputs.LiquidDensity = tDensity;// kg/m^3
                     voidInputs.LiquidViscosity = tViscosity;// kg/m-s
-                    mrefprops.ThermTransgP(PIn, ref tSatTemperature, ref tDensity, ref tEnthalpy, ref tEnthalpy, ref tViscosity, ref tConductivity, mRefrigerant);
+                    mBriterioProps.ThermTransgP(PIn, ref tSatTemperature, ref tDensity, ref tEnthalpy, ref tEnthalpy, ref tViscosity, ref tConductivity, mRefrigerant);
                     voidInputs.VaporDensity = tDensity;
                     voidInputs.VaporViscosity = tViscosity;
-                    voidInputs.SurfaceTension = mrefprops.SigmaTrho(TIn, voidInputs.LiquidDensity, mRefrigerant);
+                    voidInputs.SurfaceTension = mBriterioProps.SigmaTrho(TIn, voidInputs.LiquidDensity, mRefrigerant);
 
                     tVoidFraction = mCorrelations.GetVoidFraction(voidInputs);
                     lvFraction = tVoidFraction;
@@ -328,7 +328,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                     tCharge = tCharge1 + tCharge2;
                     RTPCharge = tCharge;
-                    tDensity = mrefprops.rhoPh(mBoundaryPressure1, mBoundaryEnthalpy1, mRefrigerant);
+                    tDensity = mBriterioProps.rhoPh(mBoundaryPressure1, mBoundaryEnthalpy1, mRefrigerant);
                     tCharge3 = tDensity * mSubLength2 * mCrossA;
                     tCharge += tCharge3;
 
@@ -368,11 +368,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 double tTubeInletWater, tOffsetTubeInletWater;
 
                 //Find humidity ratio and enthalpy at 100% and 1 degree less than tube inlet temperature
-                mAirProps.h_TPRH(TIn, PIn, 100, UnitSystem.SI);
-                mAirProps.h_TPRH(TIn - 1.0, PIn, 100, UnitSystem.SI);
+                mAirProperties.h_TPRH(TIn, PIn, 100, UnitSystem.SI);
+                mAirProperties.h_TPRH(TIn - 1.0, PIn, 100, UnitSystem.SI);
 
-                tTubeInletWater = mAirProps.W_TPRH(TIn, PIn, 100, UnitSystem.SI);
-                tOffsetTubeInletWater = mAirProps.W_TPRH(TIn - 1.0, PIn, 100, UnitSystem.SI);
+                tTubeInletWater = mAirProperties.W_TPRH(TIn, PIn, 100, UnitSystem.SI);
+                tOffsetTubeInletWater = mAirProperties.W_TPRH(TIn - 1.0, PIn, 100, UnitSystem.SI);
 
                 // Adds the latent heat of water condensing per kelvin to the sensible heat
                 // capacity, using the humidity-ratio drop over 1 K of saturated air at the tube
@@ -462,7 +462,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 // value (hEst), which is passed to the wall-property evaluation.
                 double et = Math.Exp(mU_ph * tNTU1p * mSegmentAi / (mCpRef * MassflowRate));
                 hEst = (tTubeTemperatureIn - tTubeTemperatureOut * et) / (1 - et);
-                HXSegment.CalculateWallRefrigerantProperties(ref mRefHtcDpInputs, mrefprops, mRefrigerant, PIn, hEst);
+                HXSegment.CalculateWallRefrigerantProperties(ref mRefHtcDpInputs, mBriterioProps, mRefrigerant, PIn, hEst);
                 mRefHtcDpInputs.HeatFlux = Math.Abs(tTubeHeatLoad / mSegmentAi);
 
                 // Always the vapour HTC correlation, even when the liquid correlation is the one
@@ -586,7 +586,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                 if (RTPHTC_NeedsTWall)
                 {
-                    mRefHtcDpInputs.LiquidViscosityTWallInner = mrefprops.mufT(tWallTemperature, mRefrigerant);
+                    mRefHtcDpInputs.LiquidViscosityTWallInner = mBriterioProps.mufT(tWallTemperature, mRefrigerant);
                 }
 
                 mU_ph = mCorrelations.GetRTPHTC(mRefHtcDpInputs);
@@ -648,7 +648,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             double i_s_wswres, hout2, hair2, Tbulk2, Tr, Tguess, tWallHeat;
             double tWsRes;
 
-            i_s_wswres = HXFluidPropertiesHelper.GetSecondaryFluid_hPTRH(mrefprops, mAirProps, mSecondaryFluid, PAirIn, Twguess, 100);//5. get is from Twg
+            i_s_wswres = HXFluidPropertiesHelper.GetSecondaryFluid_hPTRH(mBriterioProps, mAirProperties, mAirRef, PAirIn, Twguess, 100);//5. get is from Twg
             // Averaged saturated-air enthalpy at the film. C1_2 acts as a water-side NTU,
             // weighting the inlet and the film equally at the half point.
             hair2 = (((1 - 0.5 * C1_2) * hairin2 + C1_2 * i_s_wswres) / (1 + 0.5 * C1_2));//6. Avg: hsa
@@ -673,7 +673,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             }
             else
             {
-                Tbulk2 = mrefprops.TPh(POut, hout2, mRefrigerant);
+                Tbulk2 = mBriterioProps.TPh(POut, hout2, mRefrigerant);
             }
 
             // The recomputed film temperature is the mean bulk refrigerant temperature plus Q
@@ -718,7 +718,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             // Water is excluded.
             if ((mRefrigerant != Refrigerant.R718) && PIn < mPCrit)
             {
-                qOut = HXFluidPropertiesHelper.xPh(mrefprops, POut, hOut, mRefrigerant);
+                qOut = HXFluidPropertiesHelper.xPh(mBriterioProps, POut, hOut, mRefrigerant);
 
                 // A single-phase inlet whose outlet has crossed into two-phase, with a 1% quality
                 // margin, triggers the split.
@@ -760,11 +760,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     // property call stays away from saturation.
                     ts1 = mBoundaryTemperature1 - 9.99;
 
-                    refHtcDpLoc.LiquidSpecificHeat = mrefprops.CpPT(mBoundaryPressure1, ts1, mRefrigerant);
+                    refHtcDpLoc.LiquidSpecificHeat = mBriterioProps.CpPT(mBoundaryPressure1, ts1, mRefrigerant);
                     refHtcDpLoc.SpecificHeat = refHtcDpLoc.LiquidSpecificHeat;
 
                     double tDmy = 0.0;
-                    mrefprops.ThermTransfP(mBoundaryPressure1, ref tSatTemperature, ref tDensity, ref tDmy, ref tSpecificHeat, ref tViscosity, ref tConductivity, mRefrigerant);
+                    mBriterioProps.ThermTransfP(mBoundaryPressure1, ref tSatTemperature, ref tDensity, ref tDmy, ref tSpecificHeat, ref tViscosity, ref tConductivity, mRefrigerant);
 
                     refHtcDpLoc.TBubble = tSatTemperature;
                     refHtcDpLoc.LiquidConductivity = tConductivity;
@@ -796,14 +796,14 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     else
                         refHtcDpLoc.Quality = 0.5;
 
-                    mrefprops.ThermTransgP(mBoundaryPressure1, ref tSatTemperature, ref tDensity, ref tDmy, ref tSpecificHeat, ref tViscosity, ref tConductivity, mRefrigerant);
+                    mBriterioProps.ThermTransgP(mBoundaryPressure1, ref tSatTemperature, ref tDensity, ref tDmy, ref tSpecificHeat, ref tViscosity, ref tConductivity, mRefrigerant);
                     refHtcDpLoc.VaporDensity = tDensity;
                     refHtcDpLoc.VaporViscosity = tViscosity;
                     refHtcDpLoc.TDew = tSatTemperature;
 
-                    refHtcDpLoc.SurfaceTension = mrefprops.SigmaTrho(mBoundaryTemperature1, refHtcDpLoc.LiquidDensity, mRefrigerant);
+                    refHtcDpLoc.SurfaceTension = mBriterioProps.SigmaTrho(mBoundaryTemperature1, refHtcDpLoc.LiquidDensity, mRefrigerant);
 
-                    refHtcDpLoc.LatentHeat = mrefprops.hgP(mBoundaryPressure1, mRefrigerant) - mrefprops.hfP(mBoundaryPressure1, mRefrigerant);
+                    refHtcDpLoc.LatentHeat = mBriterioProps.hgP(mBoundaryPressure1, mRefrigerant) - mBriterioProps.hfP(mBoundaryPressure1, mRefrigerant);
                     // The second region starts at the boundary state and takes the remaining
                     // length fraction.
                     inputNTU[0] = (Length - mSubLength1) / Length;
@@ -850,8 +850,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     //
                     // For subsub-subdividing, the segment is a single-phase segment
 
-                    hmaxx = mrefprops.hfP(POut, mRefrigerant);
-                    hminn = mrefprops.hgP(POut, mRefrigerant);
+                    hmaxx = mBriterioProps.hfP(POut, mRefrigerant);
+                    hminn = mBriterioProps.hgP(POut, mRefrigerant);
 
                     if (hOut < hmaxx)
                     {
@@ -882,7 +882,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         tTemperature2 = thOutNTU[1];
                         mBoundaryEnthalpy2 = thOutNTU[3];
                         mBoundaryPressure2 = thOutGold[1];
-                        mBoundaryTemperature2 = HXFluidPropertiesHelper.TPh(mrefprops, mBoundaryPressure2, mBoundaryEnthalpy2, mRefrigerant);
+                        mBoundaryTemperature2 = HXFluidPropertiesHelper.TPh(mBriterioProps, mBoundaryPressure2, mBoundaryEnthalpy2, mRefrigerant);
 
                         // The three lengths add to Length by construction. The check further down
                         // catches rounding or search drift beyond HeatLoadMin.
@@ -896,7 +896,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         {
                             // Subcooled properties are taken 2 K below the first boundary
                             // temperature, so they stay clear of saturation.
-                            mrefprops.TransPT(mBoundaryPressure1, mBoundaryTemperature1 - 2.0, ref tDensity, ref tViscosity, ref tConductivity, ref tSpecificHeat, mRefrigerant);
+                            mBriterioProps.TransPT(mBoundaryPressure1, mBoundaryTemperature1 - 2.0, ref tDensity, ref tViscosity, ref tConductivity, ref tSpecificHeat, mRefrigerant);
 
                             refHtcDpLoc.ThermalConductivity = tConductivity;
                             refHtcDpLoc.Viscosity = tViscosity;
@@ -907,7 +907,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         }
                         else
                         {
-                            mrefprops.TransPT(mBoundaryPressure2, mBoundaryTemperature2 + 2.0, ref tDensity, ref tViscosity, ref tConductivity, ref tSpecificHeat, mRefrigerant);
+                            mBriterioProps.TransPT(mBoundaryPressure2, mBoundaryTemperature2 + 2.0, ref tDensity, ref tViscosity, ref tConductivity, ref tSpecificHeat, mRefrigerant);
 
                             refHtcDpLoc.ThermalConductivity = tConductivity;
                             refHtcDpLoc.Viscosity = tViscosity;
@@ -958,12 +958,12 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         mVaporLength = mSubLength3;
                     }
 
-                    mLengthDist = mLiquidLength;
-                    mLengthEvap = mTwoPhaseLength;
-                    mLengthSuper = mVaporLength;
+                    mRLLength = mLiquidLength;
+                    mRTPLength = mTwoPhaseLength;
+                    mRVLength = mVaporLength;
                     // The lengths must add to the segment length within HeatLoadMin, or the split
                     // is rejected.
-                    if (Math.Abs(mLengthDist + mLengthEvap + mLengthSuper - Length) > HeatLoadMin)
+                    if (Math.Abs(mRLLength + mRTPLength + mRVLength - Length) > HeatLoadMin)
                         throw new ApplicationException(FormatErrorMessage("Subdivided Segment 1 Phase : Inconsistent subdivision length."));
 
                 }
@@ -1042,9 +1042,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
             tPressureOut = inGold[1] - tPressureDrop;
 
             if (inGold[2] == 1.0)
-                tSatEnthalpy = mrefprops.hfP(tPressureOut, mRefrigerant);
+                tSatEnthalpy = mBriterioProps.hfP(tPressureOut, mRefrigerant);
             else if (inGold[2] == 2.0)
-                tSatEnthalpy = mrefprops.hgP(tPressureOut, mRefrigerant);
+                tSatEnthalpy = mBriterioProps.hgP(tPressureOut, mRefrigerant);
 
             // The residual is the distance between the predicted outlet enthalpy and saturation
             // enthalpy at the predicted outlet pressure. Its minimum marks where the phase
@@ -1064,9 +1064,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
             tPressureOut = inGold[1] - tPressureDrop;
 
             if (inGold[2] == 1.0)
-                tSatEnthalpy = mrefprops.hfP(tPressureOut, mRefrigerant);
+                tSatEnthalpy = mBriterioProps.hfP(tPressureOut, mRefrigerant);
             else if (inGold[2] == 2.0)
-                tSatEnthalpy = mrefprops.hgP(tPressureOut, mRefrigerant);
+                tSatEnthalpy = mBriterioProps.hgP(tPressureOut, mRefrigerant);
 
             xU = Math.Abs(outNTU[3] - tSatEnthalpy);
 
@@ -1096,9 +1096,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     tPressureOut = inGold[1] - tPressureDrop;
 
                     if (inGold[2] == 1.0)
-                        tSatEnthalpy = mrefprops.hfP(tPressureOut, mRefrigerant);
+                        tSatEnthalpy = mBriterioProps.hfP(tPressureOut, mRefrigerant);
                     else if (inGold[2] == 2.0)
-                        tSatEnthalpy = mrefprops.hgP(tPressureOut, mRefrigerant);
+                        tSatEnthalpy = mBriterioProps.hgP(tPressureOut, mRefrigerant);
 
                     xU = Math.Abs(outNTU[3] - tSatEnthalpy);
                 }
@@ -1122,9 +1122,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     tPressureOut = inGold[1] - tPressureDrop;
 
                     if (inGold[2] == 1.0)
-                        tSatEnthalpy = mrefprops.hfP(tPressureOut, mRefrigerant);
+                        tSatEnthalpy = mBriterioProps.hfP(tPressureOut, mRefrigerant);
                     else if (inGold[2] == 2.0)
-                        tSatEnthalpy = mrefprops.hgP(tPressureOut, mRefrigerant);
+                        tSatEnthalpy = mBriterioProps.hgP(tPressureOut, mRefrigerant);
 
                     xL = Math.Abs(outNTU[3] - tSatEnthalpy);
                 }
@@ -1165,8 +1165,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
             if ((mRefrigerant != Refrigerant.R718) && PIn < mPCrit)
             {
-                tEnthalpyLiq = mrefprops.hfP(POut, mRefrigerant);
-                tEnthalpyVap = mrefprops.hgP(POut, mRefrigerant);
+                tEnthalpyLiq = mBriterioProps.hfP(POut, mRefrigerant);
+                tEnthalpyVap = mBriterioProps.hgP(POut, mRefrigerant);
 
                 // A two-phase inlet, with a 1% quality margin, that leaves as subcooled or
                 // superheated is split once at the saturation crossing.
@@ -1199,7 +1199,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     tTemperature1 = tOutNTU[1];
                     mBoundaryEnthalpy1 = tOutNTU[3];
                     mBoundaryPressure1 = tOutGold[1];
-                    mBoundaryTemperature1 = HXFluidPropertiesHelper.TPh(mrefprops, mBoundaryPressure1, mBoundaryEnthalpy1, mRefrigerant);
+                    mBoundaryTemperature1 = HXFluidPropertiesHelper.TPh(mBriterioProps, mBoundaryPressure1, mBoundaryEnthalpy1, mRefrigerant);
 
                     inputNTU[0] = (Length - mSubLength1) / Length;
                     inputNTU[1] = TAirIn;
@@ -1212,7 +1212,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                     if (intSubFlag == 1)
                     {
-                        mrefprops.TransPT(mBoundaryPressure1, mBoundaryTemperature1 - 1.99, ref tDensity, ref tViscosity, ref tConductivity, ref tSpecificHeat, mRefrigerant);
+                        mBriterioProps.TransPT(mBoundaryPressure1, mBoundaryTemperature1 - 1.99, ref tDensity, ref tViscosity, ref tConductivity, ref tSpecificHeat, mRefrigerant);
 
                         refHtcDpLoc.ThermalConductivity = tConductivity;
                         refHtcDpLoc.Viscosity = tViscosity;
@@ -1223,7 +1223,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     }
                     else //	intSubFlag == 2
                     {
-                        mrefprops.TransPT(mBoundaryPressure1, mBoundaryTemperature1 + 1.99, ref tDensity, ref tViscosity, ref tConductivity, ref tSpecificHeat, mRefrigerant);
+                        mBriterioProps.TransPT(mBoundaryPressure1, mBoundaryTemperature1 + 1.99, ref tDensity, ref tViscosity, ref tConductivity, ref tSpecificHeat, mRefrigerant);
                         refHtcDpLoc.ThermalConductivity = tConductivity;
                         refHtcDpLoc.Viscosity = tViscosity;
                         refHtcDpLoc.Density = tDensity;
@@ -1272,10 +1272,10 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         mLiquidLength = 0.0;
                     }
 
-                    mLengthDist = mLiquidLength;
-                    mLengthEvap = mTwoPhaseLength;
-                    mLengthSuper = mVaporLength;
-                    if (Math.Abs(mLengthDist + mLengthEvap + mLengthSuper - Length) > HeatLoadMin)
+                    mRLLength = mLiquidLength;
+                    mRTPLength = mTwoPhaseLength;
+                    mRVLength = mVaporLength;
+                    if (Math.Abs(mRLLength + mRTPLength + mRVLength - Length) > HeatLoadMin)
                         throw new ApplicationException(FormatErrorMessage("Subdivided Segment 2 Phase : Inconsistent subdivision length."));
                 } // if (intSubFlag == 1 || intSubFlag == 2)
             }
@@ -1312,8 +1312,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
             {
                 double hsp, tDmy1, tDmy2;
                 hsp = tDmy1 = tDmy2 = 0.0;
-                mrefprops.PhFlash(rPin, rh, ref mft, ref rRho, ref x, ref hsp, ref tDmy1, ref tDmy2, mRefrigerant);
-                mut = mrefprops.muTrho(mft, rRho, mRefrigerant);
+                mBriterioProps.PhFlash(rPin, rh, ref mft, ref rRho, ref x, ref hsp, ref tDmy1, ref tDmy2, mRefrigerant);
+                mut = mBriterioProps.muTrho(mft, rRho, mRefrigerant);
             }
 
             // Inverts a Blasius-type pressure-drop law, dp proportional to Re^1.75, to get Re from
@@ -1363,23 +1363,21 @@ namespace MELTEREN.IXSATOR.HXSolvers
             double refDensityOut = 0.0;
             double refSpecificVolOut = 0.0;
 
-            if ((mRefrigerant != Refrigerant.R718))
+            // Glycol and single-phase fluids get quality -1, and air gets 1.1, so neither is
+            // treated as two-phase downstream. Water is flashed like a refrigerant: the next
+            // segment takes its inlet state from these values.
+            if ((BRITERIOProps.IsGlycol(mRefrigerant)) || (BRITERIOProps.IsUserRefrigerant(mRefrigerant)) || (HXFluidPropertiesHelper.IsSinglePhaseNonRefpropFluid(mRefrigerant)))
+                qOut = -1;
+            else if(mRefrigerant == Refrigerant.Air)
+                qOut = 1.1;
+            else
             {
-                // Glycol and single-phase fluids get quality -1, and air gets 1.1, so neither is
-                // treated as two-phase downstream.
-                if ((BRITERIOProps.IsGlycol(mRefrigerant)) || (BRITERIOProps.IsUserRefrigerant(mRefrigerant)) || (HXFluidPropertiesHelper.IsSinglePhaseNonRefpropFluid(mRefrigerant)))
-                    qOut = -1;
-                else if(mRefrigerant == Refrigerant.Air)
-                    qOut = 1.1;
-                else
-                {
-                    mrefprops.PhFlashCp(POut, hOut, ref refDensityOut, ref refSpecificVolOut, ref refEnthalpyOut, ref refSatTempVaporOut, mRefrigerant);
-                    // The PhFlashCp out-arguments are read back as quality, temperature and
-                    // density, in the order the fields are filled here.
-                    qOut = refEnthalpyOut;
-                    TOut = refDensityOut;
-                    DensityOut = refSpecificVolOut;
-                }
+                mBriterioProps.PhFlashCp(POut, hOut, ref refDensityOut, ref refSpecificVolOut, ref refEnthalpyOut, ref refSatTempVaporOut, mRefrigerant);
+                // The PhFlashCp out-arguments are read back as quality, temperature and
+                // density, in the order the fields are filled here.
+                qOut = refEnthalpyOut;
+                TOut = refDensityOut;
+                DensityOut = refSpecificVolOut;
             }
             #endregion
 
@@ -1390,13 +1388,13 @@ namespace MELTEREN.IXSATOR.HXSolvers
             // dehumidification below runs.
             hAirOut = hAirIn - HeatLoad / MassflowRateAir;
 
-            if (mSecondaryFluid == Refrigerant.Air)
+            if (mAirRef == Refrigerant.HumidAir)
             {
                 thmX[0] = TAirOut - 273.15;
                 thmX[1] = 101.325;
                 thmX[2] = HRAirOut;
 
-                double fAirRelHumidityOut = mAirProps.RH_TPW(TAirOut, PAirIn, HRAirOut, UnitSystem.SI);
+                double fAirRelHumidityOut = mAirProperties.RH_TPW(TAirOut, PAirIn, HRAirOut, UnitSystem.SI);
                 RHAirOut = fAirRelHumidityOut;
             }
             else
@@ -1432,13 +1430,13 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
             // Condensation is modelled only when the wall estimate is at least 1 K below the air
             // dew point, and only for air on the outside.
-            if (thIn1 < mTAirDew - 1.0 && mSecondaryFluid == Refrigerant.Air)
+            if (thIn1 < mTAirDew - 1.0 && mAirRef == Refrigerant.HumidAir)
             {
                 double thIn1HA, td_hsw, thOut1H, thOut1HA, hfg;
 
                 switch (mDehumidificationMethod)
                 {
-                    case DehumidificationMethod.FilmEffectiveness:
+                    case DehumidificationMethod.NoWaterRetention:
                         try
                         {
                             // Water-side NTU from the mass-transfer coefficient and the effective
@@ -1502,8 +1500,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         thmX[0] = thIn1;
                         thmX[2] = 100;
 
-                        thIn1HA = mAirProps.W_TPRH(thmX[0], PAirIn, thmX[2], UnitSystem.SI);
-                        td_hsw = mAirProps.h_TW(thmX[0], thIn1HA, UnitSystem.SI);
+                        thIn1HA = mAirProperties.W_TPRH(thmX[0], PAirIn, thmX[2], UnitSystem.SI);
+                        td_hsw = mAirProperties.h_TW(thmX[0], thIn1HA, UnitSystem.SI);
                         thOut1H = td_hsw;
                         thOut1HA = thIn1HA;
 
@@ -1524,7 +1522,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                             }
                             else
                             {
-                                mrefprops.PhFlashCp(POut, hOut, ref refDensityOut, ref refSpecificVolOut, ref refEnthalpyOut, ref refSatTempVaporOut, mRefrigerant);
+                                mBriterioProps.PhFlashCp(POut, hOut, ref refDensityOut, ref refSpecificVolOut, ref refEnthalpyOut, ref refSatTempVaporOut, mRefrigerant);
                                 TOut = refDensityOut;
                                 qOut = refEnthalpyOut;
                                 DensityOut = refSpecificVolOut;
@@ -1538,9 +1536,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         // Below the triple point the latent heat is taken from the sub-zero
                         // routine.
                         if (thIn1 < 273.16)
-                            hfg = mrefprops.hfgWaterSubZero(thIn1);
+                            hfg = mBriterioProps.hfgWaterSubZero(thIn1);
                         else
-                            hfg = mrefprops.hgT(thIn1, Refrigerant.Water) - mrefprops.hfT(thIn1, Refrigerant.Water);
+                            hfg = mBriterioProps.hgT(thIn1, Refrigerant.Water) - mBriterioProps.hfT(thIn1, Refrigerant.Water);
 
                         LatentHeatLoad = Condensate * hfg;
                         SensibleHeatLoad = HeatLoad - LatentHeatLoad;
@@ -1549,7 +1547,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         double rhoa = 1000.0;//average properties assumed
                         TAirOut = TAirIn - SensibleHeatLoad / (MassflowRateAir * rhoa);//so that hAO changes
                         break;
-                    case DehumidificationMethod.NewtonRaphson:
+                    case DehumidificationMethod.WaterRetention:
 
                         try
                         {
@@ -1577,8 +1575,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                         thmX[0] = thIn1;
                         thmX[2] = 100;
-                        thIn1HA = mAirProps.W_TPRH(thmX[0], PAirIn, thmX[2], UnitSystem.SI);
-                        td_hsw = mAirProps.h_TW(thmX[0], thIn1HA, UnitSystem.SI);
+                        thIn1HA = mAirProperties.W_TPRH(thmX[0], PAirIn, thmX[2], UnitSystem.SI);
+                        td_hsw = mAirProperties.h_TW(thmX[0], thIn1HA, UnitSystem.SI);
                         thOut1H = td_hsw;
                         thOut1HA = thIn1HA;
                         // hAirOut and HRAirOut were set inside the Dehum residual at its last
@@ -1595,7 +1593,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                             }
                             else
                             {
-                                mrefprops.PhFlashCp(POut, hOut, ref refDensityOut, ref refSpecificVolOut, ref refEnthalpyOut, ref refSatTempVaporOut, mRefrigerant);
+                                mBriterioProps.PhFlashCp(POut, hOut, ref refDensityOut, ref refSpecificVolOut, ref refEnthalpyOut, ref refSatTempVaporOut, mRefrigerant);
                                 TOut = refDensityOut;
                                 qOut = refEnthalpyOut;
                                 DensityOut = refSpecificVolOut;
@@ -1606,9 +1604,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                         hfg = 0.0;
                         if (thIn1 < 273.16)
-                            hfg = mrefprops.hfgWaterSubZero(thIn1);
+                            hfg = mBriterioProps.hfgWaterSubZero(thIn1);
                         else
-                            hfg = mrefprops.hgT(thIn1, Refrigerant.Water) - mrefprops.hfT(thIn1, Refrigerant.Water);
+                            hfg = mBriterioProps.hgT(thIn1, Refrigerant.Water) - mBriterioProps.hfT(thIn1, Refrigerant.Water);
 
                         LatentHeatLoad = Condensate * hfg;
                         SensibleHeatLoad = HeatLoad - LatentHeatLoad;
@@ -1637,7 +1635,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
             if (mRefTwoPhase)
             {
-                WTW = mAirProps.h_TPRH(tTubeTemperatureIn, 101325.0, 100.0, UnitSystem.SI);
+                WTW = mAirProperties.h_TPRH(tTubeTemperatureIn, 101325.0, 100.0, UnitSystem.SI);
                 hrefout = (mi_s_refin - WTW) / (TIn - tTubeTemperatureIn);
                 // In the two-phase case, 1e3 takes the place of the refrigerant Cp. alpha is
                 // zeroed after use, so the effectiveness below reduces to 1 - exp(-ColEFF).
@@ -1648,7 +1646,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             else
             {
                 // note: hrefout is actually htu,ref as originally written in the NTU method
-                WTW = mAirProps.h_TPRH(tTubeTemperatureIn, 101325.0, 100.0, UnitSystem.SI);
+                WTW = mAirProperties.h_TPRH(tTubeTemperatureIn, 101325.0, 100.0, UnitSystem.SI);
                 hrefout = (mi_s_refin - WTW) / (TIn - tTubeTemperatureIn);
                 alpha = MassflowRateAir / (MassflowRate * (mCpRef / hrefout));
 
@@ -1690,7 +1688,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
             if (mRefTwoPhase)
             {
-                double WTW = mAirProps.h_TPRH(tTubeTemperatureIn, 101325.0, 100.0, UnitSystem.SI);
+                double WTW = mAirProperties.h_TPRH(tTubeTemperatureIn, 101325.0, 100.0, UnitSystem.SI);
 
                 hrefout = (mi_s_refin - WTW) / (TIn - tTubeTemperatureIn);
                 alpha = MassflowRateAir / (MassflowRate * (1e3 / hrefout));
@@ -1700,7 +1698,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             else
             {
                 // note: hrefout is actually htu,ref as originally written in the NTU method
-                double WTW = mAirProps.h_TPRH(tTubeTemperatureIn, 101325.0, 100.0, UnitSystem.SI);
+                double WTW = mAirProperties.h_TPRH(tTubeTemperatureIn, 101325.0, 100.0, UnitSystem.SI);
 
                 hrefout = (mi_s_refin - WTW) / (TIn - tTubeTemperatureIn);
                 alpha = MassflowRateAir / (MassflowRate * (mCpRef / hrefout));
@@ -1728,7 +1726,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 double d3 = 0.0;
                 double d4 = 0.0;
                 mT_refout = 0.0;
-                mrefprops.PhFlashCp(POut, mh_refout, ref mT_refout, ref d2, ref d3, ref d4, mRefrigerant);
+                mBriterioProps.PhFlashCp(POut, mh_refout, ref mT_refout, ref d2, ref d3, ref d4, mRefrigerant);
             }
             r[0] = Math.Abs(tTubeTemperatureIn - mT_refout);
             return NLSCompResult.RegularReturn;
@@ -1745,7 +1743,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             double dum_3, dum_5, dum_6, dum_7;
 
             mh_refout = hOut;
-            mi_s_refin = mAirProps.h_TPRH(TIn, PAirIn, 100, UnitSystem.SI);
+            mi_s_refin = mAirProperties.h_TPRH(TIn, PAirIn, 100, UnitSystem.SI);
 
             mNH3massfrac2 = mAssumedWaterContent;
 
@@ -1770,7 +1768,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             }
 
             dum_5 = MassflowRateAir * mCpAir;
-            dum_6 = tAD_h * FinEffectiveness * FinRatio * mSegmentAp;//tube out only
+            dum_6 = mAHTC * FinEffectiveness * FinRatio * mSegmentAp;//tube out only
             mNtu_air = dum_6 / dum_5;
 
             double x1 = 0.0;
@@ -1803,7 +1801,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 }
                 else
                 {
-                    mrefprops.PhFlashCp(POut, hOut, ref tTemperatureOut, ref tDensityOut, ref tQualityOut, ref tCpOut, mRefrigerant);
+                    mBriterioProps.PhFlashCp(POut, hOut, ref tTemperatureOut, ref tDensityOut, ref tQualityOut, ref tCpOut, mRefrigerant);
                     TOut = tTemperatureOut;
                     qOut = tQualityOut;
                     DensityOut = tDensityOut;
@@ -1827,7 +1825,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             {
                 CA = 0.5 * (tLower + tUpper);
 
-                tDetAir = mAirProps.h_TPRH(CA, PAirIn, tRelHumidity, UnitSystem.SI);
+                tDetAir = mAirProperties.h_TPRH(CA, PAirIn, tRelHumidity, UnitSystem.SI);
                 if (tDetAir <= TAA)
                 {
                     tLower = CA;
@@ -1858,7 +1856,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             for (int iter = 0; iter <= tMaxIter && (TB >= tTolerance); iter++)
             {
                 tHRMid = 0.5 * (tHRUpper + tHRLower);
-                tEnthalpy = mAirProps.h_TW(TAirOut, tHRMid, UnitSystem.SI);
+                tEnthalpy = mAirProperties.h_TW(TAirOut, tHRMid, UnitSystem.SI);
                 if (tEnthalpy <= hAirOut)
                 {
                     tHRLower = tHRMid;
@@ -1872,7 +1870,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             HRAirOut = tHRMid;
             Condensate = (HRAirIn - HRAirOut) * MassflowRateAir;
 
-            RHAirOut = mAirProps.RH_TPW(TAirOut, PAirIn, HRAirOut, UnitSystem.SI);
+            RHAirOut = mAirProperties.RH_TPW(TAirOut, PAirIn, HRAirOut, UnitSystem.SI);
         }
 
 
@@ -1882,15 +1880,15 @@ namespace MELTEREN.IXSATOR.HXSolvers
             double hfg;
 
             if (thf > 273.16)
-                hfg = mrefprops.hgT(thf, Refrigerant.Water) - mrefprops.hfT(thf, Refrigerant.Water);
+                hfg = mBriterioProps.hgT(thf, Refrigerant.Water) - mBriterioProps.hfT(thf, Refrigerant.Water);
             else
-                hfg = mrefprops.hfgWaterSubZero(thf);//evaluated near freezing point
+                hfg = mBriterioProps.hfgWaterSubZero(thf);//evaluated near freezing point
 
-            double Tf_inf = mAirProps.W_TPRH(thf, PAirIn, 100.0, UnitSystem.SI);
+            double Tf_inf = mAirProperties.W_TPRH(thf, PAirIn, 100.0, UnitSystem.SI);
             // Outlet humidity approaches the saturation humidity at the film, using the
             // mass-transfer NTU with its correction factor.
-            double wf_inf = HRAirIn - (HRAirIn - Tf_inf) * (1.0 - Math.Exp(-1.0 * mWaterMassTransferCorrectionFactor * tAD_h * FinEffectiveness * FinRatio * mSegmentAp / (mCpAir * MassflowRateAir)));
-            double Td_a = TAirIn - (TAirIn - thf) * (1.0 - Math.Exp(-1.0 * tAD_h * FinEffectiveness * FinRatio * mSegmentAp / (mCpAir * MassflowRateAir)));
+            double wf_inf = HRAirIn - (HRAirIn - Tf_inf) * (1.0 - Math.Exp(-1.0 * mWaterMassTransferCorrectionFactor * mAHTC * FinEffectiveness * FinRatio * mSegmentAp / (mCpAir * MassflowRateAir)));
+            double Td_a = TAirIn - (TAirIn - thf) * (1.0 - Math.Exp(-1.0 * mAHTC * FinEffectiveness * FinRatio * mSegmentAp / (mCpAir * MassflowRateAir)));
             // Total load is sensible plus latent: condensed water times hfg.
             double TAO = MassflowRateAir * mCpAir * (TAirIn - Td_a) + MassflowRateAir * (HRAirIn - wf_inf) * hfg;//11
 
@@ -1902,7 +1900,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             double rhoWater = 0.0;
             double kWater = 0.0;
 
-            mrefprops.TransPT(101325.0, thf, ref rhoWater, ref muWater, ref kWater, Refrigerant.Water);
+            mBriterioProps.TransPT(101325.0, thf, ref rhoWater, ref muWater, ref kWater, Refrigerant.Water);
 
             // water film thickness
             double C1_half = 1.082 * Math.Pow((muWater * tau / (9.81 * Math.Pow(rhoWater, 2.0))), 1.0 / 3.0);
@@ -1923,8 +1921,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
             hOut = TAO / MassflowRate + hIn;
             Condensate = MassflowRateAir * (HRAirIn - wf_inf);
             HRAirOut = wf_inf;
-            RHAirOut = mAirProps.RH_TPW(TAirOut, PAirIn, HRAirOut, UnitSystem.SI);
-            hAirOut = mAirProps.h_TW(TAirOut, HRAirOut, UnitSystem.SI); //8
+            RHAirOut = mAirProperties.RH_TPW(TAirOut, PAirIn, HRAirOut, UnitSystem.SI);
+            hAirOut = mAirProperties.h_TW(TAirOut, HRAirOut, UnitSystem.SI); //8
             return NLSCompResult.RegularReturn;
         }
 
@@ -1934,13 +1932,13 @@ namespace MELTEREN.IXSATOR.HXSolvers
             double tRefTemperatureOut;
             double thf = X[0];
             if (thf > 273.16)
-                hfg = mrefprops.hgT(thf, Refrigerant.Water) - mrefprops.hfT(thf, Refrigerant.Water);
+                hfg = mBriterioProps.hgT(thf, Refrigerant.Water) - mBriterioProps.hfT(thf, Refrigerant.Water);
             else
-                hfg = mrefprops.hfgWaterSubZero(thf);//evaluated near freezing point
+                hfg = mBriterioProps.hfgWaterSubZero(thf);//evaluated near freezing point
 
-            double Tf_inf = mAirProps.W_TPRH(thf, PAirIn, 100.0, UnitSystem.SI);
-            double wf_inf = HRAirIn - (HRAirIn - Tf_inf) * (1.0 - Math.Exp(-1.0 * mWaterMassTransferCorrectionFactor * tAD_h * FinEffectiveness * FinRatio * mSegmentAp / (mCpAir * MassflowRateAir)));
-            double Td_a = TAirIn - (TAirIn - thf) * (1.0 - Math.Exp(-1.0 * tAD_h * FinEffectiveness * FinRatio * mSegmentAp / (mCpAir * MassflowRateAir)));
+            double Tf_inf = mAirProperties.W_TPRH(thf, PAirIn, 100.0, UnitSystem.SI);
+            double wf_inf = HRAirIn - (HRAirIn - Tf_inf) * (1.0 - Math.Exp(-1.0 * mWaterMassTransferCorrectionFactor * mAHTC * FinEffectiveness * FinRatio * mSegmentAp / (mCpAir * MassflowRateAir)));
+            double Td_a = TAirIn - (TAirIn - thf) * (1.0 - Math.Exp(-1.0 * mAHTC * FinEffectiveness * FinRatio * mSegmentAp / (mCpAir * MassflowRateAir)));
             double TAO = MassflowRateAir * mCpAir * (TAirIn - Td_a) + MassflowRateAir * (HRAirIn - wf_inf) * hfg;//11
 
             double qwres = MassflowRateAir * (HRAirIn - wf_inf) / (mSegmentAp * FinEffectiveness * FinRatio);
@@ -1951,17 +1949,17 @@ namespace MELTEREN.IXSATOR.HXSolvers
             double rhoWater = 0.0;
             double kWater = 0.0;
 
-            mrefprops.TransPT(101325.0, thf, ref rhoWater, ref muWater, ref kWater, Refrigerant.Water);
+            mBriterioProps.TransPT(101325.0, thf, ref rhoWater, ref muWater, ref kWater, Refrigerant.Water);
 
             // water film thickness
             double C1_half = 1.082 * Math.Pow((muWater * tau / (9.81 * Math.Pow(rhoWater, 2.0))), 1.0 / 3.0);
 
             if (mRefrigerant == Refrigerant.Air)
             {
-                double thmXTubeInPtr2 = mAirProps.W_TPRH(TIn, PIn, 100.0, UnitSystem.SI);
-                double thmXTubeOutPtr2 = mAirProps.W_TPRH(TIn - 1.0, PIn, 100.0, UnitSystem.SI);
-                mAirProps.h_TW(TIn, thmXTubeInPtr2, UnitSystem.SI);
-                mAirProps.h_TW(TIn - 1.0, thmXTubeOutPtr2, UnitSystem.SI);
+                double thmXTubeInPtr2 = mAirProperties.W_TPRH(TIn, PIn, 100.0, UnitSystem.SI);
+                double thmXTubeOutPtr2 = mAirProperties.W_TPRH(TIn - 1.0, PIn, 100.0, UnitSystem.SI);
+                mAirProperties.h_TW(TIn, thmXTubeInPtr2, UnitSystem.SI);
+                mAirProperties.h_TW(TIn - 1.0, thmXTubeOutPtr2, UnitSystem.SI);
                 // Same latent-plus-sensible blend as in HOut_1ph, using 2256e3 J/kg for the latent
                 // heat of water.
                 mCpRef = (MassflowRate * mCpRef + Math.Abs(thmXTubeOutPtr2 - thmXTubeInPtr2) * 2256e3) / MassflowRate;
@@ -1986,8 +1984,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
             hOut = TAO / MassflowRate + hIn;
             Condensate = MassflowRateAir * (HRAirIn - wf_inf);
             HRAirOut = wf_inf;
-            RHAirOut = mAirProps.RH_TPW(TAirOut, PAirIn, HRAirOut, UnitSystem.SI);
-            hAirOut = mAirProps.h_TW(TAirOut, HRAirOut, UnitSystem.SI); //8
+            RHAirOut = mAirProperties.RH_TPW(TAirOut, PAirIn, HRAirOut, UnitSystem.SI);
+            hAirOut = mAirProperties.h_TW(TAirOut, HRAirOut, UnitSystem.SI); //8
             return NLSCompResult.RegularReturn;
         }
         #endregion
@@ -2001,7 +1999,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             double i4 = (mSegmentAi * mWaterTh) / (FinEffectiveness * mSegmentAp * FinRatio * mkWater);
             // Air-side resistance, reduced by the enthalpy-driven latent factor. TAirIn equal to
             // TWater divides by zero.
-            double i5 = (mSegmentAi) / (tAD_h * (1.0 + (HRAirIn - HRWater) * (hfg / (mCpAir * (TAirIn - TWater)))) * (mSegmentAp * FinRatio * FinEffectiveness));
+            double i5 = (mSegmentAi) / (mAHTC * (1.0 + (HRAirIn - HRWater) * (hfg / (mCpAir * (TAirIn - TWater)))) * (mSegmentAp * FinRatio * FinEffectiveness));
             double i6 = i1 + i2 + i3 + i4 + i5;// total thermal resistance referred to the inner area
             return (1 / i6);
         }

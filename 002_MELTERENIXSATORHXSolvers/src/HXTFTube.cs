@@ -2,9 +2,7 @@ using System;
 using System.Diagnostics;
 using MELTEREN.IXSATOR.Correlations;
 using MELTEREN.Fluids;
-using MELTEREN.HX.DataLibrary;
 using MELTEREN.HX;
-using SIABCDTable=MELTEREN.HX.DataLibrary.SIABCDTable;
 
 namespace MELTEREN.IXSATOR.HXSolvers
 {

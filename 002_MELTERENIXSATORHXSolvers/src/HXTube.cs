@@ -6,117 +6,6 @@ using MELTEREN.Fluids;
 namespace MELTEREN.IXSATOR.HXSolvers
 {
 	/// <summary>
-	/// The IHXTube interface defines all the properties and methods that various types of tubes should use.
-	/// </summary>
-	/// <remarks>
-	/// This interface is implementd by HXTube class.
-	/// </remarks>
-	public interface IHXTube
-	{
-		/// <summary>
-		/// Gets/Sets the inlet refrigerant pressure.
-		/// </summary>
-		double PIn{get; set;}
-
-		/// <summary>
-		/// Gets/Sets the inlet refrigerant temperature.
-		/// </summary>
-		double TIn{get; set;}
-
-		/// <summary>
-		/// Gets/Sets the outlet refrigerant pressure.
-		/// </summary>
-		double POut{get; set;}
-
-		/// <summary>
-		/// Gets/Sets the outlet refrigerant temperature.
-		/// </summary>
-		double TOut{get; set;}
-
-		/// <summary>
-		/// Gets/Sets the outlet refrigerant enthalpy.
-		/// </summary>
-		double hOut{get; set;}
-
-		/// <summary>
-		/// Gets/Sets the inlet refrigerant enthalpy.
-		/// </summary>
-		double hIn{get; set;}
-
-		/// <summary>
-		/// Gets/Sets the inlet refrigerant quality if in two phase.
-		/// </summary>
-		double qIn{get; set;}
-
-		/// <summary>
-		/// Gets/Sets the outlet refrigerant quality if in two phase.
-		/// </summary>
-		double qOut{get; set;}
-
-		/// <summary>
-		/// Gets/Sets the inlet refrigerant mass fraction of outer refrigerant in co-axial tubes.
-		/// </summary>
-		double XIn{get; set;}
-		/// <summary>
-		/// Gets/Sets the outlet refrigerant mass fraction of outer refrigerant in co-axial tubes.
-		/// </summary>
-		double XOut{get; set;}
-
-		/// <summary>
-		/// Gets/Sets the inlet refrigerant oil mass fraction.
-		/// </summary>
-		double OCRIn{get; set;}
-
-		/// <summary>
-		/// Gets/Sets the outlet refrigerant oil mass fraction.
-		/// </summary>
-		double OCROut{get; set;}
-
-		/// <summary>
-		/// Gets/Sets the refrigerant mass flow rate.
-		/// </summary>
-		double MassflowRate{get; set;}
-
-		/// <summary>
-		/// Gets/Sets the inlet air temperature.
-		/// </summary>
-		double TAirIn{get; set;}
-
-		/// <summary>
-		/// Gets/Sets the outlet air temperature.
-		/// </summary>
-		double TAirOut{get; set;}
-
-		/// <summary>
-		/// Gets/Sets the inlet relative humidity.
-		/// </summary>
-		double RHAirIn{get; set;}
-
-		/// <summary>
-		/// Gets/Sets the outlet relative humidity.
-		/// </summary>
-		double RHAirOut{get; set;}
-
-		/// <summary>
-		/// Gets/Sets the local charge inside the tube.
-		/// </summary>
-		double Charge {get; set;}
-
-		/// <summary>
-		/// Gets/Sets the local heat load calculated in the tube.
-		/// </summary>
-		double HeatLoad {get; set;}
-
-		/// <summary>
-		/// Represents the status of the calculations.
-		/// </summary>
-		bool IsCalculated{get; set;}
-
-		// The index for this tube.
-		int Index {get; set;}
-	}
-
-	/// <summary>
 	/// This class holds the inlet, outlet, air and total values for one tube, and a 1-based list of
 	/// segments that derived tubes fill and march through.
 	/// </summary>
@@ -253,13 +142,13 @@ namespace MELTEREN.IXSATOR.HXSolvers
 		/// <summary>
 		/// Sets/Gets the tube type.
 		/// </summary>
-		protected HXTubeEndHeaderType mTubeType = HXTubeEndHeaderType.SupplyBridge;
+		protected HXTubeEndHeaderType mTubeType = HXTubeEndHeaderType.Intermediate;
 		/// <summary>
 		/// Custom data mapped to this tube.
 		/// </summary>
 		protected object mUserData;
 		private IHXSegmentInputData mTubeInputs;
-		public TFTubeInputData mTubeInputInformation;
+		public TFTubeInfo mTubeInputInformation;
 		private System.Diagnostics.TraceSwitch mTraceSwitch;
 		/// <summary>
 		/// The collection of segments for this tube.

@@ -51,7 +51,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
         /// Air side fluid defaults to dry air; change it only where the outside stream is another
         /// fluid.
         /// </summary>
-        protected Refrigerant mSecondaryFluid = Refrigerant.DryAir;
+        protected Refrigerant mSecondaryFluid = Refrigerant.HumidAir;
 
         private double mTubeThermalConductivity;
         private double mFinThermalConductivity;

@@ -100,13 +100,46 @@ namespace MELTEREN.IXSATOR.HXSolvers
         /// Only ONERES has a branch in Dehumidification. Any other method leaves the air and
         /// refrigerant states exactly as the dry calculation left them.
         /// </summary>
-        protected DehumidificationMethod mDehumidificationMethod = DehumidificationMethod.ONERES;
+        protected DehumidificationMethod mDehumidificationMethod = DehumidificationMethod.NoWaterRetention;
 
         // 03-Dec-2014 : these variables are to specify whether there is atleast one SP with condensate, & if both Top and Bottom are having condensate
         public bool PortHasCondensate = false, BothSideHasCondensate = false;
         protected TraceSwitch mTraceSwitch;
 
         protected double mNH3MassFraction = 0;
+
+        // values the solver exchanges with the port: wall and fin temperatures, fin heat flows and the
+        // corrections from the neighbouring ports
+        protected double mTWall;
+        protected double mTWall1;
+        protected double mTWall2;
+        protected double mTWall3;
+        protected double mQFin;
+        protected double mQAirFin;
+        protected double mTFinCond;
+        protected double mTFinConv;
+        protected double mQFinTop;
+        protected double mQFinBottom;
+        protected double mQCond;
+        protected double mQConv;
+        protected double mTWallinner;
+        protected double mT_N;
+        protected double mT_S;
+        protected double mT_E;
+        protected double mT_W;
+        protected double mT_last;
+        protected double mT_next;
+        protected double mQ_E;
+        protected double mQ_W;
+        protected double mQ_last;
+        protected double mQ_next;
+        protected double mOverallHTC;
+        protected int mHasNayburLeft;
+        protected int mHasNayburRight;
+        protected int mHasNayburLast;
+        protected int mHasNayburNext;
+        protected System.Collections.ArrayList mNayburTop;
+        protected System.Collections.ArrayList mNayburBottom;
         #endregion
 
         #region constructors
@@ -351,6 +384,198 @@ namespace MELTEREN.IXSATOR.HXSolvers
             get { return mSegmentIndex; }
             set { mSegmentIndex = value; }
         }
+
+        public double TWall
+        {
+            get { return mTWall; }
+            set { mTWall = value; }
+        }
+
+        public double TWall1
+        {
+            get { return mTWall1; }
+            set { mTWall1 = value; }
+        }
+
+        public double TWall2
+        {
+            get { return mTWall2; }
+            set { mTWall2 = value; }
+        }
+
+        public double TWall3
+        {
+            get { return mTWall3; }
+            set { mTWall3 = value; }
+        }
+
+        public double QFin
+        {
+            get { return mQFin; }
+            set { mQFin = value; }
+        }
+
+        public double QAirFin
+        {
+            get { return mQAirFin; }
+            set { mQAirFin = value; }
+        }
+
+        public double TFinCond
+        {
+            get { return mTFinCond; }
+            set { mTFinCond = value; }
+        }
+
+        public double TFinConv
+        {
+            get { return mTFinConv; }
+            set { mTFinConv = value; }
+        }
+
+        public double QFinTop
+        {
+            get { return mQFinTop; }
+            set { mQFinTop = value; }
+        }
+
+        public double QFinBottom
+        {
+            get { return mQFinBottom; }
+            set { mQFinBottom = value; }
+        }
+
+        public double QCond
+        {
+            get { return mQCond; }
+            set { mQCond = value; }
+        }
+
+        public double QConv
+        {
+            get { return mQConv; }
+            set { mQConv = value; }
+        }
+
+        public double TWallinner
+        {
+            get { return mTWallinner; }
+            set { mTWallinner = value; }
+        }
+
+        public double T_N
+        {
+            get { return mT_N; }
+            set { mT_N = value; }
+        }
+
+        public double T_S
+        {
+            get { return mT_S; }
+            set { mT_S = value; }
+        }
+
+        public double T_E
+        {
+            get { return mT_E; }
+            set { mT_E = value; }
+        }
+
+        public double T_W
+        {
+            get { return mT_W; }
+            set { mT_W = value; }
+        }
+
+        public double T_last
+        {
+            get { return mT_last; }
+            set { mT_last = value; }
+        }
+
+        public double T_next
+        {
+            get { return mT_next; }
+            set { mT_next = value; }
+        }
+
+        public double Q_E
+        {
+            get { return mQ_E; }
+            set { mQ_E = value; }
+        }
+
+        public double Q_W
+        {
+            get { return mQ_W; }
+            set { mQ_W = value; }
+        }
+
+        public double Q_last
+        {
+            get { return mQ_last; }
+            set { mQ_last = value; }
+        }
+
+        public double Q_next
+        {
+            get { return mQ_next; }
+            set { mQ_next = value; }
+        }
+
+        public double OverallHTC
+        {
+            get { return mOverallHTC; }
+            set { mOverallHTC = value; }
+        }
+
+        public int HasNayburLeft
+        {
+            get { return mHasNayburLeft; }
+            set { mHasNayburLeft = value; }
+        }
+
+        public int HasNayburRight
+        {
+            get { return mHasNayburRight; }
+            set { mHasNayburRight = value; }
+        }
+
+        public int HasNayburLast
+        {
+            get { return mHasNayburLast; }
+            set { mHasNayburLast = value; }
+        }
+
+        public int HasNayburNext
+        {
+            get { return mHasNayburNext; }
+            set { mHasNayburNext = value; }
+        }
+
+        public System.Collections.ArrayList NayburTop
+        {
+            get { return mNayburTop; }
+            set { mNayburTop = value; }
+        }
+
+        public System.Collections.ArrayList NayburBottom
+        {
+            get { return mNayburBottom; }
+            set { mNayburBottom = value; }
+        }
+
+        public double UAIn
+        {
+            get { return mUAIn; }
+            set { mUAIn = value; }
+        }
+
+        public object UserData
+        {
+            get { return mUserData; }
+            set { mUserData = value; }
+        }
         #endregion
 
         #region protected methods
@@ -459,6 +684,16 @@ namespace MELTEREN.IXSATOR.HXSolvers
         #endregion
 
         #region public methods
+        /// <summary>Performs the energy balance of the port; the port types override it.</summary>
+        public virtual void Energy()
+        {
+        }
+
+        /// <summary>Performs the pressure drop calculation of the port; the port types override it.</summary>
+        public virtual void Hydraulic()
+        {
+        }
+
         /// <summary>
         /// Copies geometry, property objects and correlations from the input data. It must run
         /// before any heat-transfer method. The cast gives null for any other input type, and the
@@ -476,9 +711,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
             mAirProps = mPortInputData.AirProperties;
             mCorrelations = mPortInputData.Correlations;
 
-            RVHTC_NeedsTWall = mCorrelations.NeedsAdditionalInput(CorrelatedProperty.RVHTC, RCorrelationInputNeeds.TWall);
-            RTPHTC_NeedsTWall = mCorrelations.NeedsAdditionalInput(CorrelatedProperty.RTPHTC, RCorrelationInputNeeds.TWall);
-            RLHTC_NeedsTWall = mCorrelations.NeedsAdditionalInput(CorrelatedProperty.RLHTC, RCorrelationInputNeeds.TWall);
+            RVHTC_NeedsTWall = mCorrelations.NeedsAdditionalInput(CorrelatedProperty.RVHTC, RCorrelationInputNeeds.NeedsTWallForCalculation);
+            RTPHTC_NeedsTWall = mCorrelations.NeedsAdditionalInput(CorrelatedProperty.RTPHTC, RCorrelationInputNeeds.NeedsTWallForCalculation);
+            RLHTC_NeedsTWall = mCorrelations.NeedsAdditionalInput(CorrelatedProperty.RLHTC, RCorrelationInputNeeds.NeedsTWallForCalculation);
 
             mPortAi = mPortInputData.AreaInternal;
             mPortApTop = mPortInputData.TopAreaPrimary;
@@ -782,7 +1017,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             mRMassFlux = Math.Abs(MassflowRate / mPortInputData.PortInfo.CalculatedPortCS);
 
 
-            if (mSecondaryFluid == Refrigerant.AIR)
+            if (mSecondaryFluid == Refrigerant.HumidAir)
             {
                 // Dry-bulb temperature from moist-air enthalpy: h[kJ/kg] = 1.006 T + W(2501 +
                 // 1.805 T), solved for T in °C and converted to K. For example, h=50000 J/kg and
@@ -1005,7 +1240,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             AirTopOut.h = AirTopIn.h - (AirTopIn.T - AirTopOut.T) * mCp_Top;
             AirBottomOut.h = AirBottomIn.h - (AirBottomIn.T - AirBottomOut.T) * mCp_Bottom;
 
-            if (mSecondaryFluid == Refrigerant.AIR)
+            if (mSecondaryFluid == Refrigerant.HumidAir)
             {
                 AirTopOut.RH = mAirProps.RH_TPW(AirTopOut.T, AirTopIn.P, AirTopOut.HR, UnitSystem.SI);
                 AirBottomOut.RH = mAirProps.RH_TPW(AirBottomOut.T, AirBottomIn.P, AirBottomOut.HR, UnitSystem.SI);
@@ -1134,12 +1369,12 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
             double hRefOutTop = 0, hRefOutBottom = 0, ErrorAvg = 0, ErrorLimit = 0.0001;
             
-            if (PortHasCondensate && (mSecondaryFluid == Refrigerant.AIR))
+            if (PortHasCondensate && (mSecondaryFluid == Refrigerant.HumidAir))
             {
                 
                 switch (mDehumidificationMethod)
                 {
-                    case DehumidificationMethod.ONERES:
+                    case DehumidificationMethod.NoWaterRetention:
                         try
                         {
                             It = 0;

@@ -339,10 +339,66 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			get	{ return mNayburTop; }
 			set	{ mNayburTop = value; }
 		}
+		public double TWall
+		{
+			get { return mTWall; }
+			set { mTWall = value; }
+		}
+		public double TWall1
+		{
+			get { return mTWall1; }
+			set { mTWall1 = value; }
+		}
+		public double TWall2
+		{
+			get { return mTWall2; }
+			set { mTWall2 = value; }
+		}
+		public double TWall3
+		{
+			get { return mTWall3; }
+			set { mTWall3 = value; }
+		}
+		public double QFin
+		{
+			get { return mQFin; }
+			set { mQFin = value; }
+		}
+		public double TFinCond
+		{
+			get { return mTFinCond; }
+			set { mTFinCond = value; }
+		}
+		public double TFinConv
+		{
+			get { return mTFinConv; }
+			set { mTFinConv = value; }
+		}
+		public double OverallHTC
+		{
+			get { return mOverallHTC; }
+			set { mOverallHTC = value; }
+		}
+		public object UserData
+		{
+			get { return mUserData; }
+			set { mUserData = value; }
+		}
 		#endregion
 
 
 		#region Methods 
+
+		/// <summary>Performs the energy balance of the port; the port types override it.</summary>
+		public virtual void Energy()
+		{
+		}
+
+		/// <summary>Performs the pressure drop calculation of the port; the port types override it.</summary>
+		public virtual void Hydraulic()
+		{
+		}
+
 		protected string FormatErrorMessage(string message)
 		{
 			System.Text.StringBuilder errorMessage = new System.Text.StringBuilder();
@@ -458,11 +514,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
 			// determine if the correlation will use Twall input
 			RVHTC_NeedsTWall = this.mCorrelations.NeedsAdditionalInput(CorrelatedProperty.RVHTC,
-				RCorrelationInputNeeds.TWall);
+				RCorrelationInputNeeds.NeedsTWallForCalculation);
 			RTPHTC_NeedsTWall = this.mCorrelations.NeedsAdditionalInput(CorrelatedProperty.RTPHTC,
-				RCorrelationInputNeeds.TWall);
+				RCorrelationInputNeeds.NeedsTWallForCalculation);
 			RLHTC_NeedsTWall = this.mCorrelations.NeedsAdditionalInput(CorrelatedProperty.RLHTC,
-				RCorrelationInputNeeds.TWall);
+				RCorrelationInputNeeds.NeedsTWallForCalculation);
 
 			//Get geometric data
 			//Air side area
@@ -2254,7 +2310,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 				{
 					switch(mDehumidificationMethod)
 					{
-						case DehumidificationMethod.Golden:
+						case DehumidificationMethod.NoWaterRetention:
 						{
 							try
 							{
@@ -2510,7 +2566,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			{
 				switch(mDehumidificationMethod)
 				{
-					case DehumidificationMethod.Golden:
+					case DehumidificationMethod.NoWaterRetention:
 					{
 						try
 						{
@@ -3730,7 +3786,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 		public bool TopHasCondensate = false;
 		public bool BottomHasCondensate =false;
 
-		protected DehumidificationMethod mDehumidificationMethod = DehumidificationMethod.Golden;
+		protected DehumidificationMethod mDehumidificationMethod = DehumidificationMethod.NoWaterRetention;
 		public bool PortHasCondensate = false;
 		public bool BothSideHasCondensate = false;
 		protected double mNH3MassFraction = 0;
@@ -3759,6 +3815,14 @@ namespace MELTEREN.IXSATOR.HXSolvers
 		protected double mQ_W = 0;
 		protected double mQ_last = 0;
 		protected double mQ_next = 0;
+		protected double mTWall = 0;
+		protected double mTWall1 = 0;
+		protected double mTWall2 = 0;
+		protected double mTWall3 = 0;
+		protected double mQFin = 0;
+		protected double mTFinCond = 0;
+		protected double mTFinConv = 0;
+		protected double mOverallHTC = 0;
 
 		// communicating with refrigerant
 		// RInlet and ROutlet - refrigerant inlets and outlets

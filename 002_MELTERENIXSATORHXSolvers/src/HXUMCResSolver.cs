@@ -724,7 +724,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         Pinlet = outlet.Pressure - contractionDP;                        
                     }                   
                     HXStreamState st = new HXStreamState();
-                    st.SetFluidState(FluidStateParameter.QualityT, Pinlet, hdr.StreamState.Enthalpy, 0);
+                    st.SetFluidState(FluidStateParameter.PressureEnthalpy, Pinlet, hdr.StreamState.Enthalpy, 0);
                     double vapDens = 0, q = 0, pressure1 = Pinlet, enthalpy = hdr.StreamState.Enthalpy;
                     // Glycols and user refrigerants skip the two-phase property lookup: enthalpy
                     // is set to 0, quality to -1, and the temperature slot carries the stream
@@ -774,7 +774,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             int count = 0;
             foreach (HXHeader hdr in mHXData.Headers)
             {
-                if (hdr.HeaderType == HXTubeEndHeaderType.Header)
+                if (hdr.HeaderType == HXTubeEndHeaderType.VirtualTube)
                 {
                     count++;
                 }
@@ -793,7 +793,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     // numbers as values, so a header is matched by value.
                     if (!calculatedHeaderNumbers.ContainsValue(hdr.HeaderNumber))
                     {
-                        if (hdr.HeaderType == HXTubeEndHeaderType.Header)
+                        if (hdr.HeaderType == HXTubeEndHeaderType.VirtualTube)
                         {
                             double h = 0, T = 0, P = 0, totalMassFlow = 0;
                             foreach (int tubeID in hdr.UpStreamTubes)
@@ -1086,7 +1086,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     // For glycol, the inlet losses are subtracted directly from the stream
                     // pressure, and only PT-specified inlets are accepted.
                     double f = mHeaderEntryExpansionDP[ctr] + mHeaderInletFrictionDP[ctr];
-                    if (mInletStreams[i].StreamState.FluidStateParameter == FluidStateParameter.PT)
+                    if (mInletStreams[i].StreamState.FluidStateParameter == FluidStateParameter.SinglePhasePT)
                     {
                         Tubes[mInletStreams[i].TubeNumber].RInlet.P = mInletStreams[i].StreamState.Pressure - f;
                         Tubes[mInletStreams[i].TubeNumber].RInlet.T = mInletStreams[i].StreamState.Temperature;

@@ -531,26 +531,26 @@ namespace MELTEREN.IXSATOR.HXSolvers
             {
                 mBRITERIOProps.Library = LibraryName.HEOS;
                 string filepath = "";
-                PropertyInputs units = PropertyInputs.PH;
+                PropertyInputs units = PropertyInputs.PTxInputs;
                 // Built-in tables use an empty file path and user models use UserFluidFilePath.
                 // Bicubic models take PH inputs and tabular ones take TD.
                 switch ((Refrigerant)hxData.FlowData.TubeSideFluid)
                 {
                     case Refrigerant.BICUBIC_LIBRARY:
                         filepath = "";
-                        units = PropertyInputs.PH;
+                        units = PropertyInputs.PTxInputs;
                         break;
                     case Refrigerant.TABULAR_LIBRARY:
                         filepath = "";
-                        units = PropertyInputs.TD;
+                        units = PropertyInputs.PTInputs;
                         break;
                     case Refrigerant.USER_BICUBIC_MODEL:
                         filepath = hxData.FlowData.UserFluidFilePath;
-                        units = PropertyInputs.PH;
+                        units = PropertyInputs.PTxInputs;
                         break;
                     case Refrigerant.USER_TABULAR_MODEL:
                         filepath = hxData.FlowData.UserFluidFilePath;
-                        units = PropertyInputs.TD;
+                        units = PropertyInputs.PTInputs;
                         break;
                     // Reached when HEOS is the selected library but the tube fluid is none of the
                     // four table options.

@@ -91,7 +91,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 for (int j = 1; j <= mHXData.NSegments; j++)
                 {
                     //Air data is given along the coil, segments are numbered along the flow.
-                    int seg = Tubes[i].Direction == HXTubeDirection.Downstream ? j : mHXData.NSegments - j + 1;
+                    int seg = Tubes[i].Direction == HXTubeDirection.OutScreen ? j : mHXData.NSegments - j + 1;
                     // For tubes that are not Downstream, air column j maps to segment NSegments −
                     // j + 1; e.g. j = 1 of 10 goes to segment 10.
                     for (int k = 1; k <= Tubes[i].Segments[seg].Ports.Count - 1; k++)

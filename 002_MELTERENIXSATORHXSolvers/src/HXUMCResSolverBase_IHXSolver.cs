@@ -114,7 +114,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
         /// mHXData must be assigned first because AssignAirSideData reads the tube and segment
         /// counts from it. mIsReadyToRun stays false if any step throws.
         /// </summary>
-        public override void SetCoilInputs(HX.IHXData data)
+        public override void SetCoilInputs(IHXData data)
         {
 
             mIsReadyToRun = false;

@@ -312,7 +312,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             for (int i = 1; i <= mHXData.TotalTubes; i++)
             {
                 // Header tubes contribute no ports to the averages.
-                if (Tubes[i].TubeType == HXTubeEndHeaderType.Header)
+                if (Tubes[i].TubeType == HXTubeEndHeaderType.VirtualTube)
                     continue;
                 for (int j = 1; j <= Tubes[i].NSegments; j++)
                 {

@@ -40,7 +40,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                                                 // 1 3              1 3 5 7
         protected double mTubeCondensate;       // [kg/s] The condensate on tube surface (not carried away as water drop)
                                                 // This condensate will be accumulated along rows
-        protected HXTubeEndHeaderType mTubeType = HXTubeEndHeaderType.None; // Headers indicate end of the tube uses a distribution header.
+        protected HXTubeEndHeaderType mTubeType = HXTubeEndHeaderType.Intermediate; // Headers indicate end of the tube uses a distribution header.
                                                                             // This is primarily used in the segment mass flow rate distribution.
                                                                             // If mTubeType != None, distributor-header-type segment will be 
                                                                             // used to associate this tube

@@ -5,7 +5,6 @@ using System.Text;
 
 using System.Diagnostics;
 
-using MELTEREN.IXSATOR.Interfaces;
 using MELTEREN.IXSATOR.Common;
 
 using MELTEREN.Units;
@@ -405,9 +404,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         // sumD=0.7 adds 30% fresh air.
                         if (sumD < 1.0)
                         {
-                            inlet_State_Air_W = this.mAirProps.W_TPRH(this.mTopTAir[i, j], this.mTopAirInletPressurePa, this.mTopRHAir[i, j]);
-                            inlet_State_Air_RHO = this.mAirProps.rho_TPRH(this.mTopTAir[i, j], this.mTopAirInletPressurePa, this.mTopRHAir[i, j]);
-                            inlet_State_Air_H = this.mAirProps.h_TPRH(this.mTopTAir[i, j], this.mTopAirInletPressurePa, this.mTopRHAir[i, j]);
+                            inlet_State_Air_W = this.mAirProps.W_TPRH(this.mTopTAir[i, j], this.mTopAirInletPressurePa, this.mTopRHAir[i, j], UnitSystem.SI);
+                            inlet_State_Air_RHO = this.mAirProps.rho_TPRH(this.mTopTAir[i, j], this.mTopAirInletPressurePa, this.mTopRHAir[i, j], UnitSystem.SI);
+                            inlet_State_Air_H = this.mAirProps.h_TPRH(this.mTopTAir[i, j], this.mTopAirInletPressurePa, this.mTopRHAir[i, j], UnitSystem.SI);
 
 							sumA = sumA + this.mTopVAir[i, j] * inlet_State_Air_RHO * this.mFaceAreaTop[i, j, 1] * (1 - sumD);
 							// Dry-air flow is total flow divided by (1 + W). For example, W=0.01
@@ -503,9 +502,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         // the top-face case.
                         if (sumD < 1.0)
                         {
-							inlet_State_Air_W = this.mAirProps.W_TPRH(this.mBottomTAir[i, j], this.mBottomAirInletPressurePa, this.mBottomRHAir[i, j]);
-							inlet_State_Air_RHO = this.mAirProps.rho_TPRH(this.mBottomTAir[i, j], this.mBottomAirInletPressurePa, this.mBottomRHAir[i, j]);
-							inlet_State_Air_H = this.mAirProps.h_TPRH(this.mBottomTAir[i, j], this.mBottomAirInletPressurePa, this.mBottomRHAir[i, j]);
+							inlet_State_Air_W = this.mAirProps.W_TPRH(this.mBottomTAir[i, j], this.mBottomAirInletPressurePa, this.mBottomRHAir[i, j], UnitSystem.SI);
+							inlet_State_Air_RHO = this.mAirProps.rho_TPRH(this.mBottomTAir[i, j], this.mBottomAirInletPressurePa, this.mBottomRHAir[i, j], UnitSystem.SI);
+							inlet_State_Air_H = this.mAirProps.h_TPRH(this.mBottomTAir[i, j], this.mBottomAirInletPressurePa, this.mBottomRHAir[i, j], UnitSystem.SI);
 
 							sumA = sumA + this.mBottomVAir[i, j] * inlet_State_Air_RHO * this.mFaceAreaBottom[i, j, 1] * (1 - sumD);
 							sumB = sumB + 1 / (1 + inlet_State_Air_W) * this.mBottomVAir[i, j] * inlet_State_Air_RHO * this.mFaceAreaBottom[i, j, 1] * (1 - sumD);
@@ -680,7 +679,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     }
 
 					HXStreamState lzState = new HXStreamState();
-					lzState.SetFluidState(FluidStateParameter.PressurexEnthalpy, initialPressure, lzHdr.StreamState.Enthalpy, 0.0);
+					lzState.SetFluidState(FluidStateParameter.PressureEnthalpy, initialPressure, lzHdr.StreamState.Enthalpy, 0.0);
 
                     double T = 0.0;
                     double q = 0.0;
@@ -1144,7 +1143,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
 					// Glycol and user fluids need an inlet state given as pressure and
 					// temperature. Any other form is rejected.
-					if (this.mInletStreams[i].StreamState.FluidStateParameter == FluidStateParameter.PressurexTemperature)
+					if (this.mInletStreams[i].StreamState.FluidStateParameter == FluidStateParameter.SinglePhasePT)
 					{
 						this.Tubes[this.mInletStreams[i].TubeNumber].RInlet.P = this.mInletStreams[i].StreamState.Pressure -deltaP;
 						this.Tubes[this.mInletStreams[i].TubeNumber].RInlet.T = this.mInletStreams[i].StreamState.Temperature;

@@ -718,7 +718,7 @@ namespace MELTEREN.IXSATOR.HXSolvers {
 
             // Only air, IrOilFilledSAECheck and the placeholder are accepted on the fin side.
             // Another defined fluid throws, while an undefined value returns false.
-            if (mSecondaryFluid != Refrigerant.Air && mSecondaryFluid != Refrigerant.IrOilFilledSAECheck
+            if (mSecondaryFluid != Refrigerant.HumidAir && mSecondaryFluid != Refrigerant.IrOilFilledSAECheck
                 && mSecondaryFluid != Refrigerant.HeatXchangerPlaceHolder)
             {
                 throw new ApplicationException("This type of secondary fluid is not supported.");
@@ -908,7 +908,7 @@ namespace MELTEREN.IXSATOR.HXSolvers {
                 // overrides the choice made above.
                 mBRITERIOProps.Library = LibraryName.USERDEFINED;
                 string fluidFile = "";
-                PropertyInputs pInputs = PropertyInputs.TPInputs;
+                PropertyInputs pInputs = PropertyInputs.PTInputs;
 
                 // Library type 3 with a fluid that is not user-defined reaches the default case
                 // and throws.
@@ -918,22 +918,22 @@ namespace MELTEREN.IXSATOR.HXSolvers {
                         // User gases have no fluid file. The MATLAB variants take T-P inputs and
                         // the custom variants take P-h inputs.
                         fluidFile = "";
-                        pInputs = PropertyInputs.TPInputs;
+                        pInputs = PropertyInputs.PTInputs;
                         break;
 
                     case Refrigerant.UserGasCustom:
                         fluidFile = "";
-                        pInputs = PropertyInputs.PhInputs;
+                        pInputs = PropertyInputs.PTxInputs;
                         break;
 
                     case Refrigerant.UserFluidMATLAB:
                         fluidFile = hxData.FlowData.UserFluidFilePath;
-                        pInputs = PropertyInputs.TPInputs;
+                        pInputs = PropertyInputs.PTInputs;
                         break;
 
                     case Refrigerant.UserFluidCustom:
                         fluidFile = hxData.FlowData.UserFluidFilePath;
-                        pInputs = PropertyInputs.PhInputs;
+                        pInputs = PropertyInputs.PTxInputs;
                         break;
                     default:
                         throw new ApplicationException("Invalid user defined fluid option");
@@ -1690,7 +1690,7 @@ namespace MELTEREN.IXSATOR.HXSolvers {
                     int jActual;
 
                     // assign cascading values here
-                    if (Tubes[i].Direction == HXTubeDirection.Positive)
+                    if (Tubes[i].Direction == HXTubeDirection.OutScreen)
                         jActual = j;
                     else
                         jActual = ((int)mHXData.NSegments) - j + 1;
@@ -1797,7 +1797,7 @@ namespace MELTEREN.IXSATOR.HXSolvers {
 						airHTCDPInputs.MCHasExtendedFins = mHXData.FinData.MCSHasExtendedFins;
 						// Square-V louvers longer than the full fin height are rejected. The check
 						// is skipped for flat tubes.
-						if (tinfo.TopFin.FinType == FinType.LouveredSquareV && airHTCDPInputs.LouverLength > airHTCDPInputs.FinHeight && airHTCDPInputs.FinHeight > 0.0)
+						if (tinfo.TopFin.FinType == FinType.LouverSquareV && airHTCDPInputs.LouverLength > airHTCDPInputs.FinHeight && airHTCDPInputs.FinHeight > 0.0)
 						{
 							throw new ApplicationException("Invalid dimensions. Louver length cannot be greater than the fin height between two tubes.");
 						}
@@ -1874,7 +1874,7 @@ namespace MELTEREN.IXSATOR.HXSolvers {
 						airHTCDPInputs2.LouverSquareVInsideRadius = tinfo.BottomFin.FinData.LouverSquareVInsideRadius;
 						airHTCDPInputs2.LouverSquareVUseEdges = tinfo.BottomFin.FinData.LouverSquareVUseEdges;
 						airHTCDPInputs2.MCHasExtendedFins = mHXData.FinData.MCSHasExtendedFins;
-						if (tinfo.BottomFin.FinType == FinType.LouveredSquareV && airHTCDPInputs2.LouverLength > airHTCDPInputs2.FinHeight && airHTCDPInputs2.FinHeight > 0.0)
+						if (tinfo.BottomFin.FinType == FinType.LouverSquareV && airHTCDPInputs2.LouverLength > airHTCDPInputs2.FinHeight && airHTCDPInputs2.FinHeight > 0.0)
 						{
 							throw new ApplicationException("Invalid dimensions. Louver length cannot be greater than the fin height between two tubes.");
 						}
@@ -2092,7 +2092,7 @@ namespace MELTEREN.IXSATOR.HXSolvers {
 					airHTCDPInputs.LouverSquareVInsideRadius = tinfo.TopFin.FinData.LouverSquareVInsideRadius;
 					airHTCDPInputs.LouverSquareVUseEdges = tinfo.TopFin.FinData.LouverSquareVUseEdges;
 					airHTCDPInputs.MCHasExtendedFins = mHXData.FinData.MCSHasExtendedFins;
-					if (tinfo.TopFin.FinType == FinType.LouveredSquareV && airHTCDPInputs.LouverLength > airHTCDPInputs.FinHeight && airHTCDPInputs.FinHeight > 0.0)
+					if (tinfo.TopFin.FinType == FinType.LouverSquareV && airHTCDPInputs.LouverLength > airHTCDPInputs.FinHeight && airHTCDPInputs.FinHeight > 0.0)
 					{
 						throw new ApplicationException("Invalid dimensions. Louver length cannot be greater than the fin height between two tubes.");
 					}
@@ -2173,7 +2173,7 @@ namespace MELTEREN.IXSATOR.HXSolvers {
 					airHTCDPInputs.LouverSquareVInsideRadius = tinfo.BottomFin.FinData.LouverSquareVInsideRadius;
 					airHTCDPInputs.LouverSquareVUseEdges = tinfo.BottomFin.FinData.LouverSquareVUseEdges;
 					airHTCDPInputs.MCHasExtendedFins = mHXData.FinData.MCSHasExtendedFins;
-					if (tinfo.BottomFin.FinType == FinType.LouveredSquareV && airHTCDPInputs.LouverLength > airHTCDPInputs.FinHeight && airHTCDPInputs.FinHeight > 0.0)
+					if (tinfo.BottomFin.FinType == FinType.LouverSquareV && airHTCDPInputs.LouverLength > airHTCDPInputs.FinHeight && airHTCDPInputs.FinHeight > 0.0)
 					{
 						throw new ApplicationException("Invalid dimensions. Louver length cannot be greater than the fin height between two tubes.");
 					}
@@ -3043,7 +3043,7 @@ namespace MELTEREN.IXSATOR.HXSolvers {
 			for (int i = 1; i <= mHXData.TotalTubes; i++)
 			{
 				// Dummy tubes are left out of every average and phase split.
-				if (Tubes[i].TubeType == HXTubeEndHeaderType.Dummy)
+				if (Tubes[i].TubeType == HXTubeEndHeaderType.PluggedUnused)
 					continue;
 
 				for (int j = 1; j <= Tubes[i].NSegments; j++)

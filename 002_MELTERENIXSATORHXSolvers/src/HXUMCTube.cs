@@ -1,6 +1,5 @@
 using System;
 using MELTEREN.FenreRix;
-using MELTEREN.ZenlaNor;
 using MELTEREN.IXSATOR.Common;
 
 namespace MELTEREN.IXSATOR.HXSolvers

@@ -2,7 +2,6 @@ using System;
 using System.Collections.Generic;
 using System.Diagnostics;
 using MELTEREN.FenreRix;
-using MELTEREN.ZenlaNor;
 using MELTEREN.IXSATOR.Common;
 
 namespace MELTEREN.IXSATOR.HXSolvers
@@ -35,7 +34,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
         protected int mCol;
         protected double mTubeCondensate;
         protected double mLength;
-        protected HXTubeEndHeaderType mTubeType = HXTubeEndHeaderType.Both;
+        protected HXTubeEndHeaderType mTubeType = HXTubeEndHeaderType.Intermediate;
 
         private TraceSwitch mTraceSwitch;
 

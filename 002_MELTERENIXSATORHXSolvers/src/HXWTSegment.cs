@@ -3,7 +3,6 @@ using System.Text;
 using MELTEREN.IXSATOR.Correlations;
 using MELTEREN.IXSATOR;
 using MELTEREN.Fluids;
-using MELTEREN.IXSATOR.Trace;
 using System.Diagnostics;
 
 namespace MELTEREN.IXSATOR.HXSolvers
@@ -200,9 +199,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
             this.SegmentData = segmentInputs;
 
-            ao = segmentInputs.Correlations;
-            am = segmentInputs.RefrigerantProperties;
-            ak = segmentInputs.Refrigerant;
+            mCorrelations = segmentInputs.Correlations;
+            mBriterioProps = segmentInputs.RefrigerantProperties;
+            mRefrigerant = segmentInputs.Refrigerant;
 
             mFoulingR = segmentInputs.FoulingResistance;
 
@@ -258,7 +257,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 this.mSegmentData = value;
 
                 // AirProperties is assigned here and again below.
-                this.an = mSegmentData.AirProperties;
+                this.mAirProperties = mSegmentData.AirProperties;
 
                 this.mTubeID = mSegmentData.TubeID;
                 this.mTubeOD = mSegmentData.TubeOD;
@@ -271,10 +270,10 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 this.mContactR = mSegmentData.FinContactResistance;
                 this.mFoulingR = mSegmentData.FoulingResistance;
                 this.FinRatio = mSegmentData.FinRatio;
-                this.am = mSegmentData.RefrigerantProperties;
-                this.ak = mSegmentData.Refrigerant;
-                this.an = mSegmentData.AirProperties;
-                this.ao = mSegmentData.Correlations;
+                this.mBriterioProps = mSegmentData.RefrigerantProperties;
+                this.mRefrigerant = mSegmentData.Refrigerant;
+                this.mAirProperties = mSegmentData.AirProperties;
+                this.mCorrelations = mSegmentData.Correlations;
 
                 this.mrhoCrit = mSegmentData.rhoCrit;
                 this.mPCrit = mSegmentData.PCrit;
@@ -324,7 +323,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             double rTL = 0.0;
             double rTV = 0.0;
             VoidFractionInputs vfInp = new VoidFractionInputs();
-            if (ak==Refrigerant.R201)
+            if (mRefrigerant==Refrigerant.R201)
             {
                 // This mixture is always charged as inlet density times volume.
                 return mrhoIn * mSegmentVolume;
@@ -345,18 +344,18 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     vfInp.TubeID = SegmentData.TubeID;
                     vfInp.MassFlowRate = Math.Abs(MassflowRate);
                     vfInp.Quality = qIn;
-                    am.TransfP(PIn, ref rSL, ref rDL, ref rHL, ref rTL, ak);
+                    mBriterioProps.TransfP(PIn, ref rSL, ref rDL, ref rHL, ref rTL, mRefrigerant);
                     vfInp.LiquidDensity = rDL;
                     // The viscosity slot is filled from the TransfP output that is passed as rHL.
                     vfInp.LiquidViscosity = rHL;
-                    am.TransgP(PIn, ref rSV, ref rDV, ref rHV, ref rTV, ak);
+                    mBriterioProps.TransgP(PIn, ref rSV, ref rDV, ref rHV, ref rTV, mRefrigerant);
                     vfInp.VaporDensity = rDV;
                     vfInp.VaporViscosity = rHV;
-                    vfInp.SurfaceTension = am.SigmaTrho(TIn, vfInp.LiquidDensity, ak);
+                    vfInp.SurfaceTension = mBriterioProps.SigmaTrho(TIn, vfInp.LiquidDensity, mRefrigerant);
 
                     // Void fraction is the vapor share of the cross-section; charge is the liquid
                     // share times liquid density plus the vapor share times vapor density.
-                    double mRatio = ao.GetVoidFraction(vfInp);
+                    double mRatio = mCorrelations.GetVoidFraction(vfInp);
 
                     double liquidCharge = (1 - mRatio) * vfInp.LiquidDensity * mSegmentVolume;
                     double gasCharge = mRatio * vfInp.VaporDensity * mSegmentVolume;
@@ -396,13 +395,13 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     {
                         vfInp.Quality = 0.01;
                     }
-                    vfInp.LiquidDensity = am.rhofP(mPRef1, ak);
-                    vfInp.VaporDensity = am.rhogP(mPRef1, ak);
-                    vfInp.LiquidViscosity = am.mufP(mPRef1, ak);
-                    vfInp.VaporViscosity = am.mugP(mPRef1, ak);
-                    vfInp.SurfaceTension = am.SigmaTrho(mTRef1, vfInp.LiquidDensity, ak);
+                    vfInp.LiquidDensity = mBriterioProps.rhofP(mPRef1, mRefrigerant);
+                    vfInp.VaporDensity = mBriterioProps.rhogP(mPRef1, mRefrigerant);
+                    vfInp.LiquidViscosity = mBriterioProps.mufP(mPRef1, mRefrigerant);
+                    vfInp.VaporViscosity = mBriterioProps.mugP(mPRef1, mRefrigerant);
+                    vfInp.SurfaceTension = mBriterioProps.SigmaTrho(mTRef1, vfInp.LiquidDensity, mRefrigerant);
 
-                    mRatio = ao.GetVoidFraction(vfInp);
+                    mRatio = mCorrelations.GetVoidFraction(vfInp);
 
                     liquidCharge = (1 - mRatio) * vfInp.LiquidDensity * mLength2 * mCrossA;
                     gasCharge = mRatio * vfInp.VaporDensity * mLength2 * mCrossA;
@@ -412,21 +411,21 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     //Part2: section at the exit of the segment (subcooled - cooling; superheated - heat)
                     if (mLength3 > 0)
                     {
-                        double rho = am.rhoPh(mPRef2, mhRef2, ak);
+                        double rho = mBriterioProps.rhoPh(mPRef2, mhRef2, mRefrigerant);
                         charge += rho * mLength3 * mCrossA;
                     }
                 }
                 else //inlet state is 2 phase
                 {
                     vfInp.Quality = qIn;
-                    am.TransfP(PIn, ref rSL, ref rDL, ref rHL, ref rTL, ak);
+                    mBriterioProps.TransfP(PIn, ref rSL, ref rDL, ref rHL, ref rTL, mRefrigerant);
                     vfInp.LiquidDensity = rDL;
                     vfInp.LiquidViscosity = rHL;
-                    am.TransgP(PIn, ref rSV, ref rDV, ref rHV, ref rTV, ak);
+                    mBriterioProps.TransgP(PIn, ref rSV, ref rDV, ref rHV, ref rTV, mRefrigerant);
                     vfInp.VaporDensity = rDV;
                     vfInp.VaporViscosity = rHV;
-                    vfInp.SurfaceTension = am.SigmaTrho(TIn, vfInp.LiquidDensity, ak);
-                    mRatio = ao.GetVoidFraction(vfInp);
+                    vfInp.SurfaceTension = mBriterioProps.SigmaTrho(TIn, vfInp.LiquidDensity, mRefrigerant);
+                    mRatio = mCorrelations.GetVoidFraction(vfInp);
 
                     liquidCharge = (1 - mRatio) * vfInp.LiquidDensity * mLength1 * mCrossA;
                     gasCharge = mRatio * vfInp.VaporDensity * mLength1 * mCrossA;
@@ -435,7 +434,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                     // In a segment with a two-phase inlet, the second section is single-phase at
                     // the reference 1 state.
-                    double rho = am.rhoPh(mPRef1, mhRef1, ak);
+                    double rho = mBriterioProps.rhoPh(mPRef1, mhRef1, mRefrigerant);
                     charge += rho * mLength2 * mCrossA;
                 }
                 return charge;
@@ -521,7 +520,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             mhRe = mheveIn + mLoad / this.MassflowRate;
             // A non-positive enthalpy is only treated as an error for fluids whose enthalpy datum
             // keeps it positive; the excluded fluid types are let through.
-            if (ak != Refrigerant.R201 && !MELTEREN.Fluids.BRITERIOProps.IsGlycol(ak) && !MELTEREN.Fluids.BRITERIOProps.IsUserRefrigerant(ak)
+            if (mRefrigerant != Refrigerant.R201 && !MELTEREN.Fluids.BRITERIOProps.IsGlycol(mRefrigerant) && !MELTEREN.Fluids.BRITERIOProps.IsUserRefrigerant(mRefrigerant)
                 )
             {
                 if (mhRe <= 0)
@@ -586,8 +585,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 {
                     mH = mHbar;
                     mfobj = Math.Sqrt(4 * mH / (mkfin * mW0));
-                    ag = Math.Tanh(mfobj * mW2 / 2) / (mfobj * mW2 / 2);
-                    mTfin = (mTsOld + mNs * ag * (mTsOld - mTairIn) + mNs * mTairIn) / (1 + mNs);
+                    mFinEta = Math.Tanh(mfobj * mW2 / 2) / (mfobj * mW2 / 2);
+                    mTfin = (mTsOld + mNs * mFinEta * (mTsOld - mTairIn) + mNs * mTairIn) / (1 + mNs);
                     // A linearised radiation coefficient with emissivity 0.88 and the
                     // Stefan-Boltzmann constant. It is undefined if the fin temperature equals the
                     // air temperature.
@@ -617,7 +616,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
             this.AHTC = mHbar;
             mhRe = mhIn + mLoad / MassflowRate;
-            if (ak != Refrigerant.R201 && !MELTEREN.Fluids.BRITERIOProps.IsGlycol(ak) && !MELTEREN.Fluids.BRITERIOProps.IsUserRefrigerant(ak)
+            if (mRefrigerant != Refrigerant.R201 && !MELTEREN.Fluids.BRITERIOProps.IsGlycol(mRefrigerant) && !MELTEREN.Fluids.BRITERIOProps.IsUserRefrigerant(mRefrigerant)
                 )
             {
                 if (mhRe <= 0)
@@ -668,7 +667,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 mIterCount = mIterCount + 1;
 
                 mRefHTCInputs.HeatFlux = Math.Abs(oldheatload) / (mRNTU * mSegmentAi);
-                mU_ph = ao.GetRTPHTC(mRefHTCInputs);
+                mU_ph = mCorrelations.GetRTPHTC(mRefHTCInputs);
                 mUo = this.GetOverallInnerU(mU_ph, mMaterialThermalR, mContactR, mFoulingR);
                 mCpmin = mRNTU * MassflowRateAir * mCpAir;
                 // The refrigerant side is treated as an infinite capacity rate in two-phase flow,
@@ -711,7 +710,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             }
 
             mhre = mheinEnv + mLoad / MassflowRate;
-            if (ak != Refrigerant.R201)
+            if (mRefrigerant != Refrigerant.R201)
             {
                 if (mhre <= 0)
                 {
@@ -776,7 +775,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 // The refrigerant coefficient is refreshed from the current load on each outer
                 // pass, and the air side is then reconverged for it.
                 mRefHTCInputs.HeatFlux = Math.Abs(temp) / (mRNTU * mSegmentAi);
-                mU_ph = ao.GetRTPHTC(mRefHTCInputs);
+                mU_ph = mCorrelations.GetRTPHTC(mRefHTCInputs);
                 do
                 {
                     mTsOld = mTs;
@@ -785,8 +784,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         mH = mHbar;
 
                         mfobj = Math.Sqrt(4 * mH / (mkfin * mW0));
-                        ag = Math.Tanh(mfobj * mW2 / 2.0) / (mfobj * mW2 / 2.0);
-                        mTfin = (mTsOld + mNs * ag * (mTsOld - mTai) + mNs * mTai) / (1.0 + mNs);
+                        mFinEta = Math.Tanh(mfobj * mW2 / 2.0) / (mfobj * mW2 / 2.0);
+                        mTfin = (mTsOld + mNs * mFinEta * (mTsOld - mTai) + mNs * mTai) / (1.0 + mNs);
 
                         mEmissivity = 0.88;
                         mNp = mEmissivity * mb * (Math.Pow(mTfin, 4) - Math.Pow(mTai, 4)) / (mTfin - mTai);
@@ -828,7 +827,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             this.AHTC = mHbar;
             mqio = mhin + mQflux / MassflowRate;
 
-            if (ak != Refrigerant.R201)
+            if (mRefrigerant != Refrigerant.R201)
             {
                 if (mqio <= 0)
                 {
@@ -876,9 +875,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 rAWMIXIn[1] = 101.325; //1 atm
                 rAWMIXIn[0] = Twguess - 273.15;
 
-                rDensity = an.W_TPRH(rAWMIXIn[0], rAWMIXIn[1], rAWMIXIn[2], MELTEREN.Units.UnitSystem.SI);
+                rDensity = mAirProperties.W_TPRH(rAWMIXIn[0], rAWMIXIn[1], rAWMIXIn[2], MELTEREN.Units.UnitSystem.SI);
 
-                rEnthalpy = an.h_TW(rAWMIXIn[0], rDensity, MELTEREN.Units.UnitSystem.SI);
+                rEnthalpy = mAirProperties.h_TW(rAWMIXIn[0], rDensity, MELTEREN.Units.UnitSystem.SI);
 
                 // The moist air enthalpy is returned in kJ/kg and scaled to J/kg to match the
                 // refrigerant enthalpies.
@@ -896,7 +895,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 Two = Cp_Rf + hin2;
 
 
-                if (ak == Refrigerant.R201)
+                if (mRefrigerant == Refrigerant.R201)
                 {
                     //'For AWMIX
                     ErrorCode[0] = Two / 1000;
@@ -914,7 +913,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     double Cp = 0;
                     // The outlet flash uses the segment's POut field, not the Pout2 argument; the
                     // value returned in the Cp slot is taken as the temperature.
-                    am.PhFlashCp(POut, Two, ref Cp, ref s, ref rho, ref status, ak);
+                    mBriterioProps.PhFlashCp(POut, Two, ref Cp, ref s, ref rho, ref status, mRefrigerant);
                     rTemp = Cp;
                 }
                 // The wall temperature implied by the load is the mean refrigerant temperature
@@ -952,19 +951,19 @@ namespace MELTEREN.IXSATOR.HXSolvers
             double[] _xg = new double[10];
             double mdummy = 0;
 
-            if (Fluids.BRITERIOProps.IsGlycol(ak) || 
-                MELTEREN.Fluids.BRITERIOProps.IsUserRefrigerant(ak)) return;
+            if (Fluids.BRITERIOProps.IsGlycol(mRefrigerant) || 
+                MELTEREN.Fluids.BRITERIOProps.IsUserRefrigerant(mRefrigerant)) return;
             double mTAirOut1 = 0, mTAirOut2 = 0, Two = 0, mTAirOut3 = 0, l5 = 0, kk5 = 0, gge = 0, mCpSingle = 0;
 
             // Phase splitting is only attempted below the critical pressure; above it there is no
             // saturation dome.
-            if (ak != Refrigerant.R201 && PIn < mPCrit)
+            if (mRefrigerant != Refrigerant.R201 && PIn < mPCrit)
             {
                 double rPout = POut;
                 double rhOut = hOut;
                 // Quality is recomputed from the unsplit outlet state to detect a boundary
                 // crossing in a segment that starts single-phase.
-                qOut = HXFluidPropertiesHelper.xPh(am, rPout, rhOut, ak);
+                qOut = HXFluidPropertiesHelper.xPh(mBriterioProps, rPout, rhOut, mRefrigerant);
 
                 //When there is a phase change at the exit, length1 (super heat section) must exists!
                 //For qIn>1, if qOut<0.99 for example 0.01, then phase change occurs within the single phase section!
@@ -1010,10 +1009,10 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     // off the saturation line; the Dittus-Boelter value is scaled by 1.5 as a
                     // starting two-phase coefficient.
                     mT5 = mTRef1 - 9.99;
-                    mRefHTCInputs.LiquidSpecificHeat = am.CpPT(mPRef1, mT5, ak);
+                    mRefHTCInputs.LiquidSpecificHeat = mBriterioProps.CpPT(mPRef1, mT5, mRefrigerant);
                     mRefHTCInputs.SpecificHeat = mRefHTCInputs.LiquidSpecificHeat;
 
-                    am.TransfP(mPRef1, ref mdummy, ref l5, ref kk5, ref gge, ak);
+                    mBriterioProps.TransfP(mPRef1, ref mdummy, ref l5, ref kk5, ref gge, mRefrigerant);
                     mRefHTCInputs.LiquidConductivity = gge;
                     mRefHTCInputs.LiquidDensity = l5;
                     mRefHTCInputs.LiquidViscosity = kk5;
@@ -1036,11 +1035,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                     //iterate over length1               
                     mRefHTCInputs.Quality = 0.99;
-                    am.TransgP(mPRef1, ref mdummy, ref l5, ref kk5, ref gge, ak);
+                    mBriterioProps.TransgP(mPRef1, ref mdummy, ref l5, ref kk5, ref gge, mRefrigerant);
                     mRefHTCInputs.VaporDensity = l5;
                     mRefHTCInputs.VaporViscosity = kk5;
-                    mRefHTCInputs.SurfaceTension = am.SigmaTrho(TIn, mRefHTCInputs.LiquidDensity, ak);
-                    mRefHTCInputs.LatentHeat = am.hgP(mPRef1, ak) - am.hfP(mPRef1, ak);
+                    mRefHTCInputs.SurfaceTension = mBriterioProps.SigmaTrho(TIn, mRefHTCInputs.LiquidDensity, mRefrigerant);
+                    mRefHTCInputs.LatentHeat = mBriterioProps.hgP(mPRef1, mRefrigerant) - mBriterioProps.hfP(mPRef1, mRefrigerant);
 
                     inputNTU[0] = ((Length - mLength1) / Length);
                     inputNTU[1] = TAirIn;
@@ -1056,7 +1055,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     hOut = _hhOut11[3];
 
                     mRefHTCInputs.SegmentLength = (Length - mLength1);
-                    mpfric = ao.GetRTPDP(mRefHTCInputs);
+                    mpfric = mCorrelations.GetRTPDP(mRefHTCInputs);
                     mLength2 = Length - mLength1;
                     POut = mPRef1 - mpfric;
 
@@ -1064,8 +1063,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                     HeatLoad = mLoad1 + mLoad2;
 
-                    p6 = am.hfP(POut, ak);
-                    p7 = am.hgP(POut, ak);
+                    p6 = mBriterioProps.hfP(POut, mRefrigerant);
+                    p7 = mBriterioProps.hgP(POut, mRefrigerant);
 
                     // If the two-phase remainder still leaves the dome, a third single-phase
                     // section is found by a second search that is bounded by the remaining
@@ -1106,7 +1105,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                         mhRef2 = _hhOut11[3];
                         mPRef2 = _xg[1];
-                        mTRef2 = HXFluidPropertiesHelper.TPh(am,mPRef2, mhRef2, ak);
+                        mTRef2 = HXFluidPropertiesHelper.TPh(mBriterioProps,mPRef2, mhRef2, mRefrigerant);
 
                         mLength3 = Length - mLength1 - mLength2;
 
@@ -1120,26 +1119,26 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         {
                             // Single-phase properties are taken 1.99 K off saturation, on the
                             // liquid or vapor side, so the property calls do not land in the dome.
-                            am.TransPT(mPRef1, (mTRef1 - 1.99), ref l5, ref kk5, ref gge, ak);
-                            mCpSingle = am.CpPT(mPRef1, (mTRef1 - 1.99), ak);
+                            mBriterioProps.TransPT(mPRef1, (mTRef1 - 1.99), ref l5, ref kk5, ref gge, mRefrigerant);
+                            mCpSingle = mBriterioProps.CpPT(mPRef1, (mTRef1 - 1.99), mRefrigerant);
                             mRefHTCInputs.ThermalConductivity = gge;
                             mRefHTCInputs.Viscosity = kk5;
                             mRefHTCInputs.Density = l5;
                             mCpRef = mCpSingle;
                             mRefHTCInputs.SpecificHeat = mCpRef;
-                            mU_ph = ao.GetRLHTC(mRefHTCInputs);
+                            mU_ph = mCorrelations.GetRLHTC(mRefHTCInputs);
 
                         }
                         else
                         {
-                            am.TransPT(mPRef2, (mTRef2 + 1.99), ref l5, ref kk5, ref gge, ak);
-                            mCpSingle = am.CpPT(mPRef2, (mTRef2 + 1.99), ak);
+                            mBriterioProps.TransPT(mPRef2, (mTRef2 + 1.99), ref l5, ref kk5, ref gge, mRefrigerant);
+                            mCpSingle = mBriterioProps.CpPT(mPRef2, (mTRef2 + 1.99), mRefrigerant);
                             mRefHTCInputs.ThermalConductivity = gge;
                             mRefHTCInputs.Viscosity = kk5;
                             mRefHTCInputs.Density = l5;
                             mCpRef = mCpSingle;
                             mRefHTCInputs.SpecificHeat = mCpRef;
-                            mU_ph = ao.GetRVHTC(mRefHTCInputs);
+                            mU_ph = mCorrelations.GetRVHTC(mRefHTCInputs);
                         }
                         HOut_1ph(inputNTU, _hhOut11);
 
@@ -1155,11 +1154,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         mRefHTCInputs.SegmentLength = mLength3;
                         if (ipcases == 1)
                         {
-                            mpfric0 = ao.GetRLDP(mRefHTCInputs);
+                            mpfric0 = mCorrelations.GetRLDP(mRefHTCInputs);
                         }
                         else
                         {
-                            mpfric0 = ao.GetRVDP(mRefHTCInputs);
+                            mpfric0 = mCorrelations.GetRVDP(mRefHTCInputs);
                         }
 
                         POut = mPRef2 - mpfric0;
@@ -1195,13 +1194,13 @@ namespace MELTEREN.IXSATOR.HXSolvers
             switch (phaseConstant)
             {
                 case 1:
-                    rPressureDrop = ao.GetRLDP(inputs);
+                    rPressureDrop = mCorrelations.GetRLDP(inputs);
                     break;
                 case 2:
-                    rPressureDrop = ao.GetRTPDP(inputs);
+                    rPressureDrop = mCorrelations.GetRTPDP(inputs);
                     break;
                 case 3:
-                    rPressureDrop = ao.GetRVDP(inputs);
+                    rPressureDrop = mCorrelations.GetRVDP(inputs);
                     break;
                 default:
                     break;
@@ -1258,11 +1257,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
             pin = inGold[1] - mpout;
             if (inGold[2] == 1)
             {
-                Tsat_o = am.hfP(pin, ak);
+                Tsat_o = mBriterioProps.hfP(pin, mRefrigerant);
             }
             else if (inGold[2] == 2)
             {
-                Tsat_o = am.hgP(pin, ak);
+                Tsat_o = mBriterioProps.hgP(pin, mRefrigerant);
             }
             // The objective is the distance of the trial outlet enthalpy from the saturation
             // enthalpy; its minimum marks where the phase boundary is reached.
@@ -1284,11 +1283,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
             if (inGold[2] == 1)
             {
-                Tsat_o = am.hfP(pin, ak);
+                Tsat_o = mBriterioProps.hfP(pin, mRefrigerant);
             }
             else if (inGold[2] == 2)
             {
-                Tsat_o = am.hgP(pin, ak);
+                Tsat_o = mBriterioProps.hgP(pin, mRefrigerant);
             }
 
             mtemphCool = Math.Abs(outNTU[3] - Tsat_o);
@@ -1320,11 +1319,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     pin = inGold[1] - mpout;
                     if (inGold[2] == 1)
                     {
-                        Tsat_o = am.hfP(pin, ak);
+                        Tsat_o = mBriterioProps.hfP(pin, mRefrigerant);
                     }
                     else if (inGold[2] == 2)
                     {
-                        Tsat_o = am.hgP(pin, ak);
+                        Tsat_o = mBriterioProps.hgP(pin, mRefrigerant);
                     }
                     mtemphCool = Math.Abs(outNTU[3] - Tsat_o);
                 }
@@ -1349,11 +1348,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     pin = inGold[1] - mpout;
                     if (inGold[2] == 1)
                     {
-                        Tsat_o = am.hfP(pin, ak);
+                        Tsat_o = mBriterioProps.hfP(pin, mRefrigerant);
                     }
                     else if (inGold[2] == 2)
                     {
-                        Tsat_o = am.hgP(pin, ak);
+                        Tsat_o = mBriterioProps.hgP(pin, mRefrigerant);
                     }
                     mtemphSub = Math.Abs(outNTU[3] - Tsat_o);
                 }
@@ -1386,12 +1385,12 @@ namespace MELTEREN.IXSATOR.HXSolvers
             double[] _xg = new double[10];
 
             // User refrigerants are not excluded here, unlike in SubdivideSegmentPhase1.
-            if (Fluids.BRITERIOProps.IsGlycol(ak)) return;
+            if (Fluids.BRITERIOProps.IsGlycol(mRefrigerant)) return;
 
-            if (ak != Refrigerant.R201 && this.PIn < mPCrit)
+            if (mRefrigerant != Refrigerant.R201 && this.PIn < mPCrit)
             {
-                p6 = am.hfP(POut, ak);
-                p7 = am.hgP(POut, ak);
+                p6 = mBriterioProps.hfP(POut, mRefrigerant);
+                p7 = mBriterioProps.hgP(POut, mRefrigerant);
 
                 // A split is only made if the outlet has left the dome; a segment that stays
                 // two-phase is left unchanged.
@@ -1436,7 +1435,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     mhRef1 = _hhOut11[3];
 
                     mPRef1 = _xg[1];
-                    mTRef1 = HXFluidPropertiesHelper.TPh(am, mPRef1, mhRef1, ak);
+                    mTRef1 = HXFluidPropertiesHelper.TPh(mBriterioProps, mPRef1, mhRef1, mRefrigerant);
 
                     inputNTU[0] = (Length - mLength1) / Length;
                     inputNTU[1] = TAirIn;
@@ -1445,25 +1444,25 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                     if (ipcases == 1)
                     {
-                        am.TransPT(mPRef1, (mTRef1 - 1.99), ref l1, ref kk1, ref gge, ak);
-                        mTsub = am.CpPT(mPRef1, (mTRef1 - 1.99), ak);
+                        mBriterioProps.TransPT(mPRef1, (mTRef1 - 1.99), ref l1, ref kk1, ref gge, mRefrigerant);
+                        mTsub = mBriterioProps.CpPT(mPRef1, (mTRef1 - 1.99), mRefrigerant);
                         mRefHTCInputs.ThermalConductivity = gge;
                         mRefHTCInputs.Viscosity = kk1;
                         mRefHTCInputs.Density = l1;
                         mCpRef = mTsub;
                         mRefHTCInputs.SpecificHeat = mCpRef;
-                        mU_ph = ao.GetRLHTC(mRefHTCInputs);
+                        mU_ph = mCorrelations.GetRLHTC(mRefHTCInputs);
                     }
                     else
                     {
-                        am.TransPT(mPRef1, (mTRef1 + 1.99), ref l1, ref kk1, ref gge, ak);
-                        mTcool = am.CpPT(mPRef1, (mTRef1 + 1.99), ak);
+                        mBriterioProps.TransPT(mPRef1, (mTRef1 + 1.99), ref l1, ref kk1, ref gge, mRefrigerant);
+                        mTcool = mBriterioProps.CpPT(mPRef1, (mTRef1 + 1.99), mRefrigerant);
                         mRefHTCInputs.ThermalConductivity = gge;
                         mRefHTCInputs.Viscosity = kk1;
                         mRefHTCInputs.Density = l1;
                         mCpRef = mTcool;
                         mRefHTCInputs.SpecificHeat = mCpRef;
-                        mU_ph = ao.GetRVHTC(mRefHTCInputs);
+                        mU_ph = mCorrelations.GetRVHTC(mRefHTCInputs);
                     }
                     HOut_1ph(inputNTU, _hhOut11);
 
@@ -1487,11 +1486,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                     if (ipcases == 1)
                     {
-                        mref2dp = ao.GetRLDP(mRefHTCInputs);
+                        mref2dp = mCorrelations.GetRLDP(mRefHTCInputs);
                     }
                     else
                     {
-                        mref2dp = ao.GetRVDP(mRefHTCInputs);
+                        mref2dp = mCorrelations.GetRVDP(mRefHTCInputs);
 
                     }
                     POut = mPRef1 - mref2dp;
@@ -1532,7 +1531,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
             mDeltaP = Math.Abs(rPin - rPout);
 
-            if (ak == Refrigerant.R201)
+            if (mRefrigerant == Refrigerant.R201)
             {
                 // The property array is freshly allocated, so these reads give its zero defaults.
                 mQ = rProps[CEEEAWMIX.BulkQ];
@@ -1558,8 +1557,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 double rSpecEnt = 0;
                 double rProp1 = 0;
                 double rProp2 = 0;
-                am.PhFlash(rPin, rh, ref rTemp, ref mDensity, ref mQ, ref rSpecEnt, ref rProp1, ref rProp2, ak);
-                mVisc = am.muTrho(rTemp, mDensity, ak);
+                mBriterioProps.PhFlash(rPin, rh, ref rTemp, ref mDensity, ref mQ, ref rSpecEnt, ref rProp1, ref rProp2, mRefrigerant);
+                mVisc = mBriterioProps.muTrho(rTemp, mDensity, mRefrigerant);
             }
 
             // Turbulent Blasius-type friction solved for velocity. With dP proportional to v^1.75,
@@ -1585,10 +1584,10 @@ namespace MELTEREN.IXSATOR.HXSolvers
             if (this.mVAir == 0)
             {
                 //update air properties for natural convection
-                this.mBetaAir = this.an.Beta_T(TAirIn, MELTEREN.Units.UnitSystem.Default);
-                this.mkAir = an.k_T(TAirIn, MELTEREN.Units.UnitSystem.Default);
-                this.mrhoAir = an.rho_TPRH(this.TAirIn, this.PAirIn, this.RHAirIn, MELTEREN.Units.UnitSystem.Default);
-                this.mMuAir = this.an.mu_T(this.TAirIn, MELTEREN.Units.UnitSystem.Default);
+                this.mBetaAir = this.mAirProperties.Beta_T(TAirIn, MELTEREN.Units.UnitSystem.Default);
+                this.mkAir = mAirProperties.k_T(TAirIn, MELTEREN.Units.UnitSystem.Default);
+                this.mrhoAir = mAirProperties.rho_TPRH(this.TAirIn, this.PAirIn, this.RHAirIn, MELTEREN.Units.UnitSystem.Default);
+                this.mMuAir = this.mAirProperties.mu_T(this.TAirIn, MELTEREN.Units.UnitSystem.Default);
             }
 
         }
@@ -1598,7 +1597,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
         /// </summary>       
         protected void PopulateSegmentProperties(RefrigerantHTCDPInputs htcInputs)
         {
-            htcInputs.Refrigerant = (int)ak;
+            htcInputs.Refrigerant = (int)mRefrigerant;
             htcInputs.TubeID = this.mTubeID;
             htcInputs.TubeOD = this.mTubeOD;
             htcInputs.HXType = 2;
@@ -1616,19 +1615,19 @@ namespace MELTEREN.IXSATOR.HXSolvers
             double rTemp = 0, rQuality = 0, rDen = 0, rEntropy = 0;
 
             //refrigerant side
-            if (ak != Refrigerant.R201)
+            if (mRefrigerant != Refrigerant.R201)
             {
                 // Glycols, user fluids and single-phase fluids skip the flash calculation: the
                 // outlet temperature follows from cp, and quality is flagged as -1.
-                if (HXFluidPropertiesHelper.IsSinglePhaseNonRefpropFluid(ak) || Fluids.BRITERIOProps.IsGlycol(ak) ||
-                    MELTEREN.Fluids.BRITERIOProps.IsUserRefrigerant(ak))
+                if (HXFluidPropertiesHelper.IsSinglePhaseNonRefpropFluid(mRefrigerant) || Fluids.BRITERIOProps.IsGlycol(mRefrigerant) ||
+                    MELTEREN.Fluids.BRITERIOProps.IsUserRefrigerant(mRefrigerant))
                 {
                     qOut = -1;
                     TOut = TIn + HeatLoad / (this.MassflowRate * mCpRef);
                 }
                 else
                 {
-                    am.PhFlashCp(POut, hOut, ref rTemp, ref rDen, ref rQuality, ref rEntropy, ak);
+                    mBriterioProps.PhFlashCp(POut, hOut, ref rTemp, ref rDen, ref rQuality, ref rEntropy, mRefrigerant);
                     
                     qOut = rQuality;
                     TOut = rTemp;
@@ -1645,7 +1644,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             mHairOut[0] = TAirOut - 273.15;
             mHairOut[1] = 101.325;
             mHairOut[2] = HRAirOut;
-            Rh_Air_out = an.RH_TPW(mHairOut[0], mHairOut[1], mHairOut[2], MELTEREN.Units.UnitSystem.SI);
+            Rh_Air_out = mAirProperties.RH_TPW(mHairOut[0], mHairOut[1], mHairOut[2], MELTEREN.Units.UnitSystem.SI);
             RHAirOut = Rh_Air_out;
 
             this.LatentHeatLoad = 0;
@@ -1761,8 +1760,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 double _hsatoboxair1;
                 double hsatboxair2;
 
-                _mwboxair1 = an.W_TPRH(mHairOut[0], mHairOut[1], mHairOut[2], MELTEREN.Units.UnitSystem.SI);
-                _hsatoboxair1 = an.h_TW(mHairOut[0], _mwboxair1, MELTEREN.Units.UnitSystem.SI);
+                _mwboxair1 = mAirProperties.W_TPRH(mHairOut[0], mHairOut[1], mHairOut[2], MELTEREN.Units.UnitSystem.SI);
+                _hsatoboxair1 = mAirProperties.h_TW(mHairOut[0], _mwboxair1, MELTEREN.Units.UnitSystem.SI);
                 hsatboxair2 = _hsatoboxair1 * 1000;
                 hr = _mwboxair1;
 
@@ -1774,17 +1773,17 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 HeatLoad = MassflowRateAir * (hAirIn - hAirOut);
 
                 hOut = HeatLoad / MassflowRate + hIn;
-                if (ak != Refrigerant.R201)
+                if (mRefrigerant != Refrigerant.R201)
                 {
-                    if (Fluids.BRITERIOProps.IsGlycol(ak) || MELTEREN.Fluids.BRITERIOProps.IsUserRefrigerant(ak) ||
-                        HXFluidPropertiesHelper.IsSinglePhaseNonRefpropFluid(ak))
+                    if (Fluids.BRITERIOProps.IsGlycol(mRefrigerant) || MELTEREN.Fluids.BRITERIOProps.IsUserRefrigerant(mRefrigerant) ||
+                        HXFluidPropertiesHelper.IsSinglePhaseNonRefpropFluid(mRefrigerant))
                     {
                         TOut = TIn + HeatLoad / (this.MassflowRate * mCpRef);
                         qOut = -1;
                     }
                     else
                     {
-                        am.PhFlashCp(POut, hOut, ref rTemp, ref rDen, ref rQuality, ref rEntropy, ak);
+                        mBriterioProps.PhFlashCp(POut, hOut, ref rTemp, ref rDen, ref rQuality, ref rEntropy, mRefrigerant);
                         TOut = rTemp;
                         qOut = rQuality;
                     }
@@ -1798,11 +1797,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 // otherwise from the water saturation hg - hf.
                 if (TT < 273.15)
                 {
-                    this.LatentHeatLoad = this.am.hfgWaterSubZero(TT);
+                    this.LatentHeatLoad = this.mBriterioProps.hfgWaterSubZero(TT);
                 }
                 else
                 {                    
-                    this.LatentHeatLoad = this.am.hgT(TT, Refrigerant.Water) - this.am.hfT(TT, Refrigerant.Water);
+                    this.LatentHeatLoad = this.mBriterioProps.hgT(TT, Refrigerant.Water) - this.mBriterioProps.hfT(TT, Refrigerant.Water);
                 }
 
                 this.LatentHeatLoad = this.Condensate * this.LatentHeatLoad;

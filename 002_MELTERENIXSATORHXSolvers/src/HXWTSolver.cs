@@ -3,6 +3,7 @@ using System.Diagnostics;
 using System.IO;
 using MELTEREN.Fluids;
 using MELTEREN.Units;
+using MELTEREN.IXSATOR.Correlations;
 
 namespace MELTEREN.IXSATOR.HXSolvers
 {
@@ -83,36 +84,36 @@ namespace MELTEREN.IXSATOR.HXSolvers
         /// </summary>
         protected override void CreateHX()
         {
-            int nTubes = ((HXTubeFinGeometryData)av.WireTubeGeometryData).NRows * ((HXTubeFinGeometryData)av.WireTubeGeometryData).NColumns;
+            int nTubes = ((HXTubeFinGeometryData)mHXData.WireTubeGeometryData).NRows * ((HXTubeFinGeometryData)mHXData.WireTubeGeometryData).NColumns;
 
             // The tube list is rebuilt only when it is missing or its size no longer matches rows
             // times columns, so later inputs with the same size reuse the list.
-            if (au == null || this.Tubes.Count != nTubes)
+            if (mTubes == null || this.Tubes.Count != nTubes)
             {
-                au = new TubeList(aw);
+                mTubes = new TubeList(mTotalTubes);
             }
 
             HXTubeSegmentInputData commonInputs = new HXTubeSegmentInputData();
-            commonInputs.AirProperties = ba;
-            commonInputs.RefrigerantProperties = az;
-            commonInputs.Correlations = bb;
+            commonInputs.AirProperties = mDryAirProps;
+            commonInputs.RefrigerantProperties = mBriterioProps;
+            commonInputs.Correlations = mCorrelations;
 
-            commonInputs.FinContactResistance = ax.ContactResistance;
-            commonInputs.FoulingResistance = av.MaterialData.FoulingResistance;
+            commonInputs.FinContactResistance = mFinData.ContactResistance;
+            commonInputs.FoulingResistance = mHXData.MaterialData.FoulingResistance;
             commonInputs.TubeID = ((HXTubeFinGeometryData)mTWGeometryData).TubeID;
             commonInputs.TubeOD = ((HXTubeFinGeometryData)mTWGeometryData).TubeOD;
-            commonInputs.TubeThermalConductivity = av.MaterialData.TubeThermalConductivity;
+            commonInputs.TubeThermalConductivity = mHXData.MaterialData.TubeThermalConductivity;
             commonInputs.TubeLength = ((HXTubeFinGeometryData)mTWGeometryData).TubeLength;
-            commonInputs.FinThermalConductivity = av.MaterialData.FinThermalConductivity;
+            commonInputs.FinThermalConductivity = mHXData.MaterialData.FinThermalConductivity;
 
-            commonInputs.Refrigerant = du;
-            commonInputs.rhoCrit = az.rhoc(du);
-            commonInputs.PCrit = az.Pc(du);
-            commonInputs.TCrit = az.Tc(du);
+            commonInputs.Refrigerant = mTubeFluid;
+            commonInputs.rhoCrit = mBriterioProps.rhoc(mTubeFluid);
+            commonInputs.PCrit = mBriterioProps.Pc(mTubeFluid);
+            commonInputs.TCrit = mBriterioProps.Tc(mTubeFluid);
 
             HXWTTube tmpTube = null;
 
-            for (int i = 1; i <= aw; i++)
+            for (int i = 1; i <= mTotalTubes; i++)
             {
                 // Each tube gets its own clone, so changing one tube's inputs does not change the
                 // others.
@@ -122,18 +123,18 @@ namespace MELTEREN.IXSATOR.HXSolvers
 				
                 this.Tubes[i] = tmpTube;
                 this.Tubes[i].Index = i;
-                this.Tubes[i].Initialize(((HXTubeFinGeometryData)av.WireTubeGeometryData).NSegments, this.SegmentType);
+                this.Tubes[i].Initialize(((HXTubeFinGeometryData)mHXData.WireTubeGeometryData).NSegments, this.SegmentType);
 
                 tmpTube.SetTWTubeInputs(inputs);
                 tmpTube.TraceDetails = TraceDetails;
 
 
-                tmpTube.TubeType = this.av.TubeConnections.GetTubeType(i);
+                tmpTube.TubeType = this.mHXData.TubeConnections.GetTubeType(i);
                 // Positions that are not geometric features get a fixed direction and are marked
                 // inactive. TrackTubeDirection counts them as resolved.
-                if (tmpTube.TubeType==HXTubeEndHeaderType.NotAGeometricFeature)
+                if (tmpTube.TubeType==HXTubeEndHeaderType.PluggedUnused)
                 {
-                    tmpTube.Direction = HXTubeDirection.Forward;
+                    tmpTube.Direction = HXTubeDirection.OutScreen;
                     tmpTube.IsActive = false;
                 }
             }
@@ -151,32 +152,32 @@ namespace MELTEREN.IXSATOR.HXSolvers
         {
             // The inputs-ready flag stays false if any assignment below throws, and is set only
             // after all of them succeed.
-            ed = false;
+            mInputsAssigned = false;
 
-            av = (HXData)inputs;
+            mHXData = (HXData)inputs;
 
-            this.AssignGeometryData(av);
+            this.AssignGeometryData(mHXData);
 
-            if (!this.AssignLibraryPaths(av))
+            if (!this.AssignLibraryPaths(mHXData))
             {
-                throw new ApplicationException("Failed to initialize BRITERIOProps with paths : " + av.LibraryPaths.PropertyLibraryPath + "\n Data Path = " + av.LibraryPaths.PropertyLibraryDataPath);
+                throw new ApplicationException("Failed to initialize BRITERIOProps with paths : " + mHXData.LibraryPaths.PropertyLibraryPath + "\n Data Path = " + mHXData.LibraryPaths.PropertyLibraryDataPath);
             }
 
             // Assign Fin Data
-            AssignFinData(av);
+            AssignFinData(mHXData);
 
             // Assign Air Side Data
-            AssignAirSideData(av);
+            AssignAirSideData(mHXData);
 
-            AssignHTCDPVFData(av);
+            AssignHTCDPVFData(mHXData);
 
             // Assign Material data
-            AssignMaterialData(av);
+            AssignMaterialData(mHXData);
             
             // Assign Stream data
-            AssignStreams(av);
+            AssignStreams(mHXData);
 
-            ed=true;
+            mInputsAssigned=true;
 
         }
         
@@ -191,11 +192,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
             // object.
             mTWGeometryData = (HXWireTubeGeometryData)((HXTubeFinGeometryData)hxData.WireTubeGeometryData).Clone();
             
-            aw = hxData.TotalTubes;
-            bh = ((HXTubeFinGeometryData)mTWGeometryData).TubeVerticalSpacing;
-            bi = ((HXTubeFinGeometryData)mTWGeometryData).TubeHorizontalSpacing;
+            mTotalTubes = hxData.TotalTubes;
+            mTubeVerticalSpacing = ((HXTubeFinGeometryData)mTWGeometryData).TubeVerticalSpacing;
+            mTubeHorizontalSpacing = ((HXTubeFinGeometryData)mTWGeometryData).TubeHorizontalSpacing;
 
-            bg = hxData.JTA;
+            mJTA = hxData.JTA;
 
         }
 
@@ -206,7 +207,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
         /// <param name="hxData">HX specific data class that implements IHXData interface.</param>
         protected override void AssignAirSideData(HXData hxData)
         {
-            bc = hxData.AirSideData;
+            mAirSideData = hxData.AirSideData;
             
             int nTubes = ((HXTubeFinGeometryData)mTWGeometryData).NRows * ((HXTubeFinGeometryData)mTWGeometryData).NColumns ;
             mVAir = new double[nTubes + 1, ((HXTubeFinGeometryData)mTWGeometryData).NSegments + 1];
@@ -221,7 +222,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
         protected override void CalculateBendRadius()
         {
             // With no junction table there are no bends to size.
-            if (bg == null) return;
+            if (mJTA == null) return;
 
             int rowi, rowj, coli, colj, i;
             double xi = 0.0;
@@ -234,7 +235,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             bool shouldCalcDP = false;
             // Bend pressure drop is switched on only when at least one of the three bend factors
             // is nonzero.
-            if (av.BendDPData.RLFactor == 0.0 && av.BendDPData.RTPFactor == 0.0 && av.BendDPData.RVFactor == 0.0)
+            if (mHXData.BendDPData.RLFactor == 0.0 && mHXData.BendDPData.RTPFactor == 0.0 && mHXData.BendDPData.RVFactor == 0.0)
             {
                 shouldCalcDP = false;
             }
@@ -255,16 +256,16 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     // (1) give the two bend end points. Each coordinate is the column offset times
                     // the horizontal pitch, and the row offset from the top times the vertical
                     // pitch.
-                    if (bg[k, j] == -1)
+                    if (mJTA[k, j] == -1)
                     {
 
                         rowi = Tubes[j].Row;
                         coli = Tubes[j].Col;
-                        xi = (double)(coli - 1) * bi;
+                        xi = (double)(coli - 1) * mTubeHorizontalSpacing;
 
                         if (((HXTubeFinGeometryData)mTWGeometryData).Configuration == 0)
                         {
-                            yi = ((double)NRows - (double)rowi) * bh;
+                            yi = ((double)NRows - (double)rowi) * mTubeVerticalSpacing;
 
                         }
                         else
@@ -274,16 +275,16 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         }
                     }
 
-                    if (bg[k, j] == 1)
+                    if (mJTA[k, j] == 1)
                     {
                         rowj = Tubes[j].Row;
                         colj = Tubes[j].Col;
             
-                        xj = (double)(colj - 1) * bi;
+                        xj = (double)(colj - 1) * mTubeHorizontalSpacing;
 
                         if (((HXTubeFinGeometryData)mTWGeometryData).Configuration == 0)
                         {
-                            yj = ((double)NRows - (double)rowj) * bh;
+                            yj = ((double)NRows - (double)rowj) * mTubeVerticalSpacing;
                         }
                         else
                         {
@@ -294,7 +295,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 }
                 for (j = 1; j <= this.NTubes; j++)
                 {
-                    if (bg[k, j] == -1)
+                    if (mJTA[k, j] == -1)
                     {
                         // Bend radius is half the straight distance between the two tube centres.
                         // Example: adjacent rows with a 0.025 m pitch give 0.0125 m. It is stored
@@ -309,7 +310,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             // overrides any value set above.
             for (j = 0; j < NOutletStreams; j++)
             {
-                Tubes[bf[j].TubeNumber].BendRadius = 0.0;
+                Tubes[mOutletStreams[j].TubeNumber].BendRadius = 0.0;
             }
         }
 
@@ -338,10 +339,10 @@ namespace MELTEREN.IXSATOR.HXSolvers
             i[1] = 101.325; // is constant over the HX
             i[2] = mRHAir[1, 1];
 
-            p = ba.rho_TPRH(i[0], i[1], i[2], UnitSystem.KPa_C);
-            cp = ba.Cp_TPRH(i[0], i[1], i[2], UnitSystem.KPa_C);
-            h = ba.k_T(i[0], UnitSystem.KPa_C);
-            k = ba.mu_T(i[0], UnitSystem.KPa_C);
+            p = mDryAirProps.rho_TPRH(i[0], i[1], i[2], UnitSystem.KPa_C);
+            cp = mDryAirProps.Cp_TPRH(i[0], i[1], i[2], UnitSystem.KPa_C);
+            h = mDryAirProps.k_T(i[0], UnitSystem.KPa_C);
+            k = mDryAirProps.mu_T(i[0], UnitSystem.KPa_C);
             
             inputs.AirConductivity = h;
 
@@ -358,7 +359,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             
             inputs.Segments = NSegs;
             
-            inputs.TotalTubes = av.TotalTubes;
+            inputs.TotalTubes = mHXData.TotalTubes;
             
             inputs.TubeOD = ((HXTubeFinGeometryData)mTWGeometryData).TubeOD;
             
@@ -376,45 +377,45 @@ namespace MELTEREN.IXSATOR.HXSolvers
             inputs.FinThermalConductivity = this.mMaterialData.FinThermalConductivity;
 
 
-            inputs.FinType = ax.FinType;
+            inputs.FinType = mFinData.FinType;
 
-            inputs.FinSpacing = ax.FinSpacing;
+            inputs.FinSpacing = mFinData.FinSpacing;
 
             // Wire diameter is passed as the fin thickness for the correlations.
-            inputs.FinThickness = ax.WireDiameter;
+            inputs.FinThickness = mFinData.WireDiameter;
 
-            inputs.FinPatternDepth = ax.FinPatternDepth;
+            inputs.FinPatternDepth = mFinData.FinPatternDepth;
 
-            inputs.FinProjectedLength = ax.FinProjectedLength;
+            inputs.FinProjectedLength = mFinData.FinProjectedLength;
 
-            inputs.LouverPitch = ax.LouverPitch;
+            inputs.LouverPitch = mFinData.LouverPitch;
 
-            inputs.LouverHeight = ax.LouverHeight;
+            inputs.LouverHeight = mFinData.LouverHeight;
 
-            inputs.SlitCount = ax.SlitCount;
+            inputs.SlitCount = mFinData.SlitCount;
 
-            inputs.SlitHeight = ax.SlitHeight;
+            inputs.SlitHeight = mFinData.SlitHeight;
 
-            inputs.SlitWidth = ax.SlitWidth;
+            inputs.SlitWidth = mFinData.SlitWidth;
 
-            inputs.WireDiameter = ax.WireDiameter;
+            inputs.WireDiameter = mFinData.WireDiameter;
 
-            inputs.FinArea = this.bo;
+            inputs.FinArea = this.mSecondaryHTArea;
 
-            inputs.FinHeight = this.bq;
+            inputs.FinHeight = this.mFinHeight;
 
-            inputs.TubeArea = this.bp;
+            inputs.TubeArea = this.mAirHTArea;
 
-            inputs.MinimumFreeFlowArea = this.bt;
+            inputs.MinimumFreeFlowArea = this.mMinFreeFlowArea;
 
-            inputs.FaceArea = this.bs;
+            inputs.FaceArea = this.mCoilFaceArea;
 
 
             qa = new double[NTubes + 1, NSegs + 1];
             alpha = new double[NTubes + 1, NSegs + 1];
             finEffectiveness = new double[NTubes + 1, NSegs + 1];
 
-            inputs.AirAvgVelocity = this.ee;
+            inputs.AirAvgVelocity = this.mAvgAirInletV;
 
             for (rows = 1; rows <= NTubes; rows++)
             {
@@ -428,10 +429,10 @@ namespace MELTEREN.IXSATOR.HXSolvers
             double htc;
             // Under natural convection no forced-air correlation is run, so alpha stays all zeros
             // and fin effectiveness is set to a fixed 0.95 below.
-            if (av.AirSideData.IsNaturalConvection == false)
+            if (mHXData.AirSideData.IsNaturalConvection == false)
             {
-                this.bu = bb.GetAirDP(inputs, qa);
-                bb.GetAirHTC(inputs, qa, alpha);
+                this.mAirADP = mCorrelations.GetAirDP(inputs, qa);
+                mCorrelations.GetAirHTC(inputs, qa, alpha);
                 // Only the first segment's coefficient is checked for a negative or NaN value.
                 htc = alpha[1, 1];
                 if (htc < 0 || Double.IsNaN(htc))
@@ -441,18 +442,18 @@ namespace MELTEREN.IXSATOR.HXSolvers
             }
             MELTEREN.IXSATOR.Correlations.FinEfficiencyInputs finInputs = new MELTEREN.IXSATOR.Correlations.FinEfficiencyInputs();
 
-            finInputs.FinCollarType = this.ax.CollarType;
+            finInputs.FinCollarType = this.mFinData.CollarType;
 
-            finInputs.FinHasHoles = this.ax.HasHoles;
+            finInputs.FinHasHoles = this.mFinData.HasHoles;
 
 
             finInputs.Columns = ((HXTubeFinGeometryData)mTWGeometryData).NColumns;
-            finInputs.FinPatternDepth = ax.FinPatternDepth;
-            finInputs.FinProjectedLength = ax.FinProjectedLength;
-            finInputs.FinSpacing = ax.FinSpacing;
-            finInputs.FinThickness = ax.WireDiameter;
-            finInputs.FinType = ax.FinType;
-            finInputs.Refrigerant = (int)du;
+            finInputs.FinPatternDepth = mFinData.FinPatternDepth;
+            finInputs.FinProjectedLength = mFinData.FinProjectedLength;
+            finInputs.FinSpacing = mFinData.FinSpacing;
+            finInputs.FinThickness = mFinData.WireDiameter;
+            finInputs.FinType = mFinData.FinType;
+            finInputs.Refrigerant = (int)mTubeFluid;
             finInputs.Rows = ((HXTubeFinGeometryData)mTWGeometryData).NRows;
             finInputs.TubeConfiguration = ((HXTubeFinGeometryData)mTWGeometryData).Configuration;
             finInputs.TubeHorizontalSpacing = ((HXTubeFinGeometryData)mTWGeometryData).TubeHorizontalSpacing;
@@ -468,12 +469,12 @@ namespace MELTEREN.IXSATOR.HXSolvers
             finInputs.TubeThermalConductivity = this.mMaterialData.TubeThermalConductivity;
 
 
-            finInputs.TubeArea = this.bp;
-            finInputs.FinArea = this.bo;
+            finInputs.TubeArea = this.mAirHTArea;
+            finInputs.FinArea = this.mSecondaryHTArea;
             finInputs.Segments = this.NSegs;
 
 
-            if (av.AirSideData.IsNaturalConvection == true)
+            if (mHXData.AirSideData.IsNaturalConvection == true)
             {
                 for (rows = 1; rows <= NTubes; rows++)
                 {
@@ -485,11 +486,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
             }
             else
             {
-                if (!bb.InitializeFinEfficiency(ax))
+                if (!mCorrelations.InitializeFinEfficiency(mFinData))
                 {
                     throw new ApplicationException("Failed to initialize fin efficiency correlation");
                 }
-                bb.GetFinEfficiency(finInputs, alpha, finEffectiveness);
+                mCorrelations.GetFinEfficiency(finInputs, alpha, finEffectiveness);
             }
             for (rows = 1; rows <= NTubes; rows++)
             {
@@ -514,62 +515,62 @@ namespace MELTEREN.IXSATOR.HXSolvers
             WL = ((HXTubeFinGeometryData)mTWGeometryData).TubeLength;
             
             Ax = Math.PI * U1W * WL;
-            SPF = ax.FinSpacing;
-            Double d = ax.WireDiameter;
+            SPF = mFinData.FinSpacing;
+            Double d = mFinData.WireDiameter;
             // Wires per tube length: the length in metres times the count per inch, divided by
             // 0.0254 m per inch. Example: 0.5 m at 4 per inch gives about 78.7.
-            IPr = WL * ax.FPI / .0254;
+            IPr = WL * mFinData.FPI / .0254;
             
-            bp = Ax * NTubes;
+            mAirHTArea = Ax * NTubes;
             switch (mTWGeometryData.WireTubeAirFlowConfig)
             {
-                case HXWireTubeAirFlowConfig.VerticalWire:
+                case (int)HXWireFinAirConfiguration.AllCross:
                     // Vertical wires span all rows. The wire area counts two wires per pitch (one
                     // on each face) for each column.
-                    ax.WireLength = (NRows - 1) * ((HXTubeFinGeometryData)mTWGeometryData).TubeVerticalSpacing + U1W;
+                    mFinData.WireLength = (NRows - 1) * ((HXTubeFinGeometryData)mTWGeometryData).TubeVerticalSpacing + U1W;
                     ALW = (NCols - 1) * ((HXTubeFinGeometryData)mTWGeometryData).TubeHorizontalSpacing + U1W + d * 2;
-                    U1W = ax.WireLength;
-                    bo = Math.PI * d * U1W * (float)(2 * IPr * NCols);
-                    dl = HXMath.GetCrossSectionArea(ax.WireDiameter) * ax.WireLength * (float)(2 * IPr * NCols);
+                    U1W = mFinData.WireLength;
+                    mSecondaryHTArea = Math.PI * d * U1W * (float)(2 * IPr * NCols);
+                    mFinMatlVolume = CorrelationUtilities.GetCrossSectionArea(mFinData.WireDiameter) * mFinData.WireLength * (float)(2 * IPr * NCols);
                     break;
 
-                case HXWireTubeAirFlowConfig.HorizontalWire:
+                case (int)HXWireFinAirConfiguration.TubeCross:
                     // Horizontal wires span all columns, with two wires per pitch for each row.
                     // U1W is then reused as the coil height, including the wire on both faces.
-                    ax.WireLength = (NCols - 1) * ((HXTubeFinGeometryData)mTWGeometryData).TubeHorizontalSpacing + U1W;
-                    ALW = ax.WireLength;
+                    mFinData.WireLength = (NCols - 1) * ((HXTubeFinGeometryData)mTWGeometryData).TubeHorizontalSpacing + U1W;
+                    ALW = mFinData.WireLength;
                     U1W = (NRows - 1) * ((HXTubeFinGeometryData)mTWGeometryData).TubeVerticalSpacing + U1W + d * 2;
-                    bo = Math.PI * d * ALW * (float)(2 * IPr * NRows);
-                    dl = HXMath.GetCrossSectionArea(ax.WireDiameter) * ax.WireLength * (float)(2 * IPr * NRows);
+                    mSecondaryHTArea = Math.PI * d * ALW * (float)(2 * IPr * NRows);
+                    mFinMatlVolume = CorrelationUtilities.GetCrossSectionArea(mFinData.WireDiameter) * mFinData.WireLength * (float)(2 * IPr * NRows);
                     break;
             }
-            mRefrigerantHTArea = av.TotalTubes*Math.PI*((HXTubeFinGeometryData)av.WireTubeGeometryData).TubeID*((HXTubeFinGeometryData)av.WireTubeGeometryData).TubeLength;
-            eh = ALW * U1W * WL;
+            mRefrigerantHTArea = mHXData.TotalTubes*Math.PI*((HXTubeFinGeometryData)mHXData.WireTubeGeometryData).TubeID*((HXTubeFinGeometryData)mHXData.WireTubeGeometryData).TubeLength;
+            mCoilVolume = ALW * U1W * WL;
             double AP = ((HXTubeFinGeometryData)mTWGeometryData).TubeVerticalSpacing * WL / NSegs; //frontal area per segment
 
             double QASum = 0.0;
-            bs = WL * U1W;
+            mCoilFaceArea = WL * U1W;
 
-            dm = av.TotalTubes * ((HXMath.GetCrossSectionArea(((HXTubeFinGeometryData)mTWGeometryData).TubeOD) - HXMath.GetCrossSectionArea(((HXTubeFinGeometryData)mTWGeometryData).TubeID)) * ((HXTubeFinGeometryData)mTWGeometryData).TubeLength);
+            mTubeMatlVolume = mHXData.TotalTubes * ((CorrelationUtilities.GetCrossSectionArea(((HXTubeFinGeometryData)mTWGeometryData).TubeOD) - CorrelationUtilities.GetCrossSectionArea(((HXTubeFinGeometryData)mTWGeometryData).TubeID)) * ((HXTubeFinGeometryData)mTWGeometryData).TubeLength);
 
             double TverticalSpacing = ((HXTubeFinGeometryData)mTWGeometryData).TubeOD;
-            double TubeSpacing = ax.WireDiameter;
+            double TubeSpacing = mFinData.WireDiameter;
             double TubeWidth = ((HXTubeFinGeometryData)mTWGeometryData).TubeLength;
             double TubeHeight = U1W;
             if (((HXTubeFinGeometryData)mTWGeometryData).Configuration != 0)
             {
                 throw new ArgumentException("Invalid TubeConfig: Inline Only");
             }
-            if (mTWGeometryData.WireTubeAirFlowConfig == HXWireTubeAirFlowConfig.VerticalWire)
+            if (mTWGeometryData.WireTubeAirFlowConfig == (int)HXWireFinAirConfiguration.AllCross)
             {
                 // Free-flow area is the face area minus the tube blockage, minus the wire blockage
                 // between the tubes.
-                bt = TubeWidth * TubeHeight - TverticalSpacing * TubeWidth * NRows -
+                mMinFreeFlowArea = TubeWidth * TubeHeight - TverticalSpacing * TubeWidth * NRows -
                     (TubeHeight - TverticalSpacing * NRows) * IPr * TubeSpacing;
             }
-            else if (mTWGeometryData.WireTubeAirFlowConfig == HXWireTubeAirFlowConfig.HorizontalWire)
+            else if (mTWGeometryData.WireTubeAirFlowConfig == (int)HXWireFinAirConfiguration.TubeCross)
             {
-                bt = TubeWidth * TubeHeight - TverticalSpacing * TubeWidth * NRows -
+                mMinFreeFlowArea = TubeWidth * TubeHeight - TverticalSpacing * TubeWidth * NRows -
                     Math.Pow(TubeSpacing, 2) / 4.0 * Math.PI * (float)(2 * IPr * NRows);
             }
             
@@ -590,19 +591,19 @@ namespace MELTEREN.IXSATOR.HXSolvers
             }
             double n = (double)NRows * (double)NSegs;
 
-            ee = qaTotal/n;
-            ef = tempTotal/n;
-            eg = humTotal/n;
-            di = QASum;
-            double ArH = ba.rho_TPRH(ef, 101325, eg, UnitSystem.SI);
+            mAvgAirInletV = qaTotal/n;
+            mAvgAirInletTemperature = tempTotal/n;
+            mAvgAirInletRH = humTotal/n;
+            mAirVolumeFlowRate = QASum;
+            double ArH = mDryAirProps.rho_TPRH(mAvgAirInletTemperature, 101325, mAvgAirInletRH, UnitSystem.SI);
 
             // Volume flow is scaled by the ratio of the actual density to a fixed reference
             // density.
-            dj = di * ArH / 1.19409;
-            dh = bp + bo;
+            mAirStdVolumeFlowRate = mAirVolumeFlowRate * ArH / 1.19409;
+            mTotalHTArea = mAirHTArea + mSecondaryHTArea;
             // The ratio of total air-side area to bare tube area is the same for every segment. It
             // is undefined if the bare tube area is zero.
-            double finRatio = (bp + bo) / bp;
+            double finRatio = (mAirHTArea + mSecondaryHTArea) / mAirHTArea;
             for (i = 1; i <= this.NTubes; i++)
             {
                 for (j = 1; j <= NSegs; j++)
@@ -618,7 +619,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
         /// <returns><see langword="false"/>. if JTA not created</returns>
         protected override bool ValidateJTA()
         {
-            if (bg == null || bg.GetLength(0) == 0)
+            if (mJTA == null || mJTA.GetLength(0) == 0)
             {
                 return false;
             }
@@ -630,7 +631,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             for (i = 1; i <= this.NTubes; i++)
             {
                 simpleTubes[i] = false;
-                if (Tubes[i].TubeType == HXTubeEndHeaderType.NotAGeometricFeature)
+                if (Tubes[i].TubeType == HXTubeEndHeaderType.PluggedUnused)
                 {
                     simpleTubes[i] = true;
                 }
@@ -641,12 +642,12 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 for (int p = 1; p <= NInletStreams; p++)
                 {
 
-                    if (i == be[p - 1].TubeNumber)
+                    if (i == mInletStreams[p - 1].TubeNumber)
                     {
                         j = 0;
                         for (int k = 1; k <= NJunctions; k++)
                         {
-                            if (bg[k, i] == -1)
+                            if (mJTA[k, i] == -1)
                             {
                                 j = j + 1;
                             }
@@ -665,12 +666,12 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 for (int q = 1; q <= NOutletStreams; q++)
                 {
 
-                    if (i == bf[q - 1].TubeNumber)
+                    if (i == mOutletStreams[q - 1].TubeNumber)
                     {
                         j = 0;
                         for (int m = 1; m <= NJunctions; m++)
                         {
-                            if (bg[m, i] == 1)
+                            if (mJTA[m, i] == 1)
                             {
                                 j = j + 1;
                             }
@@ -693,11 +694,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                     for (j = 1; j <= NJunctions; j++)
                     {
-                        if (bg[j, i] == -1)
+                        if (mJTA[j, i] == -1)
                         {
                             seenInlet = seenInlet + 1;
                         }
-                        else if (bg[j, i] == 1)
+                        else if (mJTA[j, i] == 1)
                         {
                             seenOutlet = seenOutlet + 1;
                         }
@@ -721,7 +722,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 int sum = 0;
                 for (i = 1; i <= NTubes; i++)
                 {
-                    if (bg[j, i] == -1)
+                    if (mJTA[j, i] == -1)
                     {
                         sum = sum + 1;
 
@@ -736,7 +737,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 sum = 0;
                 for (i = 1; i <= NTubes; i++)
                 {
-                    if (bg[j, i] == 1)
+                    if (mJTA[j, i] == 1)
                     {
                         sum = sum + 1;
                     }
@@ -750,7 +751,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
             // Inlet directions seed the propagation, so they must be set before
             // TrackTubeDirection.
-            foreach (HXStream s in av.InletStreams)
+            foreach (HXStream s in mHXData.InletStreams)
             {
                 Tubes[s.TubeNumber].Direction = s.Direction;
             }
@@ -796,25 +797,25 @@ namespace MELTEREN.IXSATOR.HXSolvers
             double q = 0.0;
             double h = 0.0;
 
-            if (du == Refrigerant.Air)
+            if (mTubeFluid == Refrigerant.Air)
             {
                 return;
             }
 
             // Glycols and user refrigerants must be given fully specified by pressure and
             // temperature. Enthalpy is left at zero for the tube to resolve.
-            if (BRITERIOProps.IsGlycol(du) || BRITERIOProps.IsUserRefrigerant(du))
+            if (BRITERIOProps.IsGlycol(mTubeFluid) || BRITERIOProps.IsUserRefrigerant(mTubeFluid))
             {
                 for (i = 0; i < this.NInletStreams; i++)
                 {
-                    Tubes[be[i].TubeNumber].MassflowRate = be[i].StreamState.MassFlowRate;
-                    Tubes[be[i].TubeNumber].Direction = be[i].Direction;
+                    Tubes[mInletStreams[i].TubeNumber].MassflowRate = mInletStreams[i].StreamState.MassFlowRate;
+                    Tubes[mInletStreams[i].TubeNumber].Direction = mInletStreams[i].Direction;
 
-                    if (be[i].StreamState.FluidStateParameter == FluidStateParameter.FullySpecified)
+                    if (mInletStreams[i].StreamState.FluidStateParameter == FluidStateParameter.SinglePhasePT)
                     {
-                        Tubes[be[i].TubeNumber].PIn = be[i].StreamState.Pressure;
-                        Tubes[be[i].TubeNumber].TIn = be[i].StreamState.Temperature;
-                        Tubes[be[i].TubeNumber].hIn = 0.0;
+                        Tubes[mInletStreams[i].TubeNumber].PIn = mInletStreams[i].StreamState.Pressure;
+                        Tubes[mInletStreams[i].TubeNumber].TIn = mInletStreams[i].StreamState.Temperature;
+                        Tubes[mInletStreams[i].TubeNumber].hIn = 0.0;
                     }
                     else
                     {
@@ -825,23 +826,23 @@ namespace MELTEREN.IXSATOR.HXSolvers
             }
             for (i = 0; i < this.NInletStreams; i++)
             {
-                Tubes[be[i].TubeNumber].MassflowRate = be[i].StreamState.MassFlowRate;
-                Tubes[be[i].TubeNumber].Direction = be[i].Direction;
-                HXSolver.GetInletStreamProperties(be[i].StreamState, az, du, ref p,
+                Tubes[mInletStreams[i].TubeNumber].MassflowRate = mInletStreams[i].StreamState.MassFlowRate;
+                Tubes[mInletStreams[i].TubeNumber].Direction = mInletStreams[i].Direction;
+                HXSolver.GetInletStreamProperties(mInletStreams[i].StreamState, mBriterioProps, mTubeFluid, ref p,
                     ref t, ref q, ref h);
 
-                Tubes[be[i].TubeNumber].PIn = p;
-                Tubes[be[i].TubeNumber].hIn = h;
-                Tubes[be[i].TubeNumber].qIn = q;
-                Tubes[be[i].TubeNumber].TIn = t;
+                Tubes[mInletStreams[i].TubeNumber].PIn = p;
+                Tubes[mInletStreams[i].TubeNumber].hIn = h;
+                Tubes[mInletStreams[i].TubeNumber].qIn = q;
+                Tubes[mInletStreams[i].TubeNumber].TIn = t;
 
                 // The resolved inlet state is written back to the stream, and the outlet is seeded
                 // with the inlet values as a starting guess.
-                be[i].StreamState.Temperature = t;
-                be[i].StreamState.Pressure = p;
-                be[i].StreamState.Enthalpy = h;
-                Tubes[be[i].TubeNumber].POut = p;
-                Tubes[be[i].TubeNumber].hOut = h;
+                mInletStreams[i].StreamState.Temperature = t;
+                mInletStreams[i].StreamState.Pressure = p;
+                mInletStreams[i].StreamState.Enthalpy = h;
+                Tubes[mInletStreams[i].TubeNumber].POut = p;
+                Tubes[mInletStreams[i].TubeNumber].hOut = h;
             }
         }
 
@@ -854,7 +855,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
         
             for (int i = 0; i < this.NOutletStreams; i++)
             {
-                Tubes[bf[i].TubeNumber].POut = bf[i].StreamState.Pressure;
+                Tubes[mOutletStreams[i].TubeNumber].POut = mOutletStreams[i].StreamState.Pressure;
             }
         }
 
@@ -898,23 +899,23 @@ namespace MELTEREN.IXSATOR.HXSolvers
                                 // Index of the tube one column upstream in the same row (inline
                                 // numbering is row + (col - 1) * NRows). For example, with NRows =
                                 // 4, tube 7 (row 3, col 2) reads from tube 3.
-                                n = au[i].Row + (au[i].Col - 2) * NRows;
+                                n = mTubes[i].Row + (mTubes[i].Col - 2) * NRows;
                                 // The product is 1 when both tubes run the same way. Otherwise
                                 // segment j lines up with the mirrored segment NSegs - j + 1 of
                                 // the upstream tube, because segments are numbered along each
                                 // tube's own flow direction.
-                                if ((int)au[i].Direction * (int)au[n].Direction == 1)
+                                if ((int)mTubes[i].Direction * (int)mTubes[n].Direction == 1)
                                 {
-                                    ResRaw = Math.Abs(au[i].Segments[j].hAirIn - au[n].Segments[j].hAirOut);
-                                    au[i].Segments[j].hAirIn = au[n].Segments[j].hAirOut;
-                                    au[i].Segments[j].HRAirIn = au[n].Segments[j].HRAirOut;
+                                    ResRaw = Math.Abs(mTubes[i].Segments[j].hAirIn - mTubes[n].Segments[j].hAirOut);
+                                    mTubes[i].Segments[j].hAirIn = mTubes[n].Segments[j].hAirOut;
+                                    mTubes[i].Segments[j].HRAirIn = mTubes[n].Segments[j].HRAirOut;
                                 }
                                 else
                                 {
-                                    ResRaw = Math.Abs(au[i].Segments[j].hAirIn - au[n].Segments[NSegs - j + 1].hAirOut);
+                                    ResRaw = Math.Abs(mTubes[i].Segments[j].hAirIn - mTubes[n].Segments[NSegs - j + 1].hAirOut);
                                     //swap air properties and send it back to its segment
-                                    au[i].Segments[j].hAirIn = au[n].Segments[NSegs - j + 1].hAirOut;
-                                    au[i].Segments[j].HRAirIn = au[n].Segments[NSegs - j + 1].HRAirOut;
+                                    mTubes[i].Segments[j].hAirIn = mTubes[n].Segments[NSegs - j + 1].hAirOut;
+                                    mTubes[i].Segments[j].HRAirIn = mTubes[n].Segments[NSegs - j + 1].HRAirOut;
                                 }
                                 ResSA += ResRaw;
                             }
@@ -928,7 +929,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             // Normalizes the summed enthalpy change by the first segment's inlet enthalpy and the
             // segment count, so the residual is relative. A zero inlet enthalpy there divides by
             // zero.
-            ResRaw = au[1].Segments[1].hAirIn;
+            ResRaw = mTubes[1].Segments[1].hAirIn;
             ResSA = ResSA / (ResRaw * (float)(this.Tubes.Count * NSegs));
             System.Diagnostics.Trace.WriteLineIf(TraceDetails.TraceVerbose, "HXTWSolver.SuccessiveAirSide : Before Exit");
             return ResSA;
@@ -948,7 +949,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             int n;
             double[,] ar, humidityRatio, enthalpyAir;
             dwFrontal = ((HXTubeFinGeometryData)mTWGeometryData).TubeLength;
-            pressureAir = bc.Pressure;
+            pressureAir = mAirSideData.Pressure;
             // Air inputs have one entry per row of the face. The values are copied to every
             // column's tubes through Tubes[].Row.
             ar = new double[NRows + 1, NSegs + 1];
@@ -960,9 +961,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 {
                     TemperatureAir = mTAir[rows, cols];
                     humidity = mRHAir[rows, cols];
-                    V = ba.W_TPRH(TemperatureAir, pressureAir, humidity, UnitSystem.SI);
-                    p = ba.h_TW(TemperatureAir, V, UnitSystem.SI);
-                    double Density = ba.rho_TPRH(TemperatureAir, pressureAir, humidity, UnitSystem.SI);
+                    V = mDryAirProps.W_TPRH(TemperatureAir, pressureAir, humidity, UnitSystem.SI);
+                    p = mDryAirProps.h_TW(TemperatureAir, V, UnitSystem.SI);
+                    double Density = mDryAirProps.rho_TPRH(TemperatureAir, pressureAir, humidity, UnitSystem.SI);
                     humidityRatio[rows, cols] = V;
                     enthalpyAir[rows, cols] = p;
                     // Air mass flow per segment is velocity times density times the frontal cell
@@ -992,7 +993,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                             // Air arrays are indexed by position along the face, while segments
                             // follow the tube's flow direction, so reversed tubes are filled from
                             // the far end.
-                            n = (Tubes[rows].Direction == HXTubeDirection.Forward) ? cols : NSegs - cols + 1;
+                            n = (Tubes[rows].Direction == HXTubeDirection.OutScreen) ? cols : NSegs - cols + 1;
                             Tubes[rows].Segments[n].MassflowRateAir = ar[Tubes[rows].Row, cols];
                             Tubes[rows].Segments[n].HRAirIn = humidityRatio[Tubes[rows].Row, cols];
                             Tubes[rows].Segments[n].hAirIn = enthalpyAir[Tubes[rows].Row, cols];
@@ -1037,7 +1038,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                     for (i = 1; i <= NTubes; i++)
                     {
-                        if (bg[j, i] == -1)
+                        if (mJTA[j, i] == -1)
                         {
                             // If several tubes feed the same junction, only the last one scanned
                             // sets the direction passed downstream.
@@ -1047,7 +1048,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                     for (i = 1; i <= NTubes; i++)
                     {
-                        if (bg[j, i] == 1)
+                        if (mJTA[j, i] == 1)
                         {
                             // Direction is negated because a tube after a return bend runs back
                             // the other way along the coil length.
@@ -1058,7 +1059,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 sum = 0;
                 for (i = 1; i <= NTubes; i++)
                 {
-                    if (Tubes[i].TubeType == HXTubeEndHeaderType.NotAGeometricFeature)
+                    if (Tubes[i].TubeType == HXTubeEndHeaderType.PluggedUnused)
                     {
                         sum = sum + Math.Abs(1);
                     }

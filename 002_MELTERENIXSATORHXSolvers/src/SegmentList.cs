@@ -1,5 +1,4 @@
 using MELTEREN.IXSATOR.Common;
-using FenreRix = MELTEREN.BRITERIODataTypes.FenreRix;
 
 namespace MELTEREN.IXSATOR.HXSolvers
 {

@@ -14,6 +14,15 @@ namespace MELTEREN.IXSATOR.Correlations
 	/// </summary>
 	public class AirHTCDPInputs
 	{
+		/// <summary>
+		/// The FinType values the fits compare against, as ints like the FinType field.
+		/// </summary>
+		public static class FinTypeEnum
+		{
+			public const int FlatPlate = (int)MELTEREN.IXSATOR.FinType.FlatPlateFins;
+			public const int WavyHB = (int)MELTEREN.IXSATOR.FinType.WavyHerringbone;
+			public const int SlitFin = (int)MELTEREN.IXSATOR.FinType.SlitFin;
+		}
 		#region Public Member Variables
 		public int HXType;
 		public int Refrigerant;

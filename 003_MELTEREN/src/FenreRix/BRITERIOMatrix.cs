@@ -1009,6 +1009,17 @@ namespace MELTEREN.FenreRix
             return matrix;
         }
         /// <summary>
+        /// Create an m x n matrix with every element set to value.
+        /// </summary>
+        public static double[,] CreateMatrix(int m, int n, double value)
+        {
+            double[,] matrix = new double[m, n];
+            for (int i = 0; i < m; i++)
+                for (int j = 0; j < n; j++)
+                    matrix[i, j] = value;
+            return matrix;
+        }
+        /// <summary>
         /// Delete the i'th row of A and return the remaining matrix
         /// </summary>
         /// <param name="A">Input matrix represented as a bi-dimensional array</param>

@@ -47,7 +47,7 @@ namespace MELTEREN.Fluids {
         /// Libraries callers name that have no counterpart above.
         /// </summary>
         ASHRAE = 8, MASSCO2 = 9, EES = 10, MATLAB = 11, CUSTOM = 12, BRITERIO = 13, CoolProp = 14, CATT = 15,
-        AIRPROP = 17, REFPROP_AQUEOUS = 18, DAT = 19, HEOS = 20, Dymola_Modelica_External_DLL = 21, Cepci = 22,
+        AIRPROP = 17, REFPROP_AQUEOUS = 18, DAT = 19, HEOS = 20, Dymola_Modelica_External_DLL = 21, Cepci = 22, CoolProp_CtoC = 23, CoolPropWeb = 24, ESPR = 25,
     };
     /// <summary>
     /// Versions of property lirbaries

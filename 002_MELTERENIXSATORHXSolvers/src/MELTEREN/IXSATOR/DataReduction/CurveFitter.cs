@@ -184,9 +184,9 @@ namespace MELTEREN.IXSATOR.DataReduction
                 mCorrelation_NLLS.LSQSolver.Solve(mReducedData.Length, mCorrelation_NLLS.Parameters.NActiveParameters, mCurvePars, new FEvaluation(this.FETarget));
         }
         /// <summary>
-        /// Builds a design matrix with one row of basis values per data point and solves it with
-        /// SolveLU. The solution comes back in the front of the outputs array. Only the first
-        /// independent variable is used.
+        /// Builds a design matrix with one row of basis values per data point and solves it by least
+        /// squares (SolveGELSS). The solution comes back in the front of the outputs array. Only the
+        /// first independent variable is used.
         /// </summary>
         private void LLSSolve()
         {
@@ -223,7 +223,7 @@ namespace MELTEREN.IXSATOR.DataReduction
                     outputs[i] = Math.Log(outputs[i]);
 
 
-                lsSolve.SolveLU(mReducedData.Length, mCorr_LSC.NumberOfParameters, A, outputs);
+                lsSolve.SolveGELSS(mReducedData.Length, mCorr_LSC.NumberOfParameters, A, outputs);
 
                 // The first solved coefficient is ln(c0), so exponentiating recovers the
                 // multiplier. For example, 0.5 becomes about 1.65.
@@ -246,7 +246,7 @@ namespace MELTEREN.IXSATOR.DataReduction
                 }
                 outputs = ObservedValues;
 
-                lsSolve.SolveLU(mReducedData.Length, mCorr_LSC.NumberOfParameters, A, outputs);
+                lsSolve.SolveGELSS(mReducedData.Length, mCorr_LSC.NumberOfParameters, A, outputs);
 
                 mCurvePars = new double[mCorr_LSC.NumberOfParameters];
                 Array.Copy(outputs, 0, mCurvePars, 0, mCorr_LSC.NumberOfParameters);
@@ -398,7 +398,7 @@ namespace MELTEREN.IXSATOR.DataReduction
         {
             double[] errors = new double[mReducedData.Length];
             for (int i = 0; i < mReducedData.Length; i++)
-                errors[i] = GetError(mCorrelation as ILSDataFit, mReducedData[i], FitParameterResults);
+                errors[i] = GetError(mCorrelation as ILSDataFit, mReducedData[i], mCurvePars);
             return errors;
         }
         private double[] GetErrors(ILSDataFit fit, DRTResultsTubeFin[] obs, double[] FitPars)
@@ -420,9 +420,8 @@ namespace MELTEREN.IXSATOR.DataReduction
             return (predicted - observed) / observed;
         }
         /// <summary>
-        /// For a nonlinear fit, fitPars may hold only the active values. They are popped from a
-        /// Stack, which gives them in reverse array order. The full array from FitParameterResults
-        /// has more entries than active slots, so only its last entries are used.
+        /// For a nonlinear fit, fitPars holds only the active values, in parameter order; each
+        /// inactive slot takes its guess.
         /// </summary>
         public static double GetPredictedValue(DRTResultsTubeFin datapoint, IDataFit fit, double[] fitPars)
         {
@@ -430,11 +429,11 @@ namespace MELTEREN.IXSATOR.DataReduction
             if (fit is INLLSDataFit)
             {
                 INLLSDataFit nFit = fit as INLLSDataFit;
-                Stack<double> fitPar_temp = new Stack<double>(fitPars);
+                Queue<double> fitPar_temp = new Queue<double>(fitPars);
                 for (int i = 0; i < pars.Length; i++)
                 {
                     if (nFit.Parameters.ParameterStates[i])
-                        pars[i] = fitPar_temp.Pop();
+                        pars[i] = fitPar_temp.Dequeue();
                     else
                         pars[i] = nFit.Parameters.Guesses[i];
                 }                

@@ -54,11 +54,11 @@ namespace MELTEREN.IXSATOR.DataReduction
             {
                 switch (RawData.InputData.HXType)
                 {
-                    case HeatExchangerType.FTF:
+                    case HeatExchangerType.TubeFin:
                         // Key 6 is read directly here; it must match the integer value of the enum
                         // member stored in SetResultsData.
                         return (double)GetResultsData(6);
-                    case HeatExchangerType.FMC:
+                    case HeatExchangerType.MicroChannel:
                         return RawData.InputData.MicrochannelGeometryData.BankHorizontalSpacing;
                     default:
                         return (double)GetResultsData(6);
@@ -205,7 +205,7 @@ namespace MELTEREN.IXSATOR.DataReduction
             get 
             {
                 HeatExchangerType testType = RawData.InputData.HXType;
-                if (testType == HeatExchangerType.FTF)
+                if (testType == HeatExchangerType.TubeFin)
                 {
                     // The collar diameter adds one fin thickness on each side of the tube OD; it
                     // is zero for non tube-fin coils, which makes the D_c Reynolds numbers zero
@@ -280,22 +280,22 @@ namespace MELTEREN.IXSATOR.DataReduction
             // Add throws on duplicate keys, so the dictionary is cleared before it is refilled.
             ResultsDataDict.Clear();
 
-            ResultsDataDict.Add(Convert.ToInt32(ResultsVariablesEnum.AirPressureDrop), hxcr1.OutputData.OverallResults.AvgADP);
+            ResultsDataDict.Add(Convert.ToInt32(ResultsVariablesEnum.Air_DP), hxcr1.OutputData.OverallResults.AvgADP);
             // Face velocity = volume flow / face area; a zero face area gives infinity or NaN
             // instead of an exception.
-            ResultsDataDict.Add(Convert.ToInt32(ResultsVariablesEnum.AirVelocity), hxcr1.OutputData.OverallResults.AirVolumeFlowRate / hxcr1.OutputData.OverallResults.CoilFaceArea);
+            ResultsDataDict.Add(Convert.ToInt32(ResultsVariablesEnum.Avg_Velocity), hxcr1.OutputData.OverallResults.AirVolumeFlowRate / hxcr1.OutputData.OverallResults.CoilFaceArea);
             ResultsDataDict.Add(Convert.ToInt32(ResultsVariablesEnum.f_Factor), hxcr1.OutputData.OverallResults.AvgAirfFactor);
             ResultsDataDict.Add(Convert.ToInt32(ResultsVariablesEnum.j_Factor), hxcr1.OutputData.OverallResults.AvgAirjFactor);
-            ResultsDataDict.Add(Convert.ToInt32(ResultsVariablesEnum.HorizontalDisplacement), hxcr1.InputData.TubeFinGeometryData.TubeHorizontalSpacing);
-            ResultsDataDict.Add(Convert.ToInt32(ResultsVariablesEnum.VerticalPlacement), hxcr1.InputData.TubeFinGeometryData.TubeVerticalSpacing);
-            ResultsDataDict.Add(Convert.ToInt32(ResultsVariablesEnum.FinPitch), FinPitch);
+            ResultsDataDict.Add(Convert.ToInt32(ResultsVariablesEnum.HorizontalSpacing), hxcr1.InputData.TubeFinGeometryData.TubeHorizontalSpacing);
+            ResultsDataDict.Add(Convert.ToInt32(ResultsVariablesEnum.VerticalSpacing), hxcr1.InputData.TubeFinGeometryData.TubeVerticalSpacing);
+            ResultsDataDict.Add(Convert.ToInt32(ResultsVariablesEnum.Fin_Pitch), FinPitch);
             ResultsDataDict.Add(Convert.ToInt32(ResultsVariablesEnum.FinThickness), hxcr1.InputData.FinData.FinThickness);
-            ResultsDataDict.Add(Convert.ToInt32(ResultsVariablesEnum.AirHeatTransferCoefficient), hxcr1.OutputData.OverallResults.AvgAHTC);
+            ResultsDataDict.Add(Convert.ToInt32(ResultsVariablesEnum.AirSideHTC), hxcr1.OutputData.OverallResults.AvgAHTC);
             ResultsDataDict.Add(Convert.ToInt32(ResultsVariablesEnum.AirFlowRate), hxcr1.OutputData.OverallResults.AirVolumeFlowRate);
-            ResultsDataDict.Add(Convert.ToInt32(ResultsVariablesEnum.TubeOD), hxcr1.InputData.TubeFinGeometryData.TubeOD);
+            ResultsDataDict.Add(Convert.ToInt32(ResultsVariablesEnum.TubeDiameter), hxcr1.InputData.TubeFinGeometryData.TubeOD);
             ResultsDataDict.Add(Convert.ToInt32(ResultsVariablesEnum.Re_OD_Core), Re_OD_Core);
             ResultsDataDict.Add(Convert.ToInt32(ResultsVariablesEnum.FinSpacing), FinSpacing);
-            ResultsDataDict.Add(Convert.ToInt32(ResultsVariablesEnum.D_h_air), D_h_air);
+            ResultsDataDict.Add(Convert.ToInt32(ResultsVariablesEnum.D_h), D_h_air);
             ResultsDataDict.Add(Convert.ToInt32(ResultsVariablesEnum.Re_D_h_Core), Re_D_h_Core);
             ResultsDataDict.Add(Convert.ToInt32(ResultsVariablesEnum.Re_D_c_Core), Re_D_c_Core);
             ResultsDataDict.Add(Convert.ToInt32(ResultsVariablesEnum.Re_Lp_Core), Re_Lp_Core);
@@ -314,14 +314,14 @@ namespace MELTEREN.IXSATOR.DataReduction
 
             switch (data.HXType)
             {
-                case HeatExchangerType.FMC:
-                case HeatExchangerType.SerpillMicroChannel:
+                case HeatExchangerType.MicroChannel:
+                case HeatExchangerType.MicroChannelSerpentine:
                     solver = new HXFMCSolver();
                     break;
-                case HeatExchangerType.FTF:
+                case HeatExchangerType.TubeFin:
                     solver = new HXFTFSolver();
                     break;
-                case HeatExchangerType.FWT:
+                case HeatExchangerType.WireFinTube:
                     solver = new HXFWTSolver();
                     break;
                 default:
@@ -369,25 +369,25 @@ namespace MELTEREN.IXSATOR.DataReduction
             ResultsVariablesEnum VarType = (ResultsVariablesEnum)(variable);
             switch (VarType)
             {
-                case ResultsVariablesEnum.AirPressureDrop:
+                case ResultsVariablesEnum.Air_DP:
                     return "Pressure Drop";
-                case ResultsVariablesEnum.AirVelocity:
+                case ResultsVariablesEnum.Avg_Velocity:
                     return "Velocity";
                 case ResultsVariablesEnum.f_Factor:
                     return "f-Factor";
-                case ResultsVariablesEnum.FinPitch:
+                case ResultsVariablesEnum.Fin_Pitch:
                     return "Fin Pitch";
                 case ResultsVariablesEnum.j_Factor:
                     return "j-Factor";
-                case ResultsVariablesEnum.HorizontalDisplacement:
+                case ResultsVariablesEnum.HorizontalSpacing:
                     return "Horizontal Spacing";
-                case ResultsVariablesEnum.VerticalPlacement:
+                case ResultsVariablesEnum.VerticalSpacing:
                     return "Vertical Spacing Spacing";
                 case ResultsVariablesEnum.FinThickness:
                     return "Fin Thickness";
                 case ResultsVariablesEnum.AirFlowRate:
                     return "Flowrate";
-                case ResultsVariablesEnum.AirHeatTransferCoefficient:
+                case ResultsVariablesEnum.AirSideHTC:
                     return "Heat Transfer Coefficient";
                 case ResultsVariablesEnum.Re_OD_Core:
                     return "Reynolds Number- Tube OD, Core Velocity";
@@ -427,17 +427,17 @@ namespace MELTEREN.IXSATOR.DataReduction
             double result;
             switch (RawData.InputData.HXType)
             {
-                case HeatExchangerType.FTF:
+                case HeatExchangerType.TubeFin:
                     // Tube-fin face area is the tube length times the stacked height of NRows
                     // vertical pitches.
                     result = TubeLength * RawData.InputData.NRows * VerticalSpacing;
                     break;
-                case HeatExchangerType.FMC:
-                case HeatExchangerType.SerpillMicroChannel:
+                case HeatExchangerType.MicroChannel:
+                case HeatExchangerType.MicroChannelSerpentine:
                     // Microchannel face height spans (NTubesPerBank - 1) tube pitches plus one
                     // tube height.
                     result = TubeLength * ((RawData.InputData.MicrochannelGeometryData.NTubesPerBank - 1) * RawData.InputData.MicrochannelGeometryData.TubeVerticalSpacing + TubeHeight);
-                    if ((RawData.InputData.FinData.FinType) == (int)FinType.VSquarelouver)
+                    if ((RawData.InputData.FinData.FinType) == (int)FinType.LouverSquareV)
                     {
                     double A_frontFinLouver = 0;
                     double A_frontTubeCross = 0;
@@ -447,7 +447,7 @@ namespace MELTEREN.IXSATOR.DataReduction
                     result = A_frontTubeCross;
                     }     
                     break;
-                case HeatExchangerType.FWT:
+                case HeatExchangerType.WireFinTube:
                     result = RawData.InputData.GetCoilFaceArea();
                     break;
                 default:
@@ -465,10 +465,10 @@ namespace MELTEREN.IXSATOR.DataReduction
             double tubeArea = Math.Pow(TubeOD, 2) / 4 * Math.PI;
             switch (RawData.InputData.HXType)
             {
-                case HeatExchangerType.FTF:
+                case HeatExchangerType.TubeFin:
                     switch ((FinDogHoles)RawData.InputData.FinData.HasHoles)
                     {
-                        case FinDogHoles.NoHoles:
+                        case FinDogHoles.DogHolesNo:
                             switch ((FinType)(RawData.InputData.FinData.FinType))
                             {
                                 case FinType.Plain:
@@ -486,7 +486,7 @@ namespace MELTEREN.IXSATOR.DataReduction
                                     throw new ApplicationException("Fin Area Property is not supported for Tube-Fin coils with this fin type");
                             }
                             break;
-                        case FinDogHoles.CollarHoles:
+                        case FinDogHoles.DogHolesYes:
                             switch ((FinType)RawData.InputData.FinData.FinType)
                             {
                                 case FinType.Plain:
@@ -503,8 +503,8 @@ namespace MELTEREN.IXSATOR.DataReduction
                             break;
                     }
                     break;
-                case HeatExchangerType.FMC:
-                case HeatExchangerType.SerpillMicroChannel:
+                case HeatExchangerType.MicroChannel:
+                case HeatExchangerType.MicroChannelSerpentine:
                     // Interior rows contribute NRows - 1 fin gaps, two fin faces each; extended
                     // fins add two more gaps.
                     result = (double)2 * Nfins * FinHeight * FinDepth * (RawData.InputData.NRows - 1);  
@@ -512,7 +512,7 @@ namespace MELTEREN.IXSATOR.DataReduction
                     {
                         result = result + (2.0 * 2.0 * FinHeight * FinDepth * Nfins);
                     }
-                    if ((RawData.InputData.FinData.FinType) == (int)FinType.VSquarelouver)
+                    if ((RawData.InputData.FinData.FinType) == (int)FinType.LouverSquareV)
                     {
                     double A_frontFinLouver = 0;
                     double A_frontTubeCross = 0;
@@ -522,7 +522,7 @@ namespace MELTEREN.IXSATOR.DataReduction
                     result = A_backFin;
                     }                    
                     break;
-                case HeatExchangerType.FWT:
+                case HeatExchangerType.WireFinTube:
                     result = 0.0;
                     break;
                 default:
@@ -537,8 +537,8 @@ namespace MELTEREN.IXSATOR.DataReduction
             double result = 0.0;
             switch (RawData.InputData.HXType)
             {
-                case HeatExchangerType.FMC:
-                case HeatExchangerType.SerpillMicroChannel:
+                case HeatExchangerType.MicroChannel:
+                case HeatExchangerType.MicroChannelSerpentine:
                     switch ((FinType)RawData.InputData.FinData.FinType)
                     {
                         case FinType.SlitFin:
@@ -554,7 +554,7 @@ namespace MELTEREN.IXSATOR.DataReduction
                             // 0.07 m.
                             result = N_banks * tubeWidth + (N_banks - 1) * gap;
                             break;
-                        case FinType.VSquarelouver:
+                        case FinType.LouverSquareV:
                             result = RawData.InputData.FinData.FinDepth;
                             break;
                         default:
@@ -562,7 +562,7 @@ namespace MELTEREN.IXSATOR.DataReduction
                     }
                     
                     break;
-                case HeatExchangerType.FWT:
+                case HeatExchangerType.WireFinTube:
                     result = 0.0;
                     break;
             }
@@ -577,15 +577,15 @@ namespace MELTEREN.IXSATOR.DataReduction
             double result = 0.0;
             switch (RawData.InputData.HXType)
             {
-                case HeatExchangerType.FTF:
+                case HeatExchangerType.TubeFin:
                     // Tube-fin fin height is NRows vertical pitches.
                     result = RawData.InputData.NRows * VerticalSpacing;
                     break;
-                case HeatExchangerType.FMC:
-                case HeatExchangerType.SerpillMicroChannel:
+                case HeatExchangerType.MicroChannel:
+                case HeatExchangerType.MicroChannelSerpentine:
                     result = RawData.InputData.FinData.FinHeight;
                     break;
-                case HeatExchangerType.FWT:
+                case HeatExchangerType.WireFinTube:
                     result = 0.0;
                     break;
                 default:

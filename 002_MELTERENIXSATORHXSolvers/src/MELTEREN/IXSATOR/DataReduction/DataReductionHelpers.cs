@@ -87,9 +87,9 @@ namespace MELTEREN.IXSATOR.DataReduction
                 message = "No data supplied";
                 return false;
             }
-            if (hxData.HXType != HeatExchangerType.FinTubeCrossFlow &&
-                hxData.HXType != HeatExchangerType.MultiCircuitCrossFlow &&
-                hxData.HXType != HeatExchangerType.FinWireTubeCrossFlow)
+            if (hxData.HXType != HeatExchangerType.TubeFin &&
+                hxData.HXType != HeatExchangerType.MicroChannel &&
+                hxData.HXType != HeatExchangerType.WireFinTube)
             {
                 message = "This type of heat exchanger is not supported.";
                 return false;
@@ -204,22 +204,22 @@ namespace MELTEREN.IXSATOR.DataReduction
             HXData privateHXData = (HXData)hxData.Clone();
             privateHXData.SetTotalInletStreamState(dataPoint.RefrigerantInletState);
             privateHXData.AirSideData.SetInletState(dataPoint.AInletT, dataPoint.AInletP, dataPoint.AInletRH);
-            privateHXData.AirSideData.FlowConfiguration.SetAirFlowRate(AirFlowRateType.SI, hxData.AirSideData.FlowConfiguration.AirVelocityDistribution, dataPoint.AirVolumeFlowRate, privateHXData.AirSideDimensions);
+            privateHXData.AirSideData.FlowConfiguration.SetAirFlowRate(AirFlowRateType.UseFixedValue, hxData.AirSideData.FlowConfiguration.AirVelocityDistribution, dataPoint.AirVolumeFlowRate, privateHXData.AirSideDimensions);
             // The second call overrides the first with a uniform velocity distribution, so the
             // caller's distribution has no effect on the fitted point.
-            privateHXData.AirSideData.FlowConfiguration.SetAirFlowRate(AirFlowRateType.SI, AirVelocityDistribution.Uniform, dataPoint.AirVolumeFlowRate, privateHXData.AirSideDimensions);
+            privateHXData.AirSideData.FlowConfiguration.SetAirFlowRate(AirFlowRateType.UseFixedValue, AirVelocityDistribution.Uniform, dataPoint.AirVolumeFlowRate, privateHXData.AirSideDimensions);
             privateHXData.AirSideData.UpdateVelocities(privateHXData.AirSideDimensions);
 
             IHXSolver privateSolver = null;
-            if (hxData.HXType == HeatExchangerType.FinTubeCrossFlow)
+            if (hxData.HXType == HeatExchangerType.TubeFin)
             {
                 privateSolver = new HXFTFSolver();
             }
-            else if (hxData.HXType == HeatExchangerType.MultiCircuitCrossFlow)
+            else if (hxData.HXType == HeatExchangerType.MicroChannel)
             {
                 privateSolver = new HXFMCSolver();
             }
-            else if (hxData.HXType == HeatExchangerType.FinWireTubeCrossFlow)
+            else if (hxData.HXType == HeatExchangerType.WireFinTube)
             {
                 privateSolver = new HXFWTSolver();
             }
@@ -421,19 +421,19 @@ namespace MELTEREN.IXSATOR.DataReduction
             HXData privateHXData = (HXData)hxData.Clone();
             privateHXData.SetTotalInletStreamState(dataPoint.RefrigerantInletState);
             privateHXData.AirSideData.SetInletState(dataPoint.AInletT, dataPoint.AInletP, dataPoint.AInletRH);
-            privateHXData.AirSideData.FlowConfiguration.SetAirFlowRate(AirFlowRateType.SI, hxData.AirSideData.FlowConfiguration.AirVelocityDistribution, dataPoint.AirVolumeFlowRate, privateHXData.AirSideDimensions);
+            privateHXData.AirSideData.FlowConfiguration.SetAirFlowRate(AirFlowRateType.UseFixedValue, hxData.AirSideData.FlowConfiguration.AirVelocityDistribution, dataPoint.AirVolumeFlowRate, privateHXData.AirSideDimensions);
             privateHXData.AirSideData.UpdateVelocities(privateHXData.AirSideDimensions);
 
             IHXSolver privateSolver = null;
-            if (hxData.HXType == HeatExchangerType.FinTubeCrossFlow)
+            if (hxData.HXType == HeatExchangerType.TubeFin)
             {
                 privateSolver = new HXFTFSolver();
             }
-            else if (hxData.HXType == HeatExchangerType.MultiCircuitCrossFlow)
+            else if (hxData.HXType == HeatExchangerType.MicroChannel)
             {
                 privateSolver = new HXFMCSolver();
             }
-            else if (hxData.HXType == HeatExchangerType.FinWireTubeCrossFlow)
+            else if (hxData.HXType == HeatExchangerType.WireFinTube)
             {
                 privateSolver = new HXFWTSolver();
             }

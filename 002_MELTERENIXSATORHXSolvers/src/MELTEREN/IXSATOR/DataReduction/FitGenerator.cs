@@ -96,7 +96,7 @@ namespace MELTEREN.IXSATOR.DataReduction
         /// </summary>
         public double PredictedValue(DRTResultsTubeFin data, double[] FitPars)
         {
-            double var = CurveFitter.GetVariableValue(this.IndependentVariable, data);
+            double var = CurveFitter.GetVariableValue(((ILSDataFit)this).Variables[0], data);
             ISLSCurve mCorrelation = this as ISLSCurve;
             if (FitPars.Length != mCorrelation.NumberOfParameters)
                 throw new Exception("Number of specified parameters differs from the number of parameters in the fit");
@@ -140,8 +140,8 @@ namespace MELTEREN.IXSATOR.DataReduction
 
         }
         /// <summary>
-        /// The solver reads Variables, not IndependentVariable, so the fit always uses the tube OD,
-        /// core-velocity Reynolds number.
+        /// The solver reads Variables, so the fit always uses the tube OD, core-velocity Reynolds
+        /// number, and PredictedValue evaluates the basis on the same variable.
         /// </summary>
         public ResultsVariablesEnum[] Variables
         {
@@ -404,11 +404,35 @@ namespace MELTEREN.IXSATOR.DataReduction
     #endregion
     #region KimYounWebb
     /// <summary>
-    /// Nonlinear five-parameter correlation for flat plate fins: f = c0 Re^c1 (Pt/Pl)^c2 (Fs/Do)^c3
+    /// Nonlinear five-parameter correlation for flat plate fins: j = c0 Re^c1 (Pt/Pl)^c2 (Fs/Do)^c3
     /// (Pt/Do)^c4. Individual parameters can be held at their guesses.
     /// </summary>
-    public class KimYounWebbFit : INLLSDataFit, IDataFit
+    public class KimYounWebbFit : INLLSDataFit, IDataFit, ILSDataFit
     {
+        #region ILSDataFit members
+        public DataFittingQuantityEnum FittedQuantity
+        {
+            get { return DataFittingQuantityEnum.j_factor; }
+        }
+        public string Description
+        {
+            get { return "Kim, Youn, Webb: Plain Fins"; }
+        }
+        public ResultsVariablesEnum[] Variables
+        {
+            get
+            {
+                return new ResultsVariablesEnum[]
+                {
+                    ResultsVariablesEnum.Re_OD_Core,
+                    ResultsVariablesEnum.VerticalSpacing,
+                    ResultsVariablesEnum.HorizontalSpacing,
+                    ResultsVariablesEnum.FinSpacing,
+                    ResultsVariablesEnum.TubeDiameter
+                };
+            }
+        }
+        #endregion
         /// <summary>
         /// Constructor: Initialize class members
         /// </summary>

@@ -1,6 +1,5 @@
 using System;
 using BRITERIO = MELTEREN.Common;
-using CEEEX = MELTEREN.Common.Extensions;
 using MELTEREN.IXSATOR.Correlations;
 using MELTEREN.FenreRix.NLSolvers;
 
@@ -10,7 +9,7 @@ namespace MELTEREN.IXSATOR.DataReduction
     /// Uses a parameterized correlation that is fit to data
     /// corlation from PatH by Wang, Chi, Chang
     /// </summary>
-    public class WangChiChang_PlainFins_jFactor : INLLSDataFit
+    public class WangChiChang_PlainFins_jFactor : INLLSDataFit, ILSDataFit
     {
         private NLParameterCollection mParameters;
         /// <summary>

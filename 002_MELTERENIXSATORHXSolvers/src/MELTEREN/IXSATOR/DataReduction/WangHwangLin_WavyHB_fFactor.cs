@@ -1,6 +1,5 @@
 using System;
 using BRITERIO = MELTEREN.Common;
-using CEEEX = MELTEREN.Common.Extensions;
 using MELTEREN.IXSATOR.Correlations;
 using MELTEREN.FenreRix.NLSolvers;
 
@@ -26,7 +25,7 @@ namespace MELTEREN.IXSATOR.DataReduction
      * 0.216>= lsh/Fl >= 1.56
      * 0.122 <= lsh/Do >=0.90
      */
-    public class WangHwangLin_WavyHB_fFactor : INLLSDataFit
+    public class WangHwangLin_WavyHB_fFactor : INLLSDataFit, ILSDataFit
     {
         private NLParameterCollection mParameters;
         public WangHwangLin_WavyHB_fFactor()

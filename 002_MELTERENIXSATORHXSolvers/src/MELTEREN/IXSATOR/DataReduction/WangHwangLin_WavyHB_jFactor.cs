@@ -1,6 +1,5 @@
 using System;
 using BRITERIO = MELTEREN.Common;
-using CEEEX = MELTEREN.Common.Extensions;
 using MELTEREN.IXSATOR.Correlations;
 using MELTEREN.FenreRix.NLSolvers;
 
@@ -10,7 +9,7 @@ namespace MELTEREN.IXSATOR.DataReduction
     /// Uses a parameterized correlation that is fit from data
     /// correlation from PatH by Wang, Hwang, Lin
     /// </summary>
-    public class WangHwangLin_WavyHB_jFactor : INLLSDataFit
+    public class WangHwangLin_WavyHB_jFactor : INLLSDataFit, ILSDataFit
     {
         private NLParameterCollection mParameters;
         public WangHwangLin_WavyHB_jFactor()

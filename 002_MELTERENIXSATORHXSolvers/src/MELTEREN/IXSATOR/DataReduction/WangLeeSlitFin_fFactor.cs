@@ -1,6 +1,5 @@
 using System;
 using BRITERIO = MELTEREN.Common;
-using CEEEX = MELTEREN.Common.Extensions;
 using MELTEREN.IXSATOR.Correlations;
 using MELTEREN.FenreRix.NLSolvers;
 
@@ -10,7 +9,7 @@ namespace MELTEREN.IXSATOR.DataReduction
     /// Uses a parameterized correlation that is fit to data
     /// correlation from PatH by Wang, Lee
     /// </summary>
-    public class WangLeeSlitFin_fFactor : INLLSDataFit
+    public class WangLeeSlitFin_fFactor : INLLSDataFit, ILSDataFit
     {
         private NLParameterCollection mParameters;
         public WangLeeSlitFin_fFactor()

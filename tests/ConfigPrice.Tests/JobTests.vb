@@ -1,0 +1,111 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports Infragistics.Win.UltraWinEditors
+Imports Infragistics.Win.UltraWinGrid
+Imports ConfigPrice.Unit_Configurator_SelectionsDataSetTableAdapters
+
+Namespace Tests
+
+    ''' <summary>The job screen: saving and opening a job through ModFileAccess, and its change tracking.</summary>
+    Public Class JobTests
+        Implements IClassFixture(Of TestDatabases)
+
+        ' The text fields the job file keeps; each is given its own name as its value.
+        Private Shared ReadOnly TextFields As String() = {
+            "txtJobName", "txtClient", "txtContact", "medEntryDate", "medOrderDate", "txtSalesPerson", "txtPO", "txtList",
+            "txtClient2", "txtContactName", "medClientPhone", "medClientFax", "txtEMail", "txtAccountNumber", "txtComments",
+            "txtMailingStreet1", "txtMailingStreet2", "txtMailingCity", "cboMailingState", "txtMailingZipCode",
+            "txtBillingStreet1", "txtBillingStreet2", "txtBillingCity", "cboBillingState", "txtBillingZipCode",
+            "txtShipToContact", "txtShipToAddress", "txtShipToCity", "cboShipToState", "txtShipToZipCode", "medShipToPhone",
+            "medShipToFax", "txtShipToEmail", "txtShipToComments", "txtCarrierCallName", "medCarrierCallPhone", "cboCarrierCallTime",
+            "txtSpecialInstructions", "txtDCoolEDB", "txtDCoolEWB", "txtDCoolEWT", "txtDCoolSCT", "txtDCoolSAT", "txtDHeatEDB",
+            "txtDHeatEWT", "txtDSteamPressure"}
+
+        Public Sub New(databases As TestDatabases)
+            AppDomain.CurrentDomain.SetData("DataDirectory", databases.Folder)
+        End Sub
+
+        ''' <summary>The program's default instance of the job screen, the one ModFileAccess reads and fills.</summary>
+        Private Shared Function JobForm() As dlgJob
+            Dim forms As Object = GetType(dlgJob).Assembly.GetType("ConfigPrice.My.MyProject").GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
+            Return CType(forms.GetType().GetProperty("dlgJob").GetValue(forms), dlgJob)
+        End Function
+
+        Private Shared Function Field(job As dlgJob, name As String) As Control
+            Return job.Controls.Find(name, True)(0)
+        End Function
+
+        ''' <summary>A unit as dlgConfigurator's AcceptUnit leaves it: line item, two details and performance.</summary>
+        Private Shared Sub AddUnit(modelCode As String, unitType As String, quantity As Integer, unitMLP As Double)
+            Dim items As New LineItemsTableAdapter()
+            Dim itemList As Double = quantity * (unitMLP + 300)
+            items.Insert("TAG-" & unitType, modelCode, quantity, itemList, 0.5, itemList * 0.5, "", 0, "", unitType, 20, "", "", "", "", "", 0)
+            Dim id As Integer = items.GetMaxLineItemId()
+            Dim details As New LineItemDetailsTableAdapter()
+            details.Insert(id, 0, "I", "Unit Size", "SIZE", "20", "Size 20", unitMLP, 260, "", "BasicUnit")
+            details.Insert(id, 1, "", "Accessories", "", "FLT", "Filter", 300, 5, "", "Accessories")
+            Call New LineItemPerformanceTableAdapter().Insert(id, "4 Pipe", 1, 1, 1, 60, 2, 0, 180, 9000, 1.5, 160, 90, 0, 0.5, "1/2", 1000, 1, 4, 80, 67, 4, 0, 45, 20000, 26000, 55, 56, 5, 57, 0, 0, 115, 0.5, 6, 1, 60, 4.4, 0, 0, 0, 0, 0, 0, 15, 0, 0, 0.4, 350)
+        End Sub
+
+        <Fact>
+        Public Sub SavedJobReadsBackWithEveryFieldAndBothLineItems()
+            Dim fileName As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".mtj")
+            Dim job As dlgJob = JobForm()
+            job.ClearGridDataAdapters()
+            AddUnit("BVA20BFCWHTS1AN", "BV", 2, 2450)
+            AddUnit("DVA10CWS1", "DV", 1, 1800)
+            job.RefreshLineItemGrid()
+            CType(Field(job, "chkDLockFluid"), UltraCheckEditor).Checked = True
+            CType(Field(job, "chkSameAsAbove"), UltraCheckEditor).Checked = True
+            CType(Field(job, "ckhShipTo"), UltraCheckEditor).Checked = True
+            For Each name In TextFields
+                Field(job, name).Text = name
+            Next
+            CType(Field(job, "cmbCoolFluidType"), UltraComboEditor).SelectedIndex = 1
+            CType(Field(job, "cmbHeatFluidType"), UltraComboEditor).SelectedIndex = 2
+            Field(job, "txtCoolGlycol").Text = "30"
+            Field(job, "txtHeatGlycol").Text = "20"
+            Field(job, "txtDAltitude").Text = "500"
+            gFileDBDateCode = gDBDateCode
+            gFileDBVersion = gDBVersion
+            CurrentFilename = fileName
+            job.FileSave(False)
+
+            ' As FileLoad after its open dialog, into the job screen opened afresh.
+            job.Dispose()
+            job = JobForm()
+            gTheJob.ResetJob()
+            job.ClearGridDataAdapters()
+            ReadFromFile(fileName)
+            job.RefreshLineItemGrid()
+            File.Delete(fileName)
+
+            For Each name In TextFields
+                Assert.Equal(name, Field(job, name).Text)
+            Next
+            Assert.Equal({"Ethylene", "30", "Propylene", "20", "500"}, {"cmbCoolFluidType", "txtCoolGlycol", "cmbHeatFluidType", "txtHeatGlycol", "txtDAltitude"}.Select(Function(n) Field(job, n).Text).ToArray())
+            Assert.True({"chkDLockFluid", "chkSameAsAbove", "ckhShipTo"}.All(Function(n) CType(Field(job, n), UltraCheckEditor).Checked))
+            Dim rows = job.grdLineItems.Rows.Cast(Of UltraGridRow)().ToList()
+            Assert.Equal({"BVA20BFCWHTS1AN|TAG-BV|2|5500", "DVA10CWS1|TAG-DV|1|2100"}, rows.Select(Function(r) r.Cells("ModelCode").Text & "|" & r.Cells("Tag").Text & "|" & r.Cells("Quantity").Text & "|" & r.Cells("ItemList").Text).ToArray())
+            Assert.True(rows.All(Function(r) r.ChildBands(0).Rows.Count = 2 And r.ChildBands(1).Rows.Count = 1))
+        End Sub
+
+        <Fact>
+        Public Sub CheckForSaveStopsTheCallerOnlyForAChangedJob()
+            Dim job As dlgJob = JobForm()
+            job.SetSaveData(False)
+            Assert.True(job.CheckForSave())
+            Field(job, "txtPO").Text = "PO-" & Guid.NewGuid().ToString("N")
+            ' While units are added by model code no question is shown, and the missing answer counts as Cancel.
+            gbAddByModelCode = True
+            Try
+                Assert.False(job.CheckForSave())
+            Finally
+                gbAddByModelCode = False
+            End Try
+        End Sub
+
+    End Class
+
+End Namespace
