@@ -486,8 +486,8 @@ namespace MELTEREN.IXSATOR
 			// Initialize with desired tubes and junctions
 			tc.Initialize(mTubes, mNJunctions);
 
-			// We dont have valid tubes or junctions - just return
-			if(mTubes == 0 || mNJunctions == 0) { return tc; } 
+			// We dont have valid tubes - just return (a coil without junctions still has its tube connections)
+			if(mTubes == 0) { return tc; } 
 
 			// Copy back, front connection counts
 			Array.Copy(this.mConnectedBackCount, tc.mConnectedBackCount, mConnectedBackCount.GetLength(0));

@@ -1091,22 +1091,27 @@ namespace MELTEREN.IXSATOR.HXSolvers {
         /// <param name="solverType"></param>
         /// <param name="solver"></param>
         private void AssignNLSolver(HXNLSolver solverType, ref INLSolver solver) {
-            // Maps the enum to a concrete solver. An unknown value throws, so callers never
-            // receive a null solver.
+            // Maps the enum to a concrete solver; the secant, modified Newton and direct
+            // substitution choices of the CoilDesigner callers use Broyden's (secant) method,
+            // Newton and the hybrid method. An unknown value throws, so callers never receive a
+            // null solver.
             switch (solverType) {
                 case HXNLSolver.Broyden:
+                case HXNLSolver.Secant:
                     solver = new MELTEREN.FenreRix.NLSolvers.Broyden();
                     return;
                 case HXNLSolver.Dogleg:
                     solver = new MELTEREN.FenreRix.NLSolvers.Dogleg();
                     return;
                 case HXNLSolver.Hybrid:
+                case HXNLSolver.DirectSubstitution:
                     solver = new MELTEREN.FenreRix.NLSolvers.Hybrid();
                     return;
                 case HXNLSolver.LM:
                     solver = new MELTEREN.FenreRix.NLSolvers.LM();
                     return;
                 case HXNLSolver.Newton:
+                case HXNLSolver.ModifiedNewton:
                     solver = new MELTEREN.FenreRix.NLSolvers.Newton();
                     return;
                 default:

@@ -1000,8 +1000,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 inletTotalT = inletTotalT + stream.StreamState.Temperature;
 
                 // Inlet enthalpy is weighted by mass flow, while inlet pressure and temperature
-                // are plain means over the streams.
-                inletTotalh = inletTotalh + stream.StreamState.Enthalpy * stream.StreamState.MassFlowRate;
+                // are plain means over the streams. The enthalpy is the inlet tube's: a stream
+                // given by pressure and temperature gets its own enthalpy only further below.
+                inletTotalh = inletTotalh + this.Tubes[stream.TubeNumber].hIn * stream.StreamState.MassFlowRate;
                 inletTotalMdot = inletTotalMdot + stream.StreamState.MassFlowRate;
 
                 if (BRITERIOProps.IsGlycol(mTubeFluid) || BRITERIOProps.IsUserRefrigerant(mTubeFluid) || (mTubeFluid == MELTEREN.Fluids.Refrigerant.HumidAir))

@@ -19,17 +19,23 @@ namespace MELTEREN.Tests
             DRTResultsTubeFin[] points = new DRTResultsTubeFin[6];
             for (int i = 0; i < points.Length; i++)
             {
-                HXData data = HXXmlDOMReader.LoadFromFile(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "samples", "WaterCoil.xml"));
-                data.LibraryPaths.PropertyLibraryPath = @".\properties9\refprop.dll";
-                data.LibraryPaths.PropertyLibraryDataPath = @".\properties9";
+                HXData data = SampleCoil();
                 data.AirSideData.FlowConfiguration.SetAirFlowRate(AirFlowRateType.UseFixedValue, AirVelocityDistribution.Uniform,
                     0.05 * (i + 1), data.AirSideDimensions);
                 data.AirSideData.UpdateVelocities(data.AirSideDimensions);
-                string message = "";
-                Assert.True(data.CreateJTA(ref message), message);
                 points[i] = new DRTResultsTubeFin(new HXCSRawData(data, new HXCoilResults()));
             }
             return points;
+        }
+
+        static HXData SampleCoil()
+        {
+            HXData data = HXXmlDOMReader.LoadFromFile(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "samples", "WaterCoil.xml"));
+            data.LibraryPaths.PropertyLibraryPath = @".\properties9\refprop.dll";
+            data.LibraryPaths.PropertyLibraryDataPath = @".\properties9";
+            string message = "";
+            Assert.True(data.CreateJTA(ref message), message);
+            return data;
         }
 
         [Fact]
@@ -92,6 +98,39 @@ namespace MELTEREN.Tests
                 Assert.Equal(truth[truth.Length - 1], result[truth.Length - 1]);
                 Assert.True(fitter.RMSError < 0.01);
             }
+        }
+
+        [Fact]
+        public void AirHTCFactorIsSolvedToMatchTheMeasuredHeatLoad()
+        {
+            // The "measured" point is the sample coil's own run with a 10% larger air temperature change.
+            HXData data = SampleCoil();
+            string message = "";
+            HXFTFSolver solver = new HXFTFSolver();
+            solver.SetCoilInputs(data);
+            HXCoilResultsOverall measured = ((HXCoilResults)solver.Run()).OverallResults;
+
+            HXStreamState inlet = data.InletStreams[0].StreamState;
+            HXCorrelationsSolverDataPoint point = new HXCorrelationsSolverDataPoint();
+            point.RefrigerantInletState.UpdateState(FluidStates.SinglePhase, TwoPhaseStateParameter.Pressure, inlet.Pressure, inlet.Temperature, 0);
+            point.RefrigerantOutletState.UpdateState(FluidStates.SinglePhase, TwoPhaseStateParameter.Pressure, inlet.Pressure, measured.AvgROutTemperature, 0);
+            point.RefrigerantInletState.MassFlowRate = point.RefrigerantOutletState.MassFlowRate = measured.RefrigerantMassflowRate;
+            point.AInletT = data.AirSideData.GetAverageTemperature();
+            point.AInletP = data.AirSideData.Pressure;
+            point.AInletRH = data.AirSideData.GetAverageRelativeHumidity();
+            point.AOutletT = point.AInletT + 1.1 * (measured.AvgAOutTemperature - point.AInletT);
+            point.AirVolumeFlowRate = measured.AirVolumeFlowRate;
+            point.AvgADP = measured.AvgADP;
+            point.TargetHeatLoadType = HXDataReductionHeatLoad.UseAirSide;
+            HXCoilResults[] results = new HXCoilResults[1];
+
+            Assert.True(new HXCorrelationsSolver().SolveForAirHTCDPFactors(data, new[] { point }, results, 1, ref message), message);
+
+            Assert.True(results[0].Success(), results[0].ErrorMessage);
+            Assert.InRange(point.Residual, -0.001, 0.001);
+            Assert.InRange(results[0].OverallResults.HeatLoad, 1.08 * measured.HeatLoad, 1.12 * measured.HeatLoad);
+            Assert.True(results[0].OverallResults.AvgAHTC > measured.AvgAHTC);
+            Assert.Equal(measured.AvgADP, results[0].OverallResults.AvgADP, 6);
         }
 
         /// <summary>

@@ -1,5 +1,6 @@
 using System;
 using System.IO;
+using MELTEREN.HX;
 using MELTEREN.IXSATOR;
 using MELTEREN.IXSATOR.HXSolvers;
 using MELTEREN.IXSATOR.JalveRix;
@@ -11,35 +12,71 @@ namespace MELTEREN.Tests
     {
         static readonly string Sample = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "samples", "WaterCoil.xml");
 
-        static HXData Coil()
+        // The sample water coil: water in at 280.15 K, air in at 300.15 K; outlet pressure fixed for
+        // the pressure-driven (GTF) solver.
+        static HXData Coil(double airVelocity = 2.5)
         {
             HXData data = HXXmlDOMReader.LoadFromFile(Sample);
             data.LibraryPaths.PropertyLibraryPath = @".\properties9\refprop.dll";
             data.LibraryPaths.PropertyLibraryDataPath = @".\properties9";
+            data.AirSideData.SetAirSideData(300.15, airVelocity, 0.5);
+            foreach (HXStream outlet in data.OutletStreams)
+                outlet.StreamState.Pressure = 290000;
             string err = "";
             Assert.True(data.CreateJTA(ref err), err);
             return data;
         }
 
-        static HXCoilResults Run(HXSolver solver, HXData data)
+        static HXCoilResultsOverall Run(HXSolver solver, HXData data)
         {
-            System.Diagnostics.Trace.Listeners.Add(new System.Diagnostics.ConsoleTraceListener());
             solver.SetCoilInputs(data);
-            IHXResults raw = solver.Run();
-            Console.WriteLine("raw=" + (raw == null ? "null" : raw.GetType().FullName));
-            HXCoilResults results = (HXCoilResults)raw;
-            Console.WriteLine("code=" + results.ErrorCode + " msg=" + results.ErrorMessage);
-            Assert.True(results.Success(), results.ErrorMessage);
-            return results;
+            HXCoilResults results = (HXCoilResults)solver.Run();
+            Assert.True(results.Success(), results.ErrorMessage ?? "");
+            return results.OverallResults;
+        }
+
+        [Theory]
+        [InlineData(typeof(HXFTFSolver))]
+        [InlineData(typeof(HXGTFSolver))]
+        [InlineData(typeof(HXMGTFSolver))]
+        public void TubeFinSolversBalanceWaterAndAirSides(Type solverType)
+        {
+            HXCoilResultsOverall o = Run((HXSolver)Activator.CreateInstance(solverType), Coil());
+            double waterSide = o.RefrigerantMassflowRate * (o.AvgROutEnthalpy - o.AvgRInEnthalpy);
+            Assert.True(o.HeatLoad > 100, o.HeatLoad.ToString());
+            Assert.InRange(waterSide, 0.99 * o.HeatLoad, 1.01 * o.HeatLoad);
+            Assert.InRange(o.AvgROutTemperature, 280.15, 300.15);
+            Assert.InRange(o.AvgAOutTemperature, 280.15, 300.15);
         }
 
         [Fact]
-        public void FTFSolverBalancesAirAndWaterSides()
+        public void MoreAirFlowGivesMoreCapacity()
         {
-            HXCoilResults r = Run(new HXFTFSolver(), Coil());
-            HXCoilResultsOverall o = r.OverallResults;
-            Console.WriteLine("Q={0} Tair={1} Tw={2} m={3}", o.HeatLoad, o.AvgAOutTemperature, o.AvgROutTemperature, o.AirMassFlowRate);
-            Assert.True(o.HeatLoad > 0);
+            double slow = Run(new HXFTFSolver(), Coil(1.5)).HeatLoad;
+            double fast = Run(new HXFTFSolver(), Coil(3.0)).HeatLoad;
+            Assert.True(fast > slow * 1.1, slow + " " + fast);
+        }
+
+        [Fact]
+        public void IterativeSolverFindsTheFlowForATargetOutletTemperature()
+        {
+            HXData data = Coil();
+            HXFTFSolver solver = new HXFTFSolver();
+            double mdot = HXIterativeSolver.GetMdotGuessForOutletTFor1Phase(data, 285.0);
+            HXCoilResults r = new HXIterativeSolver().SolveTargetOutletTemperature(solver, data, 285.0, ref mdot,
+                HXNLSolver.Secant, 0.00001, null, null);
+            Assert.True(r.Success(), r.ErrorMessage ?? "");
+            Assert.InRange(r.OverallResults.AvgROutTemperature, 284.9, 285.1);
+        }
+
+        [Fact]
+        public void CoilWithoutTubesIsRejected()
+        {
+            HXData data = Coil();
+            data.TubeFinGeometryData.NRows = 0;
+            Assert.Equal(0, data.TotalTubes);
+            ApplicationException e = Assert.Throws<ApplicationException>(() => new HXFTFSolver().SetCoilInputs(data));
+            Assert.Equal("Array bounds mismatch.", e.Message);
         }
     }
 }
