@@ -39,5 +39,19 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
             return true;
         }
+
+        /// <summary>
+        /// Sets the tube inputs and hands them to the resistance segments, whose own input step
+        /// fills their refrigerant-side correlation inputs.
+        /// </summary>
+        public new bool SetTFTubeInputs(IHXTFSegmentInputData data)
+        {
+            base.SetTFTubeInputs(data);
+            for (int i = 1; i <= Segments.Count; i++)
+            {
+                ((HXTFResSegment)Segments[i]).SetTFSegmentInputs(data);
+            }
+            return true;
+        }
     }
 }

@@ -507,8 +507,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 ss[2] = 100.0;
                 ss[1] = 101.325;
                 ss[0] = Twguess - 273.15;  /*changed to degreesC */
-                double ttt = mAirProperties.W_TPRH(ss[0], ss[1], ss[2], MELTEREN.Units.UnitSystem.SI);
-                double hhh = mAirProperties.h_TW(ss[0], ttt, MELTEREN.Units.UnitSystem.SI);
+                double ttt = mAirProperties.W_TPRH(ss[0], ss[1], ss[2], MELTEREN.Units.UnitSystem.SIK);
+                double hhh = mAirProperties.h_TW(ss[0], ttt, MELTEREN.Units.UnitSystem.SIK);
                 tairdb = hhh * 1000;
                 // Trapezoidal balance against a surface at the saturated-air enthalpy. Example:
                 // C1_2=0.2, hairin2=50000, saturated enthalpy 30000 gives
@@ -1097,7 +1097,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             ir4dat[0] = TAirOut - 273.15;         //air temp out (C)
             ir4dat[1] = 101.325;                //Pressure (kPa)
             ir4dat[2] = HRAirOut;      //do not update until the Postiteration
-            double rH = mAirProperties.RH_TPW(ir4dat[0], ir4dat[1], ir4dat[2], MELTEREN.Units.UnitSystem.SI);
+            double rH = mAirProperties.RH_TPW(ir4dat[0], ir4dat[1], ir4dat[2], MELTEREN.Units.UnitSystem.SIK);
             RHAirOut = rH;
 
             LatentHeatLoad = 0;
@@ -1180,8 +1180,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 ir4dat[0] = wallTemp - 273.15;
                 ir4dat[1] = (101.325);
                 ir4dat[2] = 100;
-                ir4dat[2] = mAirProperties.W_TPRH(ir4dat[0], ir4dat[1], ir4dat[2], MELTEREN.Units.UnitSystem.SI);
-                double hhh = mAirProperties.h_TW(ir4dat[0], ir4dat[2], MELTEREN.Units.UnitSystem.SI);
+                ir4dat[2] = mAirProperties.W_TPRH(ir4dat[0], ir4dat[1], ir4dat[2], MELTEREN.Units.UnitSystem.SIK);
+                double hhh = mAirProperties.h_TW(ir4dat[0], ir4dat[2], MELTEREN.Units.UnitSystem.SIK);
                 // Same trapezoidal saturated-surface balance as in Twres, now evaluated at the
                 // chosen wall temperature.
                 hAirOut = ((1 - 0.5 * (ht)) * hAirIn + (ht) * (hhh * 1000)) / (1 + 0.5 * (ht));

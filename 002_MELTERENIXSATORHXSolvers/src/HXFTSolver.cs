@@ -244,10 +244,10 @@ namespace MELTEREN.IXSATOR.HXSolvers
             TAir[1] = 101.325;
             TAir[2] = this.mRHAir[1, 1];
 
-            rho = this.mDryAirProps.rho_TPRH(TAir[0], TAir[1], TAir[2], Units.UnitSystem.SI);
-            CpAir = this.mDryAirProps.Cp_TPRH(TAir[0], TAir[1], TAir[2], Units.UnitSystem.SI);
-            k = this.mDryAirProps.k_T(TAir[0], Units.UnitSystem.SI);
-            mu = this.mDryAirProps.mu_T(TAir[0], Units.UnitSystem.SI);
+            rho = this.mDryAirProps.rho_TPRH(TAir[0], TAir[1], TAir[2], Units.UnitSystem.SIK);
+            CpAir = this.mDryAirProps.Cp_TPRH(TAir[0], TAir[1], TAir[2], Units.UnitSystem.SIK);
+            k = this.mDryAirProps.k_T(TAir[0], Units.UnitSystem.SIK);
+            mu = this.mDryAirProps.mu_T(TAir[0], Units.UnitSystem.SIK);
             
             // Setup Data Structure to get Air HTC and DP
 
@@ -978,9 +978,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     AirT[1] = 101.325;
                     AirT[2] = (double)(this.mRHAir[z, x]);                   
 
-                    HRRow = this.mDryAirProps.W_TPRH(AirT[0], AirT[1], AirT[2], Units.UnitSystem.SI);
-                    airEntRow = this.mDryAirProps.h_TW(AirT[0], HRRow, Units.UnitSystem.SI);
-                    rho = mDryAirProps.rho_TPRH(AirT[0], AirT[1], AirT[2], Units.UnitSystem.SI);
+                    HRRow = this.mDryAirProps.W_TPRH(AirT[0], AirT[1], AirT[2], Units.UnitSystem.SIK);
+                    airEntRow = this.mDryAirProps.h_TW(AirT[0], HRRow, Units.UnitSystem.SIK);
+                    rho = mDryAirProps.rho_TPRH(AirT[0], AirT[1], AirT[2], Units.UnitSystem.SIK);
                     HRAirIn[z, x] = HRRow;
                     // Enthalpy is converted from kJ/kg to J/kg to match the units used in the
                     // segments.

@@ -223,7 +223,7 @@ Module CoilDesigner
             ' Relative paths, resolved against the process working directory. They must be set
             ' before Sys.Initialize reads them.
             HXData.LibraryPaths.PropertyLibraryDataPath = ".\properties9"
-            HXData.ApplicationData.PropertyLibraryType = MELTEREN.Fluids.PropLibraryType.Refprop
+            HXData.ApplicationData.PropertyLibraryType = MELTEREN.Fluids.LibraryName.Refprop
 
 
             ' additional setup data

@@ -385,15 +385,15 @@ Public Class clsElectricData
                         .EHCapacity = GetRawFieldDbl(rs, "CapacityV1")
                         .MFLA = GetRawFieldDbl(rs, "MFLAV1")
 
-                        .EFLAC1 = GetRawFieldDbl(rs, "EFLAC1V1")
-                        .UFLAC1 = GetRawFieldDbl(rs, "UFLAC1V1")
-                        .MCAC1 = GetRawFieldDbl(rs, "MCAC1V1")
-                        .MOPDC1 = GetRawFieldDbl(rs, "MOPDC1V1")
+                        .EHFLA(1) = GetRawFieldDbl(rs, "EFLAC1V1")
+                        .UFLA(1) = GetRawFieldDbl(rs, "UFLAC1V1")
+                        .MCA(1) = GetRawFieldDbl(rs, "MCAC1V1")
+                        .MOPD(1) = GetRawFieldDbl(rs, "MOPDC1V1")
 
-                        .EFLAC2 = GetRawFieldDbl(rs, "EFLAC2V1")
-                        .UFLAC2 = GetRawFieldDbl(rs, "UFLAC2V1")
-                        .MCAC2 = GetRawFieldDbl(rs, "MCAC2V1")
-                        .MOPDC2 = GetRawFieldDbl(rs, "MOPDC2V1")
+                        .EHFLA(2) = GetRawFieldDbl(rs, "EFLAC2V1")
+                        .UFLA(2) = GetRawFieldDbl(rs, "UFLAC2V1")
+                        .MCA(2) = GetRawFieldDbl(rs, "MCAC2V1")
+                        .MOPD(2) = GetRawFieldDbl(rs, "MOPDC2V1")
 
                     End With
 
@@ -408,15 +408,15 @@ Public Class clsElectricData
                         .EHCapacity = GetRawFieldDbl(rs, "CapacityV2")
                         .MFLA = GetRawFieldDbl(rs, "MFLAV2")
 
-                        .EFLAC1 = GetRawFieldDbl(rs, "EFLAC1V2")
-                        .UFLAC1 = GetRawFieldDbl(rs, "UFLAC1V2")
-                        .MCAC1 = GetRawFieldDbl(rs, "MCAC1V2")
-                        .MOPDC1 = GetRawFieldDbl(rs, "MOPDC1V2")
+                        .EHFLA(1) = GetRawFieldDbl(rs, "EFLAC1V2")
+                        .UFLA(1) = GetRawFieldDbl(rs, "UFLAC1V2")
+                        .MCA(1) = GetRawFieldDbl(rs, "MCAC1V2")
+                        .MOPD(1) = GetRawFieldDbl(rs, "MOPDC1V2")
 
-                        .EFLAC2 = GetRawFieldDbl(rs, "EFLAC2V2")
-                        .UFLAC2 = GetRawFieldDbl(rs, "UFLAC2V2")
-                        .MCAC2 = GetRawFieldDbl(rs, "MCAC2V2")
-                        .MOPDC2 = GetRawFieldDbl(rs, "MOPDC2V2")
+                        .EHFLA(2) = GetRawFieldDbl(rs, "EFLAC2V2")
+                        .UFLA(2) = GetRawFieldDbl(rs, "UFLAC2V2")
+                        .MCA(2) = GetRawFieldDbl(rs, "MCAC2V2")
+                        .MOPD(2) = GetRawFieldDbl(rs, "MOPDC2V2")
 
                     End With
                 End If
@@ -514,16 +514,16 @@ Public Class clsElectricData
                         ' is 1.25*17.04=21.3 and MOPD is 11.25+12.04=23.29, which FindFuseSize
                         ' turns into 25.
                         If mdblPhase = 1 Then
-                            .EFLAC1 = dblMotorKW2 * 1000 / dblVoltage2
+                            .EHFLA(1) = dblMotorKW2 * 1000 / dblVoltage2
                         ElseIf mdblPhase = 3 Then
-                            .EFLAC1 = dblMotorKW2 * 1000 / (dblVoltage2 * 1.73)
+                            .EHFLA(1) = dblMotorKW2 * 1000 / (dblVoltage2 * 1.73)
                         End If
-                        .UFLAC1 = .MFLA + .EFLAC1
+                        .UFLA(1) = .MFLA + .EHFLA(1)
                         ' MCA is 125% of motor plus heater amps, and MOPD is 225% of motor amps
                         ' plus heater amps. FindFuseSize then replaces MOPD with a fuse size.
-                        .MCAC1 = 1.25 * (.MFLA + .EFLAC1)
-                        .MOPDC1 = 2.25 * .MFLA + .EFLAC1
-                        FindFuseSize(.MCAC1, .MOPDC1)
+                        .MCA(1) = 1.25 * (.MFLA + .EHFLA(1))
+                        .MOPD(1) = 2.25 * .MFLA + .EHFLA(1)
+                        FindFuseSize(.MCA(1), .MOPD(1))
                     End With
 
                 End If
@@ -538,14 +538,14 @@ Public Class clsElectricData
                         If dblVoltage1 = 208 And mNumberVoltages = 2 Then dblMotorKW1 = dblMotorKW1 * 0.75
                         .KW = dblMotorKW1
                         If mdblPhase = 1 Then
-                            .EFLAC1 = dblMotorKW1 * 1000 / dblVoltage1
+                            .EHFLA(1) = dblMotorKW1 * 1000 / dblVoltage1
                         ElseIf mdblPhase = 3 Then
-                            .EFLAC1 = dblMotorKW1 * 1000 / (dblVoltage1 * 1.73)
+                            .EHFLA(1) = dblMotorKW1 * 1000 / (dblVoltage1 * 1.73)
                         End If
-                        .UFLAC1 = .MFLA + .EFLAC1
-                        .MCAC1 = 1.25 * (.MFLA + .EFLAC1)
-                        .MOPDC1 = 2.25 * .MFLA + .EFLAC1
-                        FindFuseSize(.MCAC1, .MOPDC1)
+                        .UFLA(1) = .MFLA + .EHFLA(1)
+                        .MCA(1) = 1.25 * (.MFLA + .EHFLA(1))
+                        .MOPD(1) = 2.25 * .MFLA + .EHFLA(1)
+                        FindFuseSize(.MCA(1), .MOPD(1))
                     End With
                 End If
 

@@ -49,12 +49,27 @@ namespace MELTEREN.Tests
             Assert.InRange(o.AvgAOutTemperature, 280.15, 300.15);
         }
 
-        [Fact]
-        public void MoreAirFlowGivesMoreCapacity()
+        [Theory]
+        [InlineData(typeof(HXFTFCondSolver))]
+        [InlineData(typeof(HXFTFResSolver))]
+        public void FinConductionSolversBalanceAndAgreeWithThePlainSolver(Type solverType)
         {
-            double slow = Run(new HXFTFSolver(), Coil(1.5)).HeatLoad;
-            double fast = Run(new HXFTFSolver(), Coil(3.0)).HeatLoad;
-            Assert.True(fast > slow * 1.1, slow + " " + fast);
+            HXData data = Coil();
+            HXTFConductionHelper.PrepareHXDataForConduction(data);
+            data.TubeFinGeometryData.XGridPerSegment = data.TubeFinGeometryData.YGridPerSegment = 6;
+            HXCoilResultsOverall o = Run((HXSolver)Activator.CreateInstance(solverType), data);
+            double plain = Run(new HXFTFSolver(), Coil()).HeatLoad;
+            Assert.InRange(o.RefrigerantMassflowRate * (o.AvgROutEnthalpy - o.AvgRInEnthalpy), 0.99 * o.HeatLoad, 1.01 * o.HeatLoad);
+            Assert.InRange(o.HeatLoad, 0.9 * plain, 1.1 * plain);
+        }
+
+        [Fact]
+        public void CoilsSolvedInParallelShowMoreAirFlowGivingMoreCapacity()
+        {
+            HXCoilResults[] r = new HXCoilResults[2];
+            CoilDesignerExecutor.ExecuteParallel(2, new[] { Coil(1.5), Coil(3.0) }, r, typeof(HXFTFSolver));
+            Assert.True(r[0].Success() && r[1].Success());
+            Assert.True(r[1].OverallResults.HeatLoad > 1.1 * r[0].OverallResults.HeatLoad);
         }
 
         [Fact]
