@@ -10,10 +10,15 @@ if [ ! -f "$OUT/ConfigPrice.exe" ]; then
   echo "ConfigPrice is not built yet: 007_ConfigPrice does not compile so far (see README, \"Files out of the build\")."
   exit 1
 fi
-cd "$OUT"
+
 export MONO_IOMAP=all
+# The local FTP stand-in serves the DXF template updates (Options, tab 4) on 127.0.0.1:2121 while the program runs.
+mono stubs/FTP/bin/Debug/FtpServer.exe 006_PribeVo/dxf 2121 >/dev/null 2>&1 &
+FTP_PID=$!
+trap 'kill $FTP_PID 2>/dev/null' EXIT
+cd "$OUT"
 if [ -z "${DISPLAY:-}" ]; then
-  exec xvfb-run -a mono ConfigPrice.exe "$@"
+  xvfb-run -a mono ConfigPrice.exe "$@"
 else
-  exec mono ConfigPrice.exe "$@"
+  mono ConfigPrice.exe "$@"
 fi
