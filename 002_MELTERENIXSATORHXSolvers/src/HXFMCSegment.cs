@@ -110,5 +110,26 @@ namespace MELTEREN.IXSATOR.HXSolvers
             msgStr1 = String.Format(s1, this.TubeIndex, this.Index, this.PIn-this.POut);
             if (TraceDetails != null) Trace.WriteLineIf(TraceDetails.TraceVerbose, msgStr1);
         }
+
+        /// <summary>
+        /// Pressure-only pass for the flow-path solvers: the inlet state is refreshed and POut is
+        /// set from the pressure drop of the inlet phase, as in Energy; the thermal outlet state
+        /// is left as the last Energy pass set it.
+        /// </summary>
+        public override void Hydraulic()
+        {
+            base.Hydraulic();
+            int charExitsAs = 0;
+            PopulateSegmentProperties(mRefHTCInputs);
+            UpdateSegmentInletProperties(ref charExitsAs, mRefHTCInputs);
+            mRefHTCInputs.MassFlowRate = MassflowRate / mNPorts;
+            mRefHTCInputs.SegmentLength = Length;
+            double pd;
+            if (qIn <= 0) pd = mCorrelations.GetRLDP(mRefHTCInputs);
+            else if (qIn >= 1) pd = mCorrelations.GetRVDP(mRefHTCInputs);
+            else pd = mCorrelations.GetRTPDP(mRefHTCInputs);
+            POut = PIn - pd;
+            if (POut <= 0) throw new ApplicationException(FormatErrorMessage("Negative outlet pressure in segment hydraulic calculation."));
+        }
     }
 }

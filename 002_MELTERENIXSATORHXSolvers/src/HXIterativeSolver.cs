@@ -204,9 +204,9 @@ namespace MELTEREN.IXSATOR.HXSolvers {
                     mBRITERIOProps.RefpropUserMixtureFile = mHXData.FlowData.UserFluidFilePath;
             }
 
-            // The library selection is made in order. A REFPROP library type or a REFPROP user
-            // fluid overrides the BRITERIO, CoolProp or CATT choice made just above, and CoolPropWeb
-            // then falls back to BRITERIO.
+            // The library selection is made in order. The REFPROP fluid-file library type or a
+            // REFPROP user fluid overrides the BRITERIO, CoolProp or CATT choice made just above, and
+            // CoolPropWeb then falls back to BRITERIO. Plain REFPROP is the default library.
             if (hxData.ApplicationData.PropertyLibraryType == (int) LibraryName.BRITERIO) {
                 mBRITERIOProps.Library = LibraryName.BRITERIO;
             }
@@ -216,7 +216,7 @@ namespace MELTEREN.IXSATOR.HXSolvers {
             else if (hxData.ApplicationData.PropertyLibraryType == (int)LibraryName.CATT) {
                 mBRITERIOProps.Library = LibraryName.CATT;
             }
-            if (hxData.ApplicationData.PropertyLibraryType == (int)LibraryName.Refprop ||
+            if (hxData.ApplicationData.PropertyLibraryType == (int)LibraryName.RefpropFluidFile ||
                 hxData.FlowData.TubeSideFluid == (int)Refrigerant.RefpropUserFld ||
                 hxData.FlowData.TubeSideFluid == (int)Refrigerant.RefpropUserDef ||
                 hxData.FlowData.TubeSideFluid == (int)Refrigerant.RefpropUserMix ||

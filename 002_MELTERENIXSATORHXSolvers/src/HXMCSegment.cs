@@ -1323,14 +1323,14 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			
             HRAirOut = HRAirIn;
             hAirOut = hAirIn - HeatLoad / MassflowRateAir;
-            if (mAirRef == Refrigerant.Water)
+            if (mAirRef == Refrigerant.HumidAir)
             {
                 // The psychrometric calls here take Celsius and kPa.
                 results[0] = TAirOut - 273.15;
                 results[1] = PAirIn / 1000.0;
                 results[2] = HRAirOut;
 
-                double airRHOut = mAirProperties.RH_TPW(results[0], results[1], results[2], UnitSystem.SI);
+                double airRHOut = mAirProperties.RH_TPW(results[0], results[1], results[2], UnitSystem.SIK);
 
                 RHAirOut = airRHOut;
             }
@@ -1363,8 +1363,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
             mSegmentAo = FinRatio * mSegmentAp;
             // Dehumidification only applies when the surface is at least 1 K below the air dew
-            // point and the secondary fluid is water.
-            if ((airTDwb) < (mTAirDew - 1.0) && mAirRef == Refrigerant.Water)
+            // point and the secondary fluid is moist air.
+            if ((airTDwb) < (mTAirDew - 1.0) && mAirRef == Refrigerant.HumidAir)
             {
                 switch (mDehumidificationMethod)
                 {
@@ -1434,8 +1434,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                         results[0] = airTDwb - 273.15;
                         results[2] = 100.0;
-                        double hrtmp2 = mAirProperties.W_TPRH( results[0], results[1], results[2], UnitSystem.SI);
-                        double enthtmp2 = mAirProperties.h_TW(results[0], hrtmp2, UnitSystem.SI);
+                        double hrtmp2 = mAirProperties.W_TPRH( results[0], results[1], results[2], UnitSystem.SIK);
+                        double enthtmp2 = mAirProperties.h_TW(results[0], hrtmp2, UnitSystem.SIK);
                         double enth_tkin = enthtmp2 * 1000.0;
                         double hrautmp = hrtmp2;
                         hAirOut = ((1.0 - 0.5 * Tfcond) * hAirIn + Tfcond * enth_tkin) / (1.0 + 0.5 * Tfcond);

@@ -422,6 +422,22 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 }
             }
             #endregion
+
+            #region AWetHTC
+            // The wet-surface coefficients from the condensate of the last pass; the moist-air pass
+            // of the derived solvers gives them to the segments that formed condensate.
+            if (mShellFluid == Refrigerant.MoistAir && mHXData.HTCData.AWetCorrelationType != HX.HXCorrelationTypes.UserSupplied)
+            {
+                double[,] wetHTCs = new double[NTubes + 1, NSegs + 1], condensate = new double[NTubes + 1, NSegs + 1];
+                for (int i = 1; i <= NTubes; i++)
+                    for (int s = 1; s <= NSegs; s++)
+                        condensate[i, s] = Tubes[i].Segments[s].Condensate;
+                mCorrelations.GetAirWetHTC(inputs, vairsegs, wetHTCs, condensate);
+                for (int i = 1; i <= NTubes; i++)
+                    for (int s = 1; s <= NSegs; s++)
+                        Tubes[i].Segments[s].AWetHTC = wetHTCs[i, s];
+            }
+            #endregion
         }
 
         /// <summary>

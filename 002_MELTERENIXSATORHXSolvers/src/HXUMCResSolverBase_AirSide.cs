@@ -29,9 +29,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
             // given RH 0.
             if (mSecondaryFluid != Refrigerant.R114_Air)
             {
-                for (int i = 0; i < Tubes.Capacity; i++)
+                for (int i = 0; i < Tubes.Count; i++)
                 {
-                    for (int j = 0; j < Tubes[1].Segments.Capacity; j++)
+                    for (int j = 0; j < Tubes[1].Segments.Count; j++)
                     {
                         mTopRHAir[i, j] = 0.0;
                         mBottomRHAir[i, j] = 0.0;

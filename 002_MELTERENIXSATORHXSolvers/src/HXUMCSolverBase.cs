@@ -1608,9 +1608,9 @@ namespace MELTEREN.IXSATOR.HXSolvers {
 				// For every fin-side fluid except the placeholder, inlet RH is forced to zero
 				// everywhere, so the psychrometric calls see dry air. This also overrides the
 				// filling done in AssignAirSideData.
-				for (ii = 0; ii < Tubes.Capacity; ii++)
+				for (ii = 0; ii < Tubes.Count; ii++)
 				{
-					for (jj = 0; jj < Tubes[1].Segments.Capacity; jj++)
+					for (jj = 0; jj < Tubes[1].Segments.Count; jj++)
 					{
 						mTopRHAir[ii, jj] = 0.0;
 						mBottomRHAir[ii, jj] = 0.0;

@@ -875,9 +875,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 rAWMIXIn[1] = 101.325; //1 atm
                 rAWMIXIn[0] = Twguess - 273.15;
 
-                rDensity = mAirProperties.W_TPRH(rAWMIXIn[0], rAWMIXIn[1], rAWMIXIn[2], MELTEREN.Units.UnitSystem.SI);
+                rDensity = mAirProperties.W_TPRH(rAWMIXIn[0], rAWMIXIn[1], rAWMIXIn[2], MELTEREN.Units.UnitSystem.SIK);
 
-                rEnthalpy = mAirProperties.h_TW(rAWMIXIn[0], rDensity, MELTEREN.Units.UnitSystem.SI);
+                rEnthalpy = mAirProperties.h_TW(rAWMIXIn[0], rDensity, MELTEREN.Units.UnitSystem.SIK);
 
                 // The moist air enthalpy is returned in kJ/kg and scaled to J/kg to match the
                 // refrigerant enthalpies.
@@ -1644,7 +1644,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             mHairOut[0] = TAirOut - 273.15;
             mHairOut[1] = 101.325;
             mHairOut[2] = HRAirOut;
-            Rh_Air_out = mAirProperties.RH_TPW(mHairOut[0], mHairOut[1], mHairOut[2], MELTEREN.Units.UnitSystem.SI);
+            Rh_Air_out = mAirProperties.RH_TPW(mHairOut[0], mHairOut[1], mHairOut[2], MELTEREN.Units.UnitSystem.SIK);
             RHAirOut = Rh_Air_out;
 
             this.LatentHeatLoad = 0;
@@ -1760,8 +1760,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 double _hsatoboxair1;
                 double hsatboxair2;
 
-                _mwboxair1 = mAirProperties.W_TPRH(mHairOut[0], mHairOut[1], mHairOut[2], MELTEREN.Units.UnitSystem.SI);
-                _hsatoboxair1 = mAirProperties.h_TW(mHairOut[0], _mwboxair1, MELTEREN.Units.UnitSystem.SI);
+                _mwboxair1 = mAirProperties.W_TPRH(mHairOut[0], mHairOut[1], mHairOut[2], MELTEREN.Units.UnitSystem.SIK);
+                _hsatoboxair1 = mAirProperties.h_TW(mHairOut[0], _mwboxair1, MELTEREN.Units.UnitSystem.SIK);
                 hsatboxair2 = _hsatoboxair1 * 1000;
                 hr = _mwboxair1;
 

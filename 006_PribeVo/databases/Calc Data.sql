@@ -179,6 +179,14 @@ INSERT INTO [Raw Capacity] ([Unit], [UnitSize], [Type], [ROWS], [CFM], [EWT], [G
 SELECT units.u, sz, 4, 1, c, 0, 0, 0, 0, d, 0, 0, 0, 0, r, f * k * c / 1000.0 * (227 - d), 0, d + f * k * (227 - d) / 1.08, 0, 0
 FROM units JOIN cfm ON cfm.u = units.u CROSS JOIN edb CROSS JOIN ref;
 
+-- CoilPC models of DV size 10 (BV keeps the rated tables): its chilled water coil (Coil1 option CW) is the 2-row sample
+-- water coil WaterCoil.chx and its 3-row DX coil the R410A coil R410ACoil.chx, both .chx files in IPMModels.dat
+-- solved by CoilDesigner. SQFT is the face area, TubeSize and TubeID in inches; WPD-C1/C2/B serve the .cpc engine only.
+INSERT INTO [CoilPCData] ([Family], [CoilType], [Size], [ROWS], [Coil1OptionCode], [Coil2OptionCode], [FileName], [FPI], [SQFT],
+  [WPD-C1], [WPD-C2], [WPD-B], [TubeSize], [Circuits], [FinPattern], [TubeID]) VALUES
+  ('DV', 'W', '10', 2, 'CW', NULL, 'WaterCoil.chx', 12, 0.656, 0.04, 0, 0, 0.375, 2, 'Flat', 0.351),
+  ('DV', 'D', '10', 3, NULL, NULL, 'R410ACoil.chx', 14, 1.968, 0, 0, 0, 0.375, 4, 'Flat', 0.351);
+
 -- Model codes of 007's seed: type (1-2), generation (3), size (4-5), motor (6), filter (7), cooling coil
 -- (8-9), heating coil (10), discharge (11), insulation (12), power supply (13), airflow (14), controls (15).
 INSERT INTO [VALVEBASIC] ([Description], [BIT1], [BIT2], [BIT3], [BIT4], [BIT5], [BIT6], [BIT7], [Cv]) VALUES

@@ -734,8 +734,8 @@ Public Class clsFluid
 
 #Region "Execute"
     ''' <summary>
-    ''' Returns 2 when the database will not open, 1 for a "SKIP" coil base, and otherwise the
-    ''' rated-data routine's code. -5 is what remains when a run error jumps to Execute_err. The
+    ''' Returns 2 when the database will not open, 1 for a "SKIP" coil base, 0 after a CoilPC
+    ''' calculation, and otherwise the rated-data routine's code. -5 is what remains when a run error jumps to Execute_err. The
     ''' database stays open across CalcWithCoilPCData because the CoilPC lookup uses the same
     ''' connection.
     ''' </summary>
@@ -751,6 +751,7 @@ Public Class clsFluid
             ' False here means CoilPC is off, the lookup failed, or the calculation returned
             ' False; the rated-data path then runs.
             If CalcWithCoilPCData() Then
+                Execute = lngRetVal
                 Select Case mstrCoilPCFilename.ToUpper
                     Case "SKIP"
                         Execute = 1

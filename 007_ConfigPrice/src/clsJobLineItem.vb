@@ -740,7 +740,7 @@ Public Class clsJobLineItem
   End Property
 
     Private bNeedAHRIStatements As Boolean
-    Public ReadOnly Property AHRIStatement(Optional index As Integer = 0) As String
+    Default Public ReadOnly Property AHRIStatement(index As Integer) As String
         'local copy
         Get
 

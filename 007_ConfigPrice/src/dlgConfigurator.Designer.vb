@@ -2329,7 +2329,6 @@ Partial Class dlgConfigurator
         Me.LineItemDetailsBindingSource.DataMember = "LineItemDetails"
         Me.LineItemDetailsBindingSource.DataSource = Me.Unit_Configurator_SelectionsDataSet
         Me.LineItemDetailsBindingSource.Filter = ""
-        Me.LineItemDetailsBindingSource.Sort = "LineItemID"
         '
         'LineItemDetailsTableAdapter
         '
@@ -2486,6 +2485,8 @@ Partial Class dlgConfigurator
         CType(Me.ErrorProvider1, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.LineItemsBindingSource, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.LineItemDetailsBindingSource, System.ComponentModel.ISupportInitialize).EndInit()
+        ' Sorted once the DataSet has ended its initialization: under Mono a binding source sorts only a bound list.
+        Me.LineItemDetailsBindingSource.Sort = "LineItemID"
         CType(Me.InfoProvider, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
 

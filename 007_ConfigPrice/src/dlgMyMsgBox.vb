@@ -25,7 +25,8 @@ Public Class dlgMyMsgBox
         Close()
     End Sub
 
-    Private Sub dlgMyMsgBox_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+    ' Also on Shown: a modal dialog is shown without being activated where no window manager runs (Mono under Xvfb).
+    Private Sub dlgMyMsgBox_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated, Me.Shown
         If theTitle <> "" Then
             Me.Text = theTitle
         Else

@@ -138,6 +138,8 @@ Partial Public Class dlgOptions
         IsInitializing = True
         InitializeComponent()
         ' Add any initialization after the InitializeComponent() call.
+        ' The MDI parent is set before the window exists, as Load's own setting recreates the window under Mono.
+        Me.MdiParent = frmMain
         IsInitializing = False
     End Sub
 #End Region

@@ -96,7 +96,8 @@ Friend Class frmMain
         RevertCaption()
 
         'Show dlgStartUp (Company ID)
-
+        ' The MDI parent is set before the window exists: under Mono a parent set in Load recreates the window.
+        dlgStartUp.MdiParent = Me
         dlgStartUp.Show()
 
         Center_dlgStartup()

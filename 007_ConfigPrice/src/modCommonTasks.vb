@@ -661,7 +661,7 @@ L0:
 
 #Region "Line Item Price calculations"
 
-    Private Function CalcLineItemNet(ByRef iLineNum As Int16) As String
+    Public Function CalcLineItemNet(ByRef iLineNum As Int16) As String
         Dim dblListPrice As Double
         Dim dblMULT As Double
         Dim sNetPrice As String

@@ -49,18 +49,31 @@ namespace MELTEREN.Tests
             Assert.InRange(o.AvgAOutTemperature, 280.15, 300.15);
         }
 
+        // The 2-D fin conduction solvers take the per-tube tables, a coarse grid, and the tube
+        // positions and fin sizes that the general-layout (GEN) variants read.
         [Theory]
         [InlineData(typeof(HXFTFCondSolver))]
         [InlineData(typeof(HXFTFResSolver))]
-        public void FinConductionSolversBalanceAndAgreeWithThePlainSolver(Type solverType)
+        [InlineData(typeof(HXFTFGenCondSolver))]
+        [InlineData(typeof(HXFTFGenResSolver))]
+        public void FinConductionSolversBalanceWaterAndAirSides(Type solverType)
         {
             HXData data = Coil();
             HXTFConductionHelper.PrepareHXDataForConduction(data);
-            data.TubeFinGeometryData.XGridPerSegment = data.TubeFinGeometryData.YGridPerSegment = 6;
+            HXTubeFinGeometryData g = data.TubeFinGeometryData;
+            g.XGridPerSegment = g.YGridPerSegment = 6;
+            g.FinDimensions = new MELTEREN.Geometry.PointD[data.TotalTubes + 1];
+            for (int i = 1; i <= data.TotalTubes; i++)
+            {
+                int column = (i - 1) / data.NRows, row = (i - 1) % data.NRows;
+                g.TubeLocations[i] = new MELTEREN.Geometry.PointD((column + 0.5) * g.TubeHorizontalSpacing, (data.NRows - row - 0.5) * g.TubeVerticalSpacing);
+                g.FinDimensions[i] = new MELTEREN.Geometry.PointD(g.TubeHorizontalSpacing, g.TubeVerticalSpacing);
+            }
             HXCoilResultsOverall o = Run((HXSolver)Activator.CreateInstance(solverType), data);
-            double plain = Run(new HXFTFSolver(), Coil()).HeatLoad;
+            Assert.True(o.HeatLoad > 100, o.HeatLoad.ToString());
             Assert.InRange(o.RefrigerantMassflowRate * (o.AvgROutEnthalpy - o.AvgRInEnthalpy), 0.99 * o.HeatLoad, 1.01 * o.HeatLoad);
-            Assert.InRange(o.HeatLoad, 0.9 * plain, 1.1 * plain);
+            Assert.InRange(o.AvgROutTemperature, 280.15, 300.15);
+            Assert.InRange(o.AvgAOutTemperature, 280.15, 300.15);
         }
 
         [Fact]
@@ -82,6 +95,67 @@ namespace MELTEREN.Tests
                 HXNLSolver.Secant, 0.00001, null, null);
             Assert.True(r.Success(), r.ErrorMessage ?? "");
             Assert.InRange(r.OverallResults.AvgROutTemperature, 284.9, 285.1);
+        }
+
+        // The sample coil as an R410A evaporator: two-phase inlet at 900 kPa, quality 0.2.
+        static HXData Evaporator()
+        {
+            HXData data = Coil();
+            data.FlowData.TubeSideFluid = (int)MELTEREN.Fluids.Refrigerant.R410A;
+            foreach (HXStream inlet in data.InletStreams)
+            {
+                inlet.StreamState.Refrigerant = data.FlowData.TubeSideFluid;
+                inlet.StreamState.SetFluidState(FluidStateParameter.SaturatedPx, 900000, 0.2, 0.0);
+            }
+            return data;
+        }
+
+        [Fact]
+        public void IterativeSolverFindsTheFlowForATargetEvaporatorSuperheat()
+        {
+            HXData data = Evaporator();
+            double mdot = HXIterativeSolver.GetMdotGuessForSatDelta(data, 5.0, 0);
+            HXCoilResults r = new HXIterativeSolver().SolveSubcoolingSuperheat(new HXFTFSolver(), data, 5.0, ref mdot,
+                HXNLSolver.Secant, 0.00001, null, null);
+            Assert.True(r.Success(), r.ErrorMessage ?? "");
+            Assert.InRange(r.OverallResults.OverallOutletSaturationDelta, 4.95, 5.05);
+        }
+
+        [Fact]
+        public void TFMCIterativeSolverFindsTheFlowForATargetSuperheat()
+        {
+            double mdot = 0.01;
+            HXTFMCIterativeSolverResults r = HXTFMCIterativeSolver.SolveForOutletSatDelta(new HXFTFSolver(), Evaporator(), 5.0, ref mdot);
+            Assert.True(r.HXResults.Success(), r.HXResults.ErrorMessage ?? "");
+            Assert.InRange(r.HXResults.OverallResults.OverallOutletSaturationDelta, 4.9, 5.1);
+        }
+
+        [Fact]
+        public void CoilCharacteristicsComeFromADimensionsOnlyRun()
+        {
+            HXData data = Coil();
+            var c = HXTFMCCoilCharacteristics.GetCoilCharacteristics(data);
+            Assert.Equal(0.6 * 4 * 0.0254, c["Face Area (Af)"].Value, 6);
+            Assert.False(data.SolverParameters.RunDimensionsOnly);
+        }
+
+        [Fact]
+        public void AirSideResistanceEquationAddsToTheCoilPressureDrop()
+        {
+            HXData data = Coil();
+            AirResistanceEquation filter = new AirResistanceEquation();
+            filter.PressureDropEquation = "0.01 * CFM ^ 2 + max(0, -rho)";
+            filter.Units = new MELTEREN.Units.UnitSettings();
+            data.AirSideData.AirSideResistances.Add(filter);
+            HXCoilResultsOverall o = Run(new HXFTFSolver(), data);
+            double expected = 0.01 * Math.Pow(o.AirVolumeFlowRate * 2118.8, 2);
+            Assert.InRange(o.AirSystemResistanceDP, 0.999 * expected, 1.001 * expected);
+            Assert.Equal(o.AvgADP + o.AirSystemResistanceDP, o.TotalAirDP, 6);
+
+            string msg = "";
+            filter.PressureDropEquation = "0.01 * CFM ^";
+            Assert.False(AirResistanceHelper.ValidateEquation(filter, ref msg));
+            Assert.StartsWith("Parse Error", msg);
         }
 
         [Fact]

@@ -356,8 +356,8 @@ namespace MELTEREN.Fluids
         /// Other spellings that callers use for the fluids above: each has the value of that fluid.
         /// </summary>
         None = Unknown, Invalid = Unknown, rfNone = Unknown, EC_NO_REFRIGERANT = Unknown,
-        AIR = air, Air = air, DryAir = air, Dry_Air = air, R114_Air = air,
-        HumidAir = AirMoist, Humid_Air = AirMoist, Humidair = AirMoist, MoistAir = AirMoist,
+        AIR = air, Air = air, DryAir = air, Dry_Air = air,
+        HumidAir = AirMoist, Humid_Air = AirMoist, Humidair = AirMoist, MoistAir = AirMoist, R114_Air = AirMoist, HeatXchangerPlaceHolder = AirMoist, SolutionLiBr = AirMoist,
         AMMONIA_WATER_MIX = AmmoniaWater, NH3H2O = AmmoniaWater, R201 = AmmoniaWater, r201 = AmmoniaWater,
         R201_IncompressibleLiquid = AmmoniaWater,
         Ammonia = ammonia, R717 = ammonia, CO2 = carbondioxide, CarbonDioxide = carbondioxide, R744 = carbondioxide,
@@ -373,8 +373,8 @@ namespace MELTEREN.Fluids
         Mixture = 2001, REFPROP = Mixture, RefropMixture = Mixture,
         R114B2 = 2002, R123A = 2003, R123Serra = 2004, R132a = 2005, R134aSerra = 2006, R13B1 = 2007, R152 = 2008,
         R161 = 2009, R21 = 2010, R22B1 = 2011, R23R116Mixture = 2012, R40 = 2013, R502R13Mixture = 2014,
-        RE143 = 2015, RE245 = 2016, RE347 = 2017, MEA = 2018, Brine = 2019, SolutionLiBr = 2020, Dowtherm_A = 2021,
-        DummyFluid = 2022, Vacuum = 2023, HeatXchangerPlaceHolder = 2024, IrOilFilledSAECheck = 2025,
+        RE143 = 2015, RE245 = 2016, RE347 = 2017, MEA = 2018, Brine = 2019, Dowtherm_A = 2021,
+        DummyFluid = 2022, Vacuum = 2023, IrOilFilledSAECheck = 2025,
         rfMICROCHANNEL = 2026, usrDefined = 2027, User114 = 2028, UserRefrigerant = 2029, UserMixture = 2030,
         CustomMixture = 2031, RefpropUserFld = 2032, RefpropUserMix = 2033, Refprop7Mix = 2034, Refprop9User = 2035,
         Refprop9UserMix = 2036, UserCoolProp = 2037, UserCoolPropFile = 2038, UserCoolPropMixture = 2039,
