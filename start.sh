@@ -3,11 +3,18 @@
 set -e
 cd "$(dirname "$0")"
 OUT=007_ConfigPrice/src/bin/Debug
+# Debian packages the build and the run need (the same list as .ci/run).
+PKGS=$(sed -n 's/^PKGS="\(.*\)"$/\1/p' .ci/run)
+missing=""
+for p in $PKGS; do dpkg -s "$p" >/dev/null 2>&1 || missing="$missing $p"; done
+if [ -n "$missing" ]; then
+  apt-get update -qq && DEBIAN_FRONTEND=noninteractive apt-get install -y -qq $missing >/dev/null
+fi
 if [ ! -f "$OUT/ConfigPrice.exe" ]; then
   dotnet build ConfigPrice.sln -c Debug -nologo -v q -clp:ErrorsOnly
 fi
 if [ ! -f "$OUT/ConfigPrice.exe" ]; then
-  echo "ConfigPrice is not built yet: 007_ConfigPrice does not compile so far (see README, \"Files out of the build\")."
+  echo "ConfigPrice.exe was not built: see the build errors above."
   exit 1
 fi
 
