@@ -29,6 +29,8 @@ Public Class dlgDrawings
 
         ' Add any initialization after the InitializeComponent() call.
         IsInitializing = False
+        ' The MDI parent is set before the window exists: under Mono a parent set in Load recreates the window.
+        Me.MdiParent = frmMain
     End Sub
 
     ''' <summary>

@@ -23,6 +23,8 @@ Public NotInheritable Class dlgInfoPopup
 
         ' Add any initialization after the InitializeComponent() call.
         IsInitializing = False
+        ' The MDI parent is set before the window exists: under Mono a tool window given its parent in Load fails.
+        Me.MdiParent = frmMain
     End Sub
 #End Region
 

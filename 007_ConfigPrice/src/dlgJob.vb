@@ -381,6 +381,13 @@ Public Class dlgJob
         Return False
     End Function
 
+    Private Sub ShowConfigurator()
+        ' The MDI parent is set before the window exists: under Mono a parent set in Load recreates
+        ' the window and leaves the first one behind.
+        dlgConfigurator.MdiParent = frmMain
+        dlgConfigurator.Show()
+    End Sub
+
     Private Sub cmdAddUnit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdAddUnit.Click
         If ConfiguratorIsOpen() Then Exit Sub
         ' Line item 0 makes the configurator start a new record; with no active row it keeps no
@@ -388,7 +395,7 @@ Public Class dlgJob
         gLineItemID = 0
         gstrCodestring = ""
         goRowJobLineItem = Nothing
-        dlgConfigurator.Show()
+        ShowConfigurator()
     End Sub
 
     Private Sub cmdAddByModelCode_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdAddByModelCode.Click
@@ -403,7 +410,7 @@ Public Class dlgJob
         goRowJobLineItem = Nothing
         gbAddByModelCode = True
         Try
-            dlgConfigurator.Show()
+            ShowConfigurator()
             If dlgConfigurator.AcceptUnit() Then
                 gbAddByModelCode = False
                 RefreshLineItemGrid()
@@ -418,7 +425,7 @@ Public Class dlgJob
         gLineItemID = goRowJobLineItem.Cells("LineItemID").Value
         gSortOrderID = Val(goRowJobLineItem.Cells("SortOrderID").Text)
         gstrCodestring = ""
-        dlgConfigurator.Show()
+        ShowConfigurator()
     End Sub
 
     Private Sub cmdDeleteUnit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdDeleteUnit.Click

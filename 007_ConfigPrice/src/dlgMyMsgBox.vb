@@ -133,8 +133,9 @@ Public Class dlgMyMsgBox
         Me.Height = CurrentHeight
         Me.Width = CurrentWidth
         ' Hidden rather than closed, so the caller can still read theButton and theResponse and
-        ' show the same instance again.
-        Me.Hide()
+        ' show the same instance again. The result hides the modal form as Hide does, and under Mono
+        ' it also enables again the windows the dialog disabled (MsgBoxResult values are DialogResult's).
+        Me.DialogResult = CType(theButton, DialogResult)
     End Sub
     Private Sub Center_dlg()
         Dim libHeight As Integer, libLeft As Integer, libTop As Integer

@@ -32,6 +32,7 @@ Friend Class frmMain
         ' Ctrl+M reaches this form from any focused control because KeyPreview is True. The
         ' Modifiers test is an exact match, so Ctrl+Shift+M does not open the dialog.
         If (e.KeyCode = Keys.M) AndAlso (e.Modifiers = Keys.Control) Then
+            dlgMixedAir.MdiParent = Me
             dlgMixedAir.Show()
         End If
     End Sub
@@ -197,6 +198,7 @@ Friend Class frmMain
         frmMail.Show()
     End Sub
     Sub mnuHelpAbout_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuHelpAbout.Click
+        dlgAbout.MdiParent = Me
         dlgAbout.Show()
     End Sub
 
@@ -513,6 +515,7 @@ Friend Class frmMain
 
 
     Private Sub mnuFilePrint_Click(sender As Object, e As EventArgs) Handles mnuFilePrint.Click
+        dlgPrint.MdiParent = Me
         dlgPrint.Show()
     End Sub
     Private Sub mnuHelpMixedAir_Click(sender As Object, e As EventArgs) Handles mnuHelpMixedAir.Click

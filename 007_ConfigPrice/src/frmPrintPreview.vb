@@ -8,6 +8,8 @@ Public Class frmPrintPreview
         IsInitializing = True
         InitializeComponent()
         IsInitializing = False
+        ' The MDI parent is set before the window exists: under Mono a parent set in Load recreates the window.
+        MdiParent = frmMain
     End Sub
 
     '---------------------------------------------------------------------------------------

@@ -1184,10 +1184,12 @@ L0:
         Try
             ' The path is relative to the application folder. A missing file returns False, the
             ' function's default.
-            Dim myFile As String = My.Application.Info.DirectoryPath & "\" & filename
+            Dim myFile As String = IO.Path.Combine(My.Application.Info.DirectoryPath, filename)
             If Dir(myFile) <> "" Then
                 Dim P As New Process
                 P.StartInfo.FileName = myFile
+                ' Mono's shell execution only runs programs, so on Linux the desktop's opener opens the file.
+                If Environment.OSVersion.Platform = PlatformID.Unix Then P.StartInfo.FileName = "xdg-open" : P.StartInfo.Arguments = """" & myFile & """"
                 ' Shell execution opens the file with the program associated with its type.
                 P.StartInfo.UseShellExecute = True
                 LaunchPDF = P.Start

@@ -14,8 +14,7 @@ Namespace Tests
             Dim items As New LineItemsTableAdapter(), details As New LineItemDetailsTableAdapter(), perf As New LineItemPerformanceTableAdapter()
             For Each unit In {"BVA20BFCWHTS1AN|20|1200", "DVA10CFCWHTS2BN|10|800"}
                 Dim p = unit.Split("|"c)
-                Dim li As New clsJobLineItem With {.UnitType = p(0).Substring(0, 2), .ModelNumber = p(0)}
-                items.Insert("TAG-" & p(1), p(0), 1, 1000, 0.5, 500, "", 0, "", li.UnitType, CInt(p(1)), "", "", li.Parameters, "", "", 0)
+                items.Insert("TAG-" & p(1), p(0), 1, 1000, 0.5, 500, "", 0, "", p(0).Substring(0, 2), CInt(p(1)), "", "", "", "", "", 0)
                 Dim id As Integer = items.GetMaxLineItemId()
                 details.Insert(id, 0, "I", "Unit Size", "SIZE", p(1), "Unit size " & p(1), 2450, 260, "", "BasicUnit")
                 perf.Insert(id, p(1) & " Pipe", CInt(p(2)), 1, 1, 60, 2, 0, 180, 9000, 1.5, 160, 90, 0, 0.5, "1/2", 1000, 1, 4, 80, 67, 4, 0, 45, 20000, 26000, 55, 56, 5, 57, 0, 0, 115, 0.5, 6, 1, 60, 4.4, 0, 0, 0, 0, 0, 0, 15, 0, 0, 0.4, 350)

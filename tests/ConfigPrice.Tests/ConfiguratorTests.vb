@@ -1,0 +1,109 @@
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports Infragistics.Win.UltraWinGrid
+Imports Infragistics.Win.UltraWinListView
+Imports ConfigPrice.Unit_Configurator_SelectionsDataSetTableAdapters
+
+Namespace Tests
+
+    ''' <summary>Configuring and pricing a unit in dlgConfigurator, as Add Unit on the job screen opens it.</summary>
+    Public Class ConfiguratorTests
+        Implements IClassFixture(Of TestDatabases)
+
+        Public Sub New(databases As TestDatabases)
+            AppDomain.CurrentDomain.SetData("DataDirectory", databases.Folder)
+            DBVersion_Lookup()
+            giProductMask = gDBProductMask
+        End Sub
+
+        ''' <summary>The program's default instance of a form, the one the other forms name.</summary>
+        Private Shared Function DefaultForm(Of T)() As T
+            Dim forms As Object = GetType(dlgJob).Assembly.GetType("ConfigPrice.My.MyProject").GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
+            Return CType(forms.GetType().GetProperty(GetType(T).Name).GetValue(forms), T)
+        End Function
+
+        ''' <summary>Checks the listed option whose text starts with the code, then goes on as Continue does.</summary>
+        Private Shared Sub Pick(cfg As dlgConfigurator, code As String)
+            cfg.lstOptions.Items.Cast(Of UltraListViewItem)().First(Function(i) CStr(i.Value).StartsWith(code)).CheckState = CheckState.Checked
+            GetType(dlgConfigurator).GetMethod("Select_Option", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(cfg, {""})
+        End Sub
+
+        ''' <summary>Adds a unit as Add Unit on the job screen does: picks each screen's option, then Accept Unit.</summary>
+        Private Shared Function AddUnit(ParamArray codes As String()) As Integer
+            gLineItemID = 0
+            Dim cfg As dlgConfigurator = DefaultForm(Of dlgConfigurator)()
+            cfg.Show()
+            cfg.chkDoPerformanceInput.Checked = False
+            For Each code In codes
+                Pick(cfg, code)
+            Next
+            Assert.True(cfg.AcceptUnit())
+            Return gLineItemID
+        End Function
+
+        Private Shared Function Details(id As Integer) As String
+            Dim table As New Unit_Configurator_SelectionsDataSet.LineItemDetailsDataTable()
+            Call New LineItemDetailsTableAdapter().FillByLineItem(table, id)
+            Return String.Join(";", table.Select(Function(d) d.Screen & "=" & d.OptionCode & "=" & d.MLP))
+        End Function
+
+        <Fact>
+        Public Sub ConfiguredUnitIsAcceptedWithTheModelCodeAndListPriceOfItsOptions()
+            ' MyMsgBox shows no dialog while gbAddByModelCode is set.
+            gbAddByModelCode = True
+            Try
+                Dim id = AddUnit("BV", "20", "B", "F", "CW", "H", "F", "S", "1", "A", "N", "FK1", "Acc")
+                Dim item = New LineItemsTableAdapter().GetDataByLineItem(id)(0)
+                ' Size 20 2450, motor 310, chilled water 520, hot water 290, front discharge 45, filter kit 42.
+                Assert.Equal("BVA20BFCWHFS1AN", item.ModelCode)
+                Assert.Equal(3657.0, item.ItemList)
+            Finally
+                gbAddByModelCode = False
+            End Try
+        End Sub
+
+        <Fact>
+        Public Sub CancelledEditLeavesTheLineItemAsItWas()
+            gbAddByModelCode = True
+            Try
+                Dim job As dlgJob = DefaultForm(Of dlgJob)()
+                Dim id = AddUnit("DV", "10", "E", "F", "NC", "N", "T", "S", "1", "A", "N", "Acc")
+                Dim before = Details(id)
+                ' Edit Unit: the configurator opens on the job grid's row, the user picks another discharge, then Cancel.
+                job.RefreshLineItemGrid()
+                gLineItemID = id
+                Dim cfg As dlgConfigurator = DefaultForm(Of dlgConfigurator)()
+                cfg.Show()
+                cfg.chkDoPerformanceInput.Checked = False
+                cfg.grdSelections.ActiveRow = cfg.grdSelections.Rows.Cast(Of UltraGridRow)().First(Function(r) r.Cells("Screen").Text = "Discharge")
+                Pick(cfg, "F")
+                cfg.Close()
+                Assert.Equal("DVA10EFNCNTS1AN", New LineItemsTableAdapter().GetDataByLineItem(id)(0).ModelCode)
+                Assert.Equal(before, Details(id))
+            Finally
+                gbAddByModelCode = False
+            End Try
+        End Sub
+
+        <Fact>
+        Public Sub UnitTypeWithNoOptionsInTheTableListsNone()
+            gbAddByModelCode = True
+            Try
+                gLineItemID = 0
+                Dim cfg As dlgConfigurator = DefaultForm(Of dlgConfigurator)()
+                cfg.Show()
+                Pick(cfg, "BV")
+                ' The Unit Size screen's query for a unit type the BasicUnit table has no rows of.
+                UnitType = "ZZ"
+                cfg.LoadLstOptions(True)
+                Assert.Contains("[UnitType] = 'ZZ'", sqlString)
+                Assert.Equal(0, cfg.lstOptions.Items.Count)
+                cfg.Close()
+            Finally
+                gbAddByModelCode = False
+            End Try
+        End Sub
+
+    End Class
+
+End Namespace

@@ -1,0 +1,57 @@
+Namespace Tests
+
+    ''' <summary>The main window's start-up settings (ModMain.InitializeMain) and its mixed-air calculator (Ctrl+M).</summary>
+    Public Class MainTests
+        Implements IClassFixture(Of TestDatabases)
+
+        Public Sub New(databases As TestDatabases)
+            AppDomain.CurrentDomain.SetData("DataDirectory", databases.Folder)
+            gbShowExpirationMsg = False
+        End Sub
+
+        <Fact>
+        Public Sub InitializeMainReadsSavedSettingsAndFallsBackToTheDefaults()
+            Dim title As String = My.MyProject.Application.Info.Title
+            DBVersion_Lookup()
+            SaveSetting(title, "Options", "FirstRun", "False")
+            SaveSetting(title, "Options", "CompanyName", "Test Co")
+            SaveSetting(title, "Defaults", "CoolEWT", "44")
+            Try
+                InitializeMain()
+                Assert.Equal("Test Co", gsCompanyName)
+                Assert.Equal(44.0, gDCoolEWT)
+                ' Nothing saved: the branding's city and the coil defaults.
+                Assert.Equal(gVersionCity, gsCity)
+                Assert.Equal(80.0, gDCoolEDB)
+            Finally
+                DeleteSetting(title)
+            End Try
+        End Sub
+
+        <Fact>
+        Public Sub MixedAirOfTwoStreamsGivesTheMixedDryBulbAndHumidityRatio()
+            ' 1000 CFM outside air at 95/78 F and 3000 CFM return air at 75/62.5 F, at sea level: 80 F, 0.011 lb/lb.
+            Using calculator As New dlgMixedAir()
+                calculator.optSingleMixed.Value = False
+                calculator.txtAltitude.Text = "0"
+                calculator.txtOACFM.Text = "1000"
+                calculator.txtRACFM.Text = "3000"
+                calculator.grdOutsideAir.Rows(0).Cells("DryBulbTemp").Value = "95"
+                calculator.grdOutsideAir.Rows(0).Cells("WetBulbTemp").Value = "78"
+                calculator.grdReturnAir.Rows(0).Cells("DryBulbTemp").Value = "75"
+                calculator.grdReturnAir.Rows(0).Cells("WetBulbTemp").Value = "62.5"
+                calculator.cmdCalculate.PerformClick()
+                Assert.Equal("80.00", calculator.grdMixedAir.Rows(0).Cells("DryBulbTemp").Value)
+                Assert.Equal("0.011", calculator.grdMixedAir.Rows(0).Cells("HumidityRatio").Value)
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub SaturationHumidityRatioMatchesThePsychrometricTable()
+            ' ASHRAE Fundamentals, moist air at 14.696 psia: Ws = 0.015832 lb/lb at 70 F (HDPsyTech answers in grains per lb).
+            Assert.Equal(0.015832, HDSATHumidityRatio(70, 0) / 7000, 4)
+        End Sub
+
+    End Class
+
+End Namespace
