@@ -81,11 +81,14 @@ Public Class ZipFile
     End Sub
 
     ''' <summary>
-    ''' Adds the file under its own name, dated modified.
+    ''' Adds the file under its own name, dated modified. A zip entry keeps its time to the even second, so a time
+    ''' between is rounded up: the entry is then never older than the file it came from.
     ''' </summary>
     Public Sub Add(ByVal filename As String, ByVal modified As Date)
         Writable()
         Dim entry As ZipArchiveEntry = mArchive.CreateEntry(EntryName(filename), mLevel)
+        Dim twoSeconds As Long = 2 * TimeSpan.TicksPerSecond
+        If modified.Ticks Mod twoSeconds <> 0 Then modified = New Date(modified.Ticks - modified.Ticks Mod twoSeconds + twoSeconds, modified.Kind)
         entry.LastWriteTime = modified
         Using source As FileStream = File.OpenRead(filename), target As Stream = entry.Open()
             source.CopyTo(target)

@@ -525,20 +525,21 @@ ExitSub:
 				app_data = System.Windows.Forms.Application.LocalUserAppDataPath
 			End If
 
+			' File.Exists, not Dir: under Mono, Dir throws for a folder that does not exist, which ended the search.
 			path = app_data + RAW_CALC_DATABASE_NAME
-			If Dir(path, FileAttribute.Normal) = "" Then
+			If Not IO.File.Exists(path) Then
 				path = app_data + "\databases\Calc Data.mdb" 'subfolder
-				If Dir(path, FileAttribute.Normal) = "" Then
+				If Not IO.File.Exists(path) Then
 
 					path = gstrDatabasePath + RAW_CALC_DATABASE_NAME
-					If Dir(path, FileAttribute.Normal) = "" Then
+					If Not IO.File.Exists(path) Then
 						path = gstrDatabasePath + "\databases\Calc Data.mdb" 'subfolder
-						If Dir(path, FileAttribute.Normal) = "" Then
+						If Not IO.File.Exists(path) Then
 
 							path = CurrentProgramPath + RAW_CALC_DATABASE_NAME
-							If Dir(path, FileAttribute.Normal) = "" Then
+							If Not IO.File.Exists(path) Then
 								path = CurrentProgramPath + "\databases\Calc Data.mdb" 'subfolder
-								If Dir(path, FileAttribute.Normal) = "" Then
+								If Not IO.File.Exists(path) Then
 									path = ""
 								End If
 							End If

@@ -621,7 +621,7 @@ ErrorHand:
         Try
             ' The trailing separator stops a sibling folder from matching. For example,
             ' "C:\App2\x" does not start with "C:\App\".
-            Dim basePath As String = System.IO.Path.GetFullPath(folder).TrimEnd("\"c, "/"c) & "\"
+            Dim basePath As String = System.IO.Path.GetFullPath(folder.TrimEnd("\"c, "/"c) & "\")
             Dim fullPath As String = System.IO.Path.GetFullPath(filePath)
             Return fullPath.StartsWith(basePath, StringComparison.OrdinalIgnoreCase)
         Catch

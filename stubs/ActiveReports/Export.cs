@@ -1,8 +1,8 @@
 // Stand-in for GrapeCity ActiveReports' section exports (GrapeCity.ActiveReports.Export.Pdf.Section.PdfExport,
 // GrapeCity.ActiveReports.Export.Excel.Section.XlsExport). PdfExport writes a PDF 1.4 file of the document's
 // pages: texts in the standard Helvetica/Times/Courier fonts, lines, fills and pictures (as JPEG). XlsExport
-// writes an Office Open XML workbook (one sheet) of the pages' texts, each text in the row and column of its
-// place on the page, pages one under the other.
+// writes an Excel 97 workbook (one sheet, through NPOI's HSSF) of the pages' texts, each text in the row and
+// column of its place on the page, pages one under the other.
 using System;
 using System.Collections.Generic;
 using System.ComponentModel;
@@ -10,9 +10,7 @@ using System.Drawing;
 using System.Drawing.Imaging;
 using System.Globalization;
 using System.IO;
-using System.IO.Compression;
 using System.Linq;
-using System.Security;
 using System.Text;
 using GrapeCity.ActiveReports.Document.Section;
 using SectionDocument = GrapeCity.ActiveReports.Document.SectionDocument;
@@ -212,6 +210,9 @@ namespace GrapeCity.ActiveReports.Export.Pdf.Section
 
 namespace GrapeCity.ActiveReports.Export.Excel.Section
 {
+    using NPOI.HSSF.UserModel;
+    using NPOI.SS.UserModel;
+
     public class XlsExport : Component
     {
         public bool Pagination { get; set; } = true;
@@ -229,48 +230,26 @@ namespace GrapeCity.ActiveReports.Export.Excel.Section
                 if (Pagination) rows.Add(new List<TextItem>());
             }
             List<int> columns = rows.SelectMany(r => r).Select(t => (int)Math.Round(t.X * 10)).Distinct().OrderBy(x => x).ToList();
-            StringBuilder sheet = new StringBuilder("<?xml version=\"1.0\" encoding=\"UTF-8\" standalone=\"yes\"?>\n<worksheet xmlns=\"http://schemas.openxmlformats.org/spreadsheetml/2006/main\"><sheetData>");
+            HSSFWorkbook book = new HSSFWorkbook();
+            ISheet sheet = book.CreateSheet("Report");
             for (int r = 0; r < rows.Count; r++)
             {
                 if (rows[r].Count == 0) continue;
-                sheet.Append("<row r=\"" + (r + 1) + "\">");
+                IRow row = sheet.CreateRow(r);
                 int last = -1;
                 foreach (TextItem t in rows[r])
                 {
                     int col = Math.Max(columns.IndexOf((int)Math.Round(t.X * 10)), last + 1);
                     last = col;
-                    string cell = ColumnName(col) + (r + 1);
                     double number;
                     if (double.TryParse(t.Text, NumberStyles.Float, CultureInfo.InvariantCulture, out number))
-                        sheet.Append("<c r=\"" + cell + "\"><v>" + number.ToString("R", CultureInfo.InvariantCulture) + "</v></c>");
+                        row.CreateCell(col).SetCellValue(number);
                     else
-                        sheet.Append("<c r=\"" + cell + "\" t=\"inlineStr\"><is><t xml:space=\"preserve\">" + SecurityElement.Escape(t.Text) + "</t></is></c>");
+                        row.CreateCell(col).SetCellValue(t.Text);
                 }
-                sheet.Append("</row>");
             }
-            sheet.Append("</sheetData></worksheet>");
-
-            if (File.Exists(filePath)) File.Delete(filePath);
-            using (ZipArchive zip = ZipFile.Open(filePath, ZipArchiveMode.Create))
-            {
-                Part(zip, "[Content_Types].xml", "<?xml version=\"1.0\" encoding=\"UTF-8\" standalone=\"yes\"?>\n<Types xmlns=\"http://schemas.openxmlformats.org/package/2006/content-types\"><Default Extension=\"rels\" ContentType=\"application/vnd.openxmlformats-package.relationships+xml\"/><Default Extension=\"xml\" ContentType=\"application/xml\"/><Override PartName=\"/xl/workbook.xml\" ContentType=\"application/vnd.openxmlformats-officedocument.spreadsheetml.sheet.main+xml\"/><Override PartName=\"/xl/worksheets/sheet1.xml\" ContentType=\"application/vnd.openxmlformats-officedocument.spreadsheetml.worksheet+xml\"/></Types>");
-                Part(zip, "_rels/.rels", "<?xml version=\"1.0\" encoding=\"UTF-8\" standalone=\"yes\"?>\n<Relationships xmlns=\"http://schemas.openxmlformats.org/package/2006/relationships\"><Relationship Id=\"rId1\" Type=\"http://schemas.openxmlformats.org/officeDocument/2006/relationships/officeDocument\" Target=\"xl/workbook.xml\"/></Relationships>");
-                Part(zip, "xl/workbook.xml", "<?xml version=\"1.0\" encoding=\"UTF-8\" standalone=\"yes\"?>\n<workbook xmlns=\"http://schemas.openxmlformats.org/spreadsheetml/2006/main\" xmlns:r=\"http://schemas.openxmlformats.org/officeDocument/2006/relationships\"><sheets><sheet name=\"Report\" sheetId=\"1\" r:id=\"rId1\"/></sheets></workbook>");
-                Part(zip, "xl/_rels/workbook.xml.rels", "<?xml version=\"1.0\" encoding=\"UTF-8\" standalone=\"yes\"?>\n<Relationships xmlns=\"http://schemas.openxmlformats.org/package/2006/relationships\"><Relationship Id=\"rId1\" Type=\"http://schemas.openxmlformats.org/officeDocument/2006/relationships/worksheet\" Target=\"worksheets/sheet1.xml\"/></Relationships>");
-                Part(zip, "xl/worksheets/sheet1.xml", sheet.ToString());
-            }
-        }
-
-        private static string ColumnName(int index)
-        {
-            string name = "";
-            for (index++; index > 0; index = (index - 1) / 26) name = (char)('A' + (index - 1) % 26) + name;
-            return name;
-        }
-
-        private static void Part(ZipArchive zip, string name, string xml)
-        {
-            using (StreamWriter w = new StreamWriter(zip.CreateEntry(name).Open(), new UTF8Encoding(false))) w.Write(xml);
+            using (FileStream fs = new FileStream(filePath, FileMode.Create, FileAccess.Write))
+                book.Write(fs);
         }
     }
 }

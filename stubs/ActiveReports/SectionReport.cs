@@ -347,7 +347,8 @@ namespace GrapeCity.ActiveReports
                 }
                 if (Math.Abs(h - c.Height) > 0.0001f)
                     moves.Add(new KeyValuePair<float, float>(c.Top + c.Height, section.CanShrink ? h - c.Height : Math.Max(0f, h - c.Height)));
-                bottom = Math.Max(bottom, top + h);
+                // a line's weight (pixels at 96 dpi) reaches half its width below it
+                bottom = Math.Max(bottom, top + h + (c is Line ? ((Line)c).LineWeight / 192f : 0f));
             }
             // drawn in the order the section holds its controls
             foreach (ARControl c in section.Controls.List)

@@ -19,7 +19,7 @@ namespace Infragistics.Win.UltraWinGrid
         private object dataSource; private string dataMember = "";
         private DataView boundView; private readonly List<DataTable> watched = new List<DataTable>();
         private readonly RowsCollection rows = new RowsCollection(null);
-        private bool rowsDirty = true, initializing, refreshing, refreshPending, fullPending, inViewEvent;
+        private bool rowsDirty = true, initializing, refreshing, refreshPending, fullPending, inViewEvent, showPending;
         private UltraGridRow activeRow;
 
         public event InitializeLayoutEventHandler InitializeLayout;
@@ -46,6 +46,8 @@ namespace Infragistics.Win.UltraWinGrid
             view.CurrentCellDirtyStateChanged += (s, e) => { if (view.CurrentCell is DataGridViewCheckBoxCell) view.CommitEdit(DataGridViewDataErrorContexts.Commit); };
             view.CellClick += View_CellClick;
             view.DataError += (s, e) => { e.ThrowException = false; e.Cancel = false; ScheduleRefresh(false); };
+            // A click on a row selector toggles the row's child bands; Mono's DataGridView raises no CellClick there.
+            view.MouseClick += (s, e) => { var hit = view.HitTest(e.X, e.Y); if (hit.Type == DataGridViewHitTestType.RowHeader) ToggleChildren(hit.RowIndex); };
             view.MouseUp += (s, e) => OnMouseUp(e);
             view.MouseDown += (s, e) => OnMouseDown(e);
             view.Click += (s, e) => OnClick(e);
@@ -325,10 +327,10 @@ namespace Infragistics.Win.UltraWinGrid
             return CardView ? view.Columns[cur.ColumnIndex].Tag as UltraGridRow : view.Rows[cur.RowIndex].Tag as UltraGridRow;
         }
 
-        /// <summary>Moves the view's current cell to the active row (later, when called from inside a view event).</summary>
+        /// <summary>Moves the view's current cell to the active row (after the event, when called from inside a view event).</summary>
         private void ShowActiveRow()
         {
-            if (inViewEvent && IsHandleCreated) { BeginInvoke((Action)ShowActiveRow); return; }
+            if (inViewEvent && IsHandleCreated) { showPending = true; return; }
             if (refreshing || view.Columns.Count == 0) return;
             refreshing = true;
             try
@@ -359,7 +361,7 @@ namespace Infragistics.Win.UltraWinGrid
             var r = RowAtCurrent();
             if (r == null || r == activeRow) return;
             inViewEvent = true;
-            try { ActiveRow = r; } finally { inViewEvent = false; }
+            try { ActiveRow = r; } finally { inViewEvent = false; ShowPendingRow(); }
         }
 
         private void View_CellValueChanged(object sender, DataGridViewCellEventArgs e)
@@ -371,20 +373,28 @@ namespace Infragistics.Win.UltraWinGrid
             try { cell.SetValue(view.Rows[e.RowIndex].Cells[e.ColumnIndex].Value, true); }
             catch (Exception ex) when (ex is FormatException || ex is InvalidCastException || ex is OverflowException || ex is ArgumentException)
             { ScheduleRefresh(false); }
-            finally { inViewEvent = false; }
+            finally { inViewEvent = false; ShowPendingRow(); }
+        }
+
+        /// <summary>Shows the row made active inside a view event once the event is over (a DoEvents in a handler
+        /// would otherwise run a re-posted ShowActiveRow without end).</summary>
+        private void ShowPendingRow()
+        {
+            if (showPending) { showPending = false; BeginInvoke((Action)ShowActiveRow); }
         }
 
         private void View_CellClick(object sender, DataGridViewCellEventArgs e)
         {
-            if (e.RowIndex < 0) return;
-            if (e.ColumnIndex < 0 && !CardView && view.Rows[e.RowIndex].Tag is UltraGridRow r && r.Band.Index == 0 && ShowChildren && r.ChildBands != null)
-            {
-                r.Expanded = !r.Expanded;
-                ScheduleRefresh(true);
-                return;
-            }
+            if (e.RowIndex < 0 || e.ColumnIndex < 0) return;
             var cell = CellAt(e.RowIndex, e.ColumnIndex);
             if (cell != null) ClickCell?.Invoke(this, new ClickCellEventArgs(cell));
+        }
+
+        private void ToggleChildren(int index)
+        {
+            if (index < 0 || CardView || !(view.Rows[index].Tag is UltraGridRow r) || r.Band.Index != 0 || !ShowChildren || r.ChildBands == null) return;
+            r.Expanded = !r.Expanded;
+            ScheduleRefresh(true);
         }
     }
 
