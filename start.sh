@@ -19,6 +19,8 @@ if [ ! -f "$OUT/ConfigPrice.exe" ]; then
 fi
 
 export MONO_IOMAP=all
+# The program reads and writes US money and number formats ("$0", "1,200"): run it in a US English culture.
+export LANG=en_US.UTF-8
 # The local FTP stand-in serves the DXF template updates (Options, tab 4) on 127.0.0.1:2121 while the program runs.
 mono stubs/FTP/bin/Debug/FtpServer.exe 006_PribeVo/dxf 2121 >/dev/null 2>&1 &
 FTP_PID=$!
