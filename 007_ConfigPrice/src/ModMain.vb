@@ -156,17 +156,17 @@ Module ModMain
         ' The database is searched for in order: the data directory, its databases subfolder, then
         ' the databases folder under the install directory. If none exists, the last candidate
         ' path is kept.
-        If Dir(gsDataFileName) = "" Then
+        If Not System.IO.File.Exists(gsDataFileName) Then
             gsDBDataFileDir = gsDBDataFileDir & "\databases"
             gsDataFileName = gsDBDataFileDir & CONFIG_DATABASE_NAME
         End If
 
-        If Dir(gsDataFileName) = "" Then
+        If Not System.IO.File.Exists(gsDataFileName) Then
             gsDBDataFileDir = My.Application.Info.DirectoryPath & "\databases"
             gsDataFileName = gsDBDataFileDir & CONFIG_DATABASE_NAME
         End If
 
-        If Dir(gsDataFileName) = "" Then
+        If Not System.IO.File.Exists(gsDataFileName) Then
             gsDataFileName = gsDBDataFileDir & CONFIG_DATABASE_NAME
         End If
 

@@ -71,7 +71,12 @@ Public Class dlgJob
         SetSaveData(False)
         If e.CloseReason = CloseReason.UserClosing Then
             frmMain.RevertCaption()
-            dlgStartUp.Show()
+            ' The start screen comes back, unless the main window, on its way out, has closed it
+            ' already (Mono closes MDI children as the user would).
+            Dim f As Form
+            For Each f In frmMain.MdiChildren
+                If TypeOf f Is dlgStartUp Then f.Show()
+            Next
         End If
     End Sub
 

@@ -25,7 +25,12 @@ Namespace Tests
         ''' <summary>Checks the listed option whose text starts with the code, then goes on as Continue does.</summary>
         Private Shared Sub Pick(cfg As dlgConfigurator, code As String)
             cfg.lstOptions.Items.Cast(Of UltraListViewItem)().First(Function(i) CStr(i.Value).StartsWith(code)).CheckState = CheckState.Checked
-            GetType(dlgConfigurator).GetMethod("Select_Option", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(cfg, {""})
+            Run(cfg, "Select_Option", "")
+        End Sub
+
+        ''' <summary>Calls one of the dialog's own private handlers.</summary>
+        Private Shared Sub Run(cfg As dlgConfigurator, name As String, ParamArray args As Object())
+            GetType(dlgConfigurator).GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(cfg, args)
         End Sub
 
         ''' <summary>Adds a unit as Add Unit on the job screen does: picks each screen's option, then Accept Unit.</summary>
@@ -77,7 +82,7 @@ Namespace Tests
                 cfg.chkDoPerformanceInput.Checked = False
                 cfg.grdSelections.ActiveRow = cfg.grdSelections.Rows.Cast(Of UltraGridRow)().First(Function(r) r.Cells("Screen").Text = "Discharge")
                 Pick(cfg, "F")
-                cfg.Close()
+                Run(cfg, "cmdCancel_Click", Nothing, EventArgs.Empty)
                 Assert.Equal("DVA10EFNCNTS1AN", New LineItemsTableAdapter().GetDataByLineItem(id)(0).ModelCode)
                 Assert.Equal(before, Details(id))
             Finally
@@ -98,7 +103,7 @@ Namespace Tests
                 cfg.LoadLstOptions(True)
                 Assert.Contains("[UnitType] = 'ZZ'", sqlString)
                 Assert.Equal(0, cfg.lstOptions.Items.Count)
-                cfg.Close()
+                Run(cfg, "cmdCancel_Click", Nothing, EventArgs.Empty)
             Finally
                 gbAddByModelCode = False
             End Try

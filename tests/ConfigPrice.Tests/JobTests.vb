@@ -3,6 +3,7 @@ Imports System.Reflection
 Imports System.Windows.Forms
 Imports Infragistics.Win.UltraWinEditors
 Imports Infragistics.Win.UltraWinGrid
+Imports Infragistics.Win.UltraWinListView
 Imports ConfigPrice.Unit_Configurator_SelectionsDataSetTableAdapters
 
 Namespace Tests
@@ -24,12 +25,19 @@ Namespace Tests
 
         Public Sub New(databases As TestDatabases)
             AppDomain.CurrentDomain.SetData("DataDirectory", databases.Folder)
+            ' The unit types the configurator lists are those the database's product mask allows.
+            DBVersion_Lookup()
+            giProductMask = gDBProductMask
         End Sub
 
-        ''' <summary>The program's default instance of the job screen, the one ModFileAccess reads and fills.</summary>
-        Private Shared Function JobForm() As dlgJob
+        ''' <summary>The program's default instance of a form; the job screen's is the one ModFileAccess reads and fills.</summary>
+        Private Shared Function DefaultForm(Of T)() As T
             Dim forms As Object = GetType(dlgJob).Assembly.GetType("ConfigPrice.My.MyProject").GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
-            Return CType(forms.GetType().GetProperty("dlgJob").GetValue(forms), dlgJob)
+            Return CType(forms.GetType().GetProperty(GetType(T).Name).GetValue(forms), T)
+        End Function
+
+        Private Shared Function JobForm() As dlgJob
+            Return DefaultForm(Of dlgJob)()
         End Function
 
         Private Shared Function Field(job As dlgJob, name As String) As Control
@@ -104,6 +112,45 @@ Namespace Tests
             Finally
                 gbAddByModelCode = False
             End Try
+        End Sub
+
+        <Fact>
+        Public Sub LineItemGridShowsAUnitWithItsDetailsOnceTheConfiguratorAcceptsIt()
+            Dim job As dlgJob = JobForm()
+            job.ClearGridDataAdapters()
+            ' No question is shown while gbAddByModelCode is set, and the job screen refreshes its grid as after Add by Model Code.
+            gbAddByModelCode = True
+            Try
+                ' As Add Unit: the configurator on a new line item (here without the hidden main window as its parent).
+                gLineItemID = 0
+                Dim cfg As dlgConfigurator = DefaultForm(Of dlgConfigurator)()
+                cfg.Show()
+                cfg.chkDoPerformanceInput.Checked = False
+                For Each code In {"DV", "10", "E", "F", "NC", "N", "T", "S", "1", "A", "N", "Acc"}
+                    cfg.lstOptions.Items.Cast(Of UltraListViewItem)().First(Function(i) CStr(i.Value).StartsWith(code)).CheckState = CheckState.Checked
+                    GetType(dlgConfigurator).GetMethod("Select_Option", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(cfg, {""})
+                Next
+                Assert.True(cfg.AcceptUnit())
+                job.RefreshLineItemGrid()
+            Finally
+                gbAddByModelCode = False
+            End Try
+            Dim row As UltraGridRow = job.grdLineItems.Rows(0)
+            Assert.Equal("DVA10EFNCNTS1AN", row.Cells("ModelCode").Text)
+            ' The unit type and its eleven options, and one performance record.
+            Assert.Equal({12, 1}, {row.ChildBands(0).Rows.Count, row.ChildBands(1).Rows.Count})
+        End Sub
+
+        <Fact>
+        Public Sub FreightDialogSetsTheJobsRateFromTheShipToZone()
+            JobForm().txtShipToZipCode.Text = "75001"
+            gTheJob.ListPrice = 1000
+            Dim dlg As dlgFreight = DefaultForm(Of dlgFreight)()
+            dlg.Show()
+            dlg.optFreight.CheckedIndex = 1
+            dlg.cmdOK.PerformClick()
+            ' Zone 1 expedited: 6 % of the list price.
+            Assert.Equal({1.0, 0.06, 60.0}, {gTheJob.FreightOption, Math.Round(gTheJob.FreightRate, 6), Math.Round(gTheJob.FreightCharge, 6)})
         End Sub
 
     End Class
