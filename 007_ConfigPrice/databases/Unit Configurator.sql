@@ -916,29 +916,30 @@ INSERT INTO [UnitTypes] ([UnitType], [DriveType], [CurrentGeneration], [ProductC
   ('DV', 'Direct', 'A', 1, 2, 1, '2026-12-14');
 
 -- The screens of each unit type, in Bit order. Width is the option code's length in the model code;
--- Bit1-Bit5 ("start,length") pick the model-code characters an option row must match.
+-- Bit1-Bit5 ("start,length") pick the model-code characters an option row must match. PerfFlag "I" lists the
+-- screen while "Do Performance Input" is ticked (each screen the model code needs, else Accept finds it unset).
 INSERT INTO [Definitions] ([Bit], [Description], [TableName], [Width], [PerfFlag], [PopUpKey], [UnitType], [Bit1]) VALUES
   (1, 'Unit Size', 'BasicUnit', 2, 'I', 'SIZE', 'BV', NULL),
   (2, 'Motor', 'Motor', 1, 'I', 'MOTOR', 'BV', '4,2'),
   (3, 'Filter', 'Filter', 1, 'I', '', 'BV', NULL),
   (4, 'Cooling Coil', 'Coil1', 2, 'I', 'COIL', 'BV', '4,2'),
   (5, 'Heating Coil', 'Coil2', 1, 'I', 'COIL', 'BV', '4,2'),
-  (6, 'Discharge', 'Discharge', 1, '', '', 'BV', NULL),
-  (7, 'Insulation', 'Insulation', 1, '', '', 'BV', NULL),
+  (6, 'Discharge', 'Discharge', 1, 'I', '', 'BV', NULL),
+  (7, 'Insulation', 'Insulation', 1, 'I', '', 'BV', NULL),
   (8, 'Power Supply', 'PowerSupply', 1, 'I', '', 'BV', NULL),
   (9, 'Airflow', 'CFM', 1, 'I', '', 'BV', '4,2'),
-  (10, 'Controls', 'Controls', 1, '', '', 'BV', NULL),
+  (10, 'Controls', 'Controls', 1, 'I', '', 'BV', NULL),
   (11, 'Accessories', 'Accessories', 3, 'I', '', 'BV', NULL),
   (1, 'Unit Size', 'BasicUnit', 2, 'I', 'SIZE', 'DV', NULL),
   (2, 'Motor', 'Motor', 1, 'I', 'MOTOR', 'DV', '4,2'),
   (3, 'Filter', 'Filter', 1, 'I', '', 'DV', NULL),
   (4, 'Cooling Coil', 'Coil1', 2, 'I', 'COIL', 'DV', '4,2'),
   (5, 'Heating Coil', 'Coil2', 1, 'I', 'COIL', 'DV', '4,2'),
-  (6, 'Discharge', 'Discharge', 1, '', '', 'DV', NULL),
-  (7, 'Insulation', 'Insulation', 1, '', '', 'DV', NULL),
+  (6, 'Discharge', 'Discharge', 1, 'I', '', 'DV', NULL),
+  (7, 'Insulation', 'Insulation', 1, 'I', '', 'DV', NULL),
   (8, 'Power Supply', 'PowerSupply', 1, 'I', '', 'DV', NULL),
   (9, 'Airflow', 'CFM', 1, 'I', '', 'DV', '4,2'),
-  (10, 'Controls', 'Controls', 1, '', '', 'DV', NULL),
+  (10, 'Controls', 'Controls', 1, 'I', '', 'DV', NULL),
   (11, 'Accessories', 'Accessories', 3, 'I', '', 'DV', NULL);
 
 INSERT INTO [PopUps] ([PopUpKey], [PopUpType], [PopUpText]) VALUES
@@ -967,9 +968,9 @@ INSERT INTO [Coil1] ([PartNumber], [Description], [UnitType], [OptionCode], [Bit
 
 INSERT INTO [Coil2] ([PartNumber], [Description], [UnitType], [OptionCode], [Bit1], [MLP], [LASTMLP]) VALUES
   ('BV-HW20', '1 Row Hot Water Coil', 'BV', 'H', '20', 290, 290),
-  ('BV-NH20', 'No Heating Coil', 'BV', 'N', '20', 0, 0),
+  ('BV-NH20', 'No Heat Coil', 'BV', 'N', '20', 0, 0),
   ('DV-HW10', '1 Row Hot Water Coil', 'DV', 'H', '10', 210, 210),
-  ('DV-NH10', 'No Heating Coil', 'DV', 'N', '10', 0, 0);
+  ('DV-NH10', 'No Heat Coil', 'DV', 'N', '10', 0, 0);
 
 INSERT INTO [Discharge] ([PartNumber], [Description], [UnitType], [OptionCode], [MLP], [LASTMLP]) VALUES
   ('DT', 'Top Discharge', 'BV', 'T', 0, 0), ('DF', 'Front Discharge', 'BV', 'F', 45, 45),

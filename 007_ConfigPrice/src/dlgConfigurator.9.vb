@@ -363,7 +363,8 @@ Partial Public Class dlgConfigurator
     ' stops decoding here, with a result of 0.
     If strCurrentOption = "" Then Exit Function
 
-    theIndexx = 1
+    ' theIndexx equals currentDefinitionRow only once a decoding failure sets it so; -1 lets decoding go on.
+    theIndexx = -1
     currentDefinitionRow = 2
     Do Until theIndexx = currentDefinitionRow
       If SetOptionsActiveRow(strCurrentOption) Then
@@ -425,7 +426,7 @@ Partial Public Class dlgConfigurator
         theIndexx = currentDefinitionRow
       End If
 
-      If theIndexx <> currentDefinitionRow Then Exit Do
+      If theIndexx = currentDefinitionRow Then Exit Do
       If Screen = "Accessories" Then
         If strCurrentOption = "Acc" Then Exit Do
         strCodestringSoFar = "Acc"

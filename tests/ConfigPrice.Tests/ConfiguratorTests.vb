@@ -91,6 +91,34 @@ Namespace Tests
         End Sub
 
         <Fact>
+        Public Sub UnitAcceptedWithPerformanceInputSavesItsPerformance()
+            gbAddByModelCode = True
+            Try
+                ' The job's performance defaults for the coils, as the job screen's defaults tab holds them.
+                Dim job As dlgJob = DefaultForm(Of dlgJob)()
+                job.Show()
+                job.txtDCoolEDB.Text = "80" : job.txtDCoolEWB.Text = "67" : job.txtDCoolEWT.Text = "45" : job.txtCoolGlycol.Text = "0"
+                gDCoolEDB = 80 : gDHeatEDB = 60 : job.txtDHeatEWT.Text = "180" : job.txtHeatGlycol.Text = "0"
+                gLineItemID = 0
+                Dim cfg As dlgConfigurator = DefaultForm(Of dlgConfigurator)()
+                cfg.Show()
+                For Each code In {"BV", "20", "B", "F", "CW", "H", "F", "S", "1", "A", "N", "Acc"}
+                    Pick(cfg, code)
+                Next
+                ' The Performance tab opens once every input screen is set; then Recalculate and Accept Unit.
+                cfg.tabConfPerf.SelectedTab = cfg.tabConfPerf.Tabs(1)
+                cfg.cmbFanSpeed.Text = "2000" : cfg.txtCoolGPM.Text = "10"
+                Run(cfg, "cmdRecalc_Click", Nothing, EventArgs.Empty)
+                Assert.True(cfg.AcceptUnit())
+                Dim perf = New LineItemPerformanceTableAdapter().GetDataByLineItemID(gLineItemID)(0)
+                Assert.NotEqual(0.0, CDbl(perf("RPM")))
+                Assert.NotEqual(0.0, CDbl(perf("CoolTLD")))
+            Finally
+                gbAddByModelCode = False
+            End Try
+        End Sub
+
+        <Fact>
         Public Sub UnitTypeWithNoOptionsInTheTableListsNone()
             gbAddByModelCode = True
             Try
