@@ -153,7 +153,7 @@ SELECT units.u, sz, 1, crows, c, t, g, 0, 0.04 * g * g * crows / 4, 80, w, 0.08 
   80 - 0.7 * k * (w - t) * g / (g + 5.0) / 1.08, 79 - 0.7 * k * (w - t) * g / (g + 5.0) / 1.08, 0.1
 FROM units JOIN cfm ON cfm.u = units.u JOIN gpm ON gpm.u = units.u CROSS JOIN ewt CROSS JOIN ewb;
 
-WITH units(u, sz, c1, c2, g1, g2, k) AS (VALUES ('BV', 20, 1600, 2400, 3, 8, 0.9), ('DV', 10, 600, 1000, 1, 3, 0.8)),
+WITH units(u, sz, c1, c2, g1, g2, k) AS (VALUES ('BV', 20, 1600, 2400, 3, 8, 0.9), ('DV', 10, 600, 1400, 1, 3, 0.8)),
   cfm(u, c) AS (SELECT u, c1 FROM units UNION ALL SELECT u, c2 FROM units),
   gpm(u, g) AS (SELECT u, g1 FROM units UNION ALL SELECT u, g2 FROM units),
   ewt(t) AS (VALUES (160), (200)), edb(d) AS (VALUES (40), (60))

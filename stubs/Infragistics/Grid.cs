@@ -408,7 +408,7 @@ namespace Infragistics.Win.UltraWinGrid
         public new object DataSource
         {
             get => base.DataSource;
-            set { boundView = UltraGrid.ResolveView(value, ""); DisplayLayout.BuildBands(boundView); base.DataSource = (object)boundView ?? value; }
+            set { boundView = UltraGrid.ResolveView(value, ""); DisplayLayout.BuildBands(boundView); base.DataSource = (object)boundView ?? value; SelectedIndex = -1; }
         }
         public RowsCollection Rows { get { rows.Fill(DisplayLayout.Bands.Count > 0 ? DisplayLayout.Bands[0] : null, boundView); return rows; } }
         public UltraGridRow SelectedRow
@@ -439,6 +439,8 @@ namespace Infragistics.Win.UltraWinGrid
         public AutoSuggestFilterMode AutoSuggestFilterMode { get; set; }
         public bool UseAppStyling { get; set; } = true;
         protected override void OnSelectedIndexChanged(EventArgs e) { base.OnSelectedIndexChanged(e); ValueChanged?.Invoke(this, EventArgs.Empty); }
+        // Binding selects the first row; UltraCombo starts with no value until Value is set.
+        protected override void OnDisplayMemberChanged(EventArgs e) { base.OnDisplayMemberChanged(e); SelectedIndex = -1; }
         public void BeginInit() { }
         public void EndInit() { }
     }
