@@ -409,7 +409,7 @@ Public Class dlgMixedAir
             WetBulb = CDbl(theGrid.Rows(0).Cells(sWetBulb).Value)
             RH = CDbl(theGrid.Rows(0).Cells(sRelHumidity).Value)
             DewPointTemp = CDbl(theGrid.Rows(0).Cells(sDewPoint).Value)
-            HumidityRatio = CDbl(theGrid.Rows(0).Cells(sHumidityRatio).Value)
+            HumidityRatio = CDbl(theGrid.Rows(0).Cells(sHumidityRatio).Value) * 7000
             Enthalpy = CDbl(theGrid.Rows(0).Cells(sEnthalpy).Value)
             Specific = CDbl(theGrid.Rows(0).Cells(sSpecificVolume).Value)
             Density = CDbl(theGrid.Rows(0).Cells(sDensity).Value)
@@ -465,8 +465,8 @@ Public Class dlgMixedAir
             Density = modGlobal.HDDensity2(DryBulb, HumidityRatio, theAltitude)
             VaporPressure = modGlobal.HDVaporPressure(DewPointTemp)
             Dim GrainsPerLB As Double
-            ' The value shown in the Humidity Ratio cell is this quotient, and it is read back as
-            ' HumidityRatio on the next recalculation.
+            ' The value shown in the Humidity Ratio cell is this quotient (lb/lb), and it is read back
+            ' times 7000 as HumidityRatio (grains/lb) on the next recalculation.
             GrainsPerLB = HumidityRatio / 7000
             ' All cells are written only at the end. A conversion or calculation that throws
             ' before this point leaves every cell of the grid unchanged.

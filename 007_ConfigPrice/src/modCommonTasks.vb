@@ -1265,6 +1265,7 @@ L0:
                 myData.Coil1.Parameters = row("Coil1Parameters")
                 myData.Coil2.Parameters = row("Coil2Parameters")
                 myData.ModelNumber = row("ModelCode")
+                myData.Tag = row("Tag")
                 myData.ItemNumber = row("LineItemID")
 
             End If

@@ -59,6 +59,8 @@ namespace Infragistics.Win.UltraWinEditors
             get => base.DropDownStyle == ComboBoxStyle.DropDownList ? Win.DropDownStyle.DropDownList : Win.DropDownStyle.DropDown;
             set => base.DropDownStyle = value == Win.DropDownStyle.DropDownList ? ComboBoxStyle.DropDownList : ComboBoxStyle.DropDown;
         }
+        /// <summary>An index past the items clears the selection, as UltraComboEditor does, where a ComboBox throws.</summary>
+        public new int SelectedIndex { get => base.SelectedIndex; set => base.SelectedIndex = value < Items.Count ? value : -1; }
         public ValueListItem SelectedItem => SelectedIndex >= 0 && SelectedIndex < Items.Count ? Items[SelectedIndex] : null;
         public object Value
         {

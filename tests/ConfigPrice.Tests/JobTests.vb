@@ -142,6 +142,13 @@ Namespace Tests
         End Sub
 
         <Fact>
+        Public Sub AnotherItemPickedInTheDrawingsDialogKeepsItsTag()
+            ' dlgDrawings loads an item other than the selected one by GetJobLineItemRecord; its drawing reads the tag as @TagNo.
+            AddUnit("DVA10CWS1", "DV", 1, 1800)
+            Assert.Equal("TAG-DV", GetJobLineItemRecord(New LineItemsTableAdapter().GetMaxLineItemId()).Tag)
+        End Sub
+
+        <Fact>
         Public Sub FreightDialogSetsTheJobsRateFromTheShipToZone()
             JobForm().txtShipToZipCode.Text = "75001"
             gTheJob.ListPrice = 1000

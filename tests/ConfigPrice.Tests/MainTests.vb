@@ -1,6 +1,6 @@
 Namespace Tests
 
-    ''' <summary>The main window's start-up settings (ModMain.InitializeMain) and its mixed-air calculator (Ctrl+M).</summary>
+    ''' <summary>The main window's start-up settings (ModMain.InitializeMain), its mixed-air calculator (Ctrl+M) and Options.</summary>
     Public Class MainTests
         Implements IClassFixture(Of TestDatabases)
 
@@ -43,6 +43,34 @@ Namespace Tests
                 calculator.cmdCalculate.PerformClick()
                 Assert.Equal("80.00", calculator.grdMixedAir.Rows(0).Cells("DryBulbTemp").Value)
                 Assert.Equal("0.011", calculator.grdMixedAir.Rows(0).Cells("HumidityRatio").Value)
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub MixedAirReadsATypedHumidityRatioInPoundsPerPound()
+            ' 90 F and 0.012 lb/lb (84 grains) at 1500 ft, the two knowns flagged as a typed cell flags them: about 38 % RH.
+            Using calculator As New dlgMixedAir()
+                calculator.txtAltitude.Text = "1500"
+                With calculator.grdOutsideAir.Rows(0)
+                    .Cells("DryBulbTemp").Value = "90"
+                    .Cells("HumidityRatio").Value = "0.012"
+                    .Cells("Param1").Value = "DryBulbTemp"
+                    .Cells("Param2").Value = "HumidityRatio"
+                    ' Calculate's click (PerformClick does nothing on a form that is not shown).
+                    GetType(dlgMixedAir).GetMethod("cmdCalculate_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(calculator, {calculator.cmdCalculate, EventArgs.Empty})
+                    Assert.InRange(CDbl(.Cells("RelativeHumidity").Value), 37.0, 39.5)
+                    Assert.Equal("0.012", .Cells("HumidityRatio").Value)
+                End With
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub OptionsFillsTheHeatingFluidAndStateLists()
+            Using options As New dlgOptions()
+                GetType(dlgOptions).GetMethod("dlgOptions_Load", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(options, {options, EventArgs.Empty})
+                Assert.Equal(3, options.cmbHeatFluidType.Items.Count)
+                Assert.Equal(0, options.cmbHeatFluidType.SelectedIndex)
+                Assert.Equal(52, options.cboState.Items.Count)      ' LoadStateAbr: the states, DC and VI
             End Using
         End Sub
 

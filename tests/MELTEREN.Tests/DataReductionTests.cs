@@ -103,8 +103,10 @@ namespace MELTEREN.Tests
         [Fact]
         public void AirHTCFactorIsSolvedToMatchTheMeasuredHeatLoad()
         {
-            // The "measured" point is the sample coil's own run with a 10% larger air temperature change.
+            // The "measured" point is the sample coil's own run with a 10% larger air temperature change, in
+            // dry air (10 % RH): the air-side load of the data reduction counts sensible heat only.
             HXData data = SampleCoil();
+            data.AirSideData.SetMoisture(10.0);
             string message = "";
             HXFTFSolver solver = new HXFTFSolver();
             solver.SetCoilInputs(data);

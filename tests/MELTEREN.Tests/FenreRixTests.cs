@@ -85,6 +85,21 @@ namespace MELTEREN.Tests
         }
 
         [Fact]
+        public void LevenbergMarquardtLeastSquaresTakesResidualsThenVariables()
+        {
+            double[] t = { 0, 1, 2, 3, 4 };
+            FEvaluation residuals = (n, m, p, f) =>
+            {
+                for (int i = 0; i < m; i++) f[i] = p[0] * Math.Exp(p[1] * t[i]) - 2.0 * Math.Exp(-0.5 * t[i]);
+                return NLSCompResult.Success;
+            };
+            double[] p = { 1.0, 0.0 };
+            Assert.Equal(NLSCompResult.Success, new NLLSQLM().Solve(5, 2, p, residuals));
+            Assert.Equal(2.0, p[0], 4);
+            Assert.Equal(-0.5, p[1], 4);
+        }
+
+        [Fact]
         public void MinpackLevenbergMarquardtSolvesRosenbrock()
         {
             FEvaluation rosenbrock = (n, m, x, f) => { f[0] = 10.0 * (x[1] - x[0] * x[0]); f[1] = 1.0 - x[0]; return NLSCompResult.Success; };

@@ -73,26 +73,37 @@ Public Class DrawingTests
         Dim served = TempFolder("served"), local = TempFolder("local")
         IO.File.WriteAllText(Path.Combine(served, "bv20_cabinet.dxf"), "0" & vbLf & "EOF" & vbLf)
         IO.File.SetLastWriteTimeUtc(Path.Combine(served, "bv20_cabinet.dxf"), #3/1/2021#)
-        Dim server As New FtpServer.Server(served, 2121)
+        Dim server As New FtpServer.Server(served, 0)
         server.Start()
+        ' FTPclient takes its host from the settings: a domain whose settings name the server's free port.
+        Dim setup As New AppDomainSetup With {.ApplicationBase = AppDomain.CurrentDomain.BaseDirectory, .ConfigurationFile = Path.Combine(local, "ftp.config")}
+        IO.File.WriteAllText(setup.ConfigurationFile, IO.File.ReadAllText(AppDomain.CurrentDomain.SetupInformation.ConfigurationFile).Replace(":2121/", $":{server.Port}/"))
+        Dim domain = AppDomain.CreateDomain("Ftp", Nothing, setup)
         Try
-            Dim ftp As New Utilities.FTP.FTPclient
-            Assert.True(ftp.FTPAvailable)
-            Dim info = ftp.FTPDirectoryDetailList.FileInfo("BV20_CABINET.DXF")
-            Assert.Equal(6, info.Size)
-            Assert.Equal(#3/1/2021#, info.FileDateTime.ToUniversalTime())
-            Dim target = local & "\bv20_cabinet.dxf"                      ' as Options tab 4 builds it
-            Assert.True(ftp.Download("bv20_cabinet.dxf", target, True))
-            IO.File.Copy(Path.Combine(CoilTests.DataPath, "DXFFiles.dat"), Path.Combine(local, "DXFFiles.dat"))
-            Dim zip As New ZipFile(Path.Combine(local, "DXFFiles.dat"), True)
-            Assert.True(zip.ReplaceInZip(target))
-            zip.Close()
-            Using archive = New ZipArchive(IO.File.OpenRead(Path.Combine(local, "DXFFiles.dat")))
-                Assert.Equal(3, archive.Entries.Count)
-                Assert.Equal(6, archive.GetEntry("bv20_cabinet.dxf").Length)
-            End Using
+            domain.SetData("local", local)
+            domain.DoCallBack(AddressOf DownloadIntoTemplateZip)
         Finally
+            AppDomain.Unload(domain)
             server.Stop()
         End Try
+    End Sub
+
+    Private Shared Sub DownloadIntoTemplateZip()
+        Dim local = CStr(AppDomain.CurrentDomain.GetData("local"))
+        Dim ftp As New Utilities.FTP.FTPclient
+        Assert.True(ftp.FTPAvailable)
+        Dim info = ftp.FTPDirectoryDetailList.FileInfo("BV20_CABINET.DXF")
+        Assert.Equal(6, info.Size)
+        Assert.Equal(#3/1/2021#, info.FileDateTime.ToUniversalTime())
+        Dim target = local & "\bv20_cabinet.dxf"                      ' as Options tab 4 builds it
+        Assert.True(ftp.Download("bv20_cabinet.dxf", target, True))
+        IO.File.Copy(Path.Combine(CoilTests.DataPath, "DXFFiles.dat"), Path.Combine(local, "DXFFiles.dat"))
+        Dim zip As New ZipFile(Path.Combine(local, "DXFFiles.dat"), True)
+        Assert.True(zip.ReplaceInZip(target))
+        zip.Close()
+        Using archive = New ZipArchive(IO.File.OpenRead(Path.Combine(local, "DXFFiles.dat")))
+            Assert.Equal(3, archive.Entries.Count)
+            Assert.Equal(6, archive.GetEntry("bv20_cabinet.dxf").Length)
+        End Using
     End Sub
 End Class

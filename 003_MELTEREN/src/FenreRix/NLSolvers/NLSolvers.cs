@@ -212,25 +212,25 @@ namespace MELTEREN.FenreRix.NLSolvers
             int iter = 0;
             double nu = 2.0;
 
-            double[] x = new double[funcVals];
-            double[] f = new double[funcVals];
-            double[] fevec = new double[nVar];
-            double[,] fmat = new double[nVar, funcVals];
+            double[] x = new double[nVar];
+            double[] f = new double[nVar];
+            double[] fevec = new double[funcVals];
+            double[,] fmat = new double[funcVals, nVar];
             double[,] jacob;
-            double[,] jtj = new double[funcVals, funcVals];
-            double[] jtf = new double[funcVals];
-            double[] jtjlamevecd = new double[funcVals];
-            double[] gammas = new double[funcVals];
-            double[] diff = new double[funcVals];
+            double[,] jtj = new double[nVar, nVar];
+            double[] jtf = new double[nVar];
+            double[] jtjlamevecd = new double[nVar];
+            double[] gammas = new double[nVar];
+            double[] diff = new double[nVar];
 
             // This Solve always uses a finite-difference Jacobian, and there is no overload that
             // accepts an analytic one.
             FDJacobian fdDelegate = new FDJacobian(new Differentiation().Jacobian);
 
-            // Only the first funcVals entries of initx are used. initx is written back only when a
+            // Only the first nVar entries of initx are used. initx is written back only when a
             // step is accepted.
-            Array.Copy(initx, x, funcVals);
-            NLSCompResult temp = funcEval.Invoke(funcVals, nVar, x, fevec);
+            Array.Copy(initx, x, nVar);
+            NLSCompResult temp = funcEval.Invoke(nVar, funcVals, x, fevec);
             if (temp != NLSCompResult.Success)
                 return temp;
 
@@ -239,7 +239,7 @@ namespace MELTEREN.FenreRix.NLSolvers
             double epsfcn = Math.Sqrt(Machine.MACHEPS());
 
             // get FD jacobian
-            temp = fdDelegate.Invoke(funcVals, nVar, x, epsfcn, fevec, funcEval, fmat);
+            temp = fdDelegate.Invoke(nVar, funcVals, x, epsfcn, fevec, funcEval, fmat);
             if (temp != NLSCompResult.Success)
                 return temp;
 
@@ -272,7 +272,7 @@ namespace MELTEREN.FenreRix.NLSolvers
                     Array.Copy(jtf, jtjlamevecd, jtf.Length);
 
                     j = 0;
-                    while (j < funcVals)
+                    while (j < nVar)
                     {
                         // JTJ + \lambda_k * I
                         jtj[j, j] = jtj[j, j] + uplim;
@@ -284,7 +284,7 @@ namespace MELTEREN.FenreRix.NLSolvers
                     }
 
                     // solve jtj*h = -jtf
-                    blas.SolveGELSS(funcVals, funcVals, jtj, jtjlamevecd);
+                    blas.SolveGELSS(nVar, nVar, jtj, jtjlamevecd);
 
                     Array.Copy(jtjlamevecd, gammas, jtjlamevecd.Length);
 
@@ -296,7 +296,7 @@ namespace MELTEREN.FenreRix.NLSolvers
 
                     // xnew = x+gamma
                     j = 0;
-                    while (j < funcVals)
+                    while (j < nVar)
                     {
                         f[j] = gammas[j] + x[j];
                         j = j + 1;
@@ -307,7 +307,7 @@ namespace MELTEREN.FenreRix.NLSolvers
                     dloss = dloss * .5 * dloss;
 
                     // f(x_new)
-                    temp = funcEval.Invoke(funcVals, nVar, f, fevec);
+                    temp = funcEval.Invoke(nVar, funcVals, f, fevec);
                     if (temp != NLSCompResult.Success)
                         return temp;
                     double loss = CEEEBLAS.L2Norm(fevec);
@@ -315,13 +315,13 @@ namespace MELTEREN.FenreRix.NLSolvers
                     mResidualL2Norm = loss;
 
                     // evaluate jac using xnew
-                    temp = fdDelegate.Invoke(funcVals, nVar, f, epsfcn, fevec, funcEval, fmat);
+                    temp = fdDelegate.Invoke(nVar, funcVals, f, epsfcn, fevec, funcEval, fmat);
                     if (temp != NLSCompResult.Success)
                         return temp;
 
                     // gain ratio
                     j = 0;
-                    while (j < funcVals)
+                    while (j < nVar)
                     {
                         diff[j] = gammas[j] * uplim - jtf[j];
                         j = j + 1;
