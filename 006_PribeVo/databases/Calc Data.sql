@@ -137,15 +137,16 @@ CREATE TABLE [Raw DDFan Data] (
 );
 
 -- ===== Seed data =====
--- Coils per unit: BV size 20 has a 4-row cooling coil for 1600-2400 CFM, DV size 10 a 3-row one for
--- 600-1000 CFM; both have 1-row heating coils. Capacities follow made-up smooth rules:
+-- Coils per unit: BV size 20 has a 4-row cooling coil for 1600-2400 CFM and 6-15 GPM (the configurator proposes
+-- 2.5 GPM per 400 CFM), DV size 10 a 3-row one for 600-1000 CFM; both have 1-row heating coils. Capacities
+-- follow made-up smooth rules:
 -- chilled water TLD = k * CFM/1000 * (EWB - EWT) * GPM/(GPM + 5), SLD = 0.7 TLD, WPD = 0.04 GPM^2 rows/4;
 -- hot water TLD = k * CFM/1000 * (EWT - EDB) * GPM/(GPM + 3); DX TLD = k * CFM/1000 * (EWB - SAT + (105 - SCT)/5);
 -- steam TLD = k * CFM/1000 * (227 - EDB) (5 psi steam); air PD = 0.08 rows (CFM/(100 size))^2; leaving air
 -- LDB = EDB -/+ SLD/(1.08 CFM), cooling LWB = LDB - 1.
 WITH units(u, sz, crows, c1, c2, g1, g2, k) AS (VALUES ('BV', 20, 4, 1600, 2400, 6, 12, 2.4), ('DV', 10, 3, 600, 1000, 2, 5, 2.0)),
   cfm(u, c) AS (SELECT u, c1 FROM units UNION ALL SELECT u, c2 FROM units),
-  gpm(u, g) AS (SELECT u, g1 FROM units UNION ALL SELECT u, g2 FROM units),
+  gpm(u, g) AS (SELECT u, g1 FROM units UNION ALL SELECT u, g2 FROM units UNION ALL VALUES ('BV', 15)),
   ewt(t) AS (VALUES (42), (48)), ewb(w) AS (VALUES (62), (72))
 INSERT INTO [Raw Capacity] ([Unit], [UnitSize], [Type], [ROWS], [CFM], [EWT], [GPM], [PCT], [WPD], [EDB], [EWB], [PD], [SCT], [SAT], [REF], [TLD], [SLD], [LDB], [LWB], [BF])
 SELECT units.u, sz, 1, crows, c, t, g, 0, 0.04 * g * g * crows / 4, 80, w, 0.08 * crows * (c / (100.0 * sz)) * (c / (100.0 * sz)), 0, 0, 0,
@@ -187,11 +188,11 @@ INSERT INTO [CoilPCData] ([Family], [CoilType], [Size], [ROWS], [Coil1OptionCode
   ('DV', 'W', '10', 2, 'CW', NULL, 'WaterCoil.chx', 12, 0.656, 0.04, 0, 0, 0.375, 2, 'Flat', 0.351),
   ('DV', 'D', '10', 3, NULL, NULL, 'R410ACoil.chx', 14, 1.968, 0, 0, 0, 0.375, 4, 'Flat', 0.351);
 
--- Model codes of 007's seed: type (1-2), generation (3), size (4-5), motor (6), filter (7), cooling coil
--- (8-9), heating coil (10), discharge (11), insulation (12), power supply (13), airflow (14), controls (15).
+-- Valve package (unit type VP) model codes of 007's seed: type (1-2), generation (3), size (4-5), valves (6-7),
+-- future use "A" (8-15), as VPA202WAAAAAAAA.
 INSERT INTO [VALVEBASIC] ([Description], [BIT1], [BIT2], [BIT3], [BIT4], [BIT5], [BIT6], [BIT7], [Cv]) VALUES
-  ('Size 20 belt drive, 3/4 in. two-way valves', '20', 'BF', 'W', 'H', 'S', '1', 'C', 4.0),
-  ('Size 10 direct drive, 1/2 in. two-way valves', '10', 'EF', 'W', 'H', 'S', '1', 'C', 2.5);
+  ('Size 20 units, 3/4 in. two-way valves', '20', '2W', 'A', 'A', 'A', 'A', 'A', 4.0),
+  ('Size 10 units, 1/2 in. two-way valves', '10', '2W', 'A', 'A', 'A', 'A', 'A', 2.5);
 
 INSERT INTO [ElectricDataDefs] ([UnitType], [CalcMethod], [posSize], [posMotor], [posVoltage], [posEHOption], [posOther]) VALUES
   ('BV', 'DDTable', '4,2', '6,1', '13,1', '', ''),

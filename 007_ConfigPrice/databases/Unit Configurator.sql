@@ -3,7 +3,8 @@
 -- DV = direct-drive fan, size 10 (motor E = ECM 5-speed, P = PSC 3-speed). Both generation A.
 -- Model code (15 characters): 1-2 unit type, 3 generation, 4-5 BasicUnit (size), 6 Motor, 7 Filter, 8-9 Coil1,
 -- 10 Coil2, 11 Discharge, 12 Insulation, 13 PowerSupply, 14 CFM (airflow code), 15 Controls; for example
--- BVA20BFCWHTS1AN and DVA10EFCWHTS1AN. Accessories follow in the long code string only.
+-- BVA20BFCWHTS1AN and DVA10EFCWHTS1AN. Accessories follow in the long code string only. VP = valve package (no
+-- fan or coil; the program rates its Cv and pressure drop): 4-5 size, 6-7 valves, 8-15 future use "A", VPA202WAAAAAAAA.
 -- Text columns are COLLATE NOCASE (Access compares text without case); Yes/No columns hold -1/0.
 
 CREATE TABLE [ABModelCodes] (
@@ -913,7 +914,8 @@ INSERT INTO [DBValidate] ([DBVersion], [DateCode], [VersionCode], [PriceKey], [E
 
 INSERT INTO [UnitTypes] ([UnitType], [DriveType], [CurrentGeneration], [ProductCategory], [DisplayOrder], [FanType], [PerfTracking]) VALUES
   ('BV', 'Belt', 'A', 1, 1, 2, '2026-12-14'),
-  ('DV', 'Direct', 'A', 1, 2, 1, '2026-12-14');
+  ('DV', 'Direct', 'A', 1, 2, 1, '2026-12-14'),
+  ('VP', 'None', 'A', 1, 3, 0, '2026-12-14');
 
 -- The screens of each unit type, in Bit order. Width is the option code's length in the model code;
 -- Bit1-Bit5 ("start,length") pick the model-code characters an option row must match. PerfFlag "I" lists the
@@ -940,7 +942,14 @@ INSERT INTO [Definitions] ([Bit], [Description], [TableName], [Width], [PerfFlag
   (8, 'Power Supply', 'PowerSupply', 1, 'I', '', 'DV', NULL),
   (9, 'Airflow', 'CFM', 1, 'I', '', 'DV', '4,2'),
   (10, 'Controls', 'Controls', 1, 'I', '', 'DV', NULL),
-  (11, 'Accessories', 'Accessories', 3, 'I', '', 'DV', NULL);
+  (11, 'Accessories', 'Accessories', 3, 'I', '', 'DV', NULL),
+  (1, 'Unit Size', 'BasicUnit', 2, 'I', '', 'VP', NULL),
+  (2, 'Valve Package', 'ValvePackage', 2, 'I', '', 'VP', '4,2'),
+  (3, 'Future Use', 'FutureUse', 1, '', '', 'VP', NULL), (4, 'Future Use', 'FutureUse', 1, '', '', 'VP', NULL),
+  (5, 'Future Use', 'FutureUse', 1, '', '', 'VP', NULL), (6, 'Future Use', 'FutureUse', 1, '', '', 'VP', NULL),
+  (7, 'Future Use', 'FutureUse', 1, '', '', 'VP', NULL), (8, 'Future Use', 'FutureUse', 1, '', '', 'VP', NULL),
+  (9, 'Future Use', 'FutureUse', 1, '', '', 'VP', NULL), (10, 'Future Use', 'FutureUse', 1, '', '', 'VP', NULL),
+  (11, 'Accessories', 'Accessories', 3, 'I', '', 'VP', NULL);
 
 INSERT INTO [PopUps] ([PopUpKey], [PopUpType], [PopUpText]) VALUES
   ('SIZE', 'Info', 'The unit size sets the cabinet, the coil face area and the airflow range.'),
@@ -949,7 +958,13 @@ INSERT INTO [PopUps] ([PopUpKey], [PopUpType], [PopUpText]) VALUES
 
 INSERT INTO [BasicUnit] ([PartNumber], [Description], [UnitType], [OptionCode], [MLP], [LASTMLP], [Weight]) VALUES
   ('BV-20', 'Size 20 Belt Drive Blower', 'BV', '20', 2450, 2450, 260),
-  ('DV-10', 'Size 10 Direct Drive Fan', 'DV', '10', 1380, 1380, 150);
+  ('DV-10', 'Size 10 Direct Drive Fan', 'DV', '10', 1380, 1380, 150),
+  ('VP-20', 'Valve Package for Size 20 Units', 'VP', '20', 0, 0, 12),
+  ('VP-10', 'Valve Package for Size 10 Units', 'VP', '10', 0, 0, 8);
+
+INSERT INTO [ValvePackage] ([PartNumber], [Description], [UnitType], [OptionCode], [Bit1], [MLP], [LASTMLP]) VALUES
+  ('VP-2W20', '3/4 in. Two-Way Valves', 'VP', '2W', '20', 185, 185),
+  ('VP-2W10', '1/2 in. Two-Way Valves', 'VP', '2W', '10', 160, 160);
 
 INSERT INTO [Motor] ([PartNumber], [Description], [UnitType], [OptionCode], [HP], [Bit1], [MLP], [LASTMLP]) VALUES
   ('BV-M2', '2 HP Belt Drive Motor', 'BV', 'B', 2, '20', 310, 310),
@@ -966,11 +981,16 @@ INSERT INTO [Coil1] ([PartNumber], [Description], [UnitType], [OptionCode], [Bit
   ('DV-DX10', '3 Row R-410A DX Coil', 'DV', 'DX', '10', 380, 380),
   ('DV-NC10', 'No Cooling Coil', 'DV', 'NC', '10', 0, 0);
 
-INSERT INTO [Coil2] ([PartNumber], [Description], [UnitType], [OptionCode], [Bit1], [MLP], [LASTMLP]) VALUES
-  ('BV-HW20', '1 Row Hot Water Coil', 'BV', 'H', '20', 290, 290),
-  ('BV-NH20', 'No Heat Coil', 'BV', 'N', '20', 0, 0),
-  ('DV-HW10', '1 Row Hot Water Coil', 'DV', 'H', '10', 210, 210),
-  ('DV-NH10', 'No Heat Coil', 'DV', 'N', '10', 0, 0);
+-- Heating coil options by cooling coil (Bit2, model code 8-9): with a cooling coil and no heat coil the unit is
+-- "Cooling Only" (else the program takes the chilled water coil for a 2-pipe heating coil too).
+UPDATE [Definitions] SET [Bit2] = '8,2' WHERE [TableName] = 'Coil2';
+INSERT INTO [Coil2] ([PartNumber], [Description], [UnitType], [OptionCode], [Bit1], [Bit2], [MLP], [LASTMLP]) VALUES
+  ('BV-HW20', '1 Row Hot Water Coil', 'BV', 'H', '20', 'CW NC', 290, 290),
+  ('BV-NH20', 'No Heat Coil, Cooling Only', 'BV', 'N', '20', 'CW', 0, 0),
+  ('BV-NH20', 'No Heat Coil', 'BV', 'N', '20', 'NC', 0, 0),
+  ('DV-HW10', '1 Row Hot Water Coil', 'DV', 'H', '10', 'CW DX NC', 210, 210),
+  ('DV-NH10', 'No Heat Coil, Cooling Only', 'DV', 'N', '10', 'CW DX', 0, 0),
+  ('DV-NH10', 'No Heat Coil', 'DV', 'N', '10', 'NC', 0, 0);
 
 INSERT INTO [Discharge] ([PartNumber], [Description], [UnitType], [OptionCode], [MLP], [LASTMLP]) VALUES
   ('DT', 'Top Discharge', 'BV', 'T', 0, 0), ('DF', 'Front Discharge', 'BV', 'F', 45, 45),
@@ -1006,7 +1026,8 @@ INSERT INTO [Accessories] ([PartNumber], [Description], [UnitType], [OptionCode]
   ('RG20', 'Return Air Grille', 'BV', 'RG1', 86, 86, 9),
   ('', 'No More Accessories', 'DV', 'Acc', 0, 0, 0),
   ('FK10', 'Spare Filter Kit', 'DV', 'FK1', 32, 32, 3),
-  ('RG10', 'Return Air Grille', 'DV', 'RG1', 64, 64, 6);
+  ('RG10', 'Return Air Grille', 'DV', 'RG1', 64, 64, 6),
+  ('', 'No More Accessories', 'VP', 'Acc', 0, 0, 0);
 
 -- Freight: ZipCodePrefixes lists two-digit ZIP prefixes, each after a comma.
 INSERT INTO [FreightZones] ([ZipCodePrefixes], [Zone], [Option], [FreightAdd]) VALUES

@@ -105,14 +105,62 @@ Namespace Tests
                 For Each code In {"BV", "20", "B", "F", "CW", "H", "F", "S", "1", "A", "N", "Acc"}
                     Pick(cfg, code)
                 Next
-                ' The Performance tab opens once every input screen is set; then Recalculate and Accept Unit.
+                ' The Performance tab opens once every input screen is set; then Recalculate at the proposed
+                ' chilled-water flow (2.5 GPM per 400 CFM of the size) and Accept Unit.
                 cfg.tabConfPerf.SelectedTab = cfg.tabConfPerf.Tabs(1)
-                cfg.cmbFanSpeed.Text = "2000" : cfg.txtCoolGPM.Text = "10"
+                cfg.cmbFanSpeed.Text = "2000"
                 Run(cfg, "cmdRecalc_Click", Nothing, EventArgs.Empty)
                 Assert.True(cfg.AcceptUnit())
                 Dim perf = New LineItemPerformanceTableAdapter().GetDataByLineItemID(gLineItemID)(0)
                 Assert.NotEqual(0.0, CDbl(perf("RPM")))
                 Assert.NotEqual(0.0, CDbl(perf("CoolTLD")))
+            Finally
+                gbAddByModelCode = False
+            End Try
+        End Sub
+
+        <Fact>
+        Public Sub UnitWithNoHeatCoilPrintsNoHeatingRow()
+            gbAddByModelCode = True
+            Try
+                Dim job As dlgJob = DefaultForm(Of dlgJob)()
+                job.Show()
+                job.txtDCoolEDB.Text = "80" : job.txtDCoolEWB.Text = "67" : job.txtDCoolEWT.Text = "45" : job.txtCoolGlycol.Text = "0"
+                gLineItemID = 0
+                Dim cfg As dlgConfigurator = DefaultForm(Of dlgConfigurator)()
+                cfg.Show()
+                For Each code In {"BV", "20", "B", "F", "CW", "N", "T", "F", "2", "B", "T", "Acc"}
+                    Pick(cfg, code)
+                Next
+                cfg.tabConfPerf.SelectedTab = cfg.tabConfPerf.Tabs(1)
+                cfg.cmbFanSpeed.Text = "2400"
+                Run(cfg, "cmdRecalc_Click", Nothing, EventArgs.Empty)
+                Assert.True(cfg.AcceptUnit())
+                ' The performance report of the chilled-water unit prints its cooling row only.
+                Dim rpt As New rptDetailPerf()
+                rpt.Run()
+                Assert.Equal({True, False}, {rpt.lblCooling.Visible, rpt.lblHeating.Visible})
+            Finally
+                gbAddByModelCode = False
+            End Try
+        End Sub
+
+        <Fact>
+        Public Sub ValvePackageShowsItsCvAndPressureDrop()
+            gbAddByModelCode = True
+            Try
+                gLineItemID = 0
+                Dim cfg As dlgConfigurator = DefaultForm(Of dlgConfigurator)()
+                cfg.Show()
+                For Each code In {"VP", "20", "2W", "Acc"}
+                    Pick(cfg, code)
+                Next
+                cfg.tabConfPerf.SelectedTab = cfg.tabConfPerf.Tabs(1)
+                cfg.txtCoolGPM.Text = "10"
+                Run(cfg, "cmdRecalc_Click", Nothing, EventArgs.Empty)
+                ' The seed Cv of the size 20 package is 4: (10 / 4)^2 x 2.31 = 14.44 ft.
+                Assert.Equal({"4.000", "14.44"}, {cfg.txtCoolAPD.Text, cfg.txtCoolWPD.Text})
+                Assert.True(cfg.AcceptUnit())
             Finally
                 gbAddByModelCode = False
             End Try

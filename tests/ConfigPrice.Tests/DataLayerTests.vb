@@ -37,7 +37,7 @@ Namespace Tests
         <Fact>
         Public Sub UnitTypesAndTheirScreensComeFromTheConfiguratorDatabase()
             Dim types = New UnitTypesTableAdapter().GetData()
-            Assert.Equal({"BV Belt", "DV Direct"}, types.Select(Function(r) r.UnitType & " " & r.DriveType).ToArray())
+            Assert.Equal({"BV Belt", "DV Direct", "VP None"}, types.Select(Function(r) r.UnitType & " " & r.DriveType).ToArray())
             ' Access compares text without case, so a lower-case unit type finds the same screens.
             Dim screens = New DefinitionsTableAdapter().GetDataByUnitType("bv")
             Assert.Equal(11, screens.Count)

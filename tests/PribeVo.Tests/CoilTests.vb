@@ -31,10 +31,10 @@ Public Class CoilTests
         Assert.Equal(0, s.TLD)
     End Sub
 
-    ' Seed Cv: 4.0 for the size 20 belt unit, 2.5 for the size 10 direct drive unit.
+    ' Seed Cv: 4.0 for the valve package of size 20 units, 2.5 for that of size 10 units.
     <Theory>
-    <InlineData("BVA20BFCWHTS1AN", 10, 0, 4.0)>
-    <InlineData("DVA10EFCWHTS1AN", 4, 30, 2.5)>
+    <InlineData("VPA202WAAAAAAAA", 10, 0, 4.0)>
+    <InlineData("VPA102WAAAAAAAA", 4, 30, 2.5)>
     Public Sub ValvePackageDropFollowsTheSeedCv(code As String, gpm As Double, pct As Double, cv As Double)
         Dim unused As New clsSteam With {.DatabasePath = DataPath}      ' the library's shared database path
         Dim v As New clsValvePackage With {.VPCodeString = code, .GPM = gpm, .PCT = pct, .EWT = 50}

@@ -42,7 +42,7 @@ Public Class FluidTests
         Assert.Equal(1.146, glycol.WPD / water.WPD, 2)
     End Sub
 
-    ' The seed WPD limit of the size 20 coil is 5 ft: the top of the flow table (12 GPM, 5.76 ft) passes it.
+    ' The seed WPD limit of the size 20 coil is 5 ft: the 12 GPM rows of the flow table (5.76 ft) pass it.
     <Fact>
     Public Sub FlowAboveTheWaterPressureDropLimitWarns()
         Dim f = Coil("BV", 20, 4, 1, 2000, 80, 67, 45, 12)
