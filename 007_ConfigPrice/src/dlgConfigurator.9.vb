@@ -86,10 +86,10 @@ Partial Public Class dlgConfigurator
     ' Exceptions are swallowed; the result keeps its last value, 0 unless the insert or update had
     ' completed.
     Try
-      ' A new row is inserted with SortOrderID forced to 0; the caller's value is used only when
-      ' updating.
+      ' A new row is inserted with the next sort order, after every row so far; the caller's value
+      ' is used only when updating.
       If Unit_Configurator_SelectionsTableAdapter1.GetDataByLineItem(LineItemID).Count() = 0 Then
-        SortOrderID = 0
+        SortOrderID = Unit_Configurator_SelectionsTableAdapter1.GetMaxLineItemId() + 1
         SetLineItemRecord = Unit_Configurator_SelectionsTableAdapter1.Insert(strTag, _
                                         strCodestring, _
                                         CDbl(intQuantity), _

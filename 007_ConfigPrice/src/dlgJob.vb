@@ -240,6 +240,9 @@ Public Class dlgJob
         goRowJobLineItem = Nothing
         gLineItemID = 0
         CurrentFilename = ""
+        ' A reset job has no delivery option (-1); as in dlgOptions, setting the option to itself
+        ' gives it standard delivery and its multipliers.
+        gTheJob.QuickShipOption = gTheJob.QuickShipOption
         SetSaveData(False)
     End Sub
 
@@ -257,7 +260,11 @@ Public Class dlgJob
             sFileName = GetOutputfileName(gVersionSaveFileExt)
             If sFileName = "" Then Exit Sub
         End If
+        Dim dtWritten As Date = IO.File.GetLastWriteTimeUtc(sFileName)
         WriteToFile(sFileName)
+        ' WriteToFile shows its own error box: a failed save leaves the file as it was, or leaves
+        ' its .BKP copy behind, and the job stays unsaved.
+        If IO.File.GetLastWriteTimeUtc(sFileName) = dtWritten Or IO.File.Exists(sFileName & ".BKP") Then Exit Sub
         CurrentFilename = sFileName
         txtFileName.Text = IO.Path.GetFileNameWithoutExtension(sFileName)
         SetSaveData(False)
@@ -281,6 +288,8 @@ Public Class dlgJob
             gTheJob.ResetJob()
             ClearGridDataAdapters()
             ReadFromFile(sFileName)
+            ' Likewise for a file saved with no delivery option.
+            gTheJob.QuickShipOption = gTheJob.QuickShipOption
             CurrentFilename = sFileName
             txtFileName.Text = IO.Path.GetFileNameWithoutExtension(sFileName)
             UpdateFluidControls()
@@ -416,7 +425,13 @@ Public Class dlgJob
         gbAddByModelCode = True
         Try
             ShowConfigurator()
-            If dlgConfigurator.AcceptUnit() Then
+            If UnitType = "" Then
+                ' A code whose unit type is not found decodes to nothing: the configurator closes as
+                ' Cancel does, which removes its new line item, and the user gets the decoding's message.
+                dlgConfigurator.Close()
+                gbAddByModelCode = False
+                MyMsgBox("There was a problem decoding the Codestring:" & vbCrLf & sModelCode, MsgBoxStyle.OkOnly, Nothing)
+            ElseIf dlgConfigurator.AcceptUnit() Then
                 gbAddByModelCode = False
                 RefreshLineItemGrid()
             End If
@@ -430,6 +445,8 @@ Public Class dlgJob
         gLineItemID = goRowJobLineItem.Cells("LineItemID").Value
         gSortOrderID = Val(goRowJobLineItem.Cells("SortOrderID").Text)
         gstrCodestring = ""
+        ' The configurator shows the performance of the selected line item, as dlgDrawings does.
+        oSelectedLineItem.SelectItemFromGrid(goRowJobLineItem)
         ShowConfigurator()
     End Sub
 

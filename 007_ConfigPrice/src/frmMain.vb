@@ -331,9 +331,10 @@ Friend Class frmMain
         Dim sState As String = e.ClickedItem.Text 'Button Caption matches button type
         Select Case sState
             Case "&New"
-                mnuFileNew_Click(sender, e)
+                ' As Print below, New and Open follow their menu items, which the expiry lock disables.
+                If mnuFileNew.Enabled Then mnuFileNew_Click(sender, e)
             Case "&Open"
-                mnuFileOpen_Click(mnuFileOpen, New System.EventArgs())
+                If mnuFileOpen.Enabled Then mnuFileOpen_Click(mnuFileOpen, New System.EventArgs())
             Case "&Print" 'Or Preview...
                 ' This mirrors the menu state, so the toolbar cannot print while no job is open.
                 If mnuFilePrint.Enabled Then

@@ -1504,7 +1504,7 @@ L0:
     End Sub
 
     Public Function MSToString(ByVal ms As MemoryStream) As String
-        Return Convert.ToBase64String(ms.GetBuffer())
+        Return Convert.ToBase64String(ms.ToArray())
     End Function
 
     Public Function StringtoMS(str As String) As MemoryStream

@@ -270,7 +270,9 @@ namespace Infragistics.Win.UltraWinChart
         private Bitmap ToBitmap()
         {
             var size = Width > 0 && Height > 0 ? Size : new Size(585, 310);
-            var b = new Bitmap(size.Width, size.Height);
+            // 24-bit and drawn without anti-aliasing, so the saved PNG stays small: the job file keeps it as base64 in one
+            // record string of at most 32,767 characters.
+            var b = new Bitmap(size.Width, size.Height, PixelFormat.Format24bppRgb);
             using (var g = Graphics.FromImage(b)) Render(g, new Rectangle(Point.Empty, size));
             return b;
         }
@@ -342,7 +344,7 @@ namespace Infragistics.Win.UltraWinChart
 
         private void Render(Graphics g, Rectangle bounds)
         {
-            g.SmoothingMode = SmoothingMode.AntiAlias;
+            g.SmoothingMode = SmoothingMode.None;
             using (var bg = new SolidBrush(BackColor)) g.FillRectangle(bg, bounds);
             var series = CollectSeries();
             var area = Rectangle.Inflate(bounds, -4, -4);

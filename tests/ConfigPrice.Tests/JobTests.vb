@@ -40,6 +40,24 @@ Namespace Tests
             Return DefaultForm(Of dlgJob)()
         End Function
 
+        ''' <summary>File > New: a reset job on the job screen opened afresh, which loads the job's defaults.</summary>
+        Private Shared Function NewJob() As dlgJob
+            JobForm().Dispose()
+            gTheJob.ResetJob()
+            JobForm().ClearGridDataAdapters()
+            GetType(dlgJob).GetMethod("dlgJob_Load", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(JobForm(), {Nothing, EventArgs.Empty})
+            Return JobForm()
+        End Function
+
+        ''' <summary>Runs the report and returns its pages as the PDF export writes them.</summary>
+        Private Shared Function PdfText(rpt As GrapeCity.ActiveReports.SectionReport) As String
+            rpt.Run()
+            Dim pdf = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".pdf")
+            Call New GrapeCity.ActiveReports.Export.Pdf.Section.PdfExport().Export(rpt.Document, pdf)
+            PdfText = File.ReadAllText(pdf, System.Text.Encoding.GetEncoding(28591))
+            File.Delete(pdf)
+        End Function
+
         Private Shared Function Field(job As dlgJob, name As String) As Control
             Return job.Controls.Find(name, True)(0)
         End Function
@@ -146,6 +164,75 @@ Namespace Tests
             ' dlgDrawings loads an item other than the selected one by GetJobLineItemRecord; its drawing reads the tag as @TagNo.
             AddUnit("DVA10CWS1", "DV", 1, 1800)
             Assert.Equal("TAG-DV", GetJobLineItemRecord(New LineItemsTableAdapter().GetMaxLineItemId()).Tag)
+        End Sub
+
+        <Fact>
+        Public Sub JobWithACrossplotReopensWithEveryUnitInOrderAndTheReportPrintsItsChart()
+            Dim fileName As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".mtj")
+            Dim cfgMethod = Function(name As String) GetType(dlgConfigurator).GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic)
+            ' The cooling defaults InitializeMain gives a fresh profile.
+            gDCoolEDB = 80 : gDCoolEWB = 67 : gDCoolSCT = 95 : gDCoolSAT = 45
+            Dim job As dlgJob = NewJob()
+            AddUnit("BVA20BFCWHTS1AN", "BV", 2, 2450)
+            AddUnit("DVA10CWS1", "DV", 1, 1800)
+            ' MyMsgBox shows no dialog while gbAddByModelCode is set.
+            gbAddByModelCode = True
+            Try
+                ' Add Unit: a rated DV unit with a DX coil; DX Crossplot with the condensing unit's two points, OK; Accept Unit.
+                gLineItemID = 0
+                Dim cfg As dlgConfigurator = DefaultForm(Of dlgConfigurator)()
+                cfg.Show()
+                For Each code In {"DV", "10", "E", "F", "DX", "N", "T", "S", "1", "A", "N", "Acc"}
+                    cfg.lstOptions.Items.Cast(Of UltraListViewItem)().First(Function(i) CStr(i.Value).StartsWith(code)).CheckState = CheckState.Checked
+                    cfgMethod("Select_Option").Invoke(cfg, {""})
+                Next
+                cfg.tabConfPerf.SelectedTab = cfg.tabConfPerf.Tabs(1)
+                cfgMethod("cmdRecalc_Click").Invoke(cfg, {Nothing, EventArgs.Empty})
+                Dim xplot As dlgXPlot = DefaultForm(Of dlgXPlot)()
+                AddHandler xplot.Shown, Sub()
+                                            For Each entry In {"txtCondT1=40", "txtCondT2=50", "txtCondC1=20", "txtCondC2=32"}
+                                                xplot.Controls.Find(entry.Split("="c)(0), True)(0).Text = entry.Split("="c)(1)
+                                            Next
+                                            xplot.OK_Button.PerformClick()
+                                        End Sub
+                cfgMethod("cmdCrossPlot_Click").Invoke(cfg, {Nothing, EventArgs.Empty})
+                Assert.True(cfg.AcceptUnit())
+                job.RefreshLineItemGrid()
+                CurrentFilename = fileName
+                job.FileSave(False)
+
+                ' As FileLoad after its open dialog.
+                gTheJob.ResetJob()
+                job.ClearGridDataAdapters()
+                ReadFromFile(fileName)
+                job.RefreshLineItemGrid()
+                File.Delete(fileName)
+                Assert.Equal({"BVA20BFCWHTS1AN", "DVA10CWS1", "DVA10EFDXNTS1AN"}, job.grdLineItems.Rows.Cast(Of UltraGridRow)().Select(Function(r) r.Cells("ModelCode").Text).ToArray())
+
+                ' The crossplot report prints the stored chart, at the size dlgXPlot drew it.
+                Assert.Contains("/Subtype /Image /Width 682 /Height 334 ", PdfText(New rptCrossplot()))
+            Finally
+                gbAddByModelCode = False
+            End Try
+        End Sub
+
+        <Fact>
+        Public Sub SalesOrderOfANewJobPrintsTheStandardDeliveryMultiplier()
+            ' What the pricing key sets, in this process only; MyMsgBox shows no dialog while gbAddByModelCode is set.
+            gbAllowPricing = True : gbShowPricing = True : gbAddByModelCode = True
+            Try
+                ' A new job with a unit, and the freight the Sales Order asks for when none is set.
+                Dim job As dlgJob = NewJob()
+                AddUnit("BVA20BFCWHTS1AN", "BV", 1, 2450)
+                job.RefreshLineItemGrid()
+                job.txtShipToZipCode.Text = "75001"
+                gTheJob.FreightRate = 0.06
+                Dim text = PdfText(New rptSalesOrder())
+                Assert.Contains("(STD  Multiplier) Tj", text)
+                Assert.Contains("(" & RFormat(gDefaultMultiSOStd, 1, 4) & ") Tj", text)
+            Finally
+                gbAllowPricing = False : gbShowPricing = False : gbAddByModelCode = False
+            End Try
         End Sub
 
         <Fact>
