@@ -180,13 +180,14 @@ INSERT INTO [Raw Capacity] ([Unit], [UnitSize], [Type], [ROWS], [CFM], [EWT], [G
 SELECT units.u, sz, 4, 1, c, 0, 0, 0, 0, d, 0, 0, 0, 0, r, f * k * c / 1000.0 * (227 - d), 0, d + f * k * (227 - d) / 1.08, 0, 0
 FROM units JOIN cfm ON cfm.u = units.u CROSS JOIN edb CROSS JOIN ref;
 
--- CoilPC models of DV size 10 (BV keeps the rated tables): its chilled water coil (Coil1 option CW) is the 2-row sample
--- water coil WaterCoil.chx and its 3-row DX coil the R410A coil R410ACoil.chx, both .chx files in IPMModels.dat
--- solved by CoilDesigner. SQFT is the face area, TubeSize and TubeID in inches; WPD-C1/C2/B serve the .cpc engine only.
+-- CoilPC models of DV size 10 (BV keeps the rated tables): its chilled water coil (Coil1 option CW) is the 2-row water
+-- coil WaterCoil.chx and its 3-row DX coil the R410A coil R410ACoil.chx, both .chx files in IPMModels.dat solved by
+-- CoilDesigner, 10 tubes high by 30 in. (2.08 sq ft: 250-550 FPM over the fan's 530-1150 CFM) with 5 circuits.
+-- SQFT is the face area, TubeSize and TubeID in inches; WPD-C1/C2/B serve the .cpc engine only.
 INSERT INTO [CoilPCData] ([Family], [CoilType], [Size], [ROWS], [Coil1OptionCode], [Coil2OptionCode], [FileName], [FPI], [SQFT],
   [WPD-C1], [WPD-C2], [WPD-B], [TubeSize], [Circuits], [FinPattern], [TubeID]) VALUES
-  ('DV', 'W', '10', 2, 'CW', NULL, 'WaterCoil.chx', 12, 0.656, 0.04, 0, 0, 0.375, 2, 'Flat', 0.351),
-  ('DV', 'D', '10', 3, NULL, NULL, 'R410ACoil.chx', 14, 1.968, 0, 0, 0, 0.375, 4, 'Flat', 0.351);
+  ('DV', 'W', '10', 2, 'CW', NULL, 'WaterCoil.chx', 12, 2.083, 0.04, 0, 0, 0.375, 5, 'Flat', 0.351),
+  ('DV', 'D', '10', 3, NULL, NULL, 'R410ACoil.chx', 14, 2.083, 0, 0, 0, 0.375, 5, 'Flat', 0.351);
 
 -- Valve package (unit type VP) model codes of 007's seed: type (1-2), generation (3), size (4-5), valves (6-7),
 -- future use "A" (8-15), as VPA202WAAAAAAAA.
@@ -228,7 +229,7 @@ INSERT INTO [DWGDrawingView] ([UnitType], [View], [Type], [Description], [FileNa
 -- Water pressure drop and tube velocity warnings (ft of water, ft/s).
 INSERT INTO [LimitsWPDDataDefs] ([UnitType], [Bit1], [TableName]) VALUES ('BV', '4,2', 'LimitsWPDData'), ('DV', '4,2', 'LimitsWPDData');
 INSERT INTO [LimitsWPDData] ([UnitType], [Bit1], [LowLimit], [HighLimit], [MessageIndex], [LongMessageIndex]) VALUES
-  ('BV', '20', 5, 9999, 1, 2), ('DV', '10', 0.5, 9999, 1, 2);
+  ('BV', '20', 5, 9999, 1, 2), ('DV', '10', 5, 9999, 1, 2);
 INSERT INTO [LimitsTubeVelocityDataDefs] ([UnitType], [Bit1], [TableName]) VALUES ('BV', '4,2', 'LimitsTubeVelocityData'), ('DV', '4,2', 'LimitsTubeVelocityData');
 INSERT INTO [LimitsTubeVelocityData] ([UnitType], [Bit1], [LowLimit], [HighLimit], [MessageIndex], [LongMessageIndex]) VALUES
   ('BV', '20', 0, 1, 3, 0), ('BV', '20', 6, 9999, 4, 0), ('DV', '10', 0, 1, 3, 0), ('DV', '10', 6, 9999, 4, 0);

@@ -179,8 +179,9 @@ Module CoilDesigner
                 End With
             End If
 
-            ' Output error message
-            result.StatusMessage = strCDErrorMessage
+            ' Output error message; each message is appended after a line break, so the first one is
+            ' trimmed off to keep the text from opening on an empty line.
+            result.StatusMessage = strCDErrorMessage.TrimStart()
 
         Catch e As Exception
             Dim strErr As String = ""
@@ -188,7 +189,7 @@ Module CoilDesigner
             strErr = ">>>>>  ERROR <<<<<< " & Err.Description & ", " & Err.Number & ", " & Err.Source & ", " & Err.LastDllError
             strCDErrorMessage &= ControlChars.NewLine & String.Format("INTERNAL ERROR: Exception in CDSolveCoil. [{0}]", strErr)
 
-            result.StatusMessage = strCDErrorMessage
+            result.StatusMessage = strCDErrorMessage.TrimStart()
 
             Return result
         End Try

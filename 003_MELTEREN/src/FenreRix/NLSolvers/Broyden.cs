@@ -4,7 +4,10 @@ namespace MELTEREN.FenreRix.NLSolvers
 {
     /// <summary>
     /// Broyden's (good) quasi-Newton method: the Jacobian is formed once by fdJacobian and then
-    /// updated by rank-one corrections. Stops as Newton does, on the L1 norms of f and of the step.
+    /// updated by rank-one corrections. Each step is cut so that no unknown moves by more than half
+    /// its size (half a unit near zero), as a step from a poor start can leave the range where the
+    /// function holds (a coil at a negative flow). Stops as Newton does, on the L1 norms of f and of
+    /// the step.
     /// </summary>
     public partial class Broyden
     {
@@ -38,9 +41,13 @@ namespace MELTEREN.FenreRix.NLSolvers
                 if (BLASSolver.SolveLU(nVar, nVar, lu, s) != 0)
                     return NLSCompResult.SingularJacobian;
 
+                double sMax = 0.0;
+                for (int i = 0; i < nVar; i++)
+                    sMax = Math.Max(sMax, Math.Abs(s[i]) / Math.Max(Math.Abs(initx[i]), 1.0));
                 double s_L1_Norm = 0.0, sTs = 0.0;
                 for (int i = 0; i < nVar; i++)
                 {
+                    s[i] *= Math.Min(1.0, 0.5 / sMax);
                     s_L1_Norm = Math.Abs(s[i]) + s_L1_Norm;
                     sTs += s[i] * s[i];
                     initx[i] = s[i] + initx[i];
