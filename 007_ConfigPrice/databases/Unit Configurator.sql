@@ -977,7 +977,7 @@ INSERT INTO [Filter] ([PartNumber], [Description], [UnitType], [OptionCode], [ML
 INSERT INTO [Coil1] ([PartNumber], [Description], [UnitType], [OptionCode], [Bit1], [MLP], [LASTMLP]) VALUES
   ('BV-CW20', '4 Row Chilled Water Coil', 'BV', 'CW', '20', 520, 520),
   ('BV-NC20', 'No Cooling Coil', 'BV', 'NC', '20', 0, 0),
-  ('DV-CW10', '3 Row Chilled Water Coil', 'DV', 'CW', '10', 340, 340),
+  ('DV-CW10', '2 Row Chilled Water Coil', 'DV', 'CW', '10', 340, 340),
   ('DV-DX10', '3 Row R-410A DX Coil', 'DV', 'DX', '10', 380, 380),
   ('DV-NC10', 'No Cooling Coil', 'DV', 'NC', '10', 0, 0);
 
