@@ -240,6 +240,9 @@ Public Class dlgJob
         goRowJobLineItem = Nothing
         gLineItemID = 0
         CurrentFilename = ""
+        ' A new job is kept in the current file layout, as WriteToFile writes it; the configurator's
+        ' copy of an edited unit (tmp.tmp) is written and read back for Cancel in that layout too.
+        gFileVersion = "B"
         ' A reset job has no delivery option (-1); as in dlgOptions, setting the option to itself
         ' gives it standard delivery and its multipliers.
         gTheJob.QuickShipOption = gTheJob.QuickShipOption

@@ -96,6 +96,9 @@ Namespace Tests
             Try
                 ' The job's performance defaults for the coils, as the job screen's defaults tab holds them.
                 Dim job As dlgJob = DefaultForm(Of dlgJob)()
+                ' File > New in a session that has not saved or opened a job yet.
+                gFileVersion = ""
+                job.ClearGridDataAdapters()
                 job.Show()
                 job.txtDCoolEDB.Text = "80" : job.txtDCoolEWB.Text = "67" : job.txtDCoolEWT.Text = "45" : job.txtCoolGlycol.Text = "0"
                 gDCoolEDB = 80 : gDHeatEDB = 60 : job.txtDHeatEWT.Text = "180" : job.txtHeatGlycol.Text = "0"
@@ -114,6 +117,13 @@ Namespace Tests
                 Dim perf = New LineItemPerformanceTableAdapter().GetDataByLineItemID(gLineItemID)(0)
                 Assert.NotEqual(0.0, CDbl(perf("RPM")))
                 Assert.NotEqual(0.0, CDbl(perf("CoolTLD")))
+                ' Edit Unit on the job grid's row, then Cancel: the saved performance stays as it was.
+                Dim saved = String.Join(";", perf.ItemArray.Skip(1))
+                job.RefreshLineItemGrid()
+                cfg = DefaultForm(Of dlgConfigurator)()
+                cfg.Show()
+                Run(cfg, "cmdCancel_Click", Nothing, EventArgs.Empty)
+                Assert.Equal(saved, String.Join(";", New LineItemPerformanceTableAdapter().GetDataByLineItemID(gLineItemID)(0).ItemArray.Skip(1)))
             Finally
                 gbAddByModelCode = False
             End Try
