@@ -67,13 +67,13 @@ Partial Public Class dlgConfigurator
             ' Update cooling and heating performance info
             If TmpLineItemPerformance.HeatType = 3 Then
                 TmpLineItemPerformance.SteamPressure = "0"
-            ElseIf TmpLineItemPerformance.HeatType = 4 Then ' Electric
+            ElseIf TmpLineItemPerformance.HeatType = 4 Then ' Steam
                 TmpLineItemPerformance.HeatGPM = "0"
                 TmpLineItemPerformance.HeatGlycol = "0"
                 TmpLineItemPerformance.HeatEWT = "0"
                 TmpLineItemPerformance.HeatWPD = "0"
                 TmpLineItemPerformance.HeatLWT = "0"
-            ElseIf TmpLineItemPerformance.HeatType >= 5 Then ' Direct Fired/Gas or Oil
+            ElseIf TmpLineItemPerformance.HeatType = 5 Or TmpLineItemPerformance.HeatType = 6 Then ' Electric (PSC or ECM); the valve package (7) keeps its values
                 TmpLineItemPerformance.HeatRows = "0"
                 TmpLineItemPerformance.HeatGPM = "0"
                 TmpLineItemPerformance.HeatGlycol = "0"

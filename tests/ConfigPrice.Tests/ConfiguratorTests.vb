@@ -156,9 +156,10 @@ Namespace Tests
         End Sub
 
         <Fact>
-        Public Sub ValvePackageShowsItsCvAndPressureDrop()
+        Public Sub ValvePackageShowsItsCvAndPressureDropAndKeepsItsHeatingValuesThroughEditCancel()
             gbAddByModelCode = True
             Try
+                DefaultForm(Of dlgJob)().Show()
                 gLineItemID = 0
                 Dim cfg As dlgConfigurator = DefaultForm(Of dlgConfigurator)()
                 cfg.Show()
@@ -171,6 +172,15 @@ Namespace Tests
                 ' The seed Cv of the size 20 package is 4: (10 / 4)^2 x 2.31 = 14.44 ft.
                 Assert.Equal({"4.000", "14.44"}, {cfg.txtCoolAPD.Text, cfg.txtCoolWPD.Text})
                 Assert.True(cfg.AcceptUnit())
+                ' Edit Unit, then Cancel: the record is read back through FileSetLinePerformanceRecord, as on Open.
+                Dim heating = Function() String.Join(";", {"HeatGPM", "HeatEWT", "HeatWPD"}.Select(Function(c) New LineItemPerformanceTableAdapter().GetDataByLineItemID(gLineItemID)(0)(c)))
+                Dim saved = heating()
+                Assert.NotEqual("0;0;0", saved)
+                DefaultForm(Of dlgJob)().RefreshLineItemGrid()
+                cfg = DefaultForm(Of dlgConfigurator)()
+                cfg.Show()
+                Run(cfg, "cmdCancel_Click", Nothing, EventArgs.Empty)
+                Assert.Equal(saved, heating())
             Finally
                 gbAddByModelCode = False
             End Try
