@@ -30,6 +30,7 @@ CREATE TABLE [BlowerWattsCoef] (HP DOUBLE, TableCode INTEGER, C1 DOUBLE, C2 DOUB
 INSERT INTO [BlowerWattsCoef] VALUES (2, 4, 1, 0.05, 0);
 
 -- Belt blower curves at BaseRPM, 5th order in CFM: SP = 2 - 1.25E-7 CFM^2, BHP = 0.2 + 2.5E-4 CFM.
+-- Its listed range (MinCFM, MaxCFM) is that of the coil tables, 1600-2400 CFM, so Add Unit proposes a rated airflow.
 CREATE TABLE [Raw BDFan DataDefs] (UnitType TEXT COLLATE NOCASE, TableName TEXT COLLATE NOCASE, Bit1 TEXT COLLATE NOCASE,
   Bit2 TEXT COLLATE NOCASE, Bit3 TEXT COLLATE NOCASE, Bit4 TEXT COLLATE NOCASE, Bit5 TEXT COLLATE NOCASE);
 CREATE TABLE [Raw BDFan ECM Data] (UnitType TEXT COLLATE NOCASE, SCFM DOUBLE, TSP DOUBLE, RPM DOUBLE, BHP DOUBLE, WATTS DOUBLE);
@@ -42,7 +43,7 @@ CREATE TABLE [Raw BDFan Data] (UnitType TEXT COLLATE NOCASE, UnitSize DOUBLE, Bl
 INSERT INTO [Raw BDFan Data] VALUES ('BV', 20, 'BL-20', 'Blower 20', '10x10', 1,
   0, 0, 0, 0, 0.00025, 0.2, 1000,
   0, 0, 0, -0.000000125, 0, 2,
-  1000, 3800, 400, 1600, 0.05, 3, 1000, 3800, 3, 1);
+  1000, 3800, 400, 1600, 0.05, 3, 1600, 2400, 3, 1);
 
 -- Direct-drive PSC fan: CFM = x1 + x2 SP + x3 SP^2 and watts likewise, for high, medium and low speed.
 CREATE TABLE [Raw DDFan Data] (UnitType TEXT COLLATE NOCASE, UnitSize DOUBLE, Specials TEXT COLLATE NOCASE,

@@ -130,12 +130,13 @@ Namespace Tests
         End Sub
 
         <Fact>
-        Public Sub UnitWithNoHeatCoilPrintsNoHeatingRow()
+        Public Sub UnitAddedWithNoHeatCoilRatesAtItsProposedAirflowAndPrintsNoHeatingRow()
             gbAddByModelCode = True
             Try
                 Dim job As dlgJob = DefaultForm(Of dlgJob)()
                 job.Show()
                 job.txtDCoolEDB.Text = "80" : job.txtDCoolEWB.Text = "67" : job.txtDCoolEWT.Text = "45" : job.txtCoolGlycol.Text = "0"
+                gDCoolEDB = 80 : gDCoolEWB = 67
                 gLineItemID = 0
                 Dim cfg As dlgConfigurator = DefaultForm(Of dlgConfigurator)()
                 cfg.Show()
@@ -143,8 +144,10 @@ Namespace Tests
                     Pick(cfg, code)
                 Next
                 cfg.tabConfPerf.SelectedTab = cfg.tabConfPerf.Tabs(1)
-                cfg.cmbFanSpeed.Text = "2400"
                 Run(cfg, "cmdRecalc_Click", Nothing, EventArgs.Empty)
+                ' Add Unit proposes the belt blower's listed minimum, which the coil tables and the fan's RPM range cover.
+                Assert.Equal({"1600", "", ""}, {cfg.cmbFanSpeed.Text, cfg.lblESPWarning.Text, cfg.txtErrorCoil1.Text})
+                Assert.NotEqual(0.0, Val(cfg.txtCoolTLD.Text))
                 Assert.True(cfg.AcceptUnit())
                 ' The performance report of the chilled-water unit prints its cooling row only.
                 Dim rpt As New rptDetailPerf()
