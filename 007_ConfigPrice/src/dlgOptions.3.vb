@@ -267,6 +267,11 @@ Partial Public Class dlgOptions
         Call UpdateFluidControls()
     End Sub
 
+    Private Sub cmbHeatFluidType_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbHeatFluidType.ValueChanged
+        If IsInitializing Then Exit Sub
+        Call UpdateFluidControls()
+    End Sub
+
     Private Sub txtCoolGlycol_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCoolGlycol.ValueChanged
         If IsInitializing Then Exit Sub
         Call UpdateFluidControls()

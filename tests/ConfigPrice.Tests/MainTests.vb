@@ -75,6 +75,37 @@ Namespace Tests
         End Sub
 
         <Fact>
+        Public Sub OptionsKeepAHeatingGlycolChosenOnItsOwnThroughOKReopenAndRestart()
+            Dim title As String = My.MyProject.Application.Info.Title
+            Dim handler = Function(name As String) GetType(dlgOptions).GetMethod(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+            DBVersion_Lookup()
+            SaveSetting(title, "Options", "FirstRun", "False")
+            Try
+                InitializeMain()
+                ' View > Options, Performance Defaults with the fluid override ticked; Load hides the glycol box of Water.
+                Using options As New dlgOptions()
+                    handler("dlgOptions_Load").Invoke(options, {options, EventArgs.Empty})
+                    options.chkDLockFluid.Checked = True
+                    ' The dialog's window stays hidden here, so the box's own Visible shows as its change.
+                    Dim glycolBoxShown As Boolean = False
+                    AddHandler options.txtHeatGlycol.VisibleChanged, Sub() glycolBoxShown = True
+                    options.cmbHeatFluidType.SelectedIndex = 2
+                    Assert.True(glycolBoxShown)
+                    options.txtHeatGlycol.Text = "30"
+                    handler("cmdApply_Click").Invoke(options, {options, EventArgs.Empty})
+                End Using
+                ' Restart, then Options again.
+                InitializeMain()
+                Using options As New dlgOptions()
+                    handler("dlgOptions_Load").Invoke(options, {options, EventArgs.Empty})
+                    Assert.Equal({"Propylene", "30"}, {options.cmbHeatFluidType.Text, options.txtHeatGlycol.Text})
+                End Using
+            Finally
+                DeleteSetting(title)
+            End Try
+        End Sub
+
+        <Fact>
         Public Sub SaturationHumidityRatioMatchesThePsychrometricTable()
             ' ASHRAE Fundamentals, moist air at 14.696 psia: Ws = 0.015832 lb/lb at 70 F (HDPsyTech answers in grains per lb).
             Assert.Equal(0.015832, HDSATHumidityRatio(70, 0) / 7000, 4)
