@@ -309,7 +309,10 @@ namespace GrapeCity.ActiveReports.Document
             using (PrintDocument pd = new PrintDocument())
             {
                 if (!string.IsNullOrEmpty(Printer.PrinterName)) pd.PrinterSettings.PrinterName = Printer.PrinterName;
-                pd.DefaultPageSettings.Landscape = Printer.Landscape || (Pages.Count > 0 && Pages[0].Width > Pages[0].Height);
+                // landscape as paper of swapped sides: Mono hands Landscape to CUPS as its landscape option, which turns every page after the first
+                PaperSize paper = pd.DefaultPageSettings.PaperSize;
+                if (Printer.Landscape || (Pages.Count > 0 && Pages[0].Width > Pages[0].Height))
+                    pd.DefaultPageSettings.PaperSize = new PaperSize(paper.PaperName, paper.Height, paper.Width);
                 pd.DocumentName = Name;
                 if (!showPrintProgressDialog) pd.PrintController = new StandardPrintController();
                 if (showPrintDialog)
