@@ -67,6 +67,9 @@ namespace Infragistics.Win.Misc
         public Appearance Appearance { get; set; } = new Appearance();
         public void BeginInit() { }
         public void EndInit() { }
+        // The designer sizes the panel while its layout is suspended, then places the ClientArea's anchored
+        // children: the ClientArea takes the panel's size at once, so they keep their distances to its edges.
+        protected override void OnSizeChanged(EventArgs e) { base.OnSizeChanged(e); if (ClientArea != null) ClientArea.Size = DisplayRectangle.Size; }
     }
 
     public class UltraExpandableGroupBoxPanel : Panel { }
