@@ -234,9 +234,11 @@ Public Class dlgMixedAir
             ggrp.Y = 85
         End If
 
-        Me.Size = tSize
-        grpFlowRate.Size = glSize
-        grpGrids.Location = ggrp
+        ' The sizes are in the designer's font units (6 x 13): scaled as the form's own layout was.
+        Dim k As System.Drawing.SizeF = New System.Drawing.SizeF(Me.CurrentAutoScaleDimensions.Width / 6, Me.CurrentAutoScaleDimensions.Height / 13)
+        Me.Size = System.Drawing.Size.Round(New System.Drawing.SizeF(tSize.Width * k.Width, tSize.Height * k.Height))
+        grpFlowRate.Size = System.Drawing.Size.Round(New System.Drawing.SizeF(glSize.Width * k.Width, glSize.Height * k.Height))
+        grpGrids.Location = System.Drawing.Point.Round(New System.Drawing.PointF(ggrp.X * k.Width, ggrp.Y * k.Height))
         reCalcAll()
     End Sub
 

@@ -99,7 +99,10 @@ Friend Class frmMain
         'Show dlgStartUp (Company ID)
         ' The MDI parent is set before the window exists: under Mono a parent set in Load recreates the window.
         dlgStartUp.MdiParent = Me
+        Dim startUpFrame As Size = dlgStartUp.Size - dlgStartUp.ClientSize
         dlgStartUp.Show()
+        ' Mono draws an MDI child's caption inside its size: the dialog grows by it, so its client area stays as designed.
+        dlgStartUp.Size += (dlgStartUp.Size - dlgStartUp.ClientSize) - startUpFrame
 
         Center_dlgStartup()
 
