@@ -162,7 +162,8 @@ Namespace Tests
         Public Sub ValvePackageShowsItsCvAndPressureDropAndKeepsItsHeatingValuesThroughEditCancel()
             gbAddByModelCode = True
             Try
-                DefaultForm(Of dlgJob)().Show()
+                Dim job As dlgJob = DefaultForm(Of dlgJob)()
+                job.Show()
                 gLineItemID = 0
                 Dim cfg As dlgConfigurator = DefaultForm(Of dlgConfigurator)()
                 cfg.Show()
@@ -179,7 +180,7 @@ Namespace Tests
                 Dim heating = Function() String.Join(";", {"HeatGPM", "HeatEWT", "HeatWPD"}.Select(Function(c) New LineItemPerformanceTableAdapter().GetDataByLineItemID(gLineItemID)(0)(c)))
                 Dim saved = heating()
                 Assert.NotEqual("0;0;0", saved)
-                DefaultForm(Of dlgJob)().RefreshLineItemGrid()
+                job.RefreshLineItemGrid()
                 cfg = DefaultForm(Of dlgConfigurator)()
                 cfg.Show()
                 Run(cfg, "cmdCancel_Click", Nothing, EventArgs.Empty)
