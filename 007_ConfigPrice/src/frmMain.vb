@@ -97,12 +97,7 @@ Friend Class frmMain
         RevertCaption()
 
         'Show dlgStartUp (Company ID)
-        ' The MDI parent is set before the window exists: under Mono a parent set in Load recreates the window.
-        dlgStartUp.MdiParent = Me
-        Dim startUpFrame As Size = dlgStartUp.Size - dlgStartUp.ClientSize
-        dlgStartUp.Show()
-        ' Mono draws an MDI child's caption inside its size: the dialog grows by it, so its client area stays as designed.
-        dlgStartUp.Size += (dlgStartUp.Size - dlgStartUp.ClientSize) - startUpFrame
+        ShowWhole(dlgStartUp)
 
         Center_dlgStartup()
 
@@ -519,8 +514,24 @@ Friend Class frmMain
 
 
     Private Sub mnuFilePrint_Click(sender As Object, e As EventArgs) Handles mnuFilePrint.Click
-        dlgPrint.MdiParent = Me
-        dlgPrint.Show()
+        ShowWhole(dlgPrint)
+    End Sub
+
+    ''' <summary>
+    ''' Shows an MDI child as designed under Mono, which sizes a form without a control box by its client area and
+    ''' border alone and then draws the caption inside that size (an MDI child's, too): the child first grows by its
+    ''' caption, with its layout held so that its anchored controls keep their places, then by the MDI caption.
+    ''' The MDI parent is set before the window exists: under Mono a parent set in Load recreates the window.
+    ''' </summary>
+    Private Sub ShowWhole(ByVal child As Form)
+        Dim shown As Boolean = child.Visible
+        child.SuspendLayout()
+        If Not shown Then child.Size += (child.Size - child.ClientSize) - SystemInformation.FixedFrameBorderSize - SystemInformation.FixedFrameBorderSize
+        child.ResumeLayout(False)
+        Dim frame As Size = child.Size - child.ClientSize
+        child.MdiParent = Me
+        child.Show()
+        child.Size += (child.Size - child.ClientSize) - frame
     End Sub
     Private Sub mnuHelpMixedAir_Click(sender As Object, e As EventArgs) Handles mnuHelpMixedAir.Click
     End Sub

@@ -136,7 +136,7 @@ namespace Infragistics.Win.UltraWinEditors
             if (checkedIndex >= Items.Count) checkedIndex = -1;
             for (int i = 0; i < Items.Count; i++)
             {
-                var rb = new RadioButton { Text = Items[i].DisplayText, AutoSize = true, Tag = i };
+                var rb = new RadioButton { Text = Items[i].DisplayText, Tag = i };
                 rb.CheckedChanged += (s, e) => { var r = (RadioButton)s; if (!syncing && r.Checked) CheckedIndex = (int)r.Tag; };
                 Controls.Add(rb);
                 if (Items[i].CheckState == CheckState.Checked) checkedIndex = i;
@@ -145,17 +145,19 @@ namespace Infragistics.Win.UltraWinEditors
             for (int i = 0; i < Controls.Count; i++) ((RadioButton)Controls[i]).Checked = i == checkedIndex;
             syncing = false;
         }
-        /// <summary>Stacks the buttons downwards, or side by side when the set is too low for a column.</summary>
+        /// <summary>Stacks the buttons downwards, or side by side when the set is too low for a column; each button
+        /// is as big as its circle and text.</summary>
         protected override void OnLayout(LayoutEventArgs e)
         {
             base.OnLayout(e);
-            int need = 0;
-            foreach (Control c in Controls) need += c.PreferredSize.Height + ItemSpacingVertical;
+            Size Fit(Control c) => TextRenderer.MeasureText(c.Text, c.Font) + new Size(20, 4);
+            int need = -ItemSpacingVertical;
+            foreach (Control c in Controls) need += Fit(c).Height + ItemSpacingVertical;
             int x = 0, y = 0;
             foreach (Control c in Controls)
             {
-                c.Location = new Point(x, y);
-                if (need <= Height) y += c.PreferredSize.Height + ItemSpacingVertical; else x += c.PreferredSize.Width + ItemSpacingHorizontal + 4;
+                c.Bounds = new Rectangle(new Point(x, y), new Size(Fit(c).Width, Math.Min(Fit(c).Height, Height)));
+                if (need <= Height) y += c.Height + ItemSpacingVertical; else x += c.Width + ItemSpacingHorizontal + 4;
             }
         }
         public void BeginInit() { }

@@ -50,6 +50,8 @@ namespace Infragistics.Win.Misc
         public bool UseAppStyling { get; set; } = true;
         public void BeginInit() { }
         public void EndInit() { }
+        /// <summary>With no caption no room is kept for one: the children sit within the padding alone.</summary>
+        public override Rectangle DisplayRectangle => string.IsNullOrEmpty(Text) ? new Rectangle(Padding.Left, Padding.Top, Width - Padding.Horizontal, Height - Padding.Vertical) : base.DisplayRectangle;
 
         protected override void OnPaint(PaintEventArgs e)
         {
