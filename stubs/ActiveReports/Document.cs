@@ -322,9 +322,9 @@ namespace GrapeCity.ActiveReports.Document
                 int next = 0;
                 pd.PrintPage += (s, e) =>
                 {
-                    // drawn as an image of the page: Mono's printing surface places text unlike its shapes
+                    // drawn as an image of the page, at the preview's 96 dpi (the resolution Mono sizes fonts at on any bitmap): Mono's printing surface places text unlike its shapes
                     e.Graphics.PageUnit = GraphicsUnit.Point;
-                    using (Bitmap bmp = Pages[next].ToBitmap(150f))
+                    using (Bitmap bmp = Pages[next].ToBitmap(96f))
                         e.Graphics.DrawImage(bmp, 0f, 0f, Pages[next].Width * 72f, Pages[next].Height * 72f);
                     next++;
                     e.HasMorePages = next < Pages.Count;
