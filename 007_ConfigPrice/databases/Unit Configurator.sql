@@ -982,7 +982,9 @@ INSERT INTO [Coil1] ([PartNumber], [Description], [UnitType], [OptionCode], [Bit
   ('DV-NC10', 'No Cooling Coil', 'DV', 'NC', '10', 0, 0);
 
 -- Heating coil options by cooling coil (Bit2, model code 8-9): with a cooling coil and no heat coil the unit is
--- "Cooling Only" (else the program takes the chilled water coil for a 2-pipe heating coil too).
+-- "Cooling Only" (else the program takes the chilled water coil for a 2-pipe heating coil too). The text gives the
+-- heating type: "Hot Water" hot water, "Steam" steam, "5 kW" a 5 kW electric heater, and "Pipe" with no rows a
+-- 2-pipe unit whose chilled water coil heats.
 UPDATE [Definitions] SET [Bit2] = '8,2' WHERE [TableName] = 'Coil2';
 INSERT INTO [Coil2] ([PartNumber], [Description], [UnitType], [OptionCode], [Bit1], [Bit2], [MLP], [LASTMLP]) VALUES
   ('BV-HW20', '1 Row Hot Water Coil', 'BV', 'H', '20', 'CW NC', 290, 290),
@@ -990,7 +992,10 @@ INSERT INTO [Coil2] ([PartNumber], [Description], [UnitType], [OptionCode], [Bit
   ('BV-NH20', 'No Heat Coil', 'BV', 'N', '20', 'NC', 0, 0),
   ('DV-HW10', '1 Row Hot Water Coil', 'DV', 'H', '10', 'CW DX NC', 210, 210),
   ('DV-NH10', 'No Heat Coil, Cooling Only', 'DV', 'N', '10', 'CW DX', 0, 0),
-  ('DV-NH10', 'No Heat Coil', 'DV', 'N', '10', 'NC', 0, 0);
+  ('DV-NH10', 'No Heat Coil', 'DV', 'N', '10', 'NC', 0, 0),
+  ('DV-ST10', '1 Row Steam Coil', 'DV', 'S', '10', 'CW DX NC', 260, 260),
+  ('DV-EH10', '5 kW Electric Heater', 'DV', 'E', '10', 'CW DX NC', 240, 240),
+  ('DV-2P10', '2 Pipe, Heats Through the Chilled Water Coil', 'DV', 'P', '10', 'CW', 0, 0);
 
 INSERT INTO [Discharge] ([PartNumber], [Description], [UnitType], [OptionCode], [MLP], [LASTMLP]) VALUES
   ('DT', 'Top Discharge', 'BV', 'T', 0, 0), ('DF', 'Front Discharge', 'BV', 'F', 45, 45),

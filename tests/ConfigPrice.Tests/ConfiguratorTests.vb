@@ -190,6 +190,82 @@ Namespace Tests
             End Try
         End Sub
 
+        ''' <summary>Adds a size 10 DV with its chilled-water coil and the given heating coil option at the job's
+        ''' performance defaults, and opens the Performance tab.</summary>
+        Private Shared Function DVWithHeatAtPerformance(heat As String) As dlgConfigurator
+            Dim job As dlgJob = DefaultForm(Of dlgJob)()
+            job.Show()
+            job.txtDCoolEDB.Text = "80" : job.txtDCoolEWB.Text = "67" : job.txtDCoolEWT.Text = "45" : job.txtCoolGlycol.Text = "0"
+            job.txtDHeatEDB.Text = "60" : job.txtDHeatEWT.Text = "180" : job.txtHeatGlycol.Text = "0" : job.txtDSteamPressure.Text = "5"
+            gDCoolEDB = 80 : gDCoolEWB = 67 : gDHeatEDB = 60
+            gLineItemID = 0
+            Dim cfg As dlgConfigurator = DefaultForm(Of dlgConfigurator)()
+            cfg.Show()
+            For Each code In {"DV", "10", "E", "F", "CW", heat, "T", "S", "1", "A", "N", "Acc"}
+                Pick(cfg, code)
+            Next
+            cfg.tabConfPerf.SelectedTab = cfg.tabConfPerf.Tabs(1)
+            Return cfg
+        End Function
+
+        <Fact>
+        Public Sub SteamCoilRatesFromTheSteamTableAtFivePsigAndPrintsItsHeatingRow()
+            gbAddByModelCode = True
+            Try
+                Dim cfg = DVWithHeatAtPerformance("S")
+                Run(cfg, "cmdRecalc_Click", Nothing, EventArgs.Empty)
+                ' 5 psig steam at 60 F EDB and the proposed 600 CFM (612 SCFM): 0.5 x 0.612 x (227 - 60) = 51.1 MBH,
+                ' 60 + 0.5 x 167 / 1.08 = 137.3 F.
+                Assert.Equal({"Steam Pressure (psig):", "5", "51100", "137.3"}, {cfg.lblHeatGPM.Text, cfg.txtSteamPressure.Text, cfg.txtHeatTLD.Text, cfg.txtHeatLDB.Text})
+                Assert.True(cfg.AcceptUnit())
+                Dim rpt As New rptDetailPerf()
+                rpt.Run()
+                Assert.True(rpt.lblHeating.Visible)
+            Finally
+                gbAddByModelCode = False
+            End Try
+        End Sub
+
+        <Fact>
+        Public Sub ElectricHeaterRatesItsKwAndAddsItsAmpsToTheElectricalData()
+            gbAddByModelCode = True
+            Try
+                Dim cfg = DVWithHeatAtPerformance("E")
+                Run(cfg, "cmdRecalc_Click", Nothing, EventArgs.Empty)
+                ' 5 kW x 3412 Btu/h.
+                Assert.Equal({"KW:", "5", "17060"}, {cfg.lblHeatEWT.Text, cfg.txtElectricKW.Text, cfg.txtHeatTLD.Text})
+                Assert.True(cfg.AcceptUnit())
+                ' At 115/1/60: 5000 / 115 = 43.5 A of heater; MCA 1.25 x (7.6 + 43.5) = 63.8 A; MOP 2.25 x 7.6 + 43.5 = 60.6
+                ' is under the MCA, so the next fuse above it, 70 A.
+                With oSelectedLineItem.ElectricData.Voltage1
+                    Assert.Equal({43.5, 63.8, 70.0}, {Math.Round(.EHFLA(1), 1), Math.Round(.MCA(1), 1), .MOPD(1)})
+                End With
+            Finally
+                gbAddByModelCode = False
+            End Try
+        End Sub
+
+        <Fact>
+        Public Sub TwoPipeOptionRatesTheHeatingOnTheChilledWaterCoilAndPrintsIt()
+            gbAddByModelCode = True
+            Try
+                Dim cfg = DVWithHeatAtPerformance("P")
+                Run(cfg, "cmdRecalc_Click", Nothing, EventArgs.Empty)
+                ' The heating runs through the chilled-water coil's model, at the heating water temperature and the
+                ' coil's water flow.
+                With oSelectedLineItem.Coil2
+                    Assert.Equal({"2 Pipe", "WaterCoil.chx", "2", "180", "6.25"}, {oSelectedLineItem.CoilConfig, .FluidCoil.CPCFileName, CStr(.Rows), CStr(.EWT), CStr(.GPM)})
+                End With
+                Assert.True(Val(cfg.txtHeatTLD.Text) > 0)
+                Assert.True(cfg.AcceptUnit())
+                Dim rpt As New rptDetailPerf()
+                rpt.Run()
+                Assert.True(rpt.lblHeating.Visible)
+            Finally
+                gbAddByModelCode = False
+            End Try
+        End Sub
+
         <Fact>
         Public Sub UnitTypeWithNoOptionsInTheTableListsNone()
             gbAddByModelCode = True
