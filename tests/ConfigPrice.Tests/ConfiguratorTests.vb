@@ -236,9 +236,9 @@ Namespace Tests
                 Assert.Equal({"KW:", "5", "17060"}, {cfg.lblHeatEWT.Text, cfg.txtElectricKW.Text, cfg.txtHeatTLD.Text})
                 Assert.True(cfg.AcceptUnit())
                 ' At 115/1/60: 5000 / 115 = 43.5 A of heater; MCA 1.25 x (7.6 + 43.5) = 63.8 A; MOP 2.25 x 7.6 + 43.5 = 60.6
-                ' is under the MCA, so the next fuse above it, 70 A.
-                With oSelectedLineItem.ElectricData.Voltage1
-                    Assert.Equal({43.5, 63.8, 70.0}, {Math.Round(.EHFLA(1), 1), Math.Round(.MCA(1), 1), .MOPD(1)})
+                ' is under the MCA, so the next fuse above it, 70 A. Read from the unit's saved performance record.
+                With New LineItemPerformanceTableAdapter().GetDataByLineItemID(gLineItemID)(0)
+                    Assert.Equal({43.5, 63.8, 70.0}, {Math.Round(.EHFLA1, 1), Math.Round(.MCA1, 1), .MOPD1})
                 End With
             Finally
                 gbAddByModelCode = False
