@@ -156,7 +156,8 @@ namespace Infragistics.Win.UltraWinEditors
             int x = 0, y = 0;
             foreach (Control c in Controls)
             {
-                c.Bounds = new Rectangle(new Point(x, y), new Size(Fit(c).Width, Math.Min(Fit(c).Height, Height)));
+                Size fit = Fit(c);
+                c.Bounds = new Rectangle(x, y, fit.Width, Math.Min(fit.Height, Height));
                 if (need <= Height) y += c.Height + ItemSpacingVertical; else x += c.Width + ItemSpacingHorizontal + 4;
             }
         }

@@ -191,7 +191,7 @@ Namespace Tests
         End Sub
 
         ''' <summary>Adds a size 10 DV with its chilled-water coil and the given heating coil option at the job's
-        ''' performance defaults, and opens the Performance tab.</summary>
+        ''' performance defaults, opens the Performance tab and runs ReCalc.</summary>
         Private Shared Function DVWithHeatAtPerformance(heat As String) As dlgConfigurator
             Dim job As dlgJob = DefaultForm(Of dlgJob)()
             job.Show()
@@ -205,22 +205,27 @@ Namespace Tests
                 Pick(cfg, code)
             Next
             cfg.tabConfPerf.SelectedTab = cfg.tabConfPerf.Tabs(1)
+            Run(cfg, "cmdRecalc_Click", Nothing, EventArgs.Empty)
             Return cfg
         End Function
+
+        ''' <summary>Accepts the unit and checks that the performance report prints its heating row.</summary>
+        Private Shared Sub AcceptAndPrintHeatingRow(cfg As dlgConfigurator)
+            Assert.True(cfg.AcceptUnit())
+            Dim rpt As New rptDetailPerf()
+            rpt.Run()
+            Assert.True(rpt.lblHeating.Visible)
+        End Sub
 
         <Fact>
         Public Sub SteamCoilRatesFromTheSteamTableAtFivePsigAndPrintsItsHeatingRow()
             gbAddByModelCode = True
             Try
                 Dim cfg = DVWithHeatAtPerformance("S")
-                Run(cfg, "cmdRecalc_Click", Nothing, EventArgs.Empty)
                 ' 5 psig steam at 60 F EDB and the proposed 600 CFM (612 SCFM): 0.5 x 0.612 x (227 - 60) = 51.1 MBH,
                 ' 60 + 0.5 x 167 / 1.08 = 137.3 F.
                 Assert.Equal({"Steam Pressure (psig):", "5", "51100", "137.3"}, {cfg.lblHeatGPM.Text, cfg.txtSteamPressure.Text, cfg.txtHeatTLD.Text, cfg.txtHeatLDB.Text})
-                Assert.True(cfg.AcceptUnit())
-                Dim rpt As New rptDetailPerf()
-                rpt.Run()
-                Assert.True(rpt.lblHeating.Visible)
+                AcceptAndPrintHeatingRow(cfg)
             Finally
                 gbAddByModelCode = False
             End Try
@@ -231,7 +236,6 @@ Namespace Tests
             gbAddByModelCode = True
             Try
                 Dim cfg = DVWithHeatAtPerformance("E")
-                Run(cfg, "cmdRecalc_Click", Nothing, EventArgs.Empty)
                 ' 5 kW x 3412 Btu/h.
                 Assert.Equal({"KW:", "5", "17060"}, {cfg.lblHeatEWT.Text, cfg.txtElectricKW.Text, cfg.txtHeatTLD.Text})
                 Assert.True(cfg.AcceptUnit())
@@ -250,17 +254,13 @@ Namespace Tests
             gbAddByModelCode = True
             Try
                 Dim cfg = DVWithHeatAtPerformance("P")
-                Run(cfg, "cmdRecalc_Click", Nothing, EventArgs.Empty)
                 ' The heating runs through the chilled-water coil's model, at the heating water temperature and the
                 ' coil's water flow.
                 With oSelectedLineItem.Coil2
                     Assert.Equal({"2 Pipe", "WaterCoil.chx", "2", "180", "6.25"}, {oSelectedLineItem.CoilConfig, .FluidCoil.CPCFileName, CStr(.Rows), CStr(.EWT), CStr(.GPM)})
                 End With
                 Assert.True(Val(cfg.txtHeatTLD.Text) > 0)
-                Assert.True(cfg.AcceptUnit())
-                Dim rpt As New rptDetailPerf()
-                rpt.Run()
-                Assert.True(rpt.lblHeating.Visible)
+                AcceptAndPrintHeatingRow(cfg)
             Finally
                 gbAddByModelCode = False
             End Try
