@@ -173,7 +173,7 @@ SELECT units.u, sz, 2, crows, c, 0, 0, 0, 0.08 * crows * (c / (100.0 * sz)) * (c
   80 - 0.72 * k * (w - a + (105 - s) / 5.0) / 1.08, 79 - 0.72 * k * (w - a + (105 - s) / 5.0) / 1.08, 0.12
 FROM units JOIN cfm ON cfm.u = units.u CROSS JOIN sct CROSS JOIN ewb CROSS JOIN sat CROSS JOIN ref;
 
-WITH units(u, sz, c1, c2, k) AS (VALUES ('BV', 20, 1600, 2400, 0.55), ('DV', 10, 600, 1000, 0.5)),
+WITH units(u, sz, c1, c2, k) AS (VALUES ('BV', 20, 1600, 2400, 0.55), ('DV', 10, 600, 1400, 0.5)),
   cfm(u, c) AS (SELECT u, c1 FROM units UNION ALL SELECT u, c2 FROM units),
   edb(d) AS (VALUES (40), (60)), ref(r, f) AS (VALUES (0, 1.0), (1, 1.25))
 INSERT INTO [Raw Capacity] ([Unit], [UnitSize], [Type], [ROWS], [CFM], [EWT], [GPM], [PCT], [WPD], [EDB], [EWB], [PD], [SCT], [SAT], [REF], [TLD], [SLD], [LDB], [LWB], [BF])

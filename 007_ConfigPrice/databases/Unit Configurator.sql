@@ -954,7 +954,7 @@ INSERT INTO [Definitions] ([Bit], [Description], [TableName], [Width], [PerfFlag
 INSERT INTO [PopUps] ([PopUpKey], [PopUpType], [PopUpText]) VALUES
   ('SIZE', 'Info', 'The unit size sets the cabinet, the coil face area and the airflow range.'),
   ('COIL', 'Info', 'Coil rows and circuiting are rated on the Performance tab.'),
-  ('MOTOR', 'Info', 'Belt drive units list the motors that cover the fan brake horsepower.');
+  ('MOTOR', 'Info', 'Only motors made for this unit size and drive are listed.');
 
 INSERT INTO [BasicUnit] ([PartNumber], [Description], [UnitType], [OptionCode], [MLP], [LASTMLP], [Weight]) VALUES
   ('BV-20', 'Size 20 Belt Drive Blower', 'BV', '20', 2450, 2450, 260),

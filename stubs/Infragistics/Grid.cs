@@ -14,7 +14,7 @@ namespace Infragistics.Win.UltraWinGrid
 {
     public class UltraGrid : Control, ISupportInitialize
     {
-        private readonly DataGridView view;
+        private readonly GridView view;
         private readonly Label caption;
         private object dataSource; private string dataMember = "";
         private DataView boundView; private readonly List<DataTable> watched = new List<DataTable>();
@@ -33,7 +33,7 @@ namespace Infragistics.Win.UltraWinGrid
         {
             DisplayLayout = new UltraGridLayout(this);
             DisplayLayout.Changed += (s, e) => ScheduleRefresh(true);
-            view = new DataGridView
+            view = new GridView
             {
                 Dock = DockStyle.Fill, AllowUserToAddRows = false, AllowUserToDeleteRows = false, AllowUserToResizeRows = false,
                 MultiSelect = false, SelectionMode = DataGridViewSelectionMode.FullRowSelect, EnableHeadersVisualStyles = false,
@@ -217,7 +217,7 @@ namespace Infragistics.Win.UltraWinGrid
 
         private void Rebuild()
         {
-            view.Rows.Clear(); view.Columns.Clear();
+            view.ClearAll();
             if (DisplayLayout.Bands.Count == 0) return;
             var band = DisplayLayout.Bands[0];
             var cols = VisibleColumns(band);
@@ -395,6 +395,21 @@ namespace Infragistics.Win.UltraWinGrid
             if (index < 0 || CardView || !(view.Rows[index].Tag is UltraGridRow r) || r.Band.Index != 0 || !ShowChildren || r.ChildBands == null) return;
             r.Expanded = !r.Expanded;
             ScheduleRefresh(true);
+        }
+
+        /// <summary>The view, kept within its scroll bar's reach. Mono's DataGridView scrolls to its last row by setting the
+        /// bar to its Maximum, past the highest value the bar itself gives, and keeps the value when its rows are cleared;
+        /// the wheel and the arrows then move nothing, and the thumb spans a row or two.</summary>
+        private sealed class GridView : DataGridView
+        {
+            internal void ClearAll() { Rows.Clear(); Columns.Clear(); VerticalScrollBar.Value = 0; }
+
+            protected override void OnScroll(ScrollEventArgs e)
+            {
+                base.OnScroll(e);
+                var bar = VerticalScrollBar;
+                bar.Value = Math.Min(bar.Value, Math.Max(bar.Minimum, bar.Maximum - bar.LargeChange + 1));
+            }
         }
     }
 
