@@ -93,8 +93,8 @@ namespace MELTEREN.IXSATOR.Correlations
             // Gannular, each capped by Gintermittent, so the regime tests below read as bands from
             // low to high mass flux.
             if (Gstrat >= Gannular) Gannular = Gstrat;
-            if (Gwavy >= Gannular) Gwavy = Gannular;
             if (Gannular >= Gintermittent) Gannular = Gintermittent;
+            if (Gwavy >= Gannular) Gwavy = Gannular;
 
             int regime;
             if (MassFlux <= Gstrat)
@@ -197,8 +197,8 @@ namespace MELTEREN.IXSATOR.Correlations
 
             if (double.IsNaN(Gannular)) Gannular = 0;
             if (Gstrat >= Gannular) Gannular = Gstrat;
-            if (Gwavy >= Gannular) Gwavy = Gannular;
             if (Gannular >= Gintermittent) Gannular = Gintermittent;
+            if (Gwavy >= Gannular) Gwavy = Gannular;
 
             int regime;
             if (MassFlux <= Gstrat)
@@ -366,12 +366,12 @@ namespace MELTEREN.IXSATOR.Correlations
                     psia = teta * Math.Pow((Gwavy - MassFlux) / (Gwavy - Gstrat), 0.61); //wavy
                 }
                 // Film thickness from the liquid area spread over the wetted arc (2*PI - psia);
-                // when the root goes negative the result is NaN, and the clamp only catches the
-                // case where it exceeds the radius.
+                // when the root goes negative the result is NaN, which the clamp also limits to
+                // the radius.
                 deltaIA = (D / 2) - Math.Pow(Math.Pow(D / 2, 2) - ((2 * AoPH) / (2 * PI - psia)), 0.5);
                 // Thickness is capped at the tube radius, which is a film filling the whole cross
                 // section.
-                if (deltaIA > D / 2) deltaIA = D / 2;
+                if (deltaIA > D / 2 || double.IsNaN(deltaIA)) deltaIA = D / 2;
                 psiIDsa = MassFlux * Qual * D / (muV * epsi);
                 psiIAs = (4 * MassFlux * deltaIA * (1 - Qual)) / (muL * x);
                 Sfac = 1;
@@ -411,10 +411,10 @@ namespace MELTEREN.IXSATOR.Correlations
                     ReH = MassFlux * D / muV * (xDe + RhoV / RhoL * (1 - xDe));
                     Ycorr = 1 - 0.1 * Math.Pow((RhoL / RhoV - 1) * (1 - xDe), 0.4);
                     htMist = 0.0117 * Math.Pow(ReH, 0.79) * Math.Pow(ctv, 1.06) * Math.Pow(Ycorr, -1.83) * kV / D;
-                    // Void fraction and liquid share are recomputed at xDi, but AoPH below still
-                    // uses the liquid share from the inlet quality.
+                    // Void fraction, liquid share and liquid area are recomputed at xDi.
                     epsi = VoidFraction(MassFlux, xDi, RhoV, RhoL, SF);
                     x = 1 - epsi;
+                    AoPH = 0.25 * PI * D * D * x;
                     psi2 = 0;
                     deltaIA = D / 2 - Math.Pow(Math.Pow(D / 2, 2) - 2 * AoPH / (2 * PI - psi2), 0.5);
                     if (deltaIA > D / 2) deltaIA = D / 2;
