@@ -100,7 +100,7 @@ namespace MELTEREN.IXSATOR.Correlations
                         // Fi is the dry share of the perimeter, from 0 to 1, because ThetaDry is
                         // in radians up to 2*pi.
                         Fi = ThetaDry/(2*pi);
-                        lambda = 0.079*System.Math.Pow(Re_V, 0.25);
+                        lambda = 0.079/System.Math.Pow(Re_V, 0.25);
                         lambda2 = fiA(refrigerantInputs, CSvoid, hydDia, rhoL, rhoV, sigma, muV, muL, Weber_No);
                         lambda_m = Fi*lambda + (1 - Fi)*lambda2;
 
@@ -112,7 +112,7 @@ namespace MELTEREN.IXSATOR.Correlations
                     {
                         ThetaDry = ThetaStratified*System.Math.Pow((Gwavy - G)/(Gwavy - Gstrat), 0.61);
                         Fi = ThetaDry/(2*pi);
-                        lambda = 0.079*System.Math.Pow(Re_V, 0.25);
+                        lambda = 0.079/System.Math.Pow(Re_V, 0.25);
                         lambda2 = fiA(refrigerantInputs, CSvoid, hydDia, rhoL, rhoV, sigma, muV, muL, Weber_No);
                         lambda_m = Fi*lambda + (1 - Fi)*lambda2;
                         DPv = (4*lambda_m*Lp/hydDia)*(rhoV*uv*uv/2);
@@ -134,7 +134,7 @@ namespace MELTEREN.IXSATOR.Correlations
 
                     ThetaDry = ThetaStratified*System.Math.Pow((Gwavy - G)/(Gwavy - Gstrat), 0.61);
                     Fi = ThetaDry/(2*pi);
-                    lambda = 0.079*System.Math.Pow(Re_V, 0.25);
+                    lambda = 0.079/System.Math.Pow(Re_V, 0.25);
                     lambda2 = fiA(refrigerantInputs, CSvoid, hydDia, rhoL, rhoV, sigma, muV, muL, Weber_No);
 
                     // The 0.02 powers push both weights close to 1, so they do not sum to 1. For
@@ -159,7 +159,7 @@ namespace MELTEREN.IXSATOR.Correlations
 
                     ThetaDry = ThetaStratified*System.Math.Pow((Gwavy - G)/(Gwavy - Gstrat), 0.61);
                     Fi = ThetaDry/(2*pi);
-                    lambda = 0.079*System.Math.Pow(Re_V, 0.25);
+                    lambda = 0.079/System.Math.Pow(Re_V, 0.25);
                     lambda2 = fiA(refrigerantInputs, CSvoid, hydDia, rhoL, rhoV, sigma, muV, muL, Weber_No);
 
                     lambda_m = System.Math.Pow(Fi, 0.02)*lambda+System.Math.Pow(1-Fi, 0.02) * lambda2;
@@ -222,8 +222,9 @@ namespace MELTEREN.IXSATOR.Correlations
                     // Annular pressure drop at dryout inception
                     double CSvoid_di = VoidFraction(G, x_di, rhoV, rhoL, sigma);
                     double lambda_di = FADi(refrigerantInputs, x_di, CSvoid_di, hydDia, rhoL, rhoV, sigma, muV, muL, Weber_No);
-                    // Uses uv at the current x, not at x_di.
-                    double DP_di = (4*lambda_di*Lp/hydDia)*(rhoV*uv*uv/2);
+                    // Uses the vapor velocity at x_di.
+                    double uv_di = G/rhoV*x_di/CSvoid_di;
+                    double DP_di = (4*lambda_di*Lp/hydDia)*(rhoV*uv_di*uv_di/2);
 
                     // Mist pressure drop at dryout completion
                     x_ti = 1/(1+((1-x_de)/x_de)*(rhoV/rhoL));
@@ -296,8 +297,7 @@ namespace MELTEREN.IXSATOR.Correlations
             double De = System.Math.Sqrt(
                                 (4*refrigerantInputs.TubePortCrossSectionArea)/System.Math.PI);
 
-            // The area uses the uncapped diameter, so G below comes from the real port size,
-            // before De is capped at DeMaximum_1.
+            // The area uses the uncapped diameter, so G below comes from the real port size.
             double A = 0.25*pi*System.Math.Pow(De, 2);
 
             //Reading heat flux, latent heat and properties for single phase equations
@@ -326,13 +326,6 @@ namespace MELTEREN.IXSATOR.Correlations
                                                       ref Gwavy, ref Gstrat, ref void_fraction);
 
             double void_fraction_const_flow = 1-void_fraction;
-
-            // From here on De is capped at 0.00753 m. This affects Atot, ReV, the film thickness
-            // and the suppression factor, but not G.
-            if(De>DeMaximum_1)
-            {
-                De = DeMaximum_1;
-            }
 
             Atot = 0.25*pi*De*De*void_fraction_const_flow;
             ReV = G*x*De/(muv*void_fraction);
@@ -365,7 +358,7 @@ namespace MELTEREN.IXSATOR.Correlations
 
                 //Liquid film thickness
                 delta = De/2-System.Math.Pow((System.Math.Pow(De/2, 2)-2*Atot/(2*pi-ThetaDry)), 0.5);
-                if(delta>De/2)
+                if((delta>De/2)||Double.IsNaN(delta))
                 {
                     delta = De/2;
                 }
@@ -377,7 +370,8 @@ namespace MELTEREN.IXSATOR.Correlations
                 }
                 else
                 {
-                    Sfac = 1-1.14*System.Math.Pow(De/DeMaximum_1, 2)*System.Math.Pow(1-delta/deltaIA, 2.2);
+                    // The diameter is capped at 0.00753 m in this ratio only.
+                    Sfac = 1-1.14*System.Math.Pow(System.Math.Min(De, DeMaximum_1)/DeMaximum_1, 2)*System.Math.Pow(1-delta/deltaIA, 2.2);
                 }
 
                 ReDelta = 4*G*delta*(1-x)/(mul*void_fraction_const_flow);
@@ -422,6 +416,7 @@ namespace MELTEREN.IXSATOR.Correlations
                 //Annular heat transfer coefficient at dryout inception
                 void_fraction = VoidFraction(G, x_di, rhov, rhol, surtens);
                 void_fraction_const_flow = 1-void_fraction;
+                Atot = 0.25*pi*De*De*void_fraction_const_flow;
 
                 ThetaDry = 0;
                 delta = De/2-System.Math.Pow((System.Math.Pow(De/2, 2)-2*Atot/(2*pi-ThetaDry)), 0.5);
@@ -609,25 +604,25 @@ namespace MELTEREN.IXSATOR.Correlations
                 Gdryout = 0;
             }
 
-            double Atot_IA = 0.25*pi*De*De*void_fraction;
+            double Atot_IA = 0.25*pi*De*De*void_fraction_IA;
             double ThetaDry_IA = 0;
             deltaIA = De/2-System.Math.Pow(System.Math.Pow(De/2, 2)-2*Atot_IA/(2*pi-ThetaDry_IA), 0.5);
 
-            // The order is kept: first Gdryout is at least Gstrat, then Gwavy is at most Gdryout,
-            // then Gdryout is at most Gmist.
+            // The order is kept: first Gdryout is at least Gstrat, then Gdryout is at most Gmist,
+            // then Gwavy is at most Gdryout.
             if(Gstrat>=Gdryout)
             {
                 Gdryout = Gstrat;
             }
 
-            if(Gwavy>=Gdryout)
-            {
-                Gwavy = Gdryout;
-            }
-
             if(Gdryout>=Gmist)
             {
                 Gdryout = Gmist;
+            }
+
+            if(Gwavy>=Gdryout)
+            {
+                Gwavy = Gdryout;
             }
 
             //Intermittent-to-bubbly transition
