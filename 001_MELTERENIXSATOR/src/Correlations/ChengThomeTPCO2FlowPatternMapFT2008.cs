@@ -141,13 +141,13 @@ namespace MELTEREN.IXSATOR.Correlations
             {
                 Gdry = Gstrat;
             }
-            if (Gwavy >= Gdry)
-            {
-                Gwavy = Gdry;
-            }
             if (Gdry >= Gmist)
             {
                 Gdry = Gmist;
+            }
+            if (Gwavy >= Gdry)
+            {
+                Gwavy = Gdry;
             }
 
             double BaseIntermittent = 0;
@@ -281,7 +281,7 @@ namespace MELTEREN.IXSATOR.Correlations
                         if (x >= xIAH)
                         {
                             double f = ThetaStrat / (2 * pi);
-                            double tmpVariableReynolds = 0.079 * Math.Pow(rev, 0.25);
+                            double tmpVariableReynolds = 0.079 * Math.Pow(rev, -0.25);
 
                             double fi0 = fiA(refrigerantInputs, CSvoid2, D, rhoL, rhoV, sigma, miuV, miuL, ReGvis);
                             double tmp2 = f * tmpVariableReynolds + (1 - f) * fi0;
@@ -292,7 +292,7 @@ namespace MELTEREN.IXSATOR.Correlations
                         else
                         {
                             double f = ThetaStrat / (2 * pi);
-                            double tmpVariableReynolds = 0.079 * Math.Pow(rev, 0.25);
+                            double tmpVariableReynolds = 0.079 * Math.Pow(rev, -0.25);
 
                             double fi0 = fiA(refrigerantInputs, CSvoid2, D, rhoL, rhoV, sigma, miuV, miuL, ReGvis);
                             double tmp2a = f * tmpVariableReynolds + (1 - f) * fi0;
@@ -315,7 +315,7 @@ namespace MELTEREN.IXSATOR.Correlations
                         // equal to gstrat divides by zero.
                         double Rdl = ThetaStrat * Math.Pow(((gwavy - GvisL) / (gwavy - gstrat)), 0.61);
                         double f = Rdl / (2 * pi);
-                        double tmpVariableReynolds = 0.079 * Math.Pow(rev, 0.25);
+                        double tmpVariableReynolds = 0.079 * Math.Pow(rev, -0.25);
                         double fi0 = fiA(refrigerantInputs, CSvoid2, D, rhoL, rhoV, sigma, miuV, miuL, ReGvis);
                         double tmp2 = Math.Pow(f, 0.02) * tmpVariableReynolds + Math.Pow((1 - f), 0.02) * fi0;
                         double inter = 4 * tmp2 * segLen / D * rhoV * JV * JV / 2;
@@ -332,7 +332,7 @@ namespace MELTEREN.IXSATOR.Correlations
                         double Rdl = ThetaStrat * Math.Pow(((gwavy - GvisL) / (gwavy - gstrat)), 0.61);
                         double f = Rdl / (2 * pi);
 
-                        double tmpVariableReynolds = 0.079 * Math.Pow(rev, 0.25);
+                        double tmpVariableReynolds = 0.079 * Math.Pow(rev, -0.25);
 
                         double fi0 = fiA(refrigerantInputs, CSvoid2, D, rhoL, rhoV, sigma, miuV, miuL, ReGvis);
 
@@ -385,7 +385,8 @@ namespace MELTEREN.IXSATOR.Correlations
 
                         double void1 = VoidFraction(GvisL, x1, rhoV, rhoL, sigma);
                         double fiL1 = FADi(refrigerantInputs, x1, void1, D, rhoL, rhoV, sigma, miuV, miuL, ReGvis);
-                        double inter1 = 4 * fiL1 * segLen / D * rhoV * JV * JV / 2;
+                        double JV1 = GvisL / rhoV * x1 / void1;
+                        double inter1 = 4 * fiL1 * segLen / D * rhoV * JV1 * JV1 / 2;
                         double vreal = x2 / rhoV / (x2 / rhoV + (1 - x2) / rhoL);
                         double vm = vreal * rhoV + (1 - vreal) * rhoL;
                         double miug = x2 * miuV + (1 - x2) * miuL;
@@ -462,12 +463,12 @@ namespace MELTEREN.IXSATOR.Correlations
             flowRegime = FlowRegime(refrigerantInputs, ref deltaIA, ref xIA, ref ThetaStrat, ref Gwavy, ref Gstrat, ref CSvoid2);
 
             double epsilon = 1 - CSvoid2;
-            // Dh is capped at ke (0.00753) from here on, so every later use of Dh, including
-            // Sfac's Dh/ke ratio, sees at most ke; i1 and Reb are therefore built on the capped
-            // diameter while k keeps the uncapped one.
-            if (Dh > ke)
+            // DhS is Dh capped at ke (0.00753) for Sfac's DhS/ke ratio; i1, Reb and k keep the
+            // uncapped diameter.
+            double DhS = Dh;
+            if (DhS > ke)
             {
-                Dh = ke;
+                DhS = ke;
             }
             double i1 = 0.25 * Math.PI * Dh * Dh * epsilon;
             double Reb = k * x * Dh / (miuV * CSvoid2);
@@ -496,10 +497,9 @@ namespace MELTEREN.IXSATOR.Correlations
                 double h3 = 0.023 * Math.Pow(Reb, 0.8) * Math.Pow(Prh, 0.4) * kh / Dh;
                 double h2p = 131 * Math.Pow(Pratio, -0.0063) * Math.Pow(-1 * Math.Log10(Pratio), -0.55) * Math.Pow(M, -0.5) * Math.Pow(qflux, 0.58);
                 double Sfac = 0;
-                // No NaN guard on this film thickness, unlike Delta; a negative root passes NaN
-                // through to h.
+                // As in Delta, a NaN from a negative root is also limited to the radius.
                 delta2f = Dh / 2 - Math.Pow((Math.Pow((Dh / 2), 2) - 2 * i1 / (2 * Math.PI - ThetaD)), 0.5);
-                if (delta2f > Dh / 2)
+                if ((delta2f > Dh / 2) || double.IsNaN(delta2f))
                 {
                     delta2f = Dh / 2;
                 }
@@ -509,10 +509,10 @@ namespace MELTEREN.IXSATOR.Correlations
                 }
                 else
                 {
-                    // Nucleate boiling suppression for x at or above xIA; with Dh capped, Dh/ke is
-                    // at most 1. Example: Dh = ke and delta2f = deltaIA/2 give 1 - 1.14 * 0.5^2.2,
+                    // Nucleate boiling suppression for x at or above xIA; with DhS capped, DhS/ke is
+                    // at most 1. Example: DhS = ke and delta2f = deltaIA/2 give 1 - 1.14 * 0.5^2.2,
                     // about 0.75.
-                    Sfac = 1 - 1.14 * Math.Pow((Dh / ke), 2) * Math.Pow((1 - delta2f / deltaIA), 2.2);
+                    Sfac = 1 - 1.14 * Math.Pow((DhS / ke), 2) * Math.Pow((1 - delta2f / deltaIA), 2.2);
                 }
                 double ReDelta = 4 * k * delta2f * (1 - x) / (miuL * epsilon);
                 double h4 = 0.0133 * Math.Pow(ReDelta, 0.69) * Math.Pow(Prdelta, 0.4) * kd / delta2f;
@@ -542,6 +542,7 @@ namespace MELTEREN.IXSATOR.Correlations
                 double nc = 0.00000002 * Math.Pow(Reb2, 1.97) * Math.Pow(Prh, 1.06) * Math.Pow(Prv2, -1.83) * kh / Dh;
                 CSvoid2 = VoidFraction(k, xm1, rhoV, rhoL, sigma);
                 epsilon = 1 - CSvoid2;
+                i1 = 0.25 * Math.PI * Dh * Dh * epsilon;
                 ThetaD = 0;
                 delta2f = Dh / 2 - Math.Pow((Math.Pow((Dh / 2), 2) - 2 * i1 / (2 * Math.PI - ThetaD)), 0.5);
                 if (delta2f > Dh / 2)
