@@ -45,14 +45,13 @@ namespace MELTEREN.IXSATOR.Correlations
                     double h = inHTCAir[lat, long1];
 
                     // Fin parameter uses the horizontal tube spacing as fin length; a zero
-                    // coefficient makes m zero and tanh(m)/m NaN.
+                    // coefficient makes m zero, where tanh(m)/m takes its limit of 1.
                     double m = tubeSpacing * System.Math.Sqrt(h / (k * finThickness));
 
-                    double tanhmDOmD = System.Math.Tanh(m) / m;
+                    double tanhmDOmD = (m == 0.0) ? 1.0 : System.Math.Tanh(m) / m;
 
-                    // Tube area is weighted by one over the square root of OD over fin thickness
-                    // rather than by one.
-                    nf = ((tubeArea / System.Math.Sqrt(tubeOD / finThickness)) + (tanhmDOmD * finArea)) / wholeA;
+                    // Tube area is counted at full efficiency.
+                    nf = (tubeArea + (tanhmDOmD * finArea)) / wholeA;
 
                     outFinEff[lat, long1] = nf;
                 } // End of loop through number of longitudinal
@@ -120,8 +119,8 @@ namespace MELTEREN.IXSATOR.Correlations
 
             V0 = D / h;
 
-            // Schmidt correction from the radius ratio; V0 equal to 1 gives q = 0 and tanh(0)/0 is
-            // NaN.
+            // Schmidt correction from the radius ratio; V0 equal to 1 gives q = 0, where tanh(x)/x
+            // takes its limit of 1.
             q = (V0 - 1) * (1 + 0.35 * System.Math.Log(V0));
             for (k = 1; k < inHTCAir.GetLength(0); k++)
             {
@@ -134,7 +133,7 @@ namespace MELTEREN.IXSATOR.Correlations
 
                     // finDalp is reused here for the single-fin efficiency, overwriting the
                     // vertical spacing it held before the loop.
-                    finDalp = Math.Tanh(x1) / x1;              //fin effectness
+                    finDalp = (x1 == 0.0) ? 1.0 : Math.Tanh(x1) / x1;              //fin effectness
 
 
                     finEfficiency = (tubeArea + finDalp * finArea) / (totalArea); //fin surface effectness
@@ -233,10 +232,10 @@ namespace MELTEREN.IXSATOR.Correlations
                     double K1rV = CorrelationUtilities.BesselK1(rV);
                     double OI1rVK0rV = I1rVOI0rV / K1rV;
                     // Annular fin efficiency as a product of the radius factor and the Bessel
-                    // ratio; both divide by mV, so a zero coefficient gives NaN.
+                    // ratio; both divide by mV, so a zero coefficient takes the limit of 1.
                     double fnToneMLower = 2 / (mV * (1 - rV / mV * (rV / mV)));
                     double fnToneMUpper = (I1mVOI0mV - OI1rVK0rV * K1mV) / (I0mV + OI1rVK0rV * K0mV);
-                    Fd = fnToneMLower * fnToneMUpper;
+                    Fd = (mV == 0.0) ? 1.0 : fnToneMLower * fnToneMUpper;
                     // Surface efficiency weights the annular fin efficiency by fin area and leaves
                     // the bare tube area at full efficiency.
                     double IndeedAf2 = (Fd * Af2 + Af1) / totalArea2;
