@@ -40,7 +40,7 @@ namespace MELTEREN.IXSATOR.Correlations
             if (ReDc >= 150 && ReDc <= 3000)
             {
 
-                Re_Fl = 596 * Math.Pow(ReDc, 0.318 * Math.Log(ReDc) - 2.25);
+                Re_Fl = 596 * Math.Pow(ReDc, 0.318 * Math.Log10(ReDc) - 2.25);
                 ADP_Air = 0.895 * Math.Pow(Re_Fl, 1.07) * Math.Pow(FS, -0.22) * Math.Pow(Lh, 0.25) * Math.Pow(S2, 0.26) * Math.Pow(FV, 0.33);
 
             }
