@@ -35,8 +35,8 @@ namespace MELTEREN.IXSATOR.Correlations
             double fp = inputs.FinSpacing;
             double la = inputs.LouverAngle;
             double  lp = inputs.LouverPitch;
-            // LouverAngle goes straight into Math.Sin, so it must be in radians; the same value is
-            // also used raw in the low-Reynolds branch.
+            // LouverAngle goes straight into Math.Sin, so it must be in radians; the low-Reynolds
+            // branch converts it to degrees.
             double p = lp * System.Math.Sin(la);
             double fa = inputs.FaceArea;
             double ffa = inputs.MinimumFreeFlowArea;
@@ -66,8 +66,9 @@ namespace MELTEREN.IXSATOR.Correlations
                     {
                         // j30 is divided by la below, so a zero louver angle gives a division by
                         // zero in this band.
-                        double j30 = 0.936 - (243.0 / Re_Lp) - 1.76 * (fp / lp) + 0.995 * la;
-                        jAvg = (j30 / la) * 1.554 * System.Math.Pow(Re_Lp, -0.59) * System.Math.Pow(s / lp, -0.09) * System.Math.Pow(fp / lp, -0.04);
+                        double laDeg = la * 180.0 / System.Math.PI;
+                        double j30 = 0.936 - (243.0 / Re_Lp) - 1.76 * (fp / lp) + 0.995 * laDeg;
+                        jAvg = (j30 / laDeg) * 1.554 * System.Math.Pow(Re_Lp, -0.59) * System.Math.Pow(s / lp, -0.09) * System.Math.Pow(fp / lp, -0.04);
                     }
                     else
                         throw new ApplicationException("Air-Side Reynolds number out of valid range for Air HTC correlation.");
