@@ -2381,9 +2381,9 @@ namespace MELTEREN.IXSATOR.Correlations
                         outDP = mAWetDPDelegate(airInputs, inVAir);
                     } break;
 
-                // Only External and External_JacobiAir reach the external delegate here.
-                // UserPlugin matches no case, so outDP stays 0.
+                // External, UserPlugin and External_JacobiAir reach the external delegate here.
                 case HXCorrelationTypes.External:
+                case HXCorrelationTypes.UserPlugin:
                 case HXCorrelationTypes.External_JacobiAir:
                     {
                         outDP = mAWetDPExternalDelegate(airInputs);
@@ -2527,9 +2527,10 @@ namespace MELTEREN.IXSATOR.Correlations
                 for (int i = outHTC.GetLowerBound(0); i <= outHTC.GetUpperBound(0); i++)
                     for (int j = outHTC.GetLowerBound(1); j <= outHTC.GetUpperBound(1); j++)
                     {
-                        // Only the segment velocity is set per cell. The tube and segment indices
-                        // keep whatever values the last dry call left in airInputs.
+                        // The segment velocity and the tube and segment indices are set per cell.
                         airInputs.AirSegmentVelocity = inVAir[i, j];
+                        airInputs.TubeIndex = i;
+                        airInputs.SegmentIndex = j;
                         outHTC[i, j] = mAWetHTCExternalDelegate(airInputs) * mHTCData.AWetFactor;
                     }
             }
@@ -2705,10 +2706,11 @@ namespace MELTEREN.IXSATOR.Correlations
                         outDP = internalDelegate(inputs);
                     } break;
 
-                // External_JacobiRefrig is not routed to the external delegate for DP, only for
-                // HTC. For DP it returns 0.
+                // External_JacobiRefrig is routed to the external delegate for DP, as it is for
+                // HTC.
                 case HXCorrelationTypes.External:
                 case HXCorrelationTypes.UserPlugin:
+                case HXCorrelationTypes.External_JacobiRefrig:
                     {
                         outDP = external(inputs);
                     } break;
@@ -2726,8 +2728,6 @@ namespace MELTEREN.IXSATOR.Correlations
                 case HXCorrelationTypes.Schmidt:
                     break;
                 case HXCorrelationTypes.External_JacobiAir:
-                    break;
-                case HXCorrelationTypes.External_JacobiRefrig:
                     break;
             }
 
