@@ -566,8 +566,8 @@ namespace MELTEREN.IXSATOR.Correlations
 			double st = hxData.TubeFinGeometryData.TubeVerticalSpacing;				// Tube vertical spacing
 			double sl = hxData.TubeFinGeometryData.TubeHorizontalSpacing;			// Tube horizontal spacing
 			double s = hxData.FinData.FinSpacing;									// Fin spacing
-			// TotalTubes is used as the row count N in every range check below.
-			int nRows = hxData.TotalTubes;											// Total tubes in the coil
+			// NColumns is used as the row count N in every range check below.
+			int nRows = hxData.NColumns;											// Tube rows in the coil
 			#endregion
 			StringBuilder sb = new StringBuilder();
 			// The fin type is tested by its raw int code; only codes 0 and 2 are checked, and any
@@ -818,8 +818,8 @@ namespace MELTEREN.IXSATOR.Correlations
 			double Hs = hxData.TubeFinGeometryData.TubeHorizontalSpacing;
 			double Vs = hxData.TubeFinGeometryData.TubeVerticalSpacing;
 			double Fin_Pitch = hxData.FinData.FinSpacing + hxData.FinData.FinThickness;
-			// This check counts NColumns as banks, while the Kim-Youn-Webb checks use TotalTubes
-			// for the row count.
+			// This check counts NColumns as banks, as the Kim-Youn-Webb checks do for the row
+			// count.
 			int NumberBanks = hxData.NColumns;
 			if ((Dt < 0.00635) || (Dt > 0.0127))
 			{
@@ -923,7 +923,7 @@ namespace MELTEREN.IXSATOR.Correlations
 			double st = hxData.TubeFinGeometryData.TubeVerticalSpacing;				// Tube vertical spacing
 			double sl = hxData.TubeFinGeometryData.TubeHorizontalSpacing;			// Tube horizontal spacing
 			double s = hxData.FinData.FinSpacing;									// Fin spacing
-			int nRows = hxData.TotalTubes;											// Total tubes in the coil
+			int nRows = hxData.NColumns;											// Tube rows in the coil
 
 			#endregion
 			StringBuilder sb = new StringBuilder();
