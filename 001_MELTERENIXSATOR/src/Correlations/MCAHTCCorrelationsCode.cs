@@ -125,8 +125,8 @@ namespace MELTEREN.IXSATOR.Correlations
             // face-to-free-flow area ratio.
             double A_F_h = (hp / ps) ;
 
-            // j holds the Prandtl number here; it is raised to the power 0, so the Prandtl term
-            // has no effect on h.
+            // j holds the Prandtl number here; it is raised to the power 2/3 to turn the fit
+            // value into the Colburn j used for h.
             j = cp * nu / inputs.AirConductivity ;
             int iRows = inputVAir.GetLength(0) - 1;
             int j2Cols = inputVAir.GetLength(1) - 1;
@@ -147,7 +147,7 @@ namespace MELTEREN.IXSATOR.Correlations
                     double rateConstant;
                     rateConstant =  0.0538 * Math.Pow(eta_h, -0.401) ;
 
-                    double h_j = rateConstant / Math.Pow(j, 0.0);
+                    double h_j = rateConstant / Math.Pow(j, 2.0 / 3.0);
                     double hair = h_j * ( rho * vAirMax ) * cp;
 
                     outputHTC[i, j2] = hair;
