@@ -57,9 +57,9 @@ namespace MELTEREN.IXSATOR.Correlations
                     // The factor 1 + t/depth adds fin edge area to the usual 2h/(k t) fin
                     // parameter.
                     m = Math.Sqrt((2.0 * finHTC) / (finConductivity * FinThickness) * (1 + FinThickness / FinDepth));
-                    // Zero coefficient or zero length makes tanh(x)/x NaN instead of its limit of
-                    // 1.
-                    finEffRow = Math.Tanh(m * Lfin) / (m * Lfin);
+                    // Zero coefficient or zero length would make tanh(x)/x NaN, so its limit of
+                    // 1 is used.
+                    finEffRow = (m * Lfin == 0.0) ? 1.0 : Math.Tanh(m * Lfin) / (m * Lfin);
 
                     nf = (tubeArea + (finEffRow * finArea)) / totArea;
 
@@ -123,7 +123,7 @@ namespace MELTEREN.IXSATOR.Correlations
 
                     finHTC = inHTCAir[LRows, cols];
                     rootnL = Math.Pow((2.0 * finHTC) / (FinConductivity * FinThickness), 0.5);
-                    matR = Math.Tanh(rootnL * m) / (rootnL * m);
+                    matR = (rootnL * m == 0.0) ? 1.0 : Math.Tanh(rootnL * m) / (rootnL * m);
                     // Efficiency weights the fin factor by fin area over total area, from areas
                     // computed here rather than from the input areas.
                     finEffRow = (finA + (matR * finL)) / (finA + finL);
