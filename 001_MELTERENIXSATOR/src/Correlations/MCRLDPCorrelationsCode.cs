@@ -37,7 +37,7 @@ namespace MELTEREN.IXSATOR.Correlations
 
             // This value is the mass flux, not a velocity. Re = G·De / μ.
             v = MassFlow / Area;
-            Re = v * De / mew;
+            Re = Math.Abs(v) * De / mew;
 
             // The actual velocity is the mass flux divided by density.
             double VelVapor = MassFlow / (Area * rho);
@@ -75,7 +75,7 @@ namespace MELTEREN.IXSATOR.Correlations
 
             // The velocity and the Reynolds number both use the liquid properties.
             double v_L = Mr / (rho_L * At);
-            double Re_L = Mr / At * ID / mu_L;
+            double Re_L = Math.Abs(Mr) / At * ID / mu_L;
 
             double epsR = inputs.TubeRoughness;
 
