@@ -29,9 +29,9 @@ namespace MELTEREN.IXSATOR.Correlations
       //           Pr: Prandtl Number
 
       Double Cp, k, mu, M, Pr, Re, Nu;
-      // This variant uses TubeID for both Re and h = k * Nu / Dh, while the laminar branch passes
-      // the port hydraulic diameter to the port-shape helper.
-      double Dh = inputs.TubeID;
+      // This variant uses the port hydraulic diameter for both Re and h = k * Nu / Dh, as does the
+      // laminar branch when it calls the port-shape helper.
+      double Dh = inputs.TubePortHydraulicDiameter;
 
       Cp = inputs.SpecificHeat;
       k = inputs.ThermalConductivity;
@@ -118,9 +118,9 @@ namespace MELTEREN.IXSATOR.Correlations
       G = refrigerantInputs.MassFlowRate;
 
       Pr = mu * Cp / k;
-      // Unlike the other methods, G is not passed through Math.Abs. A negative flow rate gives a
-      // negative Re, and Math.Pow of a negative base with exponent 0.62 returns NaN.
-      Re = G / A_c * dhyd / mu;
+      // As in the other methods, G is passed through Math.Abs, so a negative flow rate gives the
+      // same Re as forward flow and Math.Pow never sees a negative base.
+      Re = Math.Abs(G) / A_c * dhyd / mu;
       // height / width is raised to a negative power, so a zero PortWidth gives a zero ratio and
       // an infinite Nu.
       Nu = 0.1165 * Math.Pow(dhyd / w_t, 0.81) * Math.Pow(height / width, -0.79) * Math.Pow(Re, 0.62) * Math.Pow(Pr, 1.0 / 3.0);
@@ -152,7 +152,7 @@ namespace MELTEREN.IXSATOR.Correlations
       G = refrigerantInputs.MassFlowRate;
 
       Pr = mu * Cp / k;
-      Re = G / A_c * dhyd / mu;
+      Re = Math.Abs(G) / A_c * dhyd / mu;
       t1 = Math.Min(height, width);
       t2 = Math.Max(height, width);
 
