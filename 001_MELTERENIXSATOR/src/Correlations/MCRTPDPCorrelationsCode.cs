@@ -270,9 +270,9 @@ namespace MELTEREN.IXSATOR.Correlations
 
             double ReL = G * ID / mew_L;
             double ReV = G * ID / mew_V;
-            // This value is G·x·9.81 / μV. It has no diameter term, so it is not a standard
-            // Reynolds number.
-            double ReNet = G * inputs.Quality * 9.81 / mew_V;
+            // This value is G·x·D / μV, the vapor Reynolds number based on the vapor share of the
+            // mass flux.
+            double ReNet = G * inputs.Quality * ID / mew_V;
 
 		    double f;
             if(ReL<2300.0) f = 64.0/ReL;
@@ -298,7 +298,7 @@ namespace MELTEREN.IXSATOR.Correlations
 
             // Greek_chi is a Bond number based on the half-diameter. It selects which correction
             // factor applies, with the switch at 2.5.
-            double Greek_chi = 9.81 * (rho_L - rho_V) * 0.5 * Math.Pow((ID * 0.5), 2) / sigma;
+            double Greek_chi = 9.81 * (rho_L - rho_V) * Math.Pow((ID * 0.5), 2) / sigma;
 
             double FactorF;
             if (Greek_chi < 2.5)
