@@ -160,7 +160,7 @@ namespace MELTEREN.IXSATOR.Correlations
 
       // liquid-only Froude number
       U_l = M / (inputs.LiquidDensity * inputs.TubePortCrossSectionArea);
-      Frl = U_l / System.Math.Sqrt(inputs.TubePortHydraulicDiameter * 9.81);
+      Frl = U_l * U_l / (inputs.TubePortHydraulicDiameter * 9.81);
       // A low Froude number means stratified flow, which reduces the convective term. At Frl =
       // 0.02, F_Frl = 0.5^0.3 ≈ 0.81.
       if (Frl < 0.04)
@@ -706,9 +706,9 @@ namespace MELTEREN.IXSATOR.Correlations
     {
       double heatFlux = inputs.HeatFlux;
       double h_fg = inputs.LatentHeat;
-      // MassFlowRate is not passed through Math.Abs, so a negative flow gives a negative G and Bo,
-      // and Math.Pow on that base returns NaN.
-      double G = inputs.MassFlowRate / inputs.TubePortCrossSectionArea;
+      // MassFlowRate is passed through Math.Abs, so a reverse flow gives the same G and Bo as the
+      // forward flow.
+      double G = System.Math.Abs(inputs.MassFlowRate) / inputs.TubePortCrossSectionArea;
       double Bo = heatFlux / (G * h_fg);
       double x = inputs.Quality;
       double mu_l = inputs.LiquidViscosity;
