@@ -114,10 +114,10 @@ namespace MELTEREN.IXSATOR.Correlations
             double iDiam = inputs.TubePortHydraulicDiameter;
             double iArea = inputs.TubePortCrossSectionArea;
 
-            // Velocity and Re are not taken through Abs here, so a negative mass flow gives a
-            // negative Re and Pow(Re, 0.9) returns NaN.
+            // Velocity keeps the sign of the mass flow but is squared below; Re is taken through
+            // Abs so Pow(Re, 0.9) stays real for reverse flow.
             double velocity = massFlow / (density * iArea);
-            double Re = (massFlow / iArea) * iDiam / viscosity;
+            double Re = (Math.Abs(massFlow) / iArea) * iDiam / viscosity;
             double roughness = inputs.TubeRoughness;
 
             // Swamee-Jain form; 0.25/log10(...)^2 is a Darcy factor even though it is stored as
@@ -205,7 +205,7 @@ namespace MELTEREN.IXSATOR.Correlations
             hyrdaulic_diameter = refrigerantInputs.TubePortHydraulicDiameter;
             viscosity = refrigerantInputs.Viscosity;
             density = refrigerantInputs.Density;
-            res = velocity * hyrdaulic_diameter / viscosity;
+            res = Math.Abs(velocity) * hyrdaulic_diameter / viscosity;
 			// Three Re bands at 3900 and 11500; every Re falls in one, so the fanning factor is
 			// always set.
 			if (res < 3900)// laminar flow
@@ -322,7 +322,7 @@ namespace MELTEREN.IXSATOR.Correlations
             // Hydraulic diameter based on the fin-enlarged perimeter, so it is always smaller than
             // d1 when C > 1.
             hd1 = 4 * A / (d1 * Math.PI * Cspiral);
-            Re = Geff * hd1 / viscosity;
+            Re = Math.Abs(Geff) * hd1 / viscosity;
 
             double fanning = 0.0460 / Math.Pow(Re, 0.2) / B2prime;
             deltaP = 4.0 * fanning * len * densityR * Math.Pow(vel, 2) / (2 * hd1);
