@@ -606,9 +606,9 @@ namespace MELTEREN.IXSATOR.Correlations
             double paramP = 1 + paramA * (l_disp / d_disp / Math.Pow(d_visc / g_visc, 0.25) - 1);
             Re = velocity * Diam / d_visc;
             fD = 0.079 / Math.Pow(Re, 0.25);
-            // Liquid-phase drop with 4*fD as a Darcy factor and (G(1-x))^2/(2 rhoL) as dynamic
-            // pressure, while Re uses the total G.
-            double grad = 4 * fD * l_len / Diam * velocity * velocity * ((1 - x) * (1 - x) * 0.5 / l_disp);
+            // Liquid-only drop with 4*fD as a Darcy factor and G^2/(2 rhoL) as dynamic
+            // pressure, with the total G treated as liquid, as in Re.
+            double grad = 4 * fD * l_len / Diam * velocity * velocity * (0.5 / l_disp);
             double deltaP = grad * paramP;
 
             return (deltaP);
