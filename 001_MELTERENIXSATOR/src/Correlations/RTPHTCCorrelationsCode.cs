@@ -180,8 +180,8 @@ namespace MELTEREN.IXSATOR.Correlations
 
             // Wetted liquid perimeter, π·D minus the arc R·fai that the vapour covers.
             areaL = Math.PI * diameter - radius * fai;
-            // The vapour perimeter adds the interface chord 2·D·sin(fai/2) to the dry arc.
-            areaV = Math.PI * diameter - areaL + 2 * diameter * Math.Sin(fai / 2);
+            // The vapour perimeter adds the interface chord D·sin(fai/2) to the dry arc.
+            areaV = Math.PI * diameter - areaL + diameter * Math.Sin(fai / 2);
 
             double flowAreaV = alpha * flowArea;
             double flowAreaL = flowArea - flowAreaV;
@@ -1208,10 +1208,9 @@ namespace MELTEREN.IXSATOR.Correlations
                 F) * fFaktor * delta_eddy * Math.Pow(epsilon / delta, 
                  0.133) * magnification;
 
-            // Cube-root combination with exponent 0.33 rather than 1/3, so the sum is slightly
-            // low; e.g. 1000 gives about 977.
+            // Cube-root combination of the convective and nucleate terms.
             a_TwoPhase = Math.Pow(Math.Pow(a_NC, 3) + Math.Pow(a_NB, 3), 
-                0.33);
+                1.0 / 3.0);
 
             return a_TwoPhase;
         }
@@ -1496,7 +1495,7 @@ namespace MELTEREN.IXSATOR.Correlations
                     double Lmd1 = Trace3 * 2 * Lmd1_L * Math.Pow(hL, 2) / (diameter * rhoL);
                     Jap = Lmd1 * diameter / 4;
 
-                    if (Re_TP <= 1145)
+                    if (Re_hL <= 1145)
                     {
                         double yplus = Math.Pow(0.5 * Re_hL, 0.5);
                         if (yplus <= 5)
@@ -1544,7 +1543,7 @@ namespace MELTEREN.IXSATOR.Correlations
                                         Tuwon1, 0.1458);
                     double Lmd1 = Trace3 * 2 * Lmd1_L * Math.Pow(hL, 2) / (diameter * rhoL);
                     Jap = Lmd1 * diameter / 4;
-                    if (Re_TP <= 1145)
+                    if (Re_hL <= 1145)
                     {
                         double yplus = Math.Pow(0.5 * Re_hL, 0.5);
                         if (yplus <= 5)
@@ -1608,9 +1607,9 @@ namespace MELTEREN.IXSATOR.Correlations
 
                 if (Boiling_TP > 2000)
                 {
-                    // At a mixture Reynolds number above 2000 this branch uses the 1.6 boundary;
-                    // below it, 2.5.
-                    double hL = 1.6 * Math.Pow(9.8 * diameter * rhoV * (rhoL - rhoV), 0.5) / quality;
+                    // At a mixture Reynolds number above 2000 this branch, like the one below,
+                    // uses the 2.5 boundary.
+                    double hL = 2.5 * Math.Pow(9.8 * diameter * rhoV * (rhoL - rhoV), 0.5) / quality;
                     double Re_hL = hL * ((1 - quality) * diameter / muL);
                     double Tuwon1 = Math.Pow(hL, 2) * diameter / (rhoV * sigma);
                     double Lmd1_L = 0.046 * (1.0 / (Math.Pow(hL * diameter / muL, 0.2)));
