@@ -339,8 +339,8 @@ namespace MELTEREN.IXSATOR.Correlations
             double vel;
             // Pressure in bar for the pseudo-critical fit.
             double pwcem = pCO2 / 100000;
-            // tpc stays in degrees C with no kelvin offset, unlike the Yoon-Kim method.
-            double tpc = -122.6 + 6.124 * (pwcem) - 0.1657 * System.Math.Pow(pwcem, 2) + 0.01773 * System.Math.Pow(pwcem, 2.5) - 0.0005608 * System.Math.Pow(pwcem, 3);
+            // tpc is converted to kelvin, as in the Yoon-Kim method.
+            double tpc = -122.6 + 6.124 * (pwcem) - 0.1657 * System.Math.Pow(pwcem, 2) + 0.01773 * System.Math.Pow(pwcem, 2.5) - 0.0005608 * System.Math.Pow(pwcem, 3) + 273.15;
             double q = 0;
 
             double s = 0;
@@ -534,8 +534,8 @@ namespace MELTEREN.IXSATOR.Correlations
             double thlw = refrigerantInputs.ThermalConductivityTWallInner;
             double n5 = 0;
             double pwcem = pCO2 / 100000;
-            // Pseudo-critical temperature in degrees C from pressure in bar.
-            double tpc = -122.6 + 6.124 * (pwcem) - 0.1657 * System.Math.Pow(pwcem, 2) + 0.01773 * System.Math.Pow(pwcem, 2.5) - 0.0005608 * System.Math.Pow(pwcem, 3);
+            // Pseudo-critical temperature in kelvin from pressure in bar.
+            double tpc = -122.6 + 6.124 * (pwcem) - 0.1657 * System.Math.Pow(pwcem, 2) + 0.01773 * System.Math.Pow(pwcem, 2.5) - 0.0005608 * System.Math.Pow(pwcem, 3) + 273.15;
             // prw holds the wall specific heat and is used as cpw in the ratios below.
             double prw = refrigerantInputs.SpecificHeatWallInner;
             double rhow = refrigerantInputs.DensityWallInner;
