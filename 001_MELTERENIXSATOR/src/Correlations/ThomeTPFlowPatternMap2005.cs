@@ -101,11 +101,11 @@ namespace MELTEREN.IXSATOR.Correlations
 
                 // Film thickness is found from the liquid area spread over the wetted arc (2*pi
                 // minus the dry angle). When the square root argument is negative the result is
-                // NaN, and the clamp does not catch NaN.
+                // NaN, which the clamp below also limits to the radius.
                 double delta1 = D / 2 - Math.Pow((Math.Pow((D / 2), 2) - 2 * flowArea / (2 * pi - thetaStratified)), 0.5);
                 // A film thicker than the tube radius is not physical, so it is limited to the
                 // radius.
-                if (delta1 > (D / 2)) { delta1 = D / 2; };
+                if ((delta1 > (D / 2)) || Double.IsNaN(delta1)) { delta1 = D / 2; };
 
                 // The vapor Reynolds number uses the actual vapor velocity G*x/void_frac. It
                 // divides by zero when the void fraction is 0, which happens at x = 0.
@@ -147,8 +147,9 @@ namespace MELTEREN.IXSATOR.Correlations
 
                     thetaStratified = 0;
 
-                    // flowArea still holds the liquid area from the void fraction at the actual
-                    // quality, not the one just recomputed at vP.
+                    // flowArea is updated to the liquid area from the void fraction just
+                    // recomputed at vP.
+                    flowArea = 0.25 * pi * D * D * vxL;
                     double delta2 = D / 2 - Math.Pow((Math.Pow((D / 2), 2) - 2 * flowArea / (2 * pi - thetaStratified)), 0.5);
                     if (delta2 > (D / 2)) { delta2 = D / 2; };
 
@@ -318,10 +319,11 @@ namespace MELTEREN.IXSATOR.Correlations
                     if (vQ > 1) { vQ = 0.9999999; };
 
                     double voidFracDryout = VoidFraction(G, vP, roV, roL, surfaceTension);
-                    // The interfacial friction uses the void fraction at inception, but Qs was
-                    // computed at the actual quality.
+                    // The interfacial friction and the vapor velocity both use the void fraction
+                    // and quality at inception.
+                    double QsDryout = G / roV * vP / voidFracDryout;
                     fInterface = fiA(voidFracDryout, D, roL, roV, surfaceTension, miuV, miuL, vWeL);
-                    double dpDryoutStart = 2 * fInterface * lenseg / D * roV * Qs * Qs;
+                    double dpDryoutStart = 2 * fInterface * lenseg / D * roV * QsDryout * QsDryout;
 
                     fMist = fM(G, D, miuL, miuV, roL, roV, vQ, ref rhoM);
                     double dpDryoutEnd = 2 * fMist * lenseg / D * G * G / rhoM;
@@ -477,9 +479,9 @@ namespace MELTEREN.IXSATOR.Correlations
 
             double pi = Math.PI;
 
-            // This is four times the liquid area of the section; the calling code, by contrast,
+            // This is the liquid area of the section; the calling code likewise
             // uses 0.25*pi*D*D. The clamp below also catches a NaN from a negative root argument.
-            double av = pi * D * D * (1 - CSvoid);
+            double av = 0.25 * pi * D * D * (1 - CSvoid);
 
             r = 0.5 * D - Math.Pow((Math.Pow((0.5 * D), 2) - 2 * av / (2 * pi - ThetaDry)), 0.5);
             if ((r > (0.5 * D)) || Double.IsNaN(r)) { r = 0.5 * D; };
@@ -565,8 +567,8 @@ namespace MELTEREN.IXSATOR.Correlations
             // Annular and stratified-wavy are therefore only chosen while the wavy boundary lies
             // below dryout.
             if (Gstrat >= Gdryout) { Gdryout = Gstrat; }
-            if (Gwavy >= Gdryout) { Gwavy = Gdryout; }
             if (Gdryout >= Gmist) { Gdryout = Gmist; }
+            if (Gwavy >= Gdryout) { Gwavy = Gdryout; }
 
             int r = 0;
             // Return codes match the RTPFlowRegime values: 1 to 8.
