@@ -247,7 +247,7 @@ namespace MELTEREN.IXSATOR
 
         public void GetAirSideData(double[,] newTemperature, double[,] newVelocity, double[,] newRH)
         {
-            if (!CheckArrays(mTAir, newTemperature) && !CheckArrays(mVAir, newVelocity) && !CheckArrays(mRHAir, newRH))
+            if (!CheckArrays(mTAir, newTemperature) || !CheckArrays(mVAir, newVelocity) || !CheckArrays(mRHAir, newRH))
                 throw new System.ApplicationException("Array bounds mismatch.");
 
             // Array.Copy throws if a destination is smaller than the source.
