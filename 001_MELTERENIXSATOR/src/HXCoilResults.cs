@@ -579,7 +579,7 @@ namespace MELTEREN.IXSATOR
             sb.Append(a.GetUpperBound(1) + 1);
             for (int i = 0; i < a.GetUpperBound(0) + 1; i++)
                 for (int j = 0; j < a.GetUpperBound(1) + 1; j++)
-                    sb.Append("|" + a[i, j].ToString());
+                    sb.Append("|" + a[i, j].ToString(System.Globalization.CultureInfo.InvariantCulture));
             return sb.ToString();
         }
 
@@ -596,7 +596,7 @@ namespace MELTEREN.IXSATOR
             int k = 2;
             for (int i = 0; i < nr; i++)
                 for (int j = 0; j < nc; j++)
-                    a[i, j] = Double.Parse(parts[k++]);
+                    a[i, j] = Double.Parse(parts[k++], System.Globalization.CultureInfo.InvariantCulture);
 
             return a;
         }
