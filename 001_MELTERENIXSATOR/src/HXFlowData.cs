@@ -716,6 +716,7 @@ namespace MELTEREN.IXSATOR
             {
                 clone.mUserParameter1[i] = this.mUserParameter1[i];
                 clone.mUserParameter2[i] = this.mUserParameter2[i];
+                clone.mUserCoefficient[i] = this.mUserCoefficient[i];
                 clone.mFactor[i] = this.mFactor[i];
                 clone.mValue[i] = this.mValue[i];
                 clone.mCorrelation[i] = this.mCorrelation[i];
