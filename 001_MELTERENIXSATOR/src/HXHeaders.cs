@@ -32,7 +32,9 @@ namespace MELTEREN.IXSATOR
 
 		public void Remove(short value)
 		{
-			List.Remove(value);
+			HXHeader header=GetHeaderByNumber(value);
+			if(header!=null)
+				List.Remove(header);
 		}
 
 		public bool Contains(HXHeader value)
