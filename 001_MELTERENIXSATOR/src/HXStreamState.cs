@@ -217,7 +217,7 @@ namespace MELTEREN.IXSATOR
 		public void GetFluidState(ref FluidStateParameter stateParameter, ref double param1, ref double param2, ref double param3)
 		{
 			// param3 is 0 for every case except MixturePTx. For a mode this method does not list,
-			// such as SaturatedTActualT, it throws after stateParameter and param3 have already
+			// it throws after stateParameter and param3 have already
 			// been written.
 			param3 = 0;
 			stateParameter=FluidStateParameter;
@@ -251,6 +251,10 @@ namespace MELTEREN.IXSATOR
 				case FluidStateParameter.PressureEnthalpy:
 					param1=Pressure;
 					param2=Enthalpy;
+					break;
+				case FluidStateParameter.SaturatedTActualT:
+					param1=SaturationTemperature;
+					param2=Temperature;
 					break;
 				default:
 					throw new ArgumentException("Invalid FluidStateParameter value.",nameof(stateParameter));
