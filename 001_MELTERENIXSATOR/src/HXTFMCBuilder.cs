@@ -732,7 +732,7 @@ namespace MELTEREN.IXSATOR
                 errmsg = "Circuitry Generation : Invalid number of tubes in this coil.";
                 return false;
             }
-            if (nInletsOutlets > nrows)
+            if (nInletsOutlets <= 0 || nInletsOutlets > nrows)
             {
                 errmsg = "Circuitry Generation: Number of inlets must be less than or equal to number of tubes per bank.";
                 return false;
