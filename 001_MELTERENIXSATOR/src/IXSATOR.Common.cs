@@ -149,6 +149,9 @@ namespace MELTEREN.IXSATOR
                 {
                     mSolverType = mSolverType,
                     mTraceLevel = mTraceLevel,
+                    EnableConduction = EnableConduction,
+                    EnablePortAirPropagation = EnablePortAirPropagation,
+                    RunSecondLawCheck = RunSecondLawCheck,
                     ErrorOnOuterIterationLimit = ErrorOnOuterIterationLimit,
                     RunDimensionsOnly = RunDimensionsOnly,
                     ImplementMCHXSpeedUp = ImplementMCHXSpeedUp,
