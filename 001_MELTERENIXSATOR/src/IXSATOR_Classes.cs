@@ -51,9 +51,10 @@ namespace MELTEREN.IXSATOR
 				case HeatExchangerType.TubeFin:
 					mNRows = mHXData.TubeFinGeometryData.NRows;
 					mNColumns = mHXData.TubeFinGeometryData.NColumns;
-					// This is a plain rows-times-columns product and ignores Configuration. For an
-					// alternating-rows layout it counts more tubes than GetTotalTubes does.
-					mTotalTubes = mNRows*mNColumns;
+					// This is a plain rows-times-columns product, except for an alternating-rows
+					// layout, which takes its count from GetTotalTubes.
+					TubeConfiguration tubeConfiguration = (TubeConfiguration)mHXData.TubeFinGeometryData.Configuration;
+					mTotalTubes = (tubeConfiguration == TubeConfiguration.StaggeredConvergentAlternatingRows) ? HXTubeFinGeometryData.GetTotalTubes(mNRows, mNColumns, tubeConfiguration) : mNRows*mNColumns;
 					mNSegments = mHXData.TubeFinGeometryData.NSegments;
 					mTubeLength = mHXData.TubeFinGeometryData.TubeLength;
 					mTubeVerticalSpacing = mHXData.TubeFinGeometryData.TubeVerticalSpacing;
