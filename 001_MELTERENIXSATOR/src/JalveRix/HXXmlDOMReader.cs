@@ -614,10 +614,10 @@ namespace MELTEREN.IXSATOR.JalveRix
             d.RLCorrelationString = correlationName;
             d.RLUserPolynomial = userPolynomial;
 
-            // The general air and refrigerant library paths come from child elements of htcRoot,
-            // not from the correlation attributes. They are read after the RL section, so
+            // The general air and refrigerant library paths come from child elements of htcRoot
+            // when present; otherwise the air path keeps the acorrelation attribute. They are read after the RL section, so
             // d.RLLibraryPath below still takes the RL section's libraryPath attribute.
-            htcdpData.AirLibraryPath = HXXmlInvariantReader.GetStringValue(htcRoot, new string[] { "airhtccorrelationlibpath", "alibrarypath" }, "", false);
+            htcdpData.AirLibraryPath = HXXmlInvariantReader.GetStringValue(htcRoot, new string[] { "airhtccorrelationlibpath", "alibrarypath" }, htcdpData.AirLibraryPath, false);
             htcdpData.RefrigerantLibraryPath = HXXmlInvariantReader.GetStringValue(htcRoot, new string[] { "refhtccorrelationlibpath", "rlibrarypath" }, "", false);
             d.RLLibraryPath = libraryPath;
             d.RLLibraryClassName = libraryClass;
@@ -1124,7 +1124,7 @@ namespace MELTEREN.IXSATOR.JalveRix
 
             XmlNode tubelengthAttrib = root.Attributes["tubelength"];
             if (tubelengthAttrib != null)
-                data.BaselineTubeLength = int.Parse(tubesPerBankAttrib.Value, mInvariantFormat);
+                data.BaselineTubeLength = double.Parse(tubelengthAttrib.Value, mInvariantFormat);
 
             int maxKey = -1;
             // The profile is cleared first and stays null unless at least one keyed coefficient
