@@ -3,6 +3,7 @@ using System.IO;
 using System.Text;
 using System.Xml;
 using System.Reflection;
+using System.Security;
 using System.Globalization;
 using System.Collections.Generic;
 using System.Diagnostics;
@@ -114,10 +115,10 @@ namespace MELTEREN.IXSATOR.JalveRix
 			WriteValue(text, "  ", "versionminor", appData.MinorVersion);
 			WriteValue(text, "  ", "versionrevision", appData.RevisionVersion);
 			WriteValue(text, "  ", "versionbuild", appData.BuildVersion);
-			WriteValue(text, "  ", "project", appData.ProjectName);
+			WriteValue(text, "  ", "project", SecurityElement.Escape(appData.ProjectName));
 			WriteValue(text, "  ", "lastmodified", appData.LastModified);
-			// Comments are free text, so they are escaped before being written. The other string
-			// fields here are written as given.
+			// Comments are free text, so they are escaped before being written. The project name
+			// is escaped too; the other string fields here are written as given.
 			WriteValue(text, "  ", "comments", HXXmlInvariantReader.CheckXmlSpecialCharsForWriting(appData.Comments));
 			WriteValue(text, "  ", "unitsystem", appData.UnitSystem);
 			// Enums are saved as their integer values. Renumbering HXType members would change
@@ -805,8 +806,8 @@ namespace MELTEREN.IXSATOR.JalveRix
 					index <= air.FlowConfiguration.FanCoefficients.GetUpperBound(0); index++)
 				{
 					text.WriteLine("    <coefficient key=\"" + index + "\" pressure=\"" +
-						air.FlowConfiguration.FanCoefficients[index, 0] + "\" power=\"" +
-						air.FlowConfiguration.FanCoefficients[index, 1] + "\"  />");
+						air.FlowConfiguration.FanCoefficients[index, 0].ToString(mInvariantFormat) + "\" power=\"" +
+						air.FlowConfiguration.FanCoefficients[index, 1].ToString(mInvariantFormat) + "\"  />");
 				}
 				text.WriteLine("    </fanpolynomial>");
 			}
@@ -819,18 +820,18 @@ namespace MELTEREN.IXSATOR.JalveRix
 			if (air.FlowConfiguration.UserAirVelocityProfile != null)
 			{
 				text.WriteLine("    <userpolynomial flowvalue=\"" +
-					air.FlowConfiguration.UserAirVelocityProfile.VolumeFlowRate + "\" height=\"" +
-					air.FlowConfiguration.UserAirVelocityProfile.BaselineHeight + "\" tubelength=\"" +
-					air.FlowConfiguration.UserAirVelocityProfile.BaselineTubeLength + "\" tubesperbank=\"" +
+					air.FlowConfiguration.UserAirVelocityProfile.VolumeFlowRate.ToString(mInvariantFormat) + "\" height=\"" +
+					air.FlowConfiguration.UserAirVelocityProfile.BaselineHeight.ToString(mInvariantFormat) + "\" tubelength=\"" +
+					air.FlowConfiguration.UserAirVelocityProfile.BaselineTubeLength.ToString(mInvariantFormat) + "\" tubesperbank=\"" +
 					air.FlowConfiguration.UserAirVelocityProfile.BaselineTubesPerBank + "\" >");
 				if (air.FlowConfiguration.UserAirVelocityProfile.ProfilePolynomial != null)
 				{
 					for (int index = air.FlowConfiguration.UserAirVelocityProfile.ProfilePolynomial.GetLowerBound(0);
-						index < air.FlowConfiguration.UserAirVelocityProfile.ProfilePolynomial.GetUpperBound(0); 
+						index <= air.FlowConfiguration.UserAirVelocityProfile.ProfilePolynomial.GetUpperBound(0); 
 						index++)
 					{
 						text.WriteLine("      <coefficient key=\"" + index + "\" value=\"" + 
-							air.FlowConfiguration.UserAirVelocityProfile.ProfilePolynomial[index] + "\" />");
+							air.FlowConfiguration.UserAirVelocityProfile.ProfilePolynomial[index].ToString(mInvariantFormat) + "\" />");
 					}
 				}
 				text.WriteLine("  </userpolynomial>");
@@ -844,8 +845,8 @@ namespace MELTEREN.IXSATOR.JalveRix
 			{
 				foreach(AirResistanceEquation a in air.AirSideResistances)
 				{
-					// The description and equation are put into attributes without escaping.
-					text.WriteLine(string.Format("     <{0}  {1}=\"{2}\"  {3} = \"{4}\" >", "airresistanceequation", "name", a.Description, "expression", a.PressureDropEquation));
+					// The description and equation are escaped and put into attributes.
+					text.WriteLine(string.Format("     <{0}  {1}=\"{2}\"  {3} = \"{4}\" >", "airresistanceequation", "name", SecurityElement.Escape(a.Description), "expression", SecurityElement.Escape(a.PressureDropEquation)));
 					text.WriteLine("<unitSettings>");
 					XmlDocument xDoc = new XmlDocument();
 					// Only InnerXml is written, because the unitSettings wrapper is written by
