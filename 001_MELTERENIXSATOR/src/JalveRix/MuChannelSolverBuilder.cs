@@ -184,6 +184,11 @@ namespace MELTEREN.IXSATOR.JalveRix
                 data.PortHeight = Defaults.get(currentValue, data.PortHeight);
             }
 
+            else if (currentName.Equals("headerinnerdiameter"))
+            {
+                data.HeaderInnerDiameter = Defaults.get(currentValue, data.HeaderInnerDiameter);
+            }
+
             else if ((currentName.Equals("field1long")) || (currentName.Equals("field2long"))
                 || (currentName.Equals("field1double")) || (currentName.Equals("field2double")))
             { }
