@@ -274,7 +274,9 @@ namespace MELTEREN.IXSATOR.JalveRix
 		public override void ElementValue(XmlReader reader)
 		{
 			this.currentValue = reader.Value;
-			this.data.HeaderNumber = Defaults.get(this.currentValue, - 1);
+			if (this.currentName != null && this.currentName.Equals("headernumber")) {
+				this.data.HeaderNumber = Defaults.get(this.currentValue, - 1);
+			}
 		}
 		
 		public override bool EndElement(XmlReader reader)
@@ -1192,18 +1194,18 @@ namespace MELTEREN.IXSATOR.JalveRix
 			
             } else if (this.currentName.Equals("refhtcliquidcorrelationtype") ||
                        this.currentName.Equals("rlcorrelationtype")) {
-				this.data.RLCorrelationType = (HXCorrelationTypes)Defaults.get(this.currentValue, (int)this.data.ACorrelationType);
+				this.data.RLCorrelationType = (HXCorrelationTypes)Defaults.get(this.currentValue, (int)this.data.RLCorrelationType);
 			} else if (this.currentName.Equals("refhtcliquidcorrelation") ||
                        this.currentName.Equals("rlcorrelation")) {
-				this.data.RLCorrelation = Defaults.get(this.currentValue, this.data.ACorrelation);
+				this.data.RLCorrelation = Defaults.get(this.currentValue, this.data.RLCorrelation);
 			} else if (this.currentName.Equals("refhtcliquidfixedvalue") ||
                        this.currentName.Equals("rlfixedvalue"))
             {
-				this.data.RLValue = Defaults.get(this.currentValue, this.data.AValue);
+				this.data.RLValue = Defaults.get(this.currentValue, this.data.RLValue);
 			} else if (this.currentName.Equals("refhtcliquidfactor") ||
                        this.currentName.Equals("rlfactor"))
             {
-				this.data.RLFactor = Defaults.get(this.currentValue, this.data.AFactor);
+				this.data.RLFactor = Defaults.get(this.currentValue, this.data.RLFactor);
 			} else if (this.currentName.Equals("refhtcliquidcorrelationstring") ||
                        this.currentName.Equals("rlcorrelationstring"))
             {
