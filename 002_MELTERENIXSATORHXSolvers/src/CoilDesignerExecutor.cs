@@ -54,11 +54,20 @@ namespace MELTEREN.IXSATOR.HXSolvers
             /// <param name="threadContext">The thread context.</param>
             public void ThreadPoolCallback(object threadContext)
             {
-                // The start method runs synchronously on the pool thread; Set is only reached if
-                // it returns normally, so an exception here leaves the event unsignalled and the
-                // waiting caller blocks.
-                mThreadStartMethod(mExecutorData);
-                mDoneEvent.Set();
+                // The start method runs synchronously on the pool thread; the event is set in
+                // every case, so the waiting caller is always released.
+                try
+                {
+                    mThreadStartMethod(mExecutorData);
+                }
+                catch (Exception exc)
+                {
+                    System.Diagnostics.Trace.WriteLine("Error in ThreadPoolCallback: " + exc.Message);
+                }
+                finally
+                {
+                    mDoneEvent.Set();
+                }
             }
 
             /// <summary>
