@@ -516,7 +516,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
             double fpi = tubes[1].Segments[1].FPI;
             double KCopper = 237.0;
-            double TubeLength = 0.61;
+            double TubeLength = hxData.TubeFinGeometryData.TubeLength;
             double SegLength = TubeLength / nSegs;
             double lf = 0.00013;
 
