@@ -746,7 +746,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             mIn1 = null;
             TIn1 = null;
 
-            if (iter > NJunctions)
+            if (!isCheck)
             {
                 throw new ApplicationException("Iteration limit exceeded in Successive Refrigerant Iteration");
             }
