@@ -724,7 +724,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         }
                         POut = mPRef2 - q11dmat;
                     }
-                    SegmentHasPhaseChange = true;
+                    SegmentHasPhaseChange = mSegmentHasPhaseChange = true;
                     // Region order follows flow direction. A vapor inlet gives vapor, two-phase,
                     // liquid, and a liquid inlet gives the reverse.
                     if (qIn >= 1)
@@ -833,7 +833,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     POut = mPRef1 - q11dmat;
                     // Air outlet temperature is the length-weighted mean of the two regions.
                     TAirOut = pr1min * mLength1 / Length + hOut2 * mLength2 / Length;
-                    SegmentHasPhaseChange = true;
+                    SegmentHasPhaseChange = mSegmentHasPhaseChange = true;
 
                     if (gmsatid == 1)
                     {
