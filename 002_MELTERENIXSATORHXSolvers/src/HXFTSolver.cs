@@ -791,26 +791,26 @@ namespace MELTEREN.IXSATOR.HXSolvers
                                     {
                                         if ((int)mTubes[j].Direction == 1)
                                         {
-                                            cj = (int)mTubes[j].Row;
+                                            cj = (int)mTubes[j].Row + ((int)mTubes[j].Col - 2) * MaxRow;
                                             ci = (int)mTubes[j].Row + ((int)mTubes[j].Col - 2) * MaxRow - 1;
                                             ci = ((((int)mTubes[j].Row - 1) > 0) ? ci : cj);
                                         }
                                         else
                                         {
-                                            ci = (int)mTubes[j].Row;
+                                            ci = (int)mTubes[j].Row + ((int)mTubes[j].Col - 2) * MaxRow;
                                             cj = (int)mTubes[j].Row + ((int)mTubes[j].Col - 2) * MaxRow;
                                             cj = ((((int)mTubes[j].Row + 1) <= this.NRows) ? cj : ci);
                                         }
                                     }
                                     else if ((int)mTubes[j].Direction == 1)
                                     {
-                                        cj = (int)mTubes[j].Row;
+                                        cj = (int)mTubes[j].Row + ((int)mTubes[j].Col - 2) * MaxRow;
                                         ci = (int)mTubes[j].Row + ((int)mTubes[j].Col - 2) * MaxRow - 1;
                                         ci = ((((int)mTubes[j].Row - 1) > 0) ? ci : cj);
                                     }
                                     else
                                     {
-                                        cj = (int)mTubes[j].Row;
+                                        cj = (int)mTubes[j].Row + ((int)mTubes[j].Col - 2) * MaxRow;
                                         ci = (int)mTubes[j].Row + ((int)mTubes[j].Col - 2) * MaxRow;
                                         ci = ((((int)mTubes[j].Row + 1) <= this.NRows) ? ci : cj);
                                     }
