@@ -67,8 +67,8 @@ namespace MELTEREN.IXSATOR.HXSolvers {
         private double mInletEnthalpy;
         /// <summary>
         /// A single props instance is shared across evaluations and created lazily. Most solve
-        /// routines dispose it in their finally block. Because the field is not nulled there, later
-        /// calls reuse the same disposed instance.
+        /// routines dispose it in their finally block and null the field, so later calls create
+        /// a fresh instance.
         /// </summary>
         private BRITERIOProps mBRITERIOProps;
         private HXUpdateDelegate mUpdateDelegate;
@@ -1152,6 +1152,7 @@ namespace MELTEREN.IXSATOR.HXSolvers {
             //Added to allow multiple runs
             mRunCountSuccess=0;
             mRunCountFailed=0;
+            mCoilResults = new HXCoilResults();
 
 
             HXCoilResults hxCoilResults=null;
@@ -1232,8 +1233,8 @@ namespace MELTEREN.IXSATOR.HXSolvers {
             mLastTimeSpan = mTimer.TimeSpan;
 
             if (iterResult != NLSCompResult.Success) {
-                // mCoilResults is only assigned by a coil run. If no evaluation ever ran, the
-                // instance may be null or left over from an earlier solve.
+                // mCoilResults is reset before the solve, so if no evaluation ever ran, the
+                // fresh instance carries the error.
                 mCoilResults.SetError((int)HXResultsErrorOption.SolverFailed, iterResult.ToString() + "-" + mCoilResults.ErrorMessage +
                     Environment.NewLine + mCoilErrorMessage);
                 return mCoilResults;
@@ -1272,6 +1273,7 @@ namespace MELTEREN.IXSATOR.HXSolvers {
             //Added to allow multiple runs
             mRunCountSuccess = 0;
             mRunCountFailed = 0;
+            mCoilResults = new HXCoilResults();
 
                 
             HXCoilResults hxCoilResults = null;
@@ -1364,6 +1366,7 @@ namespace MELTEREN.IXSATOR.HXSolvers {
             HXUpdateDelegate updateDelegate, HXCancelDelegate cancelDelegate)
         {
             this.mHXData = hxData;
+            mCoilResults = new HXCoilResults();
             // Sanity initializations, should throw exception if not done.
             if (mBRITERIOProps == null && !CreateBRITERIOProps(this.mHXData))
             {
@@ -1461,6 +1464,7 @@ namespace MELTEREN.IXSATOR.HXSolvers {
             //Added to allow multiple runs
             mRunCountSuccess = 0;
             mRunCountFailed = 0;
+            mCoilResults = new HXCoilResults();
 
 
             HXCoilResults hxCoilResults = null;
@@ -1533,6 +1537,7 @@ namespace MELTEREN.IXSATOR.HXSolvers {
             //Added to allow multiple runs
             mRunCountSuccess = 0;
             mRunCountFailed = 0;
+            mCoilResults = new HXCoilResults();
 
 
             HXCoilResults hxCoilResults = null;
@@ -2090,6 +2095,7 @@ namespace MELTEREN.IXSATOR.HXSolvers {
                 // must be able to rebuild or reinitialise them.
                 if (mBRITERIOProps != null) {
                     mBRITERIOProps.Dispose();
+                    mBRITERIOProps = null;
                 }
             }
         }
@@ -2216,6 +2222,7 @@ namespace MELTEREN.IXSATOR.HXSolvers {
             finally {
                 if (mBRITERIOProps != null) {
                     mBRITERIOProps.Dispose();
+                    mBRITERIOProps = null;
                 }
             }
         }
@@ -2289,6 +2296,7 @@ namespace MELTEREN.IXSATOR.HXSolvers {
             finally {
                 if (mBRITERIOProps != null) {
                     mBRITERIOProps.Dispose();
+                    mBRITERIOProps = null;
                 }
             }
         }
@@ -2498,6 +2506,7 @@ namespace MELTEREN.IXSATOR.HXSolvers {
             finally {
                 if (mBRITERIOProps != null) {
                     mBRITERIOProps.Dispose();
+                    mBRITERIOProps = null;
                 }
             }
         }
@@ -2543,7 +2552,7 @@ namespace MELTEREN.IXSATOR.HXSolvers {
             // This brackets the root. If the first run overshoots the target delta in magnitude,
             // the flow is raised in 25% steps of the first guess. Otherwise it is lowered by
             // dividing by 1 + 0.25i. For example, a guess of 0.04 becomes 0.05, then 0.06. The
-            // loop has no iteration cap and no check on run success.
+            // loop stops after maxIterations steps or at the first failed run.
             if (Math.Abs(mCoilResults.OverallResults.OverallOutletSaturationDelta) > Math.Abs(subcoolingK))
             {
                 do
@@ -2555,7 +2564,8 @@ namespace MELTEREN.IXSATOR.HXSolvers {
                     mCoilResults = (HXCoilResults)mSolver.Run();
                     Console.WriteLine("GuessValue2 Iter--{0}", i); 
                 }
-                while( Math.Abs(mCoilResults.OverallResults.OverallOutletSaturationDelta)
+                while( mCoilResults.Success() && i < maxIterations &&
+                        Math.Abs(mCoilResults.OverallResults.OverallOutletSaturationDelta)
                         > Math.Abs(subcoolingK) );
             }
             else
@@ -2570,7 +2580,8 @@ namespace MELTEREN.IXSATOR.HXSolvers {
                     Console.WriteLine("GuessValue2 Iter--{0}", i);
                 }
 
-                while (Math.Abs(mCoilResults.OverallResults.OverallOutletSaturationDelta)
+                while (mCoilResults.Success() && i < maxIterations &&
+                        Math.Abs(mCoilResults.OverallResults.OverallOutletSaturationDelta)
                         < Math.Abs(subcoolingK));
 
             }
@@ -2607,11 +2618,17 @@ namespace MELTEREN.IXSATOR.HXSolvers {
                 // range of 1 to 1.5 and a start of 1.25.
                 mGuessMdot = left;
                 inputGuess = 0.5 * (left + right)/left;
-                // The outcome of Brent is not checked. The reported result is whatever coil run
-                // was evaluated last.
-                solver.SolveBrent(1, right/left, ref inputGuess,  EvaluateTFCoil_NoGuessInput);
+                // A Brent solve that does not converge is reported as a solver failure.
+                NLSCompResult brentResult = solver.SolveBrent(1, right/left, ref inputGuess,  EvaluateTFCoil_NoGuessInput);
                 mTimer.End();
                 mLastTimeSpan = mTimer.TimeSpan;
+                if (brentResult != NLSCompResult.Success &&
+                    brentResult != NLSCompResult.SolutionConverged) {
+                    mCoilResults.SetError((int)HXResultsErrorOption.SolverFailed,
+                        brentResult.ToString() + "-" + mCoilResults.ErrorMessage + Environment.NewLine + mCoilErrorMessage);
+                    return mCoilResults;
+                }
+                guessMdotTotal = inputGuess * mGuessMdot;
 
                 Console.WriteLine("Iter Count--{0}", this.IterCount);
                 mCoilResults.SetError((int)HXResultsErrorOption.NoError, "");
@@ -2631,6 +2648,7 @@ namespace MELTEREN.IXSATOR.HXSolvers {
                 if (mBRITERIOProps != null)
                 {
                     mBRITERIOProps.Dispose();
+                    mBRITERIOProps = null;
                 }
             }
         }
@@ -2656,7 +2674,7 @@ namespace MELTEREN.IXSATOR.HXSolvers {
             mTimer.Start();
 
             double mGuessMdot1 = GetMdotGuessForSatDelta(hxData, subcoolingK, 0);
-            HXStreams.SetTotalInletMassflowRate(mHXData.InletStreams, mGuessMdot1);
+            HXHeaders.SetTotalInletMassflowRate(mHXData.Headers, mGuessMdot1);
             // Each bracketing run uses a new FMC solver instead of reusing the one passed in.
             mSolver = new HXFMCSolver();
             mSolver.SetCoilInputs(mHXData);
@@ -2670,13 +2688,14 @@ namespace MELTEREN.IXSATOR.HXSolvers {
                 {
                     i++;
                     mGuessMdot2 = mGuessMdot1 * (1 + i * 0.25);
-                    HXStreams.SetTotalInletMassflowRate(mHXData.InletStreams, mGuessMdot2);
+                    HXHeaders.SetTotalInletMassflowRate(mHXData.Headers, mGuessMdot2);
                     mSolver = new HXFMCSolver();
                     mSolver.SetCoilInputs(mHXData);
                     mCoilResults = (HXCoilResults)mSolver.Run();
                     Console.WriteLine("GuessValue2 Iter--{0}", i);
                 }
-                while (Math.Abs(mCoilResults.OverallResults.OverallOutletSaturationDelta)
+                while (mCoilResults.Success() && i < maxIterations &&
+                        Math.Abs(mCoilResults.OverallResults.OverallOutletSaturationDelta)
                         > Math.Abs(subcoolingK));
             }
             else
@@ -2685,14 +2704,15 @@ namespace MELTEREN.IXSATOR.HXSolvers {
                 {
                     i++;
                     mGuessMdot2 = mGuessMdot1 / (1 + i * 0.25);
-                    HXStreams.SetTotalInletMassflowRate(mHXData.InletStreams, mGuessMdot2);
+                    HXHeaders.SetTotalInletMassflowRate(mHXData.Headers, mGuessMdot2);
                     mSolver = new HXFMCSolver();
                     mSolver.SetCoilInputs(mHXData);
                     mCoilResults = (HXCoilResults)mSolver.Run();
                     Console.WriteLine("GuessValue2 Iter--{0}", i);
                 }
 
-                while (Math.Abs(mCoilResults.OverallResults.OverallOutletSaturationDelta)
+                while (mCoilResults.Success() && i < maxIterations &&
+                        Math.Abs(mCoilResults.OverallResults.OverallOutletSaturationDelta)
                         < Math.Abs(subcoolingK));
 
             }
@@ -2724,9 +2744,16 @@ namespace MELTEREN.IXSATOR.HXSolvers {
                 }
                 mGuessMdot = left;
                 inputGuess = 0.5 * (left + right) / left;
-                solver.SolveBrent(1, right / left, ref inputGuess, EvaluateMCCoil_NoGuessInput);
+                NLSCompResult brentResult = solver.SolveBrent(1, right / left, ref inputGuess, EvaluateMCCoil_NoGuessInput);
                 mTimer.End();
                 mLastTimeSpan = mTimer.TimeSpan;
+                if (brentResult != NLSCompResult.Success &&
+                    brentResult != NLSCompResult.SolutionConverged) {
+                    mCoilResults.SetError((int)HXResultsErrorOption.SolverFailed,
+                        brentResult.ToString() + "-" + mCoilResults.ErrorMessage + Environment.NewLine + mCoilErrorMessage);
+                    return mCoilResults;
+                }
+                guessMdotTotal = inputGuess * mGuessMdot;
                 Console.WriteLine("Iter Count--{0}", this.IterCount);
                 // The elapsed time includes the bracketing runs, because the timer started before
                 // them.
@@ -2751,6 +2778,7 @@ namespace MELTEREN.IXSATOR.HXSolvers {
                 if (mBRITERIOProps != null)
                 {
                     mBRITERIOProps.Dispose();
+                    mBRITERIOProps = null;
                 }
             }
         }
@@ -2972,6 +3000,7 @@ namespace MELTEREN.IXSATOR.HXSolvers {
             finally {
                 if (mBRITERIOProps != null) {
                     mBRITERIOProps.Dispose();
+                    mBRITERIOProps = null;
                 }
             }
         }
@@ -3071,6 +3100,7 @@ namespace MELTEREN.IXSATOR.HXSolvers {
                 mSolver = null;
                 if (mBRITERIOProps != null) {
                     mBRITERIOProps.Dispose();
+                    mBRITERIOProps = null;
                 }
             }
         }
@@ -3147,6 +3177,7 @@ namespace MELTEREN.IXSATOR.HXSolvers {
             finally {
                 if (mBRITERIOProps != null) {
                     mBRITERIOProps.Dispose();
+                    mBRITERIOProps = null;
                 }
             }
         }
