@@ -126,6 +126,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 bendDPInputs.BendRadius = BendRadius;
                 // mBendDP is kept on the tube so the result stays available after Energy returns.
                 mBendDP = CalculateBendDP(bendDPInputs);
+                mBendDPApproxCoefficient = mBendDP / Math.Pow(MassflowRate, 2);
                 POut = Segments[NSegs].POut - mBendDP;
             }
             else
@@ -183,9 +184,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     Segments[i].POut = Segments[i].PIn - segmentDPApprox;
                 }
 
-                // mBendDPApproxCoefficient is never assigned in this class, so the exit drop here
-                // depends on what sets it elsewhere; unset, it is zero and no bend drop is
-                // applied.
+                // mBendDPApproxCoefficient is set from the bend drop computed in Energy; for
+                // non-bend tubes it stays zero and no bend drop is applied.
                 POut = Segments[NSegments].POut - mBendDPApproxCoefficient * Math.Pow(MassflowRate, 2);
             }
             else
