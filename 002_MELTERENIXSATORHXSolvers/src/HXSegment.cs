@@ -1349,6 +1349,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     // temperature itself.
                     this.mTAirDew = this.mTAirIn;
                     this.mCpAir = cp1;
+                    Res = this.mCpAir;
                     qinl = this.HRAirIn;
                 }
                 catch (Exception ex)
@@ -1914,7 +1915,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             else if (BRITERIOProps.IsUserRefrigerant(refrigerant))
             {
                 briterioProps.PTProperties.Therm_PT(refrigerant, Pin, Tin, ref rho, ref cp);
-                briterioProps.PTProperties.Trans_PT(refrigerant, Pin, Tin, ref rho, ref mu, ref k, ref s);
+                briterioProps.PTProperties.Trans_PT(refrigerant, Pin, Tin, ref h, ref mu, ref k, ref s);
             }
             else
             {
