@@ -1134,6 +1134,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
                             Tdew = this.mBriterioProps.Tdew(tubePOut, thisrefriegerant);
                             Tbubble = this.mBriterioProps.Tbubble(tubePOut, thisrefriegerant);
                         }
+                        else
+                        {
+                            Tdew = this.mBriterioProps.Tc(thisrefriegerant);
+                            Tbubble = Tdew;
+                        }
 
                         stream.StreamState.SaturationDelta = GetSaturationDelta(tubePOut, tubeTOut, Pcrit, Tdew, Tbubble);
                         stream.StreamState.SaturationTemperature = Tbubble;
