@@ -70,7 +70,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         int aStart, edits;
                         if (column > 2)
                         {
-                            aStart = (column - 2)/2*coil.NRows;
+                            aStart = column/2*coil.NRows;
                             edits = (column - 2)/2*(coil.NRows - 1);
                         }
                         else
