@@ -335,7 +335,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 // However, the average temperature will not be JUST the average of these
                 for (int i = 0; i < mNaybur.Count; i++)
                 {
-                    finCondMultiplier = ((ConductionDataGEN)mNaybur[i]).NFin;
+                    finCondMultiplier = ((ConductionDataGEN)mNaybur[i]).NFin * NTU_3d;
                     FinThickness = ((ConductionDataGEN)mNaybur[i]).FinTh;
                 }
 
@@ -347,7 +347,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 // Tube wall conductivity from its thermal resistance
                 double ktube = mTubeThickness / mMaterialThermalR;
 								
-                double length3d = Length;   // length of 3d segment		
+                double length3d = Length * NTU_3d;   // length of 3d segment		
                 double kwall = 237;				//copper
                 // new areas
                 double area_inside_f = (length3d - FinThickness * finCondMultiplier) * Math.PI * mTubeOD;  // fin spacing x tubeOD only uncovered portion, same at inner and outer
@@ -454,7 +454,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             int iterationNumber = 0;
             long pcn; // pass count of the HTC iteration
 
-            double length3d = Length;   // length of 3d segment		
+            double length3d = Length * inNTU2ph[0];   // length of 3d segment		
             double kwall = 237;				//copper
 
             // The outer loop repeats until TWall changes by no more than 0.005 K, because the fin
@@ -471,7 +471,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 // Big Assumption: all fins have the same metal temperature
                 for (int i = 0; i < mNaybur.Count; i++)
                 {
-                    finCondMultiplier = ((ConductionDataGEN)mNaybur[i]).NFin;
+                    finCondMultiplier = ((ConductionDataGEN)mNaybur[i]).NFin * inNTU2ph[0];
                     FinThickness = ((ConductionDataGEN)mNaybur[i]).FinTh;
                 }
 
@@ -879,6 +879,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         }
                     }
                     SegmentHasPhaseChange = true;
+                    mSegmentHasPhaseChange = true;
                     // A vapor inlet orders the parts vapor, two-phase, liquid; a liquid inlet
                     // orders them liquid, two-phase, vapor.
                     if (qIn >= 1.0)
@@ -1151,6 +1152,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     TAirOut = (cOut1 * mLength1 / Length + cOut2 * (mLength2) / Length);
 
                     SegmentHasPhaseChange = true;
+                    mSegmentHasPhaseChange = true;
                     if (secondPhaseState == 1) {
                         mSegLength2Phase = mLength1;
                         mSegLengthLiquid = mLength2;
