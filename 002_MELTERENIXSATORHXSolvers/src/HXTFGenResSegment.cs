@@ -222,7 +222,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     void_fraction = this.mCorrelations.GetVoidFraction(vfInputs);
                     lrho = (1.0 - void_fraction) * vfInputs.LiquidDensity * this.mLength2 * this.mCrossA;
                     vrho = void_fraction * vfInputs.VaporDensity * this.mLength2 * this.mCrossA;
-                    this.Charge += lrho + vrho;
+                    segmentMass += lrho + vrho;
                     this.RTPCharge = lrho + vrho;
                     if (this.mLength3 > 0.0)
                     {
@@ -817,7 +817,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                                 GetTubeSegmentIndex() + "  Pin = " + mPRef2.ToString() + " , Pout = " + tcp2.ToString()));
                         }
                     }
-                    SegmentHasPhaseChange = true;
+                    SegmentHasPhaseChange = mSegmentHasPhaseChange = true;
                     SegmentChangesPhase = SegmentHasPhaseChange;
 
                     /*Assign the length based on fluid phase*/
@@ -1098,7 +1098,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                     TAirOut = TAO1 * mLength1 / Length + TAO2 * mLength2 / Length;
 
-                    SegmentHasPhaseChange = true;
+                    SegmentHasPhaseChange = mSegmentHasPhaseChange = true;
                     // No third piece exists here.
                     TWall3 = 0.0;
                     SegmentChangesPhase = SegmentHasPhaseChange;
