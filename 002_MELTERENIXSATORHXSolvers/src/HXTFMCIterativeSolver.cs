@@ -309,6 +309,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     mGuessMdot = guessMin;
                     // guessMax/guessMin to define the bracket - change EvaluateHXFor1DResidual being called
                     res = nls.SolveBrent(1.0, guessMax / guessMin, ref guess1DPointOne, this.EvaluateHXFor1DResidual); // 1 variable call
+                    x0[0] = guess1DPointOne;
 
                     sw.Stop();
                 }
@@ -349,11 +350,12 @@ namespace MELTEREN.IXSATOR.HXSolvers
             }
             finally
             {
-                // The property object is disposed at the end of every solve but the field is not
-                // set to null.
+                // The property object is disposed at the end of every solve and the field is set
+                // to null.
                 if (mBRITERIOProps != null)
                 {
                     mBRITERIOProps.Dispose();
+                    mBRITERIOProps = null;
                 }
             }
         }
