@@ -726,6 +726,12 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			{
 				return;
 			}
+			// A region that starts below the mid-saturation enthalpy is liquid and uses the liquid
+			// correlation.
+			bool tLiquidRegion = (mRefrigerant != Fluids.Refrigerant.R718) && (mRefrigerant != Fluids.Refrigerant.Air)
+				&& !Fluids.BRITERIOProps.IsGlycol(mRefrigerant) && !Fluids.BRITERIOProps.IsUserRefrigerant(mRefrigerant)
+				&& !HXFluidPropertiesHelper.IsSinglePhaseNonRefpropFluid(mRefrigerant) && PIn < mPCrit
+				&& HP < 0.5 * (mBriterioProps.hfP(PIn, mRefrigerant) + mBriterioProps.hgP(PIn, mRefrigerant));
 			double PreHeatBak;
 			double NTUa;
 			double TRefGuess;
@@ -743,9 +749,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
 				// The coefficient is refreshed with the heat flux from the previous pass, so the
 				// load and the coefficient converge together.
 				mRefHTCInputs.HeatFlux = Math.Abs(PreHeatNTU / mSegmentAi);
-				mU_ph = mCorrelations.GetRVHTC(mRefHTCInputs);
+				mU_ph = tLiquidRegion ? mCorrelations.GetRLHTC(mRefHTCInputs) : mCorrelations.GetRVHTC(mRefHTCInputs);
 				UA = (mU_ph * SegmentAreaInside);
-				RA = 2.0 * Math.PI * Cwth * RefLength / Math.Log(mTubeOD / mTubeID);
+				RA = 1.0 / (Math.Log(mTubeOD / mTubeID) / (2 * Math.PI * Cwth * RefLength) + mContactR / AreaTot + mFoulingR / SegmentAreaInside);
 				AreaAir = mAHTC * AreaTot + mAHTC * SegmentAreaOutside * FinEffectiveness;
 				Cfinz = new double[mNaybur.Count];
 				for (int j = 0; j < mNaybur.Count; j++)
@@ -1554,7 +1560,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 							throw new System.ApplicationException(FormatErrorMessage("Negative outlet pressure in single phase subdivided segment calculation. " + msg));
 						}
 					}
-					SegmentHasPhaseChange = true;
+					SegmentHasPhaseChange = mSegmentHasPhaseChange = true;
 					SegmentChangesPhase = SegmentHasPhaseChange;
 					// The section order follows the inlet phase. A vapor inlet runs vapor, then
 					// two phase, then liquid; a liquid inlet runs the reverse.
@@ -1888,7 +1894,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 					// remaining length.
 					POut = mPRef1 - PresDrop;
 					TAirOut = TairOut1 * mLength1 / Length + TairOut2 * mLength2 / Length;
-					SegmentHasPhaseChange = true;
+					SegmentHasPhaseChange = mSegmentHasPhaseChange = true;
 					// Only two sections exist here, so the third wall temperature is zeroed.
 					TWall3 = 0.0;
 					SegmentChangesPhase = SegmentHasPhaseChange;
