@@ -453,6 +453,13 @@ namespace MELTEREN.IXSATOR.HXSolvers
             double hLast, hEst, hDiff;
             int intCount = 0;
 
+            // A region that starts below the mid-saturation enthalpy is liquid and uses the liquid
+            // correlation.
+            bool tLiquidRegion = (mRefrigerant != Refrigerant.R718) && (mRefrigerant != Refrigerant.Air)
+                && !BRITERIOProps.IsGlycol(mRefrigerant) && !BRITERIOProps.IsUserRefrigerant(mRefrigerant)
+                && !HXFluidPropertiesHelper.IsSinglePhaseNonRefpropFluid(mRefrigerant) && PIn < mPCrit
+                && tTubeEnthalpyIn < 0.5 * (mBriterioProps.hfP(PIn, mRefrigerant) + mBriterioProps.hgP(PIn, mRefrigerant));
+
             // Iteration for convergence
             do
             {
@@ -465,9 +472,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 HXSegment.CalculateWallRefrigerantProperties(ref mRefHtcDpInputs, mBriterioProps, mRefrigerant, PIn, hEst);
                 mRefHtcDpInputs.HeatFlux = Math.Abs(tTubeHeatLoad / mSegmentAi);
 
-                // Always the vapour HTC correlation, even when the liquid correlation is the one
-                // that asked for wall temperature.
-                mU_ph = mCorrelations.GetRVHTC(mRefHtcDpInputs);
+                // Liquid regions use the liquid HTC correlation, all others the vapour one.
+                mU_ph = tLiquidRegion ? mCorrelations.GetRLHTC(mRefHtcDpInputs) : mCorrelations.GetRVHTC(mRefHtcDpInputs);
 
                 double tFluidUdAWall;
                 tFluidUdAWall = GetOverallInnerU(mU_ph, mMaterialThermalR, mContactR, mFoulingR);
