@@ -41,9 +41,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
         protected double mRLocalHTC;
 
         /// <summary>
-        /// This field and mSegmentHasPhaseChange are separate. The subdivision methods set this
-        /// one, but CalculateCharge reads mSegmentHasPhaseChange, so a derived class has to keep
-        /// the two in step.
+        /// The subdivision methods set this field together with mSegmentHasPhaseChange, which
+        /// CalculateCharge reads.
         /// </summary>
         protected bool SegmentHasPhaseChange;
         protected double mPCrit, mTCrit, mrhoCrit;
@@ -821,9 +820,13 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                     CalculateWallRefrigerantProperties(ref mRefHTCInputs, mBRITERIOProps, mRefrigerant, RInlet.P, rTw);
                     mRefHTCInputs.HeatFlux = Math.Abs(rQ) / (length * mPortAi * 2);
-                    // GetRVHTC is used here even when only the liquid HTC needs the wall
-                    // temperature.
-                    mRLocalHTC = mCorrelations.GetRVHTC(mRefHTCInputs);
+                    // The liquid or vapor HTC correlation is chosen from the phase of this
+                    // sub-length: one starting below the port inlet enthalpy is a liquid tail, one
+                    // starting above it a vapor tail, and one starting at the inlet has its phase.
+                    if (outhout2 < mRInlet.h || (outhout2 == mRInlet.h && mRInlet.q <= 0))
+                        mRLocalHTC = mCorrelations.GetRLHTC(mRefHTCInputs);
+                    else
+                        mRLocalHTC = mCorrelations.GetRVHTC(mRefHTCInputs);
 
                     GetUA();
 
@@ -1215,14 +1218,14 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 {
                     try
                     {
-                        // If the flash throws, the error is only traced. The outlet T and q are
-                        // then set from the zero initial values below.
+                        // If the flash throws, the error is traced and passed on to the caller.
                         mBRITERIOProps.PhFlashCp(mROutlet.P, mROutlet.h, ref Tout, ref rCp, ref rQuality, ref rAux, mRefrigerant);
                     }
                     catch (BRITERIOPropsException eee)
                     {
                         if (TraceDetails != null)
                             Trace.WriteIf(TraceDetails.TraceError, eee.Message + Environment.NewLine + eee.GetDetailedMessage());
+                        throw;
                     }
 
                     mROutlet.q = rQuality;
@@ -1988,7 +1991,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                 // Sub-lengths are mapped to phases according to the inlet side: vapor inlet gives
                 // vapor, then two phase, then liquid; liquid inlet gives the reverse.
-                SegmentHasPhaseChange = true;
+                SegmentHasPhaseChange = mSegmentHasPhaseChange = true;
                 if (RInlet.q >= 1)
                 {
                     mSegLengthVapor = mLength1;
@@ -2131,7 +2134,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 AirTopOut.T = TopAirOut1 * mLength1 / Length + TopAirOut2 * mLength2 / Length;
                 AirBottomOut.T = BottomAirOut1 * mLength1 / Length + BottomAirOut2 * mLength2 / Length;
 
-                SegmentHasPhaseChange = true;
+                SegmentHasPhaseChange = mSegmentHasPhaseChange = true;
                 if (outletPhase == 1)
                 {
                     mSegLength2Phase = mLength1;
