@@ -201,7 +201,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     Tsat = mBRITERIOProps.Tsat(temp_pin, mRefrigerant);
 
                     mRefHTCInputs.SegmentLength = mSegLength2Phase;
-                    mRefHTCInputs.Quality = HeatLoadMin;
+                    mRefHTCInputs.Quality = 0.01;
 
                     HXSegment.FillTwoPhaseDPProperties(mBRITERIOProps,mRefrigerant, temp_pin, mRefHTCInputs);
                     tp_dP = mCorrelations.GetRTPDP(mRefHTCInputs);
