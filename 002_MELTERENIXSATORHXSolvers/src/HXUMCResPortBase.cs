@@ -421,7 +421,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 				rho = mRrhoIn * mPortVolume;
 			else
 			{
-				if(!mSegmentHasPhaseChange)
+				if(!SegmentHasPhaseChange)
 				{
 					if(RInlet.q < 1 && RInlet.q > 0)
 					{
@@ -2214,9 +2214,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
 					}
 					catch(MELTEREN.Fluids.BRITERIOPropsException ee)
 					{
-						System.Diagnostics.Trace.WriteIf(
-							TraceDetails.TraceError, 
-							ee.Message + System.Environment.NewLine + ee.GetDetailedMessage());
+						if(TraceDetails != null)
+							System.Diagnostics.Trace.WriteIf(
+								TraceDetails.TraceError, 
+								ee.Message + System.Environment.NewLine + ee.GetDetailedMessage());
+						throw;
 					}
 					mROutlet.q = tpp;
 					mROutlet.T = temp1;
