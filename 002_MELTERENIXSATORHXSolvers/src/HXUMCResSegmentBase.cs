@@ -597,7 +597,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             try
             {
                 // T_Out is reset so a failed flash does not leave the weighted mean in place. On
-                // failure the outlet T and q become the 0 defaults set before the call.
+                // failure the error is traced and passed on to the caller.
                 T_Out = 0.0f;
                 mBRITERIOProps.PhFlashCp(mROutlet.P, mROutlet.h, ref T_Out, ref rho, ref q, ref Cp, mRefrigerant);
             }
@@ -605,6 +605,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             {
                 // TraceDetails is used here without a null check, unlike the port code.
                 Trace.WriteIf(TraceDetails.TraceError, cp_ex.Message + System.Environment.NewLine + cp_ex.GetDetailedMessage());
+                throw;
             }
 
             mROutlet.q = q;
