@@ -244,11 +244,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
                                 {
                                     for (int Port = 1; Port <= Tubes[Tube].Segments[Segment].Ports.Count - 1; Port++)
                                     {
-                                        // These use = rather than +=, so each "sum" ends up
-                                        // holding only the last port's difference.
-                                        SumErrorTout_N = Math.Abs(Loop_T_out_N[Tube, Segment, Port] - Tubes[Tube].Segments[Segment].Ports[Port].T_N);
-                                        SumErrorTout_S = Math.Abs(Loop_T_out_S[Tube, Segment, Port] - Tubes[Tube].Segments[Segment].Ports[Port].T_S);
-                                        SumErrorTwall_inner = Math.Abs(Loop_T_Wall_inner[Tube, Segment, Port] - Tubes[Tube].Segments[Segment].Ports[Port].TWallinner);
+                                        // Each sum adds up the absolute difference of every
+                                        // port.
+                                        SumErrorTout_N += Math.Abs(Loop_T_out_N[Tube, Segment, Port] - Tubes[Tube].Segments[Segment].Ports[Port].T_N);
+                                        SumErrorTout_S += Math.Abs(Loop_T_out_S[Tube, Segment, Port] - Tubes[Tube].Segments[Segment].Ports[Port].T_S);
+                                        SumErrorTwall_inner += Math.Abs(Loop_T_Wall_inner[Tube, Segment, Port] - Tubes[Tube].Segments[Segment].Ports[Port].TWallinner);
 
                                     }
                                 }
@@ -782,11 +782,12 @@ namespace MELTEREN.IXSATOR.HXSolvers
            
             // The loop goes over headers repeatedly and processes each one only after all its
             // upstream tubes are calculated. count falls by one per processed header, and the loop
-            // ends at zero. If some header's upstream tubes are never calculated, it does not end.
+            // ends at zero, or after a pass that processes no header.
             bool calculated = false;
             Dictionary<int, int> calculatedHeaderNumbers = new Dictionary<int, int>();           
             while (true)
             {
+                int calculatedBefore = calculatedHeaderNumbers.Count;
                 foreach (HXHeader hdr in mHXData.Headers)
                 {
                     // calculatedHeaderNumbers is keyed by the countdown value and holds header
@@ -902,6 +903,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     }                    
                 }
                 if (count == 0) break;               
+                // No header could be mixed in this pass, so further passes cannot progress.
+                if (calculatedHeaderNumbers.Count == calculatedBefore) break;
             }
 
             foreach (HXHeader hdr in mHXData.Headers)
