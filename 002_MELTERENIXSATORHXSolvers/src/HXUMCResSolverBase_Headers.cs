@@ -440,12 +440,13 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 for (int k = 0; k < connectedTubes.Count; k++)
                 {
                     int tube = (int)connectedTubes[k];
+                    var state = header.UpStreamTubes.Count == 0 ? Tubes[tube].RInlet : Tubes[tube].ROutlet;
                     massFlow += Tubes[tube].MassflowRate;
-                    enthalpyFlow += Tubes[tube].MassflowRate * Tubes[tube].ROutlet.h;
-                    pressureFlow += Tubes[tube].ROutlet.P * Tubes[tube].MassflowRate;
-                    avgTemperature += Tubes[tube].MassflowRate * Tubes[tube].ROutlet.T;
+                    enthalpyFlow += Tubes[tube].MassflowRate * state.h;
+                    pressureFlow += state.P * Tubes[tube].MassflowRate;
+                    avgTemperature += Tubes[tube].MassflowRate * state.T;
                 }
-                // The mixed outlet state of the connected tubes is mass weighted; zero flow gives
+                // The mixed state of the connected tubes is mass weighted; zero flow gives
                 // NaN.
                 avgPressure = pressureFlow / massFlow;
                 avgEnthalpy = enthalpyFlow / massFlow;
