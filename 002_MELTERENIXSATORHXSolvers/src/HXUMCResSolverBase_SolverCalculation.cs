@@ -535,6 +535,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         tDew = mBRITERIOProps.Tdew(outletP, fluid);
                         tBubble = mBRITERIOProps.Tbubble(outletP, fluid);
                     }
+                    else
+                    {
+                        tDew = mBRITERIOProps.Tc(fluid);
+                        tBubble = tDew;
+                    }
                     stream.StreamState.SaturationDelta = HXSolver.GetSaturationDelta(outletP, outletT, pCrit, tDew, tBubble);
                     // The reported saturation temperature is the bubble point.
                     stream.StreamState.SaturationTemperature = tBubble;
@@ -625,8 +630,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
                             enthalpyFlow += Tubes[i].Segments[j].Ports[1].AirBottomIn.MassFlowRateAir * Tubes[i].Segments[j].Ports[lastPort].AirBottomOut.h;
                         }
                     }
-                    // Skips the partial-coverage step below for this tube.
-                    continue;
+                    // Skips the partial-coverage step below when neither channel has a downstream tube.
+                    if (!mAirdownsTube.ContainsKey(i * 2 - 1) && !mAirdownsTube.ContainsKey(i * 2))
+                        continue;
                 }
                 if (Tubes[i].IsActive)
                 {
