@@ -386,8 +386,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
                                 newnaybur_top.NFin = topTubeInfo.BottomFin.FPI / 0.0254 * topTubeInfo.TubeLength / NSegs;
                                 newnaybur_top.FinTh = topTubeInfo.BottomFin.FinThickness;
                                 // Calaculate Location
-                                double c_x = port_x[i - 1][k2] - port_x[i][k];
-                                double c_y = port_h_ayzbot[i - 1][k2] - port_h_ayz[i][k];
+                                double c_x = port_x[mConductionTopTube[i]][k2] - port_x[i][k];
+                                double c_y = port_h_ayzbot[mConductionTopTube[i]][k2] - port_h_ayz[i][k];
                                 newnaybur_top.Dist = Math.Sqrt(c_x * c_x + c_y * c_y);
                                 newnaybur_top.Cut = 1.0; // Forced put everything to touch at first
                                 Tubes[i].Segments[j].Ports[k].NayburTop.Add(newnaybur_top);
@@ -408,8 +408,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
                                 newnaybur_Bottom.NFin = bottomTubeInfo.TopFin.FPI / 0.0254 * bottomTubeInfo.TubeLength / NSegs;
                                 newnaybur_Bottom.FinTh = bottomTubeInfo.TopFin.FinThickness;
                                 // Calaculate Location
-                                double c_x = port_x[i + 1][k3] - port_x[i][k];
-                                double c_y = port_h_ayz[i + 1][k3] - port_h_ayzbot[i][k];
+                                double c_x = port_x[mConductionBottomTube[i]][k3] - port_x[i][k];
+                                double c_y = port_h_ayz[mConductionBottomTube[i]][k3] - port_h_ayzbot[i][k];
                                 newnaybur_Bottom.Dist = Math.Sqrt(c_x * c_x + c_y * c_y);
                                 newnaybur_Bottom.Cut = 1.0; // Forced put everything to touch at first
                                 Tubes[i].Segments[j].Ports[k].NayburBottom.Add(newnaybur_Bottom);
