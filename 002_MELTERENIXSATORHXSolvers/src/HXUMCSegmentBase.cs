@@ -803,8 +803,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
 			try
 			{
-				// If the flash throws, the error is only traced, and the outlet keeps T = 0 and q
-				// = 0 in place of the mixed temperature.
+				// If the flash throws, the error is traced and passed on to the caller.
 				T=0;
 				
 				mBRITERIOProps.PhFlashCp(mROutlet.P, mROutlet.h, ref T, ref P, ref q, ref h, mRefrigerant);
@@ -813,6 +812,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			{
 				Trace.WriteIf(TraceDetails != null && TraceDetails.TraceError,
 					xErr.Message + Environment.NewLine + xErr.GetDetailedMessage());
+				throw;
 			}//catch	
 
 			mROutlet.q = q;
