@@ -748,6 +748,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             // Make sure all tube are calculated.
             for (; ; )
             {
+                int processedBefore = processedHeaders.Count;
                 foreach (HXHeader lzHdr in this.mHXData.Headers)
                 {
                     // processedHeaders maps a countdown key to a header number, so membership is
@@ -892,6 +893,10 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 }
 
                 if (outletHdrCount <= 0)
+                    break;
+
+                // No header could be mixed in this pass, so further passes cannot progress.
+                if (processedHeaders.Count == processedBefore)
                     break;
 
             }//Outer For;
