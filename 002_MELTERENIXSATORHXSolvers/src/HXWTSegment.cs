@@ -328,7 +328,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 // This mixture is always charged as inlet density times volume.
                 return mrhoIn * mSegmentVolume;
             }
-            if (!mSegmentHasPhaseChange)
+            if (!mSegmentHasPhaseChange && !SegmentHasPhaseChange)
             {
                 //if refrigerant inlet is subcooled or fully vapor in the segment
                 if (qIn >=1 || qIn <=0)
@@ -567,7 +567,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             mEmissivity = 0.88;
             mb = 5.67e-08;
             mCf = Math.PI * mDo * mL;
-            mmCp = mNTU * mCf * FinRatio;
+            mmCp = mCf * FinRatio;
             // Ratio of wire to tube area per unit length, used to weight the fin temperature
             // between tube and air.
             mNs = 2 * (mW2 / mDo) * (mW0 / mat);
@@ -755,7 +755,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
             mb = 5.67e-08;
             mCf = Math.PI * mDo * mL;
-            mmCp = mRNTU * mCf * FinRatio;
+            mmCp = mCf * FinRatio;
             mNs = 2 * (mW2 / mDo) * (mW0 / mat);
 
             mfobj = 1.17 / mW2;
