@@ -308,6 +308,7 @@ namespace MELTEREN.IXSATOR.DataReduction
         private void InitializeCorrelationProperties()
         {
             HXSolver solver = null;
+            mIsAirDataInitialized = false;
             // Works on a clone so switching the air correlation to Custom does not change the
             // caller's input data.
             HXData data = RawData.InputData.Clone() as HXData;
