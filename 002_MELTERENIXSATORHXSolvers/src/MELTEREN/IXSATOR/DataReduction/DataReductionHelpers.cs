@@ -76,7 +76,7 @@ namespace MELTEREN.IXSATOR.DataReduction
         /// <param name="results">The result of each point</param>
         /// <param name="parallelCoilCount">Number of coils sharing the measured air flow</param>
         /// <param name="message">A message if the solution failed</param>
-        /// <returns>False if no data was supplied, the heat exchanger type is not supported or a property calculation failed.</returns>
+        /// <returns>False if no data was supplied, the heat exchanger type is not supported, a property calculation failed or a point could not be solved.</returns>
         public bool SolveForAirHTCDPFactors(HXData hxData, HXCorrelationsSolverDataPoint[] dataPoints,
                                             HXCoilResults[] results, int parallelCoilCount, ref string message)
         {
@@ -168,10 +168,13 @@ namespace MELTEREN.IXSATOR.DataReduction
                             targetHeatLoad = refSideHeatLoad;
                             break;
                     }
-                    // The per-point return value and message are ignored, so a point that fails to
-                    // bracket still moves on to the next point. Its result holds whichever coil
-                    // result was last produced.
-                    SolveForBracketedAirHTCDPFactors(hxData, dataPoints[x], targetHeatLoad, out results[x], ref pointMessage);
+                    // A point that cannot be solved stops the whole run. Its result holds whichever
+                    // coil result was last produced, and later entries in results are left as they were.
+                    if (!SolveForBracketedAirHTCDPFactors(hxData, dataPoints[x], targetHeatLoad, out results[x], ref pointMessage))
+                    {
+                        message = "Data point " + (x + 1) + " could not be solved. " + pointMessage;
+                        return false;
+                    }
                 }
                 catch (BRITERIOPropsException ex)
                 {
