@@ -143,7 +143,7 @@ namespace MELTEREN.IXSATOR.DataReduction
             // this corelation is for seven rows of plate fins only; 
             // here I try to generiaze it for any number of rows
             // Plain Fin correlation:
-            j_factor = FitPars[0] * Math.Pow(reynolds_h, FitPars[1]) * Math.Pow(N,FitPars[2]) * Math.Pow((pitch / Fp), FitPars[3]) * Math.Pow((pitch / dh), FitPars[4]) * Math.Pow((pitch / Sl), FitPars[5]);
+            j_factor = FitPars[0] * Math.Pow(reynolds_h, FitPars[1]) * Math.Pow(N,FitPars[2]) * Math.Pow((pitch / Fp), FitPars[3]) * Math.Pow((pitch / dh), FitPars[4]) * Math.Pow((pitch / St), FitPars[5]);
 
             return j_factor;
         }
