@@ -230,7 +230,7 @@ namespace MELTEREN.IXSATOR.DataReduction
 
             //new params:
             double a = -0.0545 - 0.0538 * beta - 0.302 * Math.Pow(N, -0.24) * Math.Pow((pitch / Sl), -1.3) * Math.Pow((Sl / St), 0.379) * Math.Pow((Sl / Ao5), -1.35) * Math.Pow(beta, -0.256);
-            double b = -1.29 * Math.Pow((Sl / St), (1.77 - 9.43 * beta)) * Math.Pow((Dh / Ao5), (0.229 - 1.43 * beta)) * Math.Pow(N, (-0.166 - 1.08 * beta * Math.Pow((pitch / St), (-0.174 * Math.Log(0.5 * N)))));
+            double b = -1.29 * Math.Pow((Sl / St), (1.77 - 9.43 * beta)) * Math.Pow((Dh / Ao5), (0.229 - 1.43 * beta)) * Math.Pow(N, (-0.166 - 1.08 * beta)) * Math.Pow((pitch / St), (-0.174 * Math.Log(0.5 * N)));
             // a2 through f are computed but not returned. The fixed exponents are written as
             // literals in the array below.
             double a2 = Math.Pow(Rec, a);
