@@ -138,8 +138,8 @@ namespace MELTEREN {
             double* localA=null;
             try
             {
-                n=m;
                 inca=incA;
+                n=(inca>1)?(m/inca+((m%inca!=0)?1:0)):m;
                 localA=null;
                 // The byte count is the length shifted left by 3, which is 8 bytes per double. For
                 // example, 5 elements take 40 bytes.
