@@ -1512,8 +1512,8 @@ namespace MELTEREN.FenreRix
         /// <returns>double with the distance metric calculated</returns>
         public static double GetLpDistance(double[,] A, int indexA, double[,] B, int indexB, int p)
         {
-            // Math.Pow of a negative difference with an odd p keeps the sign, so terms can cancel;
-            // no absolute value is taken here. With p = 0 the root uses 1.0/0 = Infinity.
+            // Absolute differences are raised to p, so terms cannot cancel. With p = 0 the root
+            // uses 1.0/0 = Infinity.
             int i;
             double sum = 0.0;
             i = 0;
@@ -1523,7 +1523,7 @@ namespace MELTEREN.FenreRix
                 double dp = p;
                 do
                 {
-                    sum = ((Math.Pow((A[indexA, i] - B[indexB, i]), dp)) + sum);
+                    sum = ((Math.Pow(Math.Abs(A[indexA, i] - B[indexB, i]), dp)) + sum);
                     i = (i + 1);
                 }
                 while ((i < B.GetLength(1)));
@@ -1561,7 +1561,7 @@ namespace MELTEREN.FenreRix
                 do
                 {
                     // Only the first B.Length columns of row indexA are used.
-                    sum = ((Math.Pow((A[indexA, i] - B[i]), dp)) + sum);
+                    sum = ((Math.Pow(Math.Abs(A[indexA, i] - B[i]), dp)) + sum);
                     i = (i + 1);
                 }
                 while ((i < B.GetLength(0)));
@@ -1593,13 +1593,13 @@ namespace MELTEREN.FenreRix
                 double dp = p;
                 do
                 {
-                    sum = ((Math.Pow(A[i], dp)) + sum);
+                    sum = ((Math.Pow(Math.Abs(A[i]), dp)) + sum);
                     i = (i + 1);
                 }
                 while ((i < A.GetLength(0)));
             }
             // This is the norm of A alone rather than a distance between two vectors. The p = 1
-            // branch returns the raw sum, so signed entries are not made absolute.
+            // branch returns the sum of absolute entries directly.
             if (p == 1)
             {
                 result = sum;
