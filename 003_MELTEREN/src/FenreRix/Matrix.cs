@@ -1175,7 +1175,7 @@ namespace MELTEREN.FenreRix
             while (column < (values == null ? (0) : (values.GetUpperBound(1) + 1)))
             {
                 row = 0;
-                while (row < column)
+                while (row < column && row < (values.GetUpperBound(0) + 1))
                 {
                     result.data[row, column] = 0;
                     row = row + 1;
