@@ -778,8 +778,8 @@ namespace MELTEREN.FenreRix
 				double [] _Blockexpr118_;
 			
 
-				// No empty check: a zero-length non-null array throws on data[0].
-				if (data != null) {
+				// An empty or null vector returns 0.0.
+				if (data != null && ((data.GetUpperBound (0) + 1) > 0)) {
 					for (i = 1;  ;  ++i) {
 						int _Blockexpr119_;
 					
@@ -868,8 +868,8 @@ namespace MELTEREN.FenreRix
 				}
 			
 
-				// The matrix is len(this) x len(other), but the inner loop runs j only up to
-				// len(this).
+				// The matrix is len(this) x len(other), and the inner loop runs j up to
+				// len(other).
 				Matrix result = new Matrix (_Blockexpr128_, _Blockexpr129_);
 			
 				for (i = 0;  ; i++) {
@@ -887,16 +887,16 @@ namespace MELTEREN.FenreRix
 					for (j = 0;  ; j++) {
 						int _Blockexpr131_;
 					
-						if (data == null) {
+						if (other.data == null) {
 							_Blockexpr131_ = 0;
 						} else {
-							_Blockexpr131_ = (data.GetUpperBound (0) + 1);
+							_Blockexpr131_ = (other.data.GetUpperBound (0) + 1);
 						}
 					
 						if (j >= _Blockexpr131_) {
 							break;
 						}
-						// Needs other to be at least as long as this, or indexing throws.
+						// Fills row i with other scaled by data[i].
 						result.Set (i, j, other.data [j] * data [i]);
 					}
 				}
