@@ -58,7 +58,7 @@ namespace MELTEREN.Fluids {
                 S = "";
                 double T_ = T;
                 S1 = "T = " + T_.ToString();
-                new BRITERIOPropsException(0, "CAIRITF", "H2OVP", "Input T to H2OVP is out of range", S);
+                throw new BRITERIOPropsException(0, "CAIRITF", "H2OVP", "Input T to H2OVP is out of range", S);
             }
             B = X * X;
 
@@ -661,6 +661,10 @@ namespace MELTEREN.Fluids {
             double slope = 0;
             int k = 0;
 
+            // Dry air has no dew point; the search would leave the range of H2OVP.
+            if(W <= 0) {
+                return -273.15;
+            }
             // Residual of the humidity ratio at the dry bulb temperature
             Pws = H2OVP(T);
             // Residual of W against saturation at T. Within 1e-10 the air is saturated and the dew
