@@ -503,7 +503,7 @@ internal partial class Module1
             *x = quality;
             if (!(quality > 1d) && !(quality < 0d))
             {
-                return false;
+                return true;
             }
             return false;
         }
