@@ -727,7 +727,7 @@ namespace d
         double num2 = d.Module1.acg(P);
         // Single-phase entropy is given only when h is more than 500 outside the saturation
         // enthalpies. Inside the dome the two-phase fit is used when h is more than 500 from
-        // either boundary. Inside the 500 bands the method returns false, because there is no
+        // both boundaries. Inside the 500 bands the method returns false, because there is no
         // blending here as there is for temperature.
         if (h < num - 500.0)
         {
@@ -739,7 +739,7 @@ namespace d
           *s = d.Module1.adf(P, h);
           return true;
         }
-        if ((h > num && Math.Abs(h - num) > 500.0) || (h < num2 && Math.Abs(num2 - h) > 500.0))
+        if ((h > num && Math.Abs(h - num) > 500.0) && (h < num2 && Math.Abs(num2 - h) > 500.0))
         {
           if (P <= 1550000.0)
           {
