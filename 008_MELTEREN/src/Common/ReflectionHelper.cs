@@ -171,7 +171,7 @@ namespace MELTEREN.Common
 
 			foreach (Type t in allT)
 			{
-				if (t.IsClass == true && t.IsVisible == true)
+				if (t.IsClass == true && t.IsVisible == true && t.IsAbstract == false)
 				{
 					// Matched by the interface's simple name, unlike the FullName check used for a
 					// named class. An interface with the same name in another namespace also
