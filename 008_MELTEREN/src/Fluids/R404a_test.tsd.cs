@@ -178,7 +178,7 @@ namespace MELTEREN.Fluids
         R422A = 111,
 
         [FieldInfo("Safety Group", "A1"),
-         FieldInfo("Components", "R134a/R227ea/isobutane (0.525/0.475)")]
+         FieldInfo("Components", "R134a/R227ea (0.525/0.475)")]
         R423A = 112,
 
         [FieldInfo("Components", "R125/R134a/isobutane (0.651/0.315/0.034)"),
