@@ -151,9 +151,7 @@ namespace MELTEREN.Fluids
                 }
 
                 //  An optional mixtureComponents node.
-                if (childNode == null) return spec;
-
-                if (childNode.ChildNodes.Count > 0)
+                if (childNode != null && childNode.ChildNodes.Count > 0)
                 {
                     for (int i = 0; i < childNode.ChildNodes.Count; i++)
                     {
@@ -214,10 +212,10 @@ namespace MELTEREN.Fluids
             XmlHelper.AddAttribute(node, "friendlyName", spec.FriendlyName);
             XmlHelper.AddAttribute(node, "dataString", spec.DataString);
             //  Optional mixture components.
-            if (spec.RefrigerantComponents == null || spec.RefrigerantComponents.Count == 0) return;
-
-            XmlNode mixtureNode = node.OwnerDocument.CreateElement("mixtureComponents");
             XmlNode n;
+            if (spec.RefrigerantComponents != null && spec.RefrigerantComponents.Count > 0)
+            {
+            XmlNode mixtureNode = node.OwnerDocument.CreateElement("mixtureComponents");
 
             foreach (Refrigerant refrigerant in spec.RefrigerantComponents.Keys)
             {
@@ -227,6 +225,7 @@ namespace MELTEREN.Fluids
                 mixtureNode.AppendChild(n);
             }
             node.AppendChild(mixtureNode);
+            }
             //  Optional fluid data
             if (spec.FluidData == null || spec.FluidData.Count == 0) return;
 
@@ -476,10 +475,13 @@ namespace MELTEREN.Fluids
         /// <returns></returns>
         public object Clone()
         {
-            // The clone keeps the refrigerant, components and FluidData. LibraryPath, ClassName
-            // and DataString return to empty, and FriendlyName returns to the enum's attribute
-            // name.
+            // The clone keeps the refrigerant, components, FluidData, LibraryPath, ClassName,
+            // DataString and FriendlyName.
             RefrigerantSpecification spec = new RefrigerantSpecification(this.RefrigerantName);
+            spec.LibraryPath = this.LibraryPath;
+            spec.ClassName = this.ClassName;
+            spec.DataString = this.DataString;
+            spec.FriendlyName = this.FriendlyName;
             foreach (Refrigerant refrigerant in this.RefrigerantComponents.Keys)
                 spec.RefrigerantComponents.Add(refrigerant, this.RefrigerantComponents[refrigerant]);
 
