@@ -630,10 +630,10 @@ namespace MELTEREN.Units
             }
 
             // The caller supplies both arrays. unitValue must hold at least as many elements as
-            // the enum has values. The loop runs over unitValue.Length and indexes enumValues and
-            // unitDisplay, so all three must be at least that long.
+            // the enum has values. The loop runs over enumValues.Length and indexes unitDisplay,
+            // so unitDisplay must be at least that long.
             Array.Copy(enumValues,unitValue,enumValues.Length);
-            int n = unitValue.Length;
+            int n = enumValues.Length;
             for(int i = 0 ; i < n ; i++)
             {   
                 unitDisplay[i] = GetUnitsString(quantity,enumValues[i]);
@@ -2271,7 +2271,7 @@ namespace MELTEREN.Units
                     mJperKgk = inEntropy * 4186.8;  
                     break;
                 case(EntropyUnits.CalPerkgmdegC) : 
-                    mJperKgk = inEntropy*(4186.8 * 1e3);  
+                    mJperKgk = inEntropy*4.1868;  
                     break;
                 case (EntropyUnits.JoulePerKgK) :
                     mJperKgk = inEntropy;
@@ -2291,7 +2291,7 @@ namespace MELTEREN.Units
                     mOut = mJperKgk / (4186.8);
                     break;
                 case(EntropyUnits.CalPerkgmdegC) : 
-                    mOut = mJperKgk/(4186.8e+006);
+                    mOut = mJperKgk/4.1868;
                     break;
                 case(EntropyUnits.JoulePerKgK) : 
                     mOut = mJperKgk;
@@ -2389,7 +2389,7 @@ namespace MELTEREN.Units
                     cpkJpermk = inSpecificHeat * 4186.8;  
                     break;
                 case(SpecificHeatUnits.CalPerkgmdegC) : 
-                    cpkJpermk = inSpecificHeat*(4186.8 * 1e3);  
+                    cpkJpermk = inSpecificHeat*4.1868;  
                     break;
                 case (SpecificHeatUnits.JoulePerKgK) :
                     cpkJpermk = inSpecificHeat;
@@ -2409,7 +2409,7 @@ namespace MELTEREN.Units
                     cpOut = cpkJpermk / (4186.8);
                     break;
                 case(SpecificHeatUnits.CalPerkgmdegC) : 
-                    cpOut = cpkJpermk/(4186.8e+006);
+                    cpOut = cpkJpermk/4.1868;
                     break;
                 case(SpecificHeatUnits.JoulePerKgK) : 
                     cpOut = cpkJpermk;
