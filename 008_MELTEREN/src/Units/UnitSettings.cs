@@ -147,8 +147,7 @@ namespace MELTEREN.Units {
         /// <param name="quantity">Physical quantity</param>
         /// <returns></returns>
         public int GetUnits(PhysicalQuantity quantity) {
-            // HeatCapacityRate has no case here, so asking for its units throws even though the
-            // field exists.
+            // Every quantity with a field has a case here.
             switch (quantity) {
                 case PhysicalQuantity.Temperature:
                     return Temperature.Units;
@@ -196,8 +195,10 @@ namespace MELTEREN.Units {
                     return Angle.Units;
                 case PhysicalQuantity.Dimensionless:
                     return Dimensionless.Units;
+                case PhysicalQuantity.HeatCapacityRate:
+                    return HeatCapacityRate.Units;
                 default:
-                    // Any value not listed above, including HeatCapacityRate, ends up here.
+                    // Any value not listed above ends up here.
                     throw new ApplicationException("This physical quanitity is not supported.");
             }
         }
