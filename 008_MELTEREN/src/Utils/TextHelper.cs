@@ -65,6 +65,7 @@ namespace MELTEREN.Utils {
             // Sorts the caller's list in place. An empty list throws at intList[0].
             intList.Sort();
             int nCListMin = intList[0];
+            if (intList.Count == 1) return "" + intList[0];
             // The max starts at 0, which holds only while the range values are non-negative.
             int nCListMax = 0;
             int inCListCount = 1;
