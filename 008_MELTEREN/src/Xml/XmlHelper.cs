@@ -179,9 +179,10 @@ namespace MELTEREN.Xml {
         public static Dictionary<string, double> LoadDoubles(string fileName, string xPathSectionName, CultureInfo culture) {
             Dictionary<string, double> dblvals = new Dictionary<string, double>();
             XmlKeyValueSettings xloader = new XmlKeyValueSettings();
-            // LoadSettings returns null on failure, and the loop then throws
-            // NullReferenceException instead of reporting ErrorMessage.
+            // LoadSettings returns null on failure, which is turned into an exception carrying
+            // ErrorMessage.
             Dictionary<string, string> strDict = xloader.LoadSettings(fileName, xPathSectionName);
+            if (strDict == null) throw new ArgumentException(xloader.ErrorMessage);
             // With no culture given, the current culture is used, so a file written on a machine
             // with ',' decimals can fail to parse here.
             CultureInfo cult = culture == null ? CultureInfo.CurrentCulture : culture;
@@ -249,8 +250,9 @@ namespace MELTEREN.Xml {
                 string name = "";
                 string value = "";
                 foreach (XmlNode cnode in xnode.ChildNodes) {
-                    // Every child must have name and value attributes; a comment or an element
-                    // missing either one throws and makes the whole load return null.
+                    // Comments are skipped; every other child must have name and value attributes,
+                    // and an element missing either one throws and makes the whole load return null.
+                    if (cnode.NodeType == XmlNodeType.Comment) continue;
                     name=cnode.Attributes.GetNamedItem("name").Value;
                     value=cnode.Attributes.GetNamedItem("value").Value;
                     // A duplicate name throws, and the whole load returns null.
