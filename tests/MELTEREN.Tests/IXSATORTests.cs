@@ -82,6 +82,37 @@ namespace MELTEREN.Tests
         }
 
         [Fact]
+        public void SonParkCO2UsesLiquidLikeFormBelowPseudoCriticalTemperature()
+        {
+            // CO2 at 100 bar has its pseudo-critical point near 44.7 C (317.9 K); the bulk
+            // temperature is in kelvin, 300 K lies below it, so the wall density must count.
+            RefrigerantHTCDPInputs co2 = new RefrigerantHTCDPInputs();
+            co2.Pressure = 100e5;
+            co2.Temperature = 300;
+            co2.TWallInner = 295;
+            co2.Enthalpy = 250e3;
+            co2.EnthalpyTWallInner = 240e3;
+            co2.TubePortHydraulicDiameter = 0.005;
+            co2.TubePortCrossSectionArea = 1.9635e-5;
+            co2.MassFlowRate = 0.006;
+            co2.Density = 750;
+            co2.Viscosity = 6.5e-5;
+            co2.SpecificHeat = 4000;
+            co2.ThermalConductivity = 0.09;
+            co2.SpecificHeatWallInner = 3500;
+            co2.ViscosityTWallInner = 7e-5;
+            co2.ThermalConductivityTWallInner = 0.095;
+
+            co2.DensityWallInner = 750;
+            double sameDensity = RVHTCCorrelations.SonParkCO2HTC(co2);
+            co2.DensityWallInner = 1500;
+            double denserWall = RVHTCCorrelations.SonParkCO2HTC(co2);
+
+            // The liquid-like form carries (rho/rhow)^-1.6, so doubling rhow gives 2^1.6.
+            Assert.Equal(Math.Pow(2, 1.6), denserWall / sameDensity, 6);
+        }
+
+        [Fact]
         public void MalformedFileGivesTheReadersError()
         {
             string file = Path.GetTempFileName();
