@@ -123,5 +123,33 @@ namespace MELTEREN.Tests
             Assert.Null(HXXmlDOMReader.LoadFromFile(file));
             File.Delete(file);
         }
+
+        [Fact]
+        public void ChengThome2008CO2PressureDropRisesWithMassFluxAcrossRegimes()
+        {
+            // CO2 at 0 C in a 6 mm port at quality 0.5: 30 kg/m2s is stratified, 120 kg/m2s
+            // stratified-wavy and 200 kg/m2s annular.
+            double[] drops = new[] { 30.0, 120.0, 200.0 }.Select(G =>
+            {
+                RefrigerantHTCDPInputs co2 = new RefrigerantHTCDPInputs();
+                double area = Math.PI * 0.006 * 0.006 / 4;
+                co2.TubePortCrossSectionArea = area;
+                co2.MassFlowRate = G * area;
+                co2.Quality = 0.5;
+                co2.LiquidDensity = 927;
+                co2.VaporDensity = 97.6;
+                co2.LiquidViscosity = 99.4e-6;
+                co2.VaporViscosity = 14.3e-6;
+                co2.SurfaceTension = 4.54e-3;
+                co2.LatentHeat = 230.9e3;
+                co2.HeatFlux = 5000;
+                co2.SegmentLength = 1;
+                return MCRTPDPCorrelationsCode.ChengThomeTPCO2EvapFlowPatternMap2008MCDP(co2);
+            }).ToArray();
+
+            Assert.True(drops[0] > 0);
+            Assert.True(drops[0] < drops[1], string.Join(" ", drops));
+            Assert.True(drops[1] < drops[2], string.Join(" ", drops));
+        }
     }
 }
