@@ -151,5 +151,61 @@ namespace MELTEREN.Tests
             Assert.True(drops[0] < drops[1], string.Join(" ", drops));
             Assert.True(drops[1] < drops[2], string.Join(" ", drops));
         }
+
+        static double LouverFinHTC(double faceVelocity)
+        {
+            AirHTCDPInputs air = new AirHTCDPInputs();
+            air.Rows = 1;
+            air.Columns = 1;
+            air.Segments = 1;
+            air.TubeVerticalSpacing = 0.01;
+            air.FinSpacing = 0.0015;
+            air.LouverPitch = 0.001;
+            air.LouverAngle = 27.0 * Math.PI / 180.0;   // radians, as the coil reader stores it
+            air.FaceArea = 1.0;
+            air.MinimumFreeFlowArea = 0.8;
+            air.AirDensity = 1.2;
+            air.AirViscosity = 1.8e-5;
+            air.AirSpecificHeat = 1006.0;
+            double[,] velocity = new double[2, 2];
+            velocity[1, 1] = faceVelocity;
+            double[,] htc = new double[2, 2];
+            FlatTFAHTCCorrelationsCode.AchaichiaCowellLouveredPlateFinsFlatTFHTC(air, velocity, htc);
+            return htc[1, 1];
+        }
+
+        [Fact]
+        public void LouverFinHTCBelowRe150IsPositiveAndMeetsTheMainFit()
+        {
+            // Face 1.81 m/s gives a louver-pitch Reynolds number just above 150; 1.79 m/s falls below
+            // it into the low-Reynolds fit, which must join the main fit there.
+            double main = LouverFinHTC(1.81);
+            double low = LouverFinHTC(1.79);
+            Assert.True(low > 0, "h = " + low);
+            Assert.InRange(low / main, 0.95, 1.05);
+        }
+
+        [Fact]
+        public void MicrochannelFinEfficiencyIsOneWhereTheAirHTCIsZero()
+        {
+            FinEfficiencyInputs fin = new FinEfficiencyInputs();
+            fin.Rows = 1;
+            fin.Columns = 1;
+            fin.Segments = 2;
+            fin.TubeArea = 0.5;
+            fin.FinArea = 2.0;
+            fin.TubeVerticalSpacing = 0.01;
+            fin.TubeHeight = 0.002;
+            fin.FinDepth = 0.02;
+            fin.FinThickness = 0.0001;
+            fin.FinThermalConductivity = 200.0;
+            double[,] htc = new double[2, 3];
+            htc[1, 1] = 0.0;     // no air flow over this segment
+            htc[1, 2] = 50.0;
+            double[,] eff = new double[2, 3];
+            MCFinEfficiencyCorrelationsCode.ChangWangMCFinEfficiency(fin, htc, eff);
+            Assert.Equal(1.0, eff[1, 1]);
+            Assert.InRange(eff[1, 2], 0.5, 1.0);
+        }
     }
 }
