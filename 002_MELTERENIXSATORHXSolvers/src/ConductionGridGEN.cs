@@ -852,7 +852,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             double k_aluminum = 237.0;
             // Fin count per segment = FPI × length / 0.0254 m per inch. Example: FPI 14 with 0.061
             // m gives 14 × 0.061 / 0.0254 ≈ 33.6 fins.
-            double FinLength = 0.61 / nSegs;
+            double FinLength = hxData.TubeFinGeometryData.TubeLength / nSegs;
             double FinThickness = 1.3E-4;
             double stepx = Math.Abs(xGrid[2] - xGrid[1]);
             double stepy = Math.Abs(yGrid[2] - yGrid[1]);
