@@ -635,7 +635,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
         p = m = h = null;
         tubeReady = null;
 
-        if (iter > NJunctions)
+        if (!finished)
             throw new System.ApplicationException("Iteration limit exceeded in Successive Refrigerant Iteration");
 
         return 0;
