@@ -705,7 +705,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             PJuncs = null;
             JuncMassflows = null;
 
-            if (iters > this.NJunctions)
+            if (!allfractionsdone)
             {
                 throw new ApplicationException("Iteration limit exceeded in Successive Refrigerant Iteration");
             }
