@@ -431,7 +431,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
             // Reaching this point means some junction never became ready, for example because of a
             // cycle or an unreachable inflow tube.
-            if (it > NJunctions)
+            if (!finished)
                 throw new ApplicationException("Iteration limit exceeded in Successive Refrigerant Iteration");
 
             return 0.0;
