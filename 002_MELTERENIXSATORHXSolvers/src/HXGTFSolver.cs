@@ -886,7 +886,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
             } while (!SUCCESS && (count <= NJunctions));
 
-            if (count > NJunctions)
+            if (!SUCCESS)
             {
                 throw (new ApplicationException("Iteration limit exceeded in Successive Refrigerant Iteration"));
             }
