@@ -850,7 +850,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     }
                     // Zone lengths are mapped to liquid, two-phase and vapor according to the
                     // inlet phase. They must add up to the segment length within 0.001.
-                    SegmentHasPhaseChange = true;
+                    SegmentHasPhaseChange = mSegmentHasPhaseChange = true;
                     if (qIn >= 1.0)
                     {
                         mSegLengthVapor = mLength1;
@@ -997,7 +997,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     TAirOut = shrpout1 * sq1 / Length
                                        + f * mLength2 / Length;
         
-                    SegmentHasPhaseChange = true;
+                    SegmentHasPhaseChange = mSegmentHasPhaseChange = true;
                     if(azone ==1 )
                     {
                         mSegLength2Phase = mLength1;
