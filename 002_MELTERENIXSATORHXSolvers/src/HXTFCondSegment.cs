@@ -888,7 +888,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 						}
 					}
 
-					SegmentHasPhaseChange = true;
+					SegmentHasPhaseChange = mSegmentHasPhaseChange = true;
 					// Section 1 is vapor when entering superheated and liquid when entering
 					// subcooled. The named lengths are mapped to match.
 					if (qIn >= 1)
@@ -1238,7 +1238,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 	
 					TAirOut = Twout * mLength1 / Length + TRefRow * mLength2 / Length;
 
-					SegmentHasPhaseChange = true;
+					SegmentHasPhaseChange = mSegmentHasPhaseChange = true;
 					if (phaseConstant == 1)
 					{
 						mSegLength2Phase = mLength1;
