@@ -167,5 +167,20 @@ namespace MELTEREN.Tests
             ApplicationException e = Assert.Throws<ApplicationException>(() => new HXFTFSolver().SetCoilInputs(data));
             Assert.Equal("Array bounds mismatch.", e.Message);
         }
+
+        // Zig-zag layout with 4 rows: columns hold 4, 3, 4, 3 tubes (1-4, 5-7, 8-11, 12-14), so
+        // the fourth column's tubes 12-14 each pair with every tube 8-11 of the third column.
+        [Fact]
+        public void ZigZagFourthColumnPairsWithThirdColumnTubes()
+        {
+            HXData coil = new HXData();
+            coil.TubeFinGeometryData.Configuration = (int)TubeConfiguration.StaggeredConvergentAlternatingRows;
+            coil.TubeFinGeometryData.NRows = 4;
+            coil.TubeFinGeometryData.NColumns = 4;
+            var pairs = HXTFConductionHelper.GetBankwiseFinCutTubes(coil);
+            var column4 = pairs.FindAll(p => p.Second >= 12);
+            Assert.Equal(12, column4.Count);
+            Assert.All(column4, p => { Assert.InRange(p.Second, 12, 14); Assert.InRange(p.First, 8, 11); });
+        }
     }
 }
