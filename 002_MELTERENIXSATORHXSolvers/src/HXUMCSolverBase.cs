@@ -3277,13 +3277,17 @@ namespace MELTEREN.IXSATOR.HXSolvers {
 				}
 				else
 				{
-					// The dew and bubble temperatures are refreshed only below the critical
-					// pressure. Otherwise the values left by an earlier stream, or zero, go into
-					// GetSaturationDelta.
+					// Below the critical pressure the dew and bubble temperatures are used, above
+					// it the critical temperature.
 					if (RPfoutI < RPinitial)
 					{
 						RSatVapinitial = mBRITERIOProps.Tdew(RPfoutI, thisRefrigerant);
 						RSatLiqinitial = mBRITERIOProps.Tbubble(RPfoutI, thisRefrigerant);
+					}
+					else
+					{
+						RSatVapinitial = mBRITERIOProps.Tc(thisRefrigerant);
+						RSatLiqinitial = RSatVapinitial;
 					}
 
 					stream.StreamState.SaturationDelta = GetSaturationDelta(RPfoutI, RPfoutT, RPinitial, RSatVapinitial, RSatLiqinitial);
@@ -3358,8 +3362,8 @@ namespace MELTEREN.IXSATOR.HXSolvers {
                     continue;
 
                 // When either band of a tube has no downstream neighbour, the fully open bands are
-                // summed whole and the loop moves to the next tube. The partly covered check below
-                // then runs only for tubes whose two bands both have downstream neighbours.
+                // summed whole. The partly covered check below then adds the uncovered share of
+                // any band that has downstream neighbours.
                 if (!mAirdownsTube.ContainsKey(tb * 2 - 1) || !mAirdownsTube.ContainsKey(tb * 2))
                 {
                     for (int sg = 1; sg <= Tubes[tb].NSegments; sg++)
@@ -3378,7 +3382,8 @@ namespace MELTEREN.IXSATOR.HXSolvers {
                             sumhMdotAir += Tubes[tb].Segments[sg].Ports[1].AirBottomIn.MassFlowRateAir * Tubes[tb].Segments[sg].Ports[lastPort].AirBottomOut.h;
                         }
                     }
-                    continue;
+                    if (!mAirdownsTube.ContainsKey(tb * 2 - 1) && !mAirdownsTube.ContainsKey(tb * 2))
+                        continue;
                 }
 
                 double covered = 0;
@@ -4065,15 +4070,15 @@ namespace MELTEREN.IXSATOR.HXSolvers {
                 // mass flow weighted average pressure, enthalpy and temperature of the connected tubes.
                 if (header.UpStreamTubes.Count == 0) //inlet headers
                 {
-					// Headers with no upstream tubes average the outlet states of their downstream
+					// Headers with no upstream tubes average the inlet states of their downstream
 					// tubes. All other headers use their upstream tubes. P, h and T are weighted
 					// by tube mass flow, and zero total flow gives NaN.
 					for (int i = 0; i < header.DownStreamTubes.Count; i++)
 					{
 						headerFlowRate += Tubes[(int)header.DownStreamTubes[i]].MassflowRate;
-						headerenth += Tubes[(int)header.DownStreamTubes[i]].MassflowRate * Tubes[(int)header.DownStreamTubes[i]].ROutlet.h;
-						headerPsum += Tubes[(int)header.DownStreamTubes[i]].ROutlet.P * Tubes[(int)header.DownStreamTubes[i]].MassflowRate;
-						headerT += Tubes[(int)header.DownStreamTubes[i]].MassflowRate * Tubes[(int)header.DownStreamTubes[i]].ROutlet.T;
+						headerenth += Tubes[(int)header.DownStreamTubes[i]].MassflowRate * Tubes[(int)header.DownStreamTubes[i]].RInlet.h;
+						headerPsum += Tubes[(int)header.DownStreamTubes[i]].RInlet.P * Tubes[(int)header.DownStreamTubes[i]].MassflowRate;
+						headerT += Tubes[(int)header.DownStreamTubes[i]].MassflowRate * Tubes[(int)header.DownStreamTubes[i]].RInlet.T;
 					}
 
                     headeravgP = headerPsum / headerFlowRate;
