@@ -101,6 +101,20 @@ namespace MELTEREN.Tests
         }
 
         [Fact]
+        public void PlainFinjFactorUsesTheFinPitchOverTheTransverseTubePitch()
+        {
+            // With a unit multiplier and only the last exponent set, the plain-fin j-factor reduces to its
+            // fin pitch over transverse (vertical) tube pitch term; the sample coil's pitches differ.
+            DRTResultsTubeFin point = new DRTResultsTubeFin(new HXCSRawData(SampleCoil(), new HXCoilResults()));
+            var air = point.CorrelationParameters;
+            Assert.NotEqual(air.TubeHorizontalSpacing, air.TubeVerticalSpacing);
+
+            double j = new WangChiChang_PlainFins_jFactor().PredictedValue(point, new double[] { 1, 0, 0, 0, 0, 1 });
+
+            Assert.Equal((air.FinSpacing + air.FinThickness) / air.TubeVerticalSpacing, j, 12);
+        }
+
+        [Fact]
         public void AirHTCFactorIsSolvedToMatchTheMeasuredHeatLoad()
         {
             // The "measured" point is the sample coil's own run with a 10% larger air temperature change, in
