@@ -47,6 +47,20 @@ namespace MELTEREN.Tests
             Assert.True(mixture.IsCompositionValid());
         }
 
+        [Fact]
+        public void PureRefrigerantSpecificationKeepsItsFluidDataThroughXml()
+        {
+            RefrigerantSpecification spec = new RefrigerantSpecification(Refrigerant.R134a);
+            spec.FluidData.Add("Solubility", 0.25);
+            XmlDocument doc = new XmlDocument();
+            XmlNode node = doc.AppendChild(doc.CreateElement("fluidName"));
+            RefrigerantSpecification.SaveToXml(node, spec);
+            string msg = "";
+            RefrigerantSpecification loaded = RefrigerantSpecification.LoadFromXml(node, ref msg);
+            Assert.Equal(Refrigerant.R134a, loaded.RefrigerantName);
+            Assert.Equal(0.25, loaded.FluidData["Solubility"], 9);
+        }
+
         public class Fin
         {
             public double Pitch { get; set; }
