@@ -125,19 +125,19 @@ namespace MELTEREN.IXSATOR.JalveRix
             // Liquid 
             else if (currentName.Equals("refdpliquidcorrelationtype") || currentName.Equals("rlcorrelationtype"))
             {
-                data.RLCorrelationType = (HXCorrelationTypes) Defaults.get(currentValue, (int) data.ACorrelationType);
+                data.RLCorrelationType = (HXCorrelationTypes) Defaults.get(currentValue, (int) data.RLCorrelationType);
             }
             else if (currentName.Equals("refdpliquidcorrelation") || currentName.Equals("rlcorrelation"))
             {
-                data.RLCorrelation = Defaults.get(currentValue, data.ACorrelation);
+                data.RLCorrelation = Defaults.get(currentValue, data.RLCorrelation);
             }
             else if (currentName.Equals("refdpliquidfixedvalue") || currentName.Equals("rlfixedvalue"))
             {
-                data.RLValue = Defaults.get(currentValue, data.AValue);
+                data.RLValue = Defaults.get(currentValue, data.RLValue);
             }
             else if (currentName.Equals("refdpliquidfactor") || currentName.Equals("rlfactor"))
             {
-                data.RLFactor = Defaults.get(currentValue, data.AFactor);
+                data.RLFactor = Defaults.get(currentValue, data.RLFactor);
             }
             else if (currentName.Equals("refdpliquidcorrelationstring") || currentName.Equals("rlcorrelationstring"))
             {
