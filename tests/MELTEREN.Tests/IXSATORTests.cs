@@ -207,5 +207,41 @@ namespace MELTEREN.Tests
             Assert.Equal(1.0, eff[1, 1]);
             Assert.InRange(eff[1, 2], 0.5, 1.0);
         }
+
+        [Fact]
+        public void UserVelocityProfileSurvivesSaveAndLoad()
+        {
+            HXData data = HXXmlDOMReader.LoadFromFile(Sample);
+            HXUserAirVelocityProfile profile = new HXUserAirVelocityProfile();
+            profile.VolumeFlowRate = 0.5;
+            profile.BaselineHeight = 0.3;
+            profile.BaselineTubeLength = 0.6;
+            profile.BaselineTubesPerBank = 4;
+            profile.ProfilePolynomial = new[] { 1.0, 0.5, 0.25 };
+            data.AirSideData.FlowConfiguration.SetAirFlowRateProfile(AirFlowRateType.UseFixedValue, AirVelocityDistribution.User1DTopBottomPolynomial, 0.5, null, profile);
+
+            string saved = Path.GetTempFileName();
+            Assert.True(new HXXmlWriter().Save(saved, data));
+            HXData second = HXXmlDOMReader.LoadFromFile(saved);
+            File.Delete(saved);
+            HXUserAirVelocityProfile read = second.AirSideData.FlowConfiguration.UserAirVelocityProfile;
+            Assert.Equal(0.6, read.BaselineTubeLength);
+            Assert.Equal(4, read.BaselineTubesPerBank);
+            Assert.Equal(new[] { 1.0, 0.5, 0.25 }, read.ProfilePolynomial);
+        }
+
+        [Fact]
+        public void ProjectNameWithMarkupCharactersSurvivesSaveAndLoad()
+        {
+            HXData data = HXXmlDOMReader.LoadFromFile(Sample);
+            data.ApplicationData.ProjectName = "Coils <A & B>";
+
+            string saved = Path.GetTempFileName();
+            Assert.True(new HXXmlWriter().Save(saved, data));
+            HXData second = HXXmlDOMReader.LoadFromFile(saved);
+            File.Delete(saved);
+            Assert.NotNull(second);
+            Assert.Equal("Coils <A & B>", second.ApplicationData.ProjectName);
+        }
     }
 }
