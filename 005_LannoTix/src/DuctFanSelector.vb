@@ -620,9 +620,9 @@ Public Class DuctFanSelector
                             End If
                             If (Not blnFoundMaxCFM And dblESPRaw >= sngFinalSP) Then
                                 Dim foo As Single
-                                ' Only the very first table row has no earlier row to
-                                ' interpolate from, so its values are used as they are.
-                                If lngRowIndex = 0 Then
+                                ' The first table row of each speed has no earlier row of that
+                                ' speed to interpolate from, so its values are used as they are.
+                                If lngRowIndex = 0 OrElse msglSpeedRaw(lngRowIndex - 1) <> sngSpeed Then
                                     mlngECMCFMs(lngMaxCFMIndex) = CInt(dblCFMRaw)
                                     'correct for altitude as if tested at 70 degress
                                     'this simply adjusts cfm to actual air density on the job
@@ -1029,7 +1029,8 @@ Public Class DuctFanSelector
             Exit Function
 
         Catch ex As Exception
-
+            If rs IsNot Nothing AndAlso (rs.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then rs.Close()
+            rs = Nothing
         End Try
     End Function
     '*************************
@@ -1144,27 +1145,27 @@ Public Class DuctFanSelector
                 Case "mlngCFMHigh" : mlngCFMHigh = StrParamValue
                 Case "mlngCFMMed" : mlngCFMMed = StrParamValue
                 Case "mlngCFMLow" : mlngCFMLow = StrParamValue
-                Case "mdblBHP" : mdblBHP = StrParamValue
-                Case "mdblAltitude" : mdblAltitude = StrParamValue
-                Case "mdblAltitudeFactor" : mdblAltitudeFactor = StrParamValue
-                Case "mdblESP" : mdblESP = StrParamValue
-                Case "mdblAPD" : mdblAPD = StrParamValue
-                Case "mdblMaxSP" : mdblMaxSP = StrParamValue
-                Case "mdblInternalSP" : mdblInternalSP = StrParamValue
-                Case "mdblSPCoil" : mdblSPCoil = StrParamValue
-                Case "mdblSPOptions" : mdblSPOptions = StrParamValue
+                Case "mdblBHP" : mdblBHP = Val(StrParamValue)
+                Case "mdblAltitude" : mdblAltitude = Val(StrParamValue)
+                Case "mdblAltitudeFactor" : mdblAltitudeFactor = Val(StrParamValue)
+                Case "mdblESP" : mdblESP = Val(StrParamValue)
+                Case "mdblAPD" : mdblAPD = Val(StrParamValue)
+                Case "mdblMaxSP" : mdblMaxSP = Val(StrParamValue)
+                Case "mdblInternalSP" : mdblInternalSP = Val(StrParamValue)
+                Case "mdblSPCoil" : mdblSPCoil = Val(StrParamValue)
+                Case "mdblSPOptions" : mdblSPOptions = Val(StrParamValue)
                 Case "mlngCFM" : mlngCFM = StrParamValue
                 Case "mlngOLw" : mlngOLw = StrParamValue
                 Case "mlngOLwA" : mlngOLwA = StrParamValue
-                Case "mdbLwFan(0)" : mdbLwFan(0) = StrParamValue
-                Case "mdbLwFan(1)" : mdbLwFan(1) = StrParamValue
-                Case "mdbLwFan(2)" : mdbLwFan(2) = StrParamValue
-                Case "mdbLwFan(3)" : mdbLwFan(3) = StrParamValue
-                Case "mdbLwFan(4)" : mdbLwFan(4) = StrParamValue
-                Case "mdbLwFan(5)" : mdbLwFan(5) = StrParamValue
-                Case "mdbLwFan(6)" : mdbLwFan(6) = StrParamValue
-                Case "mdbLwFan(7)" : mdbLwFan(7) = StrParamValue
-                Case "mdbLwFan(8)" : mdbLwFan(8) = StrParamValue
+                Case "mdbLwFan(0)" : mdbLwFan(0) = Val(StrParamValue)
+                Case "mdbLwFan(1)" : mdbLwFan(1) = Val(StrParamValue)
+                Case "mdbLwFan(2)" : mdbLwFan(2) = Val(StrParamValue)
+                Case "mdbLwFan(3)" : mdbLwFan(3) = Val(StrParamValue)
+                Case "mdbLwFan(4)" : mdbLwFan(4) = Val(StrParamValue)
+                Case "mdbLwFan(5)" : mdbLwFan(5) = Val(StrParamValue)
+                Case "mdbLwFan(6)" : mdbLwFan(6) = Val(StrParamValue)
+                Case "mdbLwFan(7)" : mdbLwFan(7) = Val(StrParamValue)
+                Case "mdbLwFan(8)" : mdbLwFan(8) = Val(StrParamValue)
                 Case "mlngSoundLw(0)" : mlngSoundLw(0) = StrParamValue
                 Case "mlngSoundLw(1)" : mlngSoundLw(1) = StrParamValue
                 Case "mlngSoundLw(2)" : mlngSoundLw(2) = StrParamValue

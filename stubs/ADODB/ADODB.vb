@@ -176,6 +176,12 @@ Namespace ADODB
             Rows.Clear()
         End Sub
 
+        Public ReadOnly Property State As Integer
+            Get
+                Return If(isOpen, ObjectStateEnum.adStateOpen, ObjectStateEnum.adStateClosed)
+            End Get
+        End Property
+
         Public ReadOnly Property EOF As Boolean
             Get
                 Return Position >= Rows.Count
