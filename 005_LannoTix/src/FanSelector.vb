@@ -101,7 +101,7 @@ Public Class FanSelector
     Private mcolALLErrors As Collection
     Private mcolALLWarnings As Collection
 
-    Private mcolAccessories As Collection
+    Private mcolAccessories As New Collection
 
     Private mstrDatabasePath As String
     Property DatabasePath As String
@@ -330,6 +330,17 @@ Public Class FanSelector
         TSP = -999
         TSPMax = -999
         MinESP = -999
+        SCFM = -999
+        Watts1 = -999
+        Watts2 = -999
+        Watts3 = -999
+        Watts4 = -999
+        Watts5 = -999
+        BHP1 = -999
+        BHP2 = -999
+        BHP3 = -999
+        BHP4 = -999
+        BHP5 = -999
 
     End Sub
 
@@ -370,7 +381,7 @@ Public Class FanSelector
             End If
 
         Catch ex As Exception
-
+            AddError(0, " Cannot process Modelcode: " & ex.Message)
         End Try
 
         ' The result depends only on whether errors were collected, not on whether the Try block
