@@ -35,6 +35,7 @@ Public Class clsBlower
 
     Private mstrCodestring As String
     Private mstrLongCodestring As String
+    Private mblnLongCodeDerived As Boolean
 
 
     Private mstrESPWarning As String
@@ -84,6 +85,7 @@ Public Class clsBlower
         mstrUnit = ""
         mstrCodestring = ""
         mstrLongCodestring = ""
+        mblnLongCodeDerived = False
 
 
         mstrESPWarning = ""
@@ -181,6 +183,8 @@ Public Class clsBlower
                 Return
             End If
             mstrCodestring = Value
+            If mblnLongCodeDerived Then mstrLongCodestring = ModTools.LongCodeStringFromModelNumber(mstrCodestring, "", 0)
+            bNeedFanData = True
             bNeedAHRIStatements = True
         End Set
     End Property
@@ -189,15 +193,17 @@ Public Class clsBlower
         Get
             'get model string if possible
             If mstrLongCodestring = "" And mstrCodestring <> "" Then
-                ' Derived once and cached. The Codestring setter does not clear it, so a later
-                ' Codestring change keeps the old long string.
+                ' Derived once and cached. The Codestring setter derives a derived one again, so a
+                ' later Codestring change is followed.
                 mstrLongCodestring = ModTools.LongCodeStringFromModelNumber(mstrCodestring, "", 0)
+                mblnLongCodeDerived = True
             End If
             LongCodestring = mstrLongCodestring
         End Get
         Set(ByVal Value As String)
             If mstrLongCodestring = Value Then Return
             mstrLongCodestring = Value
+            mblnLongCodeDerived = False
             'attempt to get series and size
             If mstrCodestring = "" Then mstrCodestring = ModTools.ModelNumberFromLongCodeString(mstrLongCodestring)
             ' Codestring is filled from the long string only when it is empty.
@@ -210,9 +216,9 @@ Public Class clsBlower
             CFM = mlngCFM
         End Get
         Set(ByVal Value As Integer)
-            ' This setter does not set bNeedFanRecalc. Execute recalculates only when another
-            ' input has set it.
+            ' This setter sets bNeedFanRecalc, so the next Execute recalculates.
             mlngCFM = Value
+            bNeedFanRecalc = True
         End Set
     End Property
     Public Property APD() As Double
@@ -586,6 +592,16 @@ Public Class clsBlower
             useNoPC = mlngEffAdjTableCode < 4
             If a = 0 Then
                 GetBlowerWattsCoef()
+                motoreff = mdblMotorEff
+                theNomHP = mdblNomHP
+                theNomVFDHP = mdblNomVFDHP
+                a = mdblMotor_a
+                b = mdblMotor_b
+                c = mdblMotor_c
+                d = mdblMotor_d
+                e = mdblMotor_e
+                f = mdblMotor_f
+                useNoPC = mlngEffAdjTableCode < 4
             End If
 
             ' Motors under 1 HP bypass the coefficients. The result is BHP x 1.2 x 745.6 (0.5 BHP
@@ -1101,48 +1117,48 @@ Public Class clsBlower
                 Case "mlngROWS" : mlngROWS = b
                 Case "mlngCFM" : mlngCFM = b
 
-                Case "mdblBHP" : mdblBHP = b
-                Case "mdblWatts" : mdblWatts = b
+                Case "mdblBHP" : mdblBHP = Val(b)
+                Case "mdblWatts" : mdblWatts = Val(b)
 
-                Case "mdblNomHP" : mdblNomHP = b
-                Case "mdblNomVFDHP" : mdblNomVFDHP = b
-                Case "mdblMotorEff" : mdblMotorEff = b
+                Case "mdblNomHP" : mdblNomHP = Val(b)
+                Case "mdblNomVFDHP" : mdblNomVFDHP = Val(b)
+                Case "mdblMotorEff" : mdblMotorEff = Val(b)
 
-                Case "mdblMotor_a" : mdblMotor_a = b
-                Case "mdblMotor_b" : mdblMotor_b = b
-                Case "mdblMotor_c" : mdblMotor_c = b
-                Case "mdblMotor_d" : mdblMotor_d = b
-                Case "mdblMotor_e" : mdblMotor_e = b
-                Case "mdblMotor_f" : mdblMotor_f = b
+                Case "mdblMotor_a" : mdblMotor_a = Val(b)
+                Case "mdblMotor_b" : mdblMotor_b = Val(b)
+                Case "mdblMotor_c" : mdblMotor_c = Val(b)
+                Case "mdblMotor_d" : mdblMotor_d = Val(b)
+                Case "mdblMotor_e" : mdblMotor_e = Val(b)
+                Case "mdblMotor_f" : mdblMotor_f = Val(b)
 
                 Case "mlngEffAdjTableCode" : mlngEffAdjTableCode = b
-                Case "mdblBHPFactor" : mdblBHPFactor = b
+                Case "mdblBHPFactor" : mdblBHPFactor = Val(b)
 
 
-                Case "mdblRPM" : mdblRPM = b
+                Case "mdblRPM" : mdblRPM = Val(b)
 
-                Case "mdblAltitude" : mdblAltitude = b
-                Case "mdblAltitudeFactor" : mdblAltitudeFactor = b
+                Case "mdblAltitude" : mdblAltitude = Val(b)
+                Case "mdblAltitudeFactor" : mdblAltitudeFactor = Val(b)
 
-                Case "mdblESP" : mdblESP = b
-                Case "mdblAPD" : mdblAPD = b
-                Case "mdblMaxSP" : mdblMaxSP = b
-                Case "mdblInternalSP" : mdblInternalSP = b
+                Case "mdblESP" : mdblESP = Val(b)
+                Case "mdblAPD" : mdblAPD = Val(b)
+                Case "mdblMaxSP" : mdblMaxSP = Val(b)
+                Case "mdblInternalSP" : mdblInternalSP = Val(b)
 
-                Case "mdblCFMMin" : mdblCFMMin = b
-                Case "mdblCFMMax" : mdblCFMMax = b
+                Case "mdblCFMMin" : mdblCFMMin = Val(b)
+                Case "mdblCFMMax" : mdblCFMMax = Val(b)
 
                 Case "mlngOLw" : mlngOLw = b
                 Case "mlngOLwA" : mlngOLwA = b
-                Case "mdbLwFan(0)" : mdbLwFan(0) = b
-                Case "mdbLwFan(1)" : mdbLwFan(1) = b
-                Case "mdbLwFan(2)" : mdbLwFan(2) = b
-                Case "mdbLwFan(3)" : mdbLwFan(3) = b
-                Case "mdbLwFan(4)" : mdbLwFan(4) = b
-                Case "mdbLwFan(5)" : mdbLwFan(5) = b
-                Case "mdbLwFan(6)" : mdbLwFan(6) = b
-                Case "mdbLwFan(7)" : mdbLwFan(7) = b
-                Case "mdbLwFan(8)" : mdbLwFan(8) = b
+                Case "mdbLwFan(0)" : mdbLwFan(0) = Val(b)
+                Case "mdbLwFan(1)" : mdbLwFan(1) = Val(b)
+                Case "mdbLwFan(2)" : mdbLwFan(2) = Val(b)
+                Case "mdbLwFan(3)" : mdbLwFan(3) = Val(b)
+                Case "mdbLwFan(4)" : mdbLwFan(4) = Val(b)
+                Case "mdbLwFan(5)" : mdbLwFan(5) = Val(b)
+                Case "mdbLwFan(6)" : mdbLwFan(6) = Val(b)
+                Case "mdbLwFan(7)" : mdbLwFan(7) = Val(b)
+                Case "mdbLwFan(8)" : mdbLwFan(8) = Val(b)
                 Case "mlngSoundLw(0)" : mlngSoundLw(0) = b
                 Case "mlngSoundLw(1)" : mlngSoundLw(1) = b
                 Case "mlngSoundLw(2)" : mlngSoundLw(2) = b
