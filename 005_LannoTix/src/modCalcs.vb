@@ -61,6 +61,7 @@ Module modCalcs
                 r = True
             End If
         Catch ex As Exception
+            adoFanConn = Nothing
             MsgBox("LoadDatabase - Could not find or Open the database! (" & theDatabaseName & ")  .", MsgBoxStyle.Critical)
         End Try
         Return r
@@ -351,6 +352,9 @@ Module modCalcs
             If strSQL.Length Then
                 sSQL = strSQL
             Else
+                If bWeOpenedTheData Then
+                    UnloadDatabase()
+                End If
                 Exit Function
             End If
 
@@ -389,6 +393,7 @@ Module modCalcs
                     strMesg = GetRawFieldStr(adoRecordset, "Message")
                     Exit While
                 End While
+                adoRecordset.Close()
             End If
             adoRecordset = Nothing
             GetMinMaxWarningMesg = strMesg
@@ -426,6 +431,7 @@ Module modCalcs
                     Else
                         errmsg = String.Format(String.Format("No Path set for Database File:[{0}]", LannoTix.modCalcs.FAN_DATABASE_NAME))
                     End If
+                    Exit Function
                 End If
 
             End If
@@ -438,6 +444,7 @@ Module modCalcs
                 driveNum = CLng(GetRawFieldLng(adoRecordset, "FanType"))
                 adoRecordset.MoveNext()
             End While
+            adoRecordset.Close()
 
             ' Zero rows or several rows set errmsg. With several rows, the last row's FanType is
             ' used.

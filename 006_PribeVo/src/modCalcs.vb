@@ -1258,12 +1258,12 @@ ErrHandler:
 				data_index = 0
 				Do While rstRAWData.EOF = False
 					data_index = data_index + 1
-					If Not IsDBNull(GetRawFieldDbl(rstRAWData, "Bit1")) Then Bit1 = GetRawFieldDbl(rstRAWData, "Bit1")
-					If Not IsDBNull(GetRawFieldDbl(rstRAWData, "Bit2")) Then Bit2 = GetRawFieldDbl(rstRAWData, "Bit2")
-					If Not IsDBNull(GetRawFieldDbl(rstRAWData, "Bit3")) Then Bit3 = GetRawFieldDbl(rstRAWData, "Bit3")
-					If Not IsDBNull(GetRawFieldDbl(rstRAWData, "Bit4")) Then Bit4 = GetRawFieldDbl(rstRAWData, "Bit4")
-					If Not IsDBNull(GetRawFieldDbl(rstRAWData, "Bit5")) Then Bit5 = GetRawFieldDbl(rstRAWData, "Bit5")
-					If Not IsDBNull(GetRawFieldDbl(rstRAWData, "Bit6")) Then Bit6 = GetRawFieldDbl(rstRAWData, "Bit6")
+					If Not IsDBNull(GetRawFieldDbl(rstRAWData, "Bit1")) Then Bit1 = GetRawFieldStr(rstRAWData, "Bit1")
+					If Not IsDBNull(GetRawFieldDbl(rstRAWData, "Bit2")) Then Bit2 = GetRawFieldStr(rstRAWData, "Bit2")
+					If Not IsDBNull(GetRawFieldDbl(rstRAWData, "Bit3")) Then Bit3 = GetRawFieldStr(rstRAWData, "Bit3")
+					If Not IsDBNull(GetRawFieldDbl(rstRAWData, "Bit4")) Then Bit4 = GetRawFieldStr(rstRAWData, "Bit4")
+					If Not IsDBNull(GetRawFieldDbl(rstRAWData, "Bit5")) Then Bit5 = GetRawFieldStr(rstRAWData, "Bit5")
+					If Not IsDBNull(GetRawFieldDbl(rstRAWData, "Bit6")) Then Bit6 = GetRawFieldStr(rstRAWData, "Bit6")
 					If IsDBNull(GetRawFieldDbl(rstRAWData, "TableName")) Then
 						TableName = ""
 					Else
