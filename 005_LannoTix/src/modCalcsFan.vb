@@ -168,7 +168,7 @@ Module modCalcsFan
                     ' becomes the second vertex. Any remaining point that forms a triangle
                     ' containing the requested point becomes the third. The loop ends once three
                     ' vertices are held or too few points remain.
-                    While i2 < lstdata.Count - 2 And foundTriangles.Count < 3
+                    While i2 < lstdata.Count - 1 And foundTriangles.Count < 3
                         foundTriangles.Clear()
                         pt0.X = lstdata.Item(0).scfm : pt0.Y = lstdata.Item(0).tsp
                         foundTriangles.Add(0)
@@ -310,7 +310,7 @@ Module modCalcsFan
         ' t1 is the position along the first line, 0 at (x11, y11) and 1 at (x12, y12). The
         ' crossing point is taken from it.
         t1 = ((x11 - x21) * dy2 + (y21 - y11) * dx2) / denominator
-        If Err.Number <> 0 Then
+        If Err.Number <> 0 Or denominator = 0 Then
             inter_x = 1.0E+38
             inter_y = 1.0E+38
         Else
@@ -415,7 +415,7 @@ Module modCalcsFan
 300:
             ' SPCOUNT 1 means converged and 2 means the bracket closed at a range edge. Only 1
             ' reaches here, so a limit hit leaves BHP and RPM at 0.
-            If SPCOUNT <= 2 Then ' converged
+            If SPCOUNT = 1 Then ' converged
                 ' Calculate the BHP of the BaseRPM
                 BHP1 = CalcCFMPoint(CFMP, .BHPx0, .BHPx1, .BHPx2, .BHPx3, .BHPx4, .BHPx5)
                 ' Calculate the RPM
@@ -868,6 +868,7 @@ Err_Calc:
                     End If
                     BDFanecmRS.MoveNext()
                 Loop
+                BDFanecmRS.Close()
                 If recCount > 0 Then
                     FillDBFanData = True
                 Else
@@ -981,6 +982,7 @@ Err_Calc:
                     Loop
                     BDFanecmRS.MoveNext()
                 Loop
+                BDFanecmRS.Close()
             End If
             BDFanecmRS = Nothing
         Catch
@@ -1030,6 +1032,7 @@ Err_Calc:
                     response = GetRawFieldStr(BDFanecmRS, "Message")
                     Exit Do
                 Loop
+                BDFanecmRS.Close()
             End If
             BDFanecmRS = Nothing
             MsgSelected = response
