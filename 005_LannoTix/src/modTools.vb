@@ -210,11 +210,14 @@ Module modTools
             End If
             UnloadDatabase()
             ' The field pairs are appended only after the loop finishes. On an exception the
-            ' result holds at most the unit-type prefix, and UnloadDatabase is not reached.
+            ' result holds at most the unit-type prefix.
             CodeString = CodeString & LongCodeString
 
         Catch ex As Exception
-
+            If adoType IsNot Nothing AndAlso adoType.State = ObjectStateEnum.adStateOpen Then
+                adoType.Close()
+            End If
+            UnloadDatabase()
         End Try
         LongCodeStringFromModelNumber = CodeString
     End Function
@@ -262,6 +265,7 @@ Module modTools
         Dim Bit4 As String = ""
         Dim Bit5 As String = ""
         Dim TableName As String = ""
+        Dim adoType As Recordset = Nothing
 
         GetSQLBitSelectionString = ""
         Try
@@ -270,7 +274,7 @@ Module modTools
             If Len(theUnitType) < 2 Then
                 Exit Function
             End If
-            Dim adoType As New Recordset
+            adoType = New Recordset
             '   Loop through the Definition table to find the table name given the unittype and Codestring of bits
             '  Typically you can only find the table name if you specify the unittype and size
             '   but that is only for the Motor Definitions table at present.  
@@ -327,7 +331,9 @@ Module modTools
 
             adoType = Nothing
         Catch ex As Exception
-
+            If adoType IsNot Nothing AndAlso adoType.State = ObjectStateEnum.adStateOpen Then
+                adoType.Close()
+            End If
         End Try
         GetSQLBitSelectionString = sSQL
 
@@ -374,7 +380,7 @@ Module modTools
         ' first match, so "X:MOTOR:5:" with key "MOTOR" gives "5". InStr also matches the key
         ' inside a longer name.
         If k > 1 Then
-            Return GetStrPart(Mid(theString, k), 2)
+            Return GetStrPart(Mid(theString, k), 2, strSeparator)
         Else
             Return ""
         End If
