@@ -34,8 +34,8 @@ Public Class clsDXFData
  Private mstrFileSummary As String
  Private mNumDXFRecords As Integer
  ''' <summary>
- ''' Slots 0 to 100 hold at most 101 template rows, and the same index is used across all these
- ''' arrays.
+ ''' Slots 0 to 100 are allocated at first and grow when more template rows are read. The same
+ ''' index is used across all these arrays.
  ''' </summary>
  Private mstrDXFDescription(100) As String
  Private mstrDXFView(100) As String
@@ -51,6 +51,7 @@ Public Class clsDXFData
  Private mstrViews As New ArrayList
 
  Private mblnNeedData As Boolean
+ Private mblnReadFailed As Boolean
  Private mstrErrorMessage As String
  Private mstrDatabasePath As String
 
@@ -162,6 +163,7 @@ Public Class clsDXFData
   mblnDataBaseOpened = LoadDatabase()
   If mblnDataBaseOpened Then
    mstrDescription = "No Data Found"
+   mblnReadFailed = False
 
    ' Returns the number of matching definition rows, and the Bit values come from the last row
    ' read. BitA-BitC and Bit1-Bit4 fill columns Bit1-Bit7 in that order.
@@ -185,9 +187,9 @@ Public Class clsDXFData
     ReadDrawingData(strSelectString)
    End If
 
-   ' Set even when no definition row matched, so nothing is re-read until Codestring or UnitType
-   ' changes. If LoadDatabase fails, the flag stays True.
-   mblnNeedData = False
+   ' Cleared even when no definition row matched, so nothing is re-read until Codestring or UnitType
+   ' changes. If LoadDatabase or a read fails, the flag stays True.
+   mblnNeedData = mblnReadFailed
   End If
   ' Receives the result of UnloadDatabase, whether or not the load succeeded.
   mblnDataBaseOpened = UnloadDatabase()
@@ -201,9 +203,10 @@ Public Class clsDXFData
   ' Nothing converts to 0 for Long. A unit type shorter than 2 characters, or any error, returns
   ' 0.
   GetDrawingDataDef = Nothing
+  Dim adoRS As ADODB.Recordset = Nothing
   Try
    If Len(unitType) < 2 Then Exit Function
-   Dim adoRS As New ADODB.Recordset
+   adoRS = New ADODB.Recordset
    SelectStr = "SELECT * FROM [DwgDefinitions] " & _
                " WHERE [DwgDefinitions].UnitType = '" & Replace(Trim(unitType), "'", "''") & "'"
    If view <> "" Then
@@ -226,6 +229,9 @@ Public Class clsDXFData
    GetDrawingDataDef = I
    adoRS = Nothing
   Catch ex As Exception
+   mstrErrorMessage = ex.Message
+   mblnReadFailed = True
+   If adoRS IsNot Nothing AndAlso (adoRS.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then adoRS.Close()
   End Try
  End Function 'GetDrawingDataDef
 
@@ -233,14 +239,19 @@ Public Class clsDXFData
   Dim I As Short
   Dim Others As String
   ReadDrawingData = False
+  Dim adoRS As ADODB.Recordset = Nothing
   Try
    If Len(SqlString) = 0 Then Exit Function
-   Dim adoRS As New ADODB.Recordset
+   adoRS = New ADODB.Recordset
    adoRS.Open(SqlString, adoRAWConn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
    I = 0
    While Not adoRS.EOF
-    ' Rows fill slots 0 to 100 of the fixed arrays. The counter is a Short, and any error inside
-    ' the Try is swallowed, leaving mNumDXFRecords unchanged.
+    ' Rows fill the arrays from slot 0, and the arrays grow when a row needs a slot past the end.
+    ' The counter is a Short, and any error inside the Try sets ErrorMessage and clears
+    ' mNumDXFRecords.
+    If I > UBound(mstrDXFDescription) Then
+     ReDim Preserve mstrDXFDescription(I), mstrDXFView(I), mstrDXFFilename(I), mdblDXFInsertX(I), mdblDXFInsertY(I), mdblDXFOffsetX(I), mdblDXFOffsetY(I), mdblDXFScale(I), mstrDXFSubString(I)
+    End If
     mstrDXFDescription(I) = GetRawFieldStr(adoRS, "Description")
     mstrDXFView(I) = GetRawFieldStr(adoRS, "View").ToUpper.Trim
     mstrDXFFilename(I) = GetRawFieldStr(adoRS, "Filename")
@@ -278,6 +289,10 @@ Public Class clsDXFData
    adoRS.Close()
    adoRS = Nothing
   Catch ex As Exception
+   mstrErrorMessage = ex.Message
+   mblnReadFailed = True
+   mNumDXFRecords = 0
+   If adoRS IsNot Nothing AndAlso (adoRS.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then adoRS.Close()
   End Try
  End Function 'ReadDrawingData
 
@@ -463,7 +478,7 @@ Public Class clsDXFData
 
 
   ' Export to requested file format.
-  Dim exportFilePrefix As String = Path.GetDirectoryName(filename) & "\" & Path.GetFileNameWithoutExtension(Path.GetFullPath(filename))
+  Dim exportFilePrefix As String = Path.Combine(Path.GetDirectoryName(Path.GetFullPath(filename)), Path.GetFileNameWithoutExtension(Path.GetFullPath(filename)))
   Dim outputFile As Stream = Nothing
 
 
@@ -490,9 +505,14 @@ Public Class clsDXFData
 
    ' Export to PDF.
    outputFile = File.Create(exportFilePrefix & ".pdf")
-   Dim exporter As New PdfExporter(outputFile)
-   exporter.DrawPage(model, GraphicsConfig.WhiteBackgroundCorrectForBackColor, transform, letter)
-   exporter.EndDocument()
+   Try
+    Dim exporter As New PdfExporter(outputFile)
+    exporter.DrawPage(model, GraphicsConfig.WhiteBackgroundCorrectForBackColor, transform, letter)
+    exporter.EndDocument()
+   Catch
+    outputFile.Close()
+    Throw
+   End Try
   Else
    ' Image exports need transform in pixel coordinates (world->screen).
    ' ImageExporter automatically calculates a view transform, so don't
@@ -526,7 +546,9 @@ Public Class clsDXFData
 
     Case Else
      Console.WriteLine("Unknown format " & Format & ".")
+     result = False
    End Select
+   bmp.Dispose()
   End If
 
   ' Only the stream is closed here. An error while writing the file is not caught in this
