@@ -106,6 +106,7 @@ Public Class clsDxfDrawing
             strFileNameTemp = My.Application.Info.DirectoryPath & "\"
             Dim filePath As String = mstrSaveFilePath
             Dim fileName As String = mstrSaveFileName
+            If Not String.IsNullOrEmpty(filePath) Then fileName = System.IO.Path.Combine(filePath, fileName)
 
             CreateDrawing = False
             boolIsMissingFile = False
@@ -190,7 +191,7 @@ Public Class clsDxfDrawing
                     CreateDrawing = True
                 Else
                     ExportDrawing(theExtent, fileName, dxfAdded)
-                    CreateDrawing = True
+                    CreateDrawing = Array.IndexOf(New String() {"PDF", "BMP", "GIF", "TIFF", "PNG", "JPG"}, theExtent) >= 0
                 End If
             End If
 
@@ -415,7 +416,7 @@ Public Class clsDxfDrawing
         ' Begin with stripping off the extension if present. We'll take care of the
         ' format-specific extension ourselves.
         Dim filenameBase As String = _
-        System.IO.Path.GetDirectoryName(filename) + _
+        System.IO.Path.GetDirectoryName(System.IO.Path.GetFullPath(filename)) + _
         "\" + _
         System.IO.Path.GetFileNameWithoutExtension( _
         System.IO.Path.GetFullPath(filename))
@@ -445,10 +446,13 @@ Public Class clsDxfDrawing
 
             ' Create the file and write the PDF.
             outStream = System.IO.File.Create(filenameBase + ".pdf")
-            Dim exporter As PdfExporter = New PdfExporter(outStream)
-            exporter.DrawPage(model, GraphicsConfig.WhiteBackgroundCorrectForBackColor, modelTransform, paper)
-            exporter.EndDocument()
-            outStream.Close()
+            Try
+                Dim exporter As PdfExporter = New PdfExporter(outStream)
+                exporter.DrawPage(model, GraphicsConfig.WhiteBackgroundCorrectForBackColor, modelTransform, paper)
+                exporter.EndDocument()
+            Finally
+                outStream.Close()
+            End Try
         Else
             ' GDI+ shaded renderings.
             Dim graphics As GDI.GDIGraphics3D = New GDI.GDIGraphics3D(GraphicsConfig.BlackBackgroundCorrectForBackColor)
@@ -489,6 +493,7 @@ Public Class clsDxfDrawing
             If outStream IsNot Nothing Then
                 outStream.Close()
             End If
+            bmp.Dispose()
         End If
     End Sub
 #End Region
