@@ -29,6 +29,7 @@ Public Class clsElectricData
 
     Private mdblHorsePower As Double
     Private mdblEHOptionKW As Double
+    Private mblnKWFromOption As Boolean
     Private mSCCRValue As Double
     Private mSCCRShowValue As String
     Private mSCCRMAMark As String
@@ -99,9 +100,10 @@ Public Class clsElectricData
         End Get
         Set(ByVal Value As Double)
             If mdblKW <> Value Then mblnNeedData = True
+            mblnKWFromOption = False
             mdblKW = Value
             ' A KW of 0 marks the data stale but does not reload it.
-            If mdblKW <> 0 Then
+            If mdblKW <> 0 And mvarUnitType <> "" And mvarCodestring <> "" Then
                 Call GetElectricData()
             End If
         End Set
@@ -462,6 +464,7 @@ Public Class clsElectricData
         Dim dblMotorKW2 As Double
 
         ReadBDElectricalData = False
+        If mblnKWFromOption Then mdblKW = 0
 
         Try
 
@@ -496,6 +499,7 @@ Public Class clsElectricData
                     dblMotorKW1 = mdblKW
                     dblMotorKW2 = mdblKW
                 End If
+                If mdblKW = 0 Then mblnKWFromOption = True
                 If mdblKW = 0 Then mdblKW = dblMotorKW1
 
                 mNumberVoltages = 1
@@ -650,6 +654,7 @@ Public Class clsElectricData
         mdblPhase = 0
         mdblFrequency = 0
         mdblKW = 0
+        mblnKWFromOption = False
         mstrMotorHP = ""
         mstrMotorOption = ""
         mstrVoltageOption = ""
@@ -845,15 +850,15 @@ Public Class clsElectricData
                 Case "mvarUnitType" : mvarUnitType = paramValue
                 Case "mdblPhase" : mdblPhase = CLng(paramValue)
                 Case "mdblFrequency" : mdblFrequency = CLng(paramValue)
-                Case "mdblKW" : mdblKW = CDbl(paramValue)
+                Case "mdblKW" : mdblKW = Val(paramValue)
                 Case "mstrMotorOption" : mstrMotorOption = paramValue
                 Case "mstrMotorHP" : mstrMotorHP = paramValue
                 Case "mstrVoltageOption" : mstrVoltageOption = paramValue
-                Case "mdblStages" : mdblStages = CDbl(paramValue)
+                Case "mdblStages" : mdblStages = Val(paramValue)
                 Case "mNumberVoltages" : mNumberVoltages = CLng(paramValue)
-                Case "mdblHorsePower" : mdblHorsePower = CDbl(paramValue)
-                Case "mdblEHOptionKW" : mdblEHOptionKW = CDbl(paramValue)
-                Case "mSCCRValue" : mSCCRValue = CDbl(paramValue)
+                Case "mdblHorsePower" : mdblHorsePower = Val(paramValue)
+                Case "mdblEHOptionKW" : mdblEHOptionKW = Val(paramValue)
+                Case "mSCCRValue" : mSCCRValue = Val(paramValue)
                 Case "mSCCRShowValue" : mSCCRShowValue = paramValue
                 Case "mSCCRMAMark" : mSCCRMAMark = paramValue
 
