@@ -186,6 +186,7 @@ Public Class clsEvap
                 ' incoming value with that stored form, so a value that differs only in case or
                 ' spaces still marks the data as needed.
                 mstrUnit = Trim(UCase(value))
+                mstrCoilPCFilename = ""
                 mblnNeedData = True
             End If
         End Set
@@ -198,6 +199,7 @@ Public Class clsEvap
         Set(value As Integer)
             If value <> mlngUnitSize Then
                 mlngUnitSize = value
+                mstrCoilPCFilename = ""
                 mblnNeedData = True
             End If
         End Set
@@ -222,6 +224,7 @@ Public Class clsEvap
         Set(value As Integer)
             If value <> mlngROWS Then
                 mlngROWS = value
+                mstrCoilPCFilename = ""
                 mblnNeedData = True
             End If
         End Set
@@ -776,7 +779,9 @@ Public Class clsEvap
             mblnDataBaseOpened = UnloadDatabase()
 
         Catch ex As Exception
-
+            mvarCalcInformation = ex.Message
+            Execute = 2
+            mblnDataBaseOpened = UnloadDatabase()
         End Try
     End Function
 
@@ -985,11 +990,10 @@ ErrExit:
                             DoCoilPCCalc = False
                             strMsg = coilOutput.StatusMessage
                             ' In this branch the status message is never empty, so the function
-                            ' returns True. Execute then keeps these zeroed outputs instead of
-                            ' falling back to tabulated data.
+                            ' returns False and Execute falls back to tabulated data.
                             If strMsg.Length > 0 Then
                                 strMsg = "Found [" & mstrCoilPCFilename & "], but execution FAILED - Err = [" & coilOutput.StatusMessage & "]."
-                                DoCoilPCCalc = True
+                                DoCoilPCCalc = False
                             End If
                         End If
                     End If
