@@ -781,7 +781,8 @@ Execute_End:
         Exit Function
 
 Execute_err:
-
+        mvarCalcInformation = ">>>>>  ERROR <<<<<< " & Err.Description & ", " & Err.Number & ", " & Err.Source
+        If mblnDataBaseOpened Then mblnDataBaseOpened = UnloadDatabase()
         Resume Execute_End
 
     End Function
@@ -1265,14 +1266,12 @@ CalcWithCoilPCData_err:
                         Else
                             mdblLWT = 0
                         End If
-                        ' This branch runs only when StatusMessage is not empty, so the test below
-                        ' always passes. The function then returns True and Execute keeps the
-                        ' zeroed outputs rather than falling back to the rated-data path.
+                        ' This branch runs only when StatusMessage is not empty. The function
+                        ' returns False and Execute falls back to the rated-data path.
                         DoCoilPCCalc = False
                         m_ErrMsgLong = outputs.StatusMessage
                         If m_ErrMsgLong.Length > 0 Then
                             m_ErrMsgLong = "Found [" & mstrCoilPCFilename & "], but execution FAILED - Err = [" & outputs.StatusMessage & "]."
-                            DoCoilPCCalc = True
                         End If
                     End If
                 End If
