@@ -37,8 +37,8 @@ Option Explicit On
 
             ' A zero Cv from a failed lookup gives zero drop instead of a division by zero.
             If mdblCv <> 0 Then
-                ' Example: 10 GPM, SG 1.0 and Cv 5 give (10*1/5)^2*2.31 = 9.24.
-                mdblWPD = ((mdblGPM * mdblSG / mdblCv) ^ 2) * 2.31
+                ' Example: 10 GPM, SG 1.0 and Cv 5 give (10/5)^2*1*2.31 = 9.24.
+                mdblWPD = ((mdblGPM / mdblCv) ^ 2) * mdblSG * 2.31
             Else
                 mdblWPD = 0
             End If
