@@ -206,7 +206,7 @@ Module modCalcs
 			Dim last_LWT_Val_High As Double = 0
 			Dim saved_gpm, last_gpm_val_low, last_gpm_val_high As Double
 			'retry loop
-			Do While Int(LWT_Guess * 100) <> Int(CDbl(LWT * 100))
+			Do While System.Math.Round(LWT_Guess * 100) <> System.Math.Round(CDbl(LWT * 100))
 				saved_gpm = trial_gpm
 
 				If TLD >= 0 Then
@@ -1267,7 +1267,7 @@ ErrHandler:
 					If IsDBNull(GetRawFieldDbl(rstRAWData, "TableName")) Then
 						TableName = ""
 					Else
-						TableName = GetRawFieldDbl(rstRAWData, "TableName")
+						TableName = GetRawFieldStr(rstRAWData, "TableName")
 					End If
 					rstRAWData.MoveNext()
 				Loop
@@ -1376,6 +1376,7 @@ ErrHandler:
 						strName = GetRawFieldStr(rstData, "Message")
 						Exit Do
 					Loop
+					rstData.Close()
 				End If
 				rstData = Nothing
 				GetMinMaxWarningMesg = strName
@@ -1384,10 +1385,10 @@ ErrHandler:
 		End Try
 
 
+ExitAddName:
 		If StandAlone = True Then
 			Call UnloadDatabase()
 		End If
-ExitAddName:
 
 	End Function
 End Module
