@@ -866,7 +866,7 @@ Module modCalcsPlus
         Else
 
             X = Math.Abs(FluidTypePct) 'the sign of the fluid type pct selects the fluid
-            If ((X >= 10) Or (X <= 50)) Then
+            If ((X >= 10) And (X <= 50)) Then
 
                 X1 = X
                 X2 = X * X
