@@ -243,7 +243,7 @@ Module modPerfTools
         ' value matches there first.
         F = InStr(theString, strKey)
         If F > 0 Then
-            GetStrOption = GetStrPart(Mid(theString, F), 2, ":")
+            GetStrOption = GetStrPart(Mid(theString, F), 2, strSeparator)
         Else
             GetStrOption = ""
         End If
@@ -448,13 +448,14 @@ Module modPerfTools
                     UnZip = True
                 End If
 
-                If zipf IsNot Nothing Then
-                    zipf.Close()
-                End If
             End If
 
         Catch ex As Exception
             UnZip = False
+        Finally
+            If zipf IsNot Nothing Then
+                zipf.Close()
+            End If
         End Try
     End Function
 
@@ -496,12 +497,13 @@ Module modPerfTools
                     ZipReplace = True
                 End If
 
-                If zipf IsNot Nothing Then
-                    zipf.Close()
-                End If
             End If
         Catch ex As Exception
             ZipReplace = False
+        Finally
+            If zipf IsNot Nothing Then
+                zipf.Close()
+            End If
         End Try
      
     End Function
