@@ -772,7 +772,7 @@ Public Class clsCoil
             .UnitSize = mvarUnitSize
             .OptionCode = mvarOptionCode
             .Ref = mvarREF
-            .EDB = mvarEDB
+            .EDB = Me.EDB
             .SCFM = mvarSCFM
             .Rows = mvarROWS
             .EWB = mvarEWB
@@ -791,11 +791,11 @@ Public Class clsCoil
             .DatabasePath = DatabasePath
             .UseCoilPC = True
             .CoilPCDefaultExt = ""
-            ' CalcInformation must hold a string before Execute runs. "CHX" is tested after "CPC",
+            ' An unset CalcInformation counts as empty. "CHX" is tested after "CPC",
             ' so it wins if both appear. After the run the field is overwritten with the engine's
             ' text, which then steers the next run.
-            If mvarCalcInformation.ToUpper.Contains("CPC") Then .CoilPCDefaultExt = "CPC"
-            If mvarCalcInformation.ToUpper.Contains("CHX") Then .CoilPCDefaultExt = "CHX"
+            If (mvarCalcInformation & "").ToUpper.Contains("CPC") Then .CoilPCDefaultExt = "CPC"
+            If (mvarCalcInformation & "").ToUpper.Contains("CHX") Then .CoilPCDefaultExt = "CHX"
 
 
             Result = .Execute()
@@ -833,7 +833,7 @@ Public Class clsCoil
             .OptionCode = mvarOptionCode
             .PCT = mvarPCT
             .CFM = mvarCFM
-            .EDB = mvarEDB
+            .EDB = Me.EDB
             .SCFM = mvarSCFM
             .Bar_Pressure = mvarBarPressure
             .Atm_Pressure = dblAtmPressure
@@ -850,8 +850,8 @@ Public Class clsCoil
             If Me.Ref < 0 Then .UseCoilPC = False
 
             .CoilPCDefaultExt = ""
-            If mvarCalcInformation.ToUpper.Contains("CPC") Then .CoilPCDefaultExt = "CPC"
-            If mvarCalcInformation.ToUpper.Contains("CHX") Then .CoilPCDefaultExt = "CHX"
+            If (mvarCalcInformation & "").ToUpper.Contains("CPC") Then .CoilPCDefaultExt = "CPC"
+            If (mvarCalcInformation & "").ToUpper.Contains("CHX") Then .CoilPCDefaultExt = "CHX"
 
             .LWT = 0
             .TLD = 0
@@ -891,7 +891,7 @@ Public Class clsCoil
         With SteamCoil
             .Unit = mvarUnitType
             .UnitSize = mvarUnitSize
-            .EDB = mvarEDB
+            .EDB = Me.EDB
             .SCFM = mvarSCFM
             .Rows = mvarROWS
 
@@ -933,7 +933,7 @@ Public Class clsCoil
             '~~~~~             Leaving Dry bulb Temp     ~~~~~
             '~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~
             Dim dblTempDifference As Double = RFormat(mvarTLD / (mvarSCFM * 1.09), 6, 2)
-            mvarLDB = RFormat(mvarEDB + dblTempDifference, 1, -1)
+            mvarLDB = RFormat(Me.EDB + dblTempDifference, 1, -1)
         End If
         ' Electric coils have no engine text, so this is cleared.
         mvarCalcInformation = ""
@@ -1328,7 +1328,7 @@ Public Class clsCoil
 
         varSeparatorSymbol = "~"
 
-        ' If CDbl, CLng or CInt rejects a value, the load stops at that pair. Fields read before
+        ' If CLng or CInt rejects a value, the load stops at that pair. Fields read before
         ' it keep their loaded values, and the rest stay as ResetCoil left them.
         Try
 
@@ -1338,69 +1338,69 @@ Public Class clsCoil
                 varParameterValue = GetStrPart(varTemp, 2, varSeparatorSymbol)
                 Select Case varParameterName
                     Case "mvarUnitType" : mvarUnitType = varParameterValue
-                    Case "mvarUnitSize" : mvarUnitSize = CDbl(varParameterValue)
+                    Case "mvarUnitSize" : mvarUnitSize = Val(varParameterValue)
                     Case "mvarCoilType" : mvarCoilType = CLng(varParameterValue)
                     Case "mvarPosition" : mvarPosition = CLng(varParameterValue)
                     Case "mvarROWS" : mvarROWS = CLng(varParameterValue)
                     Case "mvarREF" : mvarREF = CLng(varParameterValue)
                     Case "mvarPressureType" : mvarPressureType = CLng(varParameterValue)
                     Case "mvarDescription" : mvarDescription = varParameterValue
-                    Case "mvarCFM" : mvarCFM = CDbl(varParameterValue)
-                    Case "mvarEWT" : mvarEWT = CDbl(varParameterValue)
-                    Case "mvarGPM" : mvarGPM = CDbl(varParameterValue)
-                    Case "mvarPCT" : mvarPCT = CDbl(varParameterValue)
-                    Case "mvarWPD" : mvarWPD = CDbl(varParameterValue)
-                    Case "mvarEDB" : mvarEDB = CDbl(varParameterValue)
-                    Case "mvarEWB" : mvarEWB = CDbl(varParameterValue)
-                    Case "mvarRPD" : mvarRPD = CDbl(varParameterValue)
-                    Case "mvarAPD" : mvarAPD = CDbl(varParameterValue)
-                    Case "mvarSCT" : mvarSCT = CDbl(varParameterValue)
-                    Case "mvarSAT" : mvarSAT = CDbl(varParameterValue)
-                    Case "mvarPressure" : mvarPressure = CDbl(varParameterValue)
-                    Case "mvarKW" : mvarKW = CDbl(varParameterValue)
-                    Case "mvarTLD" : mvarTLD = CDbl(varParameterValue)
-                    Case "mvarSLD" : mvarSLD = CDbl(varParameterValue)
-                    Case "mvarLDB" : mvarLDB = CDbl(varParameterValue)
-                    Case "mvarLWB" : mvarLWB = CDbl(varParameterValue)
-                    Case "mvarLDP" : mvarLDP = CDbl(varParameterValue)
-                    Case "mvarLWT" : mvarLWT = CDbl(varParameterValue)
+                    Case "mvarCFM" : mvarCFM = Val(varParameterValue)
+                    Case "mvarEWT" : mvarEWT = Val(varParameterValue)
+                    Case "mvarGPM" : mvarGPM = Val(varParameterValue)
+                    Case "mvarPCT" : mvarPCT = Val(varParameterValue)
+                    Case "mvarWPD" : mvarWPD = Val(varParameterValue)
+                    Case "mvarEDB" : mvarEDB = Val(varParameterValue)
+                    Case "mvarEWB" : mvarEWB = Val(varParameterValue)
+                    Case "mvarRPD" : mvarRPD = Val(varParameterValue)
+                    Case "mvarAPD" : mvarAPD = Val(varParameterValue)
+                    Case "mvarSCT" : mvarSCT = Val(varParameterValue)
+                    Case "mvarSAT" : mvarSAT = Val(varParameterValue)
+                    Case "mvarPressure" : mvarPressure = Val(varParameterValue)
+                    Case "mvarKW" : mvarKW = Val(varParameterValue)
+                    Case "mvarTLD" : mvarTLD = Val(varParameterValue)
+                    Case "mvarSLD" : mvarSLD = Val(varParameterValue)
+                    Case "mvarLDB" : mvarLDB = Val(varParameterValue)
+                    Case "mvarLWB" : mvarLWB = Val(varParameterValue)
+                    Case "mvarLDP" : mvarLDP = Val(varParameterValue)
+                    Case "mvarLWT" : mvarLWT = Val(varParameterValue)
                     Case "mvarOptionCode" : mvarOptionCode = varParameterValue
-                    Case "mvarSCFM" : mvarSCFM = CDbl(varParameterValue)
-                    Case "mvarBarPressure" : mvarBarPressure = CDbl(varParameterValue)
-                    Case "mvarTubeVelocity" : mvarTubeVelocity = CDbl(varParameterValue)
-                    Case "mvarTubeDiameter" : mvarTubeDiameter = CDbl(varParameterValue)
+                    Case "mvarSCFM" : mvarSCFM = Val(varParameterValue)
+                    Case "mvarBarPressure" : mvarBarPressure = Val(varParameterValue)
+                    Case "mvarTubeVelocity" : mvarTubeVelocity = Val(varParameterValue)
+                    Case "mvarTubeDiameter" : mvarTubeDiameter = Val(varParameterValue)
                     Case "mvarFPI" : mvarFPI = CInt(varParameterValue)
-                    Case "mvarFaceVelocity" : mvarFaceVelocity = CDbl(varParameterValue)
+                    Case "mvarFaceVelocity" : mvarFaceVelocity = Val(varParameterValue)
 
                     Case "XPEvapT1"
-                        DXCoil.XPEvapT1 = CDbl(varParameterValue)
+                        DXCoil.XPEvapT1 = Val(varParameterValue)
                     Case "XPEvapT2"
-                        DXCoil.XPEvapT2 = CDbl(varParameterValue)
+                        DXCoil.XPEvapT2 = Val(varParameterValue)
                     Case "XPEvapC1"
-                        DXCoil.XPEvapC1 = CDbl(varParameterValue)
+                        DXCoil.XPEvapC1 = Val(varParameterValue)
                     Case "XPEvapC2"
-                        DXCoil.XPEvapC2 = CDbl(varParameterValue)
+                        DXCoil.XPEvapC2 = Val(varParameterValue)
 
                     Case "XPCondT1"
-                        DXCoil.XPCondT1 = CDbl(varParameterValue)
+                        DXCoil.XPCondT1 = Val(varParameterValue)
                     Case "XPCondT2"
-                        DXCoil.XPCondT2 = CDbl(varParameterValue)
+                        DXCoil.XPCondT2 = Val(varParameterValue)
                     Case "XPCondC1"
-                        DXCoil.XPCondC1 = CDbl(varParameterValue)
+                        DXCoil.XPCondC1 = Val(varParameterValue)
                     Case "XPCondC2"
-                        DXCoil.XPCondC2 = CDbl(varParameterValue)
+                        DXCoil.XPCondC2 = Val(varParameterValue)
 
                     Case "XPBPTemp"
-                        DXCoil.XPBPTemp = CDbl(varParameterValue)
+                        DXCoil.XPBPTemp = Val(varParameterValue)
                     Case "XPBPCap"
-                        DXCoil.XPBPCap = CDbl(varParameterValue)
+                        DXCoil.XPBPCap = Val(varParameterValue)
                     Case "XPBPAdjTemp"
-                        DXCoil.XPBPAdjTemp = CDbl(varParameterValue)
+                        DXCoil.XPBPAdjTemp = Val(varParameterValue)
                     Case "XPBPAdjCap"
-                        DXCoil.XPBPAdjCap = CDbl(varParameterValue)
+                        DXCoil.XPBPAdjCap = Val(varParameterValue)
 
                     Case "XPLineLoss"
-                        DXCoil.XPLineLoss = CDbl(varParameterValue)
+                        DXCoil.XPLineLoss = Val(varParameterValue)
                     Case "XPCondDesc"
                         DXCoil.XPCondDescription = varParameterValue
                     Case "XPChart"
