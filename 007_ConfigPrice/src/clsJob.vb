@@ -237,7 +237,7 @@ Public Class clsJob
 
 			Me.mdblMultiSO = dblMultiSO
 			Me.mdblMultiQR = dblMultiQR
-			Me.mdblMultiplier = value
+			Me.mdblMultiplier = If(Me.mintReportOption = 1, dblMultiQR, dblMultiSO)
 
 		End Set
 	End Property
@@ -613,29 +613,29 @@ Public Class clsJob
 				Case "mStrPurchaseOrder" : mStrPurchaseOrder = sParamValue
 				Case "mStrEquipmentList" : mStrEquipmentList = sParamValue
 				Case "mStrEquipmentNet" : mStrEquipmentNet = sParamValue
-				Case "mdblListPrice" : mdblListPrice = CDbl(sParamValue)
-				Case "mdblNetPrice" : mdblNetPrice = CDbl(sParamValue)
-				Case "mdblMultiplier" : mdblMultiplier = CDbl(sParamValue)
+				Case "mdblListPrice" : mdblListPrice = Val(sParamValue)
+				Case "mdblNetPrice" : mdblNetPrice = Val(sParamValue)
+				Case "mdblMultiplier" : mdblMultiplier = Val(sParamValue)
 				Case "mintReportOption" : mintReportOption = CInt(sParamValue)
 				Case "mstrQuickShipExclusions" : mstrQuickShipExclusions = CStr(sParamValue)
 				Case "mintQSOption" : mintQSOption = CInt(sParamValue)
-				Case "mdblAltitude" : mdblAltitude = CDbl(sParamValue)
-				Case "mdblMultiSO" : mdblMultiSO = CDbl(sParamValue)
-				Case "mdblMultiQR" : mdblMultiQR = CDbl(sParamValue)
-				Case "mdblMultiSOStd" : mdblMultiSOStd = CDbl(sParamValue)
-				Case "mdblMultiSO2D" : mdblMultiSO2D = CDbl(sParamValue)
-				Case "mdblMultiSO5D" : mdblMultiSO5D = CDbl(sParamValue)
-				Case "mdblMultiSO10D" : mdblMultiSO10D = CDbl(sParamValue)
-				Case "mdblMultiSO15D" : mdblMultiSO15D = CDbl(sParamValue)
-				Case "mdblMultiQRStd" : mdblMultiQRStd = CDbl(sParamValue)
-				Case "mdblMultiQR2D" : mdblMultiQR2D = CDbl(sParamValue)
-				Case "mdblMultiQR5D" : mdblMultiQR5D = CDbl(sParamValue)
-				Case "mdblMultiQR10D" : mdblMultiQR10D = CDbl(sParamValue)
-				Case "mdblMultiQR15D" : mdblMultiQR15D = CDbl(sParamValue)
+				Case "mdblAltitude" : mdblAltitude = Val(sParamValue)
+				Case "mdblMultiSO" : mdblMultiSO = Val(sParamValue)
+				Case "mdblMultiQR" : mdblMultiQR = Val(sParamValue)
+				Case "mdblMultiSOStd" : mdblMultiSOStd = Val(sParamValue)
+				Case "mdblMultiSO2D" : mdblMultiSO2D = Val(sParamValue)
+				Case "mdblMultiSO5D" : mdblMultiSO5D = Val(sParamValue)
+				Case "mdblMultiSO10D" : mdblMultiSO10D = Val(sParamValue)
+				Case "mdblMultiSO15D" : mdblMultiSO15D = Val(sParamValue)
+				Case "mdblMultiQRStd" : mdblMultiQRStd = Val(sParamValue)
+				Case "mdblMultiQR2D" : mdblMultiQR2D = Val(sParamValue)
+				Case "mdblMultiQR5D" : mdblMultiQR5D = Val(sParamValue)
+				Case "mdblMultiQR10D" : mdblMultiQR10D = Val(sParamValue)
+				Case "mdblMultiQR15D" : mdblMultiQR15D = Val(sParamValue)
 				Case "mstrMultipliers" : mstrMultipliers = sParamValue
 				Case "mintFreightOption" : mintFreightOption = CInt(sParamValue)
-				Case "mdblFreightCharge" : mdblFreightCharge = CDbl(sParamValue)
-				Case "mdblFreightRate" : mdblFreightRate = CDbl(sParamValue)
+				Case "mdblFreightCharge" : mdblFreightCharge = Val(sParamValue)
+				Case "mdblFreightRate" : mdblFreightRate = Val(sParamValue)
 			End Select
 
 		Loop
