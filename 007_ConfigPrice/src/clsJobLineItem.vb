@@ -818,7 +818,7 @@ Public Class clsJobLineItem
 
             ' Fallback for a CFM still at zero or below after the restore.
             If mvarCFM <= 0 Then
-                Dim strCFM As String = GetStrOption(Me.Parameters, "mvarCFM", ":")
+                Dim strCFM As String = GetStrOption(aRow.Cells("LineItemParameters").Text, "mvarCFM", ":")
                 mvarCFM = Val(strCFM)
             End If
 
@@ -867,7 +867,7 @@ Public Class clsJobLineItem
                 ' lookup.
                 If UnitType = "ND" And DriveType <> "Belt" Then
                     DriveType = "Direct" 'overide DriveType for ND
-                Else
+                ElseIf UnitType <> "ND" Then
                     DriveType = strDriveType
                 End If
 
@@ -1343,8 +1343,8 @@ Public Class clsJobLineItem
                 ' and Watts are not refreshed here.
                 Case "ModelNumber" : ModelNumber = strVariableValue
                 Case "mvarLongCodestring" : mvarLongCodestring = strVariableValue
-                ' With Option Strict Off, the text is converted to the field's numeric type.
-                Case "mvarUnitSize" : mvarUnitSize = strVariableValue
+                ' Numbers were written with Str, so Val reads them back in any culture.
+                Case "mvarUnitSize" : mvarUnitSize = Val(strVariableValue)
                 Case "mvarUnitPerfDate" : mvarUnitPerfDate = strVariableValue
                 Case "mvarQuickShipExclusions" : mvarQuickShipExclusions = strVariableValue
                 Case "mvarDriveType" : mvarDriveType = strVariableValue
@@ -1354,22 +1354,22 @@ Public Class clsJobLineItem
                 Case "mstrESPWarning" : mstrESPWarning = strVariableValue
                 Case "mstrHighLATWarning" : mstrWarningHighLAT = strVariableValue
                 Case "mstrFanPowerWarning" : mstrWarningFanPower = strVariableValue
-                Case "mvarCFM" : mvarCFM = strVariableValue
-                Case "mvarCFMHigh" : mvarCFMHigh = strVariableValue
-                Case "mvarCFMMed" : mvarCFMMed = strVariableValue
-                Case "mvarCFMLow" : mvarCFMLow = strVariableValue
-                Case "mvarSCFM" : mvarSCFM = strVariableValue
-                Case "mvarESP" : mvarESP = strVariableValue
-                Case "mvarMinESP" : mvarMinESP = strVariableValue
-                Case "mvarISP" : mvarISP = strVariableValue
-                Case "mvarTSP" : mvarTSP = strVariableValue
-                Case "mvarBHP" : mvarBHP = strVariableValue
-                Case "mvarRPM" : mvarRPM = strVariableValue
-                Case "mvarWatts" : mvarWatts = strVariableValue
-                Case "mvarWATTSHigh" : mvarWATTSHigh = strVariableValue
-                Case "mvarWATTSMed" : mvarWATTSMed = strVariableValue
-                Case "mvarWATTSLow" : mvarWATTSLow = strVariableValue
-                Case "mvarAltitude" : mvarAltitude = strVariableValue
+                Case "mvarCFM" : mvarCFM = Val(strVariableValue)
+                Case "mvarCFMHigh" : mvarCFMHigh = Val(strVariableValue)
+                Case "mvarCFMMed" : mvarCFMMed = Val(strVariableValue)
+                Case "mvarCFMLow" : mvarCFMLow = Val(strVariableValue)
+                Case "mvarSCFM" : mvarSCFM = Val(strVariableValue)
+                Case "mvarESP" : mvarESP = Val(strVariableValue)
+                Case "mvarMinESP" : mvarMinESP = Val(strVariableValue)
+                Case "mvarISP" : mvarISP = Val(strVariableValue)
+                Case "mvarTSP" : mvarTSP = Val(strVariableValue)
+                Case "mvarBHP" : mvarBHP = Val(strVariableValue)
+                Case "mvarRPM" : mvarRPM = Val(strVariableValue)
+                Case "mvarWatts" : mvarWatts = Val(strVariableValue)
+                Case "mvarWATTSHigh" : mvarWATTSHigh = Val(strVariableValue)
+                Case "mvarWATTSMed" : mvarWATTSMed = Val(strVariableValue)
+                Case "mvarWATTSLow" : mvarWATTSLow = Val(strVariableValue)
+                Case "mvarAltitude" : mvarAltitude = Val(strVariableValue)
                 Case "mvarQuantity" : mvarQuantity = strVariableValue
 
                     'propigate to sub classes
