@@ -59,8 +59,11 @@ Partial Public Class dlgConfigurator
                 If bAddByModelCode Then
                     ' In add-by-model-code mode the line item's ESP is raised to at least MinESP.
                     ' A nonzero target TSP above ISP then overrides it, e.g. target 1.5 with ISP
-                    ' 0.4 gives ESP 1.1. txtESP is refreshed only when the target branch runs.
-                    If oLineItem.ESP < oLineItem.MinESP Then oLineItem.ESP = oLineItem.MinESP
+                    ' 0.4 gives ESP 1.1. txtESP is refreshed whenever either step changes ESP.
+                    If oLineItem.ESP < oLineItem.MinESP Then
+                        oLineItem.ESP = oLineItem.MinESP
+                        txtESP.Text = CStr(oLineItem.ESP)
+                    End If
                     If ABMC_TargetTSP <> 0 And ABMC_TargetTSP > oLineItem.ISP Then
                         oLineItem.ESP = ABMC_TargetTSP - oLineItem.ISP
                         txtESP.Text = CStr(oLineItem.ESP)
