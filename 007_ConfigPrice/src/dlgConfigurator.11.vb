@@ -50,7 +50,7 @@ Partial Public Class dlgConfigurator
             nMaxESP = .TSPMax - .ISP
             ' For UV or UH units the Motor option replaces those limits: option 1 gives 0 to 0.09,
             ' option 2 gives 0.1 to TSPMax, and anything else gives 0 to TSPMax.
-            If .UnitType.IndexOf("UV") > 0 Or .UnitType.IndexOf("UH") > 0 Then
+            If .UnitType.IndexOf("UV") >= 0 Or .UnitType.IndexOf("UH") >= 0 Then
                 theValue = GetStrOption(.LongCodestring, "Motor", ":")
                 If theValue = CStr(1) Then
                     nMinESP = 0
@@ -255,7 +255,7 @@ Partial Public Class dlgConfigurator
                             End If
                         End If
                     End If
-                    ' CDbl throws on a non-numeric price or weight; the outer Catch then swallows
+                    ' CDbl throws on a non-numeric price or weight; the outer Catch then reports
                     ' it and the function returns 0.
                     FileSetDetailsRecord = taLineItemDetail.Insert(gLineItemID, .OrderDetailID, .PerfFlag, .Prompt, .Popup, .OptionCode, .Description, CDbl(strMLP), CDbl(sWeight), sAltCalc, .Screen)
                     taLineItemDetail.Update(Unit_Configurator_SelectionsDataSet)
@@ -296,7 +296,7 @@ Partial Public Class dlgConfigurator
                 End If
             End If
         Catch ex As Exception
-
+            MyMsgBox("dlgConfigurator=>FileSetDetailsRecord() = Error - " & ex.Message, MsgBoxStyle.OkOnly, Nothing)
         End Try
     End Function
     Private Function GetItemRecordValues(ByVal theCodeString As String, ByVal UnitType As String, ByVal Unitsize As String, ByVal TableName As String, ByVal OptionCode As String,
