@@ -179,6 +179,8 @@ Partial Public Class dlgConfigurator
                 NewItemPerformanceRow("EHFLA1") = Val(TmpLineItemPerformance.EHFLA1)
                 NewItemPerformanceRow("VOLTAGE2") = Val(TmpLineItemPerformance.VOLTAGE2)
                 NewItemPerformanceRow("KW2") = Val(TmpLineItemPerformance.KW2)
+                NewItemPerformanceRow("MotorFLA2") = Val(TmpLineItemPerformance.MotorFLA2)
+                NewItemPerformanceRow("EHFLA2") = Val(TmpLineItemPerformance.EHFLA2)
                 NewItemPerformanceRow("MCA2") = Val(TmpLineItemPerformance.MCA2)
                 NewItemPerformanceRow("MOPD2") = Val(TmpLineItemPerformance.MOPD2)
                 NewItemPerformanceRow("CoolLDP") = Val(TmpLineItemPerformance.CoolLDP)
