@@ -166,7 +166,8 @@ Partial Public Class dlgConfigurator
                     'when we started the edit.  It should be a duplicate of the actual line item
                     'in the database.
 
-                    PopulateLineItemFromFile(f, gLineItemID)
+                    'A nonzero result means the copy was not read back; the Catch below keeps it.
+                    If PopulateLineItemFromFile(f, gLineItemID) <> 0 Then Throw New Exception("the copy could not be read back")
 
                     'Now close the file.
                     FileClose(f)
@@ -180,8 +181,9 @@ Partial Public Class dlgConfigurator
             Catch ex As Exception
                 If (f <> 0) Then
                     FileClose(f)
-                    Kill(strFileName)
                 End If
+                'Keep the copy so the original line item is not lost.
+                MyMsgBox("The original line item could not be restored: " & ex.Message, MsgBoxStyle.Exclamation, Nothing)
             End Try
         End If
         dlgInfoPopup.Close()
@@ -234,9 +236,9 @@ Partial Public Class dlgConfigurator
         ' Takes the first character of the key's name, for example Keys.A gives "A" (65) and
         ' Keys.F5 gives "F" (70).
         i = CShort(Asc(e.KeyData.ToString))
-        ' 70 is "F", so F-keys, including the F2, F11 and F12 handled in KeyDown, do not mark the
+        ' F-keys, including the F2, F11 and F12 handled in KeyDown, do not mark the
         ' form dirty.
-        If (i > 31 And i < 128) And i <> 70 Then
+        If (i > 31 And i < 128) And Not (e.KeyCode >= Keys.F1 And e.KeyCode <= Keys.F24) Then
             bDirtyFlag = True
             ' Typing in Comments or Tag marks the form dirty but does not ask for a recalculation.
             If Not (txtComments.Focused Or txtTag.Focused) Then SetRecalc(True)
