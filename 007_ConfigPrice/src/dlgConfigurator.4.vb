@@ -114,6 +114,13 @@ Partial Public Class dlgConfigurator
             txtCoolEDB.Visible = True
             txtCoolEWB.Visible = True
             lblCoolEDBEWB.Visible = True
+            txtHeatEDB.Visible = True
+            lblHeatEDB.Visible = True
+            lblCoolLoad.Visible = True
+            lblCoolLDBLWB.Visible = True
+            lblCoolLDP.Visible = True
+            lblHeatTLD.Visible = True
+            lblHeatLDB.Visible = True
 
             ' Visibility is not reset at the start, so a type with no case here (0) keeps whatever
             ' the previous call or the valve package branch left.
@@ -128,6 +135,8 @@ Partial Public Class dlgConfigurator
                     lblCoolEWT.Text = "Saturated Cond Temp (°F):"
                     lblCoolGPM.Text = "Saturated Evap Temp (°F):"
                     lblCoolWPD.Text = "Refrig PD (psid):"
+                    lblCoolAPD.Text = "APD (in w.g.):"
+                    lblCoolEWT.Visible = True
                     lblCoolLWT.Visible = False
                     lblCoolTubeVelocity.Visible = False
                     txtCoolTubeVelocity.Visible = False
@@ -142,6 +151,7 @@ Partial Public Class dlgConfigurator
                     lblCoolGPM.Text = "Flow Rate GPM (gallons/min):"
                     lblCoolWPD.Text = "WPD (ft w.g.):"
                     lblCoolAPD.Text = "APD (in w.g.):"
+                    lblCoolEWT.Visible = True
                     lblCoolLWT.Visible = True
                     lblCoolTubeVelocity.Visible = True
                     txtCoolTubeVelocity.Visible = True
@@ -157,7 +167,9 @@ Partial Public Class dlgConfigurator
                     txtElectricKW.Visible = False
                     lblHeatGPM.Text = "Steam Pressure (psig):"
                     lblHeatWPD.Text = "Condensate (lbs/hr):"
+                    lblHeatAPD.Text = "APD (in w.g.):"
                     lblHeatWPD.Visible = False
+                    lblHeatGPM.Visible = True
 
                     txtHeatEWT.Visible = False
                     lblHeatEWT.Visible = False
@@ -169,6 +181,7 @@ Partial Public Class dlgConfigurator
                 ' Electric and VdiHeat share one layout, which shows KW in the entering water row.
                 Case 5, 6 'Electric and VdiHeat
                     lblHeatEWT.Text = "KW:"
+                    lblHeatAPD.Text = "APD (in w.g.):"
                     lblHeatEWT.Visible = True
                     txtElectricKW.Visible = True
                     txtHeatEWT.Visible = False
@@ -193,6 +206,8 @@ Partial Public Class dlgConfigurator
                     lblHeatGPM.Text = "Flow Rate GPM (gallons/min):"
                     lblHeatWPD.Text = "WPD (ft w.g.):"
                     lblHeatAPD.Text = "APD (in w.g.):"
+                    lblHeatGPM.Visible = True
+                    lblHeatWPD.Visible = True
                     txtHeatEWT.Visible = True
                     lblHeatEWT.Visible = True
                     txtHeatLWT.Visible = True
@@ -343,9 +358,9 @@ Partial Public Class dlgConfigurator
                     CurrentHeatingRows = CurrentCoolingRows
                     txtCoil2Rows.Enabled = False
                 ElseIf CurrentConfigType = ConfigType.FourPipe Then
-                    ' CDbl and CInt raise on empty or non-numeric rows text, and this routine has
-                    ' no error handler. Rows of 0 or less keep the previous CurrentCoolingRows.
-                    If CDbl(txtCoil1Rows.Text) > 0 Then CurrentCoolingRows = CInt(txtCoil1Rows.Text)
+                    ' Empty or non-numeric rows text is skipped. Rows of 0 or less keep the
+                    ' previous CurrentCoolingRows.
+                    If IsNumeric(txtCoil1Rows.Text) AndAlso CDbl(txtCoil1Rows.Text) > 0 Then CurrentCoolingRows = CInt(txtCoil1Rows.Text)
 
                 End If
             End If
