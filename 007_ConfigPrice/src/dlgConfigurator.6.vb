@@ -85,7 +85,7 @@ Partial Public Class dlgConfigurator
                         ' Only replaces a saved index of 0 (first or no selection) with the
                         ' position of the speed whose CFM equals the previous CFM.
                         If iCurSelectedIndex = 0 And iCFM = dCurCFM Then
-                            iCurSelectedIndex = 5 - i
+                            iCurSelectedIndex = cmbFanSpeed.Items.Count - 1
                         End If
                     End If
                 Next i
@@ -101,9 +101,8 @@ Partial Public Class dlgConfigurator
             If i <> -1 Then
                 cmbFanSpeed.SelectedIndex = i 'FIND CURRENT CFM in list.....
             Else
-                ' iResult ends as the lowest speed with a CFM above zero, so 5 - iResult is the
-                ' last index when no speed is skipped; this keeps the saved index inside the list.
-                cmbFanSpeed.SelectedIndex = Math.Min(iCurSelectedIndex, 5 - iResult) 'iResult has last valid setting count.  Select the next highest if present
+                ' Items.Count - 1 is the last index in the list; this keeps the saved index inside the list.
+                cmbFanSpeed.SelectedIndex = Math.Min(iCurSelectedIndex, cmbFanSpeed.Items.Count - 1) 'Select the next highest if present
             End If
 
             ' Index 0/1/2 maps to High/Med/Low watts; any other index leaves txtWatts unchanged.
