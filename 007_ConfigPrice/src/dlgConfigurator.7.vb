@@ -49,39 +49,39 @@ Partial Public Class dlgConfigurator
             If tableName <> "Motor" Then
                 SqlString0 = "SELECT * FROM [" & tableName & "] WHERE ("
                 If Not IsDBNull(Bit1) And Bit1 <> "" Then
-                    SqlString1 = "(([" & tableName & "].Bit1) LIKE '%" & Mid(codeString, Strings.Left(Bit1, Bit1Comma - 1), Strings.Right(Bit1, Len(Bit1) - Bit1Comma)) & "%') AND "
+                    SqlString1 = "(([" & tableName & "].Bit1) LIKE '%" & Strings.Replace(Mid(codeString, Strings.Left(Bit1, Bit1Comma - 1), Strings.Right(Bit1, Len(Bit1) - Bit1Comma)), "'", "''") & "%') AND "
                 End If
                 If Not IsDBNull(Bit2) And Bit2 <> "" Then
-                    SqlString2 = "(([" & tableName & "].Bit2) LIKE '%" & Mid(codeString, Strings.Left(Bit2, Bit2Comma - 1), Strings.Right(Bit2, Len(Bit2) - Bit2Comma)) & "%') AND "
+                    SqlString2 = "(([" & tableName & "].Bit2) LIKE '%" & Strings.Replace(Mid(codeString, Strings.Left(Bit2, Bit2Comma - 1), Strings.Right(Bit2, Len(Bit2) - Bit2Comma)), "'", "''") & "%') AND "
                 End If
                 If Not IsDBNull(Bit3) And Bit3 <> "" Then
-                    SqlString3 = "(([" & tableName & "].Bit3) LIKE '%" & Mid(codeString, Strings.Left(Bit3, Bit3Comma - 1), Strings.Right(Bit3, Len(Bit3) - Bit3Comma)) & "%') AND "
+                    SqlString3 = "(([" & tableName & "].Bit3) LIKE '%" & Strings.Replace(Mid(codeString, Strings.Left(Bit3, Bit3Comma - 1), Strings.Right(Bit3, Len(Bit3) - Bit3Comma)), "'", "''") & "%') AND "
                 End If
                 If Not IsDBNull(Bit4) And Bit4 <> "" Then
-                    SqlString4 = "(([" & tableName & "].Bit4) LIKE '%" & Mid(codeString, Strings.Left(Bit4, Bit4Comma - 1), Strings.Right(Bit4, Len(Bit4) - Bit4Comma)) & "%') AND "
+                    SqlString4 = "(([" & tableName & "].Bit4) LIKE '%" & Strings.Replace(Mid(codeString, Strings.Left(Bit4, Bit4Comma - 1), Strings.Right(Bit4, Len(Bit4) - Bit4Comma)), "'", "''") & "%') AND "
                 End If
                 If Not IsDBNull(Bit5) And Bit5 <> "" Then
-                    SqlString5 = "(([" & tableName & "].Bit5) LIKE '%" & Mid(codeString, Strings.Left(Bit5, Bit5Comma - 1), Strings.Right(Bit5, Len(Bit5) - Bit5Comma)) & "%') AND "
+                    SqlString5 = "(([" & tableName & "].Bit5) LIKE '%" & Strings.Replace(Mid(codeString, Strings.Left(Bit5, Bit5Comma - 1), Strings.Right(Bit5, Len(Bit5) - Bit5Comma)), "'", "''") & "%') AND "
                 End If
-                SqlString6 = "([" & tableName & "].[UnitType] = '" & unitType & "')) ORDER BY [" & tableName & "].[OptionCode];"
+                SqlString6 = "([" & tableName & "].[UnitType] = '" & Strings.Replace(unitType, "'", "''") & "')) ORDER BY [" & tableName & "].[OptionCode];"
             ElseIf DriveType <> "Belt" Then
                 SqlString0 = "SELECT * FROM [" & tableName & "] WHERE ("
                 If Not IsDBNull(Bit1) And Bit1 <> "" Then
-                    SqlString1 = "(([" & tableName & "].Bit1) LIKE '%" & Mid(codeString, Strings.Left(Bit1, Bit1Comma - 1), Strings.Right(Bit1, Len(Bit1) - Bit1Comma)) & "%') AND "
+                    SqlString1 = "(([" & tableName & "].Bit1) LIKE '%" & Strings.Replace(Mid(codeString, Strings.Left(Bit1, Bit1Comma - 1), Strings.Right(Bit1, Len(Bit1) - Bit1Comma)), "'", "''") & "%') AND "
                 End If
                 If Not IsDBNull(Bit2) And Bit2 <> "" Then
-                    SqlString2 = "(([" & tableName & "].Bit2) LIKE '%" & Mid(codeString, Strings.Left(Bit2, Bit2Comma - 1), Strings.Right(Bit2, Len(Bit2) - Bit2Comma)) & "%') AND "
+                    SqlString2 = "(([" & tableName & "].Bit2) LIKE '%" & Strings.Replace(Mid(codeString, Strings.Left(Bit2, Bit2Comma - 1), Strings.Right(Bit2, Len(Bit2) - Bit2Comma)), "'", "''") & "%') AND "
                 End If
                 If Not IsDBNull(Bit3) And Bit3 <> "" Then
-                    SqlString3 = "(([" & tableName & "].Bit3) LIKE '%" & Mid(codeString, Strings.Left(Bit3, Bit3Comma - 1), Strings.Right(Bit3, Len(Bit3) - Bit3Comma)) & "%') AND "
+                    SqlString3 = "(([" & tableName & "].Bit3) LIKE '%" & Strings.Replace(Mid(codeString, Strings.Left(Bit3, Bit3Comma - 1), Strings.Right(Bit3, Len(Bit3) - Bit3Comma)), "'", "''") & "%') AND "
                 End If
                 If Not IsDBNull(Bit4) And Bit4 <> "" Then
-                    SqlString4 = "(([" & tableName & "].Bit4) LIKE '%" & Mid(codeString, Strings.Left(Bit4, Bit4Comma - 1), Strings.Right(Bit4, Len(Bit4) - Bit4Comma)) & "%') AND "
+                    SqlString4 = "(([" & tableName & "].Bit4) LIKE '%" & Strings.Replace(Mid(codeString, Strings.Left(Bit4, Bit4Comma - 1), Strings.Right(Bit4, Len(Bit4) - Bit4Comma)), "'", "''") & "%') AND "
                 End If
                 If Not IsDBNull(Bit5) And Bit5 <> "" Then
-                    SqlString5 = "(([" & tableName & "].Bit5) LIKE '%" & Mid(codeString, Strings.Left(Bit5, Bit5Comma - 1), Strings.Right(Bit5, Len(Bit5) - Bit5Comma)) & "%') AND "
+                    SqlString5 = "(([" & tableName & "].Bit5) LIKE '%" & Strings.Replace(Mid(codeString, Strings.Left(Bit5, Bit5Comma - 1), Strings.Right(Bit5, Len(Bit5) - Bit5Comma)), "'", "''") & "%') AND "
                 End If
-                SqlString6 = "([" & tableName & "].[UnitType] = '" & unitType & "')) ORDER BY [" & tableName & "].[OptionCode];"
+                SqlString6 = "([" & tableName & "].[UnitType] = '" & Strings.Replace(unitType, "'", "''") & "')) ORDER BY [" & tableName & "].[OptionCode];"
             Else
                 'Only the belt driven motors have a CFM component in the option code data ("RPM Blower code"), so we need special handling for them:
                 BlowerCode = Mid(codeString, 14, 1)
@@ -107,24 +107,31 @@ Partial Public Class dlgConfigurator
                 End Using
                 SqlString0 = "SELECT distinct * FROM [" & tableName & "] WHERE ("
                 If Not IsDBNull(Bit1) And Bit1 <> "" Then
-                    SqlString1 = "(([" & tableName & "].Bit1) LIKE '%" & Mid(codeString, Strings.Left(Bit1, Bit1Comma - 1), Strings.Right(Bit1, Len(Bit1) - Bit1Comma)) & "%') AND "
+                    SqlString1 = "(([" & tableName & "].Bit1) LIKE '%" & Strings.Replace(Mid(codeString, Strings.Left(Bit1, Bit1Comma - 1), Strings.Right(Bit1, Len(Bit1) - Bit1Comma)), "'", "''") & "%') AND "
                 End If
                 If Not IsDBNull(Bit2) And Bit2 <> "" Then
-                    SqlString2 = "(([" & tableName & "].Bit2) LIKE '%" & Mid(codeString, Strings.Left(Bit2, Bit2Comma - 1), Strings.Right(Bit2, Len(Bit2) - Bit2Comma)) & "%') AND "
+                    SqlString2 = "(([" & tableName & "].Bit2) LIKE '%" & Strings.Replace(Mid(codeString, Strings.Left(Bit2, Bit2Comma - 1), Strings.Right(Bit2, Len(Bit2) - Bit2Comma)), "'", "''") & "%') AND "
                 End If
                 If Not IsDBNull(Bit3) And Bit3 <> "" Then
-                    SqlString3 = "(([" & tableName & "].Bit3) LIKE '%" & Mid(codeString, Strings.Left(Bit3, Bit3Comma - 1), Strings.Right(Bit3, Len(Bit3) - Bit3Comma)) & "%') AND "
+                    SqlString3 = "(([" & tableName & "].Bit3) LIKE '%" & Strings.Replace(Mid(codeString, Strings.Left(Bit3, Bit3Comma - 1), Strings.Right(Bit3, Len(Bit3) - Bit3Comma)), "'", "''") & "%') AND "
                 End If
                 If Not IsDBNull(Bit4) And Bit4 <> "" Then
-                    SqlString4 = "(([" & tableName & "].Bit4) LIKE '%" & Mid(codeString, Strings.Left(Bit4, Bit4Comma - 1), Strings.Right(Bit4, Len(Bit4) - Bit4Comma)) & "%') AND "
+                    SqlString4 = "(([" & tableName & "].Bit4) LIKE '%" & Strings.Replace(Mid(codeString, Strings.Left(Bit4, Bit4Comma - 1), Strings.Right(Bit4, Len(Bit4) - Bit4Comma)), "'", "''") & "%') AND "
                 End If
                 If Not IsDBNull(Bit5) And Bit5 <> "" Then
-                    SqlString5 = "(([" & tableName & "].Bit5) LIKE '%" & Mid(codeString, Strings.Left(Bit5, Bit5Comma - 1), Strings.Right(Bit5, Len(Bit5) - Bit5Comma)) & "%') AND "
+                    SqlString5 = "(([" & tableName & "].Bit5) LIKE '%" & Strings.Replace(Mid(codeString, Strings.Left(Bit5, Bit5Comma - 1), Strings.Right(Bit5, Len(Bit5) - Bit5Comma)), "'", "''") & "%') AND "
                 End If
-                SqlString6 = "([" & tableName & "].[UnitType] = '" & unitType & "') AND ([" & tableName & "].[HP] >= " & BlowerCFM & ")) ORDER BY [" & tableName & "].[PartNumber],[" & tableName & "].[OptionCode];"
+                SqlString6 = "([" & tableName & "].[UnitType] = '" & Strings.Replace(unitType, "'", "''") & "') AND ([" & tableName & "].[HP] >= " & BlowerCFM.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")) ORDER BY [" & tableName & "].[PartNumber],[" & tableName & "].[OptionCode];"
             End If
         Else
             'This table has no definition row
+            SqlString0 = ""
+            SqlString1 = ""
+            SqlString2 = ""
+            SqlString3 = ""
+            SqlString4 = ""
+            SqlString5 = ""
+            SqlString6 = ""
         End If
 
         ' Updated to add option code query to select statement with approved change
@@ -154,7 +161,7 @@ Partial Public Class dlgConfigurator
 
         Dim lngInDetailID As Integer
         Dim rowFocus As UltraGridRow
-        If lngRowIndex > 0 And lngRowIndex < grdSelections.Rows.Count Then
+        If lngRowIndex >= 0 And lngRowIndex < grdSelections.Rows.Count Then
             rowFocus = grdSelections.Rows(lngRowIndex)
             Do While rowFocus.IsFilteredOut
                 If rowFocus.HasNextSibling() Then
@@ -179,6 +186,9 @@ Partial Public Class dlgConfigurator
 
         If Len(strKey) Then
             SelectedText = ""
+            For i = 0 To lstOptions.Items.Count - 1
+                lstOptions.Items(i).CheckState = CheckState.Unchecked
+            Next i
             For i = 0 To lstOptions.Items.Count - 1
                 lstOptions.Items(i).CheckState = CheckState.Unchecked
                 If Strings.Left(lstOptions.Items(i).Text, Len(strKey)) = strKey Then
