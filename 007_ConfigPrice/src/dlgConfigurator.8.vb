@@ -75,7 +75,7 @@ Partial Public Class dlgConfigurator
                                 strMotorWarning = String.Format($"Specified motor [{currAccCode}] is acceptable but a smaller motor [{currMatchedText}] is available for this same CFM && TSP operating point.{vbCrLf} Smaller motors may be less expensive, be more efficient and have smaller electrical requirements.")
 
                             End If
-                            iFirstLargerMatched = i ' MAR 2015
+                            If iFirstLargerMatched < 0 Or currAccCode = currText Then iFirstLargerMatched = i ' MAR 2015
 
                             'SKIP to retrieve the smallest if multiple OKs
                             If currMatchedText.Length = 0 Then currMatchedText = currText
@@ -93,10 +93,9 @@ Partial Public Class dlgConfigurator
                         End If
                     End If
                 Next
-                ' iFirstLargerMatched is overwritten on every qualifying item, so it holds the
-                ' item where the loop stopped. That is the current code when it qualifies, or the
-                ' first qualifying item while cmdRecalc is visible. If the loop ran to the end, it
-                ' holds the last qualifying item of the family.
+                ' iFirstLargerMatched holds the first qualifying item of the family, or the
+                ' current code when it qualifies and the loop stopped there. While cmdRecalc is
+                ' visible the loop stops at the first qualifying item.
                 If iFirstLargerMatched >= 0 Then
                     SelectedText = lstOptions.Items(iFirstLargerMatched).Text
                     currText = GetStrPart(SelectedText, 1, ":")
@@ -114,9 +113,8 @@ Partial Public Class dlgConfigurator
                 blnSelectedSet = blnFullShineSet
                 'MAR 2015
                 If blnSelectedSet Then
-                    ' dblSrchval is the value from the last item the loop read. It is the selected
-                    ' item's value only when the loop left by Exit For.
-                    oSelectedLineItem.Blower.NomHP = dblSrchval
+                    ' The value is read from the selected item's text.
+                    oSelectedLineItem.Blower.NomHP = GetValueFromString(Mid(SelectedText, 3), srchstr)
                     GetItemMotorValues(Nothing, currText)
                 End If
             End If
@@ -300,6 +298,7 @@ Partial Public Class dlgConfigurator
             End If
             Me.grdSelections.DisplayLayout.Bands(0).ColumnFilters("Screen").FilterConditions.Add(Infragistics.Win.UltraWinGrid.FilterComparisionOperator.DoesNotContain, "FutureUse")
         Catch ex As Exception
+            MyMsgBox($"dlgConfigurator->RefreshSelectionsGrid Error=[{ex.Message}]", MsgBoxStyle.OkOnly, Nothing)
         End Try
 
     End Sub
@@ -402,8 +401,10 @@ Partial Public Class dlgConfigurator
             ' every row, Accessories included.
             strLongCodestring = strLongCodestring & ":" & theValue & ":" & completeDefinition        'append code definitions
         End If
+        Exit Function
 
 l_Exit:
+        If bdoTDefinitions Then Me.cmdAcceptUnit.Enabled = False
     End Function
 
     ''' <summary>
@@ -476,7 +477,7 @@ l_Exit:
                     strSep = " "
                 End If
                 GetCoilSpec = GetCoilSpec & RowsFPI & strSep
-                If GetCoilSpec.Length * TubeFPS.Length > 0 Then
+                If strFPI.Length * TubeFPS.Length > 0 Then
                     strSep = ", "
                 Else
                     strSep = " "
@@ -684,7 +685,7 @@ l_Exit:
                 'Get prompt and popup from Defining datarow and insert the record
                 Dim Prompt As String = theDefinitionRow.Item("PerfFlag").ToString
                 ' These values and Prompt above come from theDefinitionRow, which must describe
-                ' currentDefinitionRow. If it is Nothing, the exception is swallowed and nothing
+                ' currentDefinitionRow. If it is Nothing, the exception is reported and nothing
                 ' is inserted.
                 Dim simplePrompt As String = theDefinitionRow.Item("Description").ToString
                 Dim popup As String = theDefinitionRow.Item("PopupKey").ToString
@@ -695,6 +696,7 @@ l_Exit:
             End If
             RefreshSelectionsGrid()
         Catch ex As Exception
+            MyMsgBox($"dlgConfigurator->SetDetailsRecord Error=[{ex.Message}]", MsgBoxStyle.OkOnly, Nothing)
         End Try
         Return recsUpdated
     End Function
