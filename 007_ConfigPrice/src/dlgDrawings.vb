@@ -20,6 +20,7 @@ Public Class dlgDrawings
     Private strSavedComments As String
     Private lngSavedWidth As Long
     Private bShowDebugText As Boolean
+    Private fntDebugText As Font
 
     Public Sub New()
         IsInitializing = True
@@ -47,7 +48,8 @@ Public Class dlgDrawings
         If e.KeyCode = Windows.Forms.Keys.F12 Then
             bShowDebugText = Not bShowDebugText
             If bShowDebugText = True Then
-                Dim FT As Font = New Font("Courier New", 9)
+                If fntDebugText Is Nothing Then fntDebugText = New Font("Courier New", 9)
+                Dim FT As Font = fntDebugText
                 Me.strDebugText = Me.theJobLineItem.Drawings.FileSummary
                 Me.txtComments.Text = Me.strDebugText
                 Me.txtComments.Font = FT
@@ -161,7 +163,7 @@ Public Class dlgDrawings
             Me.grdViews.Text = "Available Views" & " - " & sOptionValue
 
         Catch ex As Exception
-
+            MyMsgBox("There was an Error refreshing the drawings grid: " & ex.Message, MsgBoxStyle.OkOnly, Nothing)
         End Try
     End Sub
     Private Sub FillJobItemsCombo()
@@ -384,7 +386,8 @@ Public Class dlgDrawings
             End With
 
         Catch ex As Exception
-
+            Cursor.Current = Cursors.Default
+            MyMsgBox("There was an Error creating the drawings: " & ex.Message, MsgBoxStyle.OkOnly, Nothing)
         End Try
         ' The cursor is reset here as well, because an exception skips the reset inside the loop.
         Cursor.Current = Cursors.Default
