@@ -14,6 +14,7 @@ Public Class dlgMyMsgBox
     Dim theButtonResult(3) As MsgBoxResult
     Dim CurrentHeight As Single
     Dim CurrentWidth As Single
+    Dim bResponseSet As Boolean = False
 
     Private Sub OK_Button_Click()
         DialogResult = DialogResult.OK
@@ -43,7 +44,8 @@ Public Class dlgMyMsgBox
         End If
 
         If bNeedResponse Then
-            txtResponse.Text = theResponse
+            If Not bResponseSet Then txtResponse.Text = theResponse
+            bResponseSet = True
             txtResponse.Visible = True
             txtResponse.PasswordChar = "*"
         Else
@@ -144,8 +146,12 @@ Public Class dlgMyMsgBox
         libTop = CInt(libHeight / 2 - Me.Height / 2)
         libLeft = CInt(IIf(libLeft < 0, 0, libLeft))
         libTop = CInt(IIf(libTop < 0, 0, libTop))
-        dlgStartUp.Left = libLeft
-        dlgStartUp.Top = libTop
+        Me.Left = libLeft
+        Me.Top = libTop
+    End Sub
+
+    Private Sub dlgMyMsgBox_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.VisibleChanged
+        If Not Me.Visible Then bResponseSet = False
     End Sub
 
     Private Sub dlgMyMsgBox_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
