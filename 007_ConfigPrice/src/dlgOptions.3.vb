@@ -183,8 +183,8 @@ Partial Public Class dlgOptions
         '1st checks:
         CheckDialog = True
         If ErrorProvider1.GetError(Me.grdMultipliers) <> "" Then
-            MyMsgBox(ErrorProvider1.GetError(Me.grdMultipliers), 16 & 0, "Illegal Value")
-            tabOptions.TabIndex = 2
+            MyMsgBox(ErrorProvider1.GetError(Me.grdMultipliers), 16 + 0, "Illegal Value")
+            tabOptions.SelectedTab = tabOptions.Tabs(2)
             CheckDialog = False
         End If
     End Function
