@@ -161,6 +161,7 @@ Public Class dlgPrint
                     End If
 
                 Catch ex As Exception
+                    Throw
                 End Try
 
             End If
@@ -180,7 +181,6 @@ Public Class dlgPrint
                     Case Else
                         bPrint = True
                 End Select
-                bPrint = False
 
                 Dim strFile As String
                 Dim strFilePath As String
