@@ -73,6 +73,7 @@ Public Class dlgXPlot
         ' Kept in fields because cLocSel is released below and ReCalc still needs them.
         dblNumCir = cLocSel.NumCircuits
         dblTubeDia = cLocSel.TubeDiameter
+        Dim dblOrigSAT As Double = cLocSel.SAT
 
         'Temp of 38.0 doens't exist for all models.  Thus:
         cLocSel.SAT = Math.Max(38.0, cLocSel.SATMin)
@@ -88,6 +89,8 @@ Public Class dlgXPlot
         cLocSel.Execute()
         txtEvapT2.Text = RFormat(cLocSel.SAT, 1, -1)
         txtEvapC2.Text = RFormat(cLocSel.TLD / 1000, 1, -1)
+        cLocSel.SAT = dblOrigSAT
+        cLocSel.Execute()
 
         'Condenser T1 and C1
         txtCondT1.Text = RFormat(cLocSel.XPCondT1, 1, -1)
