@@ -207,7 +207,13 @@ Friend Class frmMail
 
             If Me.txtSubmittalEmail.Text.Length <> 0 Then
 
-                .To.Add(Me.txtSubmittalEmail.Text)
+                Try
+                    .To.Add(Me.txtSubmittalEmail.Text)
+                Catch ex As FormatException
+                    MyMsgBox("You must supply a valid Email Address.")
+                    strMessage.Dispose()
+                    Exit Function
+                End Try
 
                 'Specify the Subject of the Email msg
                 .Subject = "Job Submittal"
@@ -310,6 +316,8 @@ Friend Class frmMail
             End If
 
         End With
+
+        strMessage.Dispose()
 
     End Function
 
