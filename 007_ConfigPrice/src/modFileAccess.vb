@@ -678,6 +678,7 @@ ERR_HANDLER:
                 If TmpKey.RecordCount <> 0 Then
                     ' The connection is opened only when there are items to read.
                     ConfiguratorConnect()
+                    Try
                     For j = 1 To TmpKey.RecordCount
                         ' A nonzero result leaves the file position at an unknown point, so no
                         ' further items are read.
@@ -686,7 +687,9 @@ ERR_HANDLER:
                             Exit For
                         End If
                     Next
+                    Finally
                     ConfiguratorDisconnect()
+                    End Try
                 End If
                 ' The job is priced even when item reading stopped early.
                 PriceJob(False)
@@ -1141,7 +1144,7 @@ ERR_HANDLER:
                         QSExclusions = QSandExclusions
 
                         ' The item is stored again with the recomputed prices and merged QS flags.
-                        i = dlgConfigurator.SetLineItemRecord(CInt(gLineItemID), CInt(gLineItemID), Tag, ModelCode, Quantity, NetPrice, ListPrice, LineItemMultiplierQtyEtc, TotalPrice, QSExclusions, Commission, Comments, UnitType, UnitSize, Coil1, Coil2, LineItemParameters, Coil1Parameters, Coil2Parameters)
+                        i = dlgConfigurator.SetLineItemRecord(CInt(gLineItemID), CInt(gSortOrderID), Tag, ModelCode, Quantity, NetPrice, ListPrice, LineItemMultiplierQtyEtc, TotalPrice, QSExclusions, Commission, Comments, UnitType, UnitSize, Coil1, Coil2, LineItemParameters, Coil1Parameters, Coil2Parameters)
                     End If
                 End If
                 tmpLineItemRecord = Nothing
