@@ -79,7 +79,9 @@ Public Class rptDetailCrossplot
             myMemoryStream = StringtoMS(.Coil1.DXCoil.XPChartImage)
             With pictChart
               .BackColor = System.Drawing.Color.Transparent
-              .Image = System.Drawing.Image.FromStream(myMemoryStream)
+              Using tmpImage As System.Drawing.Image = System.Drawing.Image.FromStream(myMemoryStream)
+                .Image = New System.Drawing.Bitmap(tmpImage)
+              End Using
               .LineColor = System.Drawing.Color.Navy
               .LineStyle = GrapeCity.ActiveReports.SectionReportModel.LineStyle.Solid
               .LineWeight = 2.0!
