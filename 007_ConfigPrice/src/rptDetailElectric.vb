@@ -153,9 +153,9 @@ Public Class rptDetailElectric
                 Me.lblStages.Visible = ShowStages
                 Me.txtubEHStages1.Visible = ShowStages
                 Me.lblEHTotalKWV1.Visible = ShowStages
-                Me.lblEHTotalKWV2.Visible = ShowStages
+                Me.lblEHTotalKWV2.Visible = ShowStages And Combine2
                 Me.txtubEHTotalKWV11.Visible = ShowStages
-                Me.txtubEHTotalKWV21.Visible = ShowStages
+                Me.txtubEHTotalKWV21.Visible = ShowStages And Combine2
 
                 Me.txtSCCRMarked.Text = tmpJobLineItem.ElectricData.SCCRMark
                 Me.txtSCCRRating.Text = CStr(tmpJobLineItem.ElectricData.SCCRValue)
