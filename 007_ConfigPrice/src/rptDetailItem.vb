@@ -35,7 +35,7 @@ Public Class rptDetailItem
     Private Sub GroupFooter1_Format(sender As Object, e As System.EventArgs) Handles GroupFooter1.Format
 
         Try
-            Dim lineItem_ID As Long = gLineItemID
+            Dim lineItem_ID As Long = CLng(Me.Fields("LineItemID").Value)
 
             ' Format runs once per group, so hide the split first to keep one group's visibility
             ' from carrying into the next.
@@ -58,7 +58,7 @@ Public Class rptDetailItem
                         accessoryTotalSql = "SELECT sum(MLP) from [LineItemDetails] WHERE LineItemID = ? AND (Prompt like '%Accessories%') AND (MLP > 0)"
 
                         Dim cmd1 As New OleDbCommand(accessoryTotalSql, SQLconnect1)
-                        cmd1.Parameters.AddWithValue("@LineItemID", CInt(gLineItemID))
+                        cmd1.Parameters.AddWithValue("@LineItemID", CInt(lineItem_ID))
                         SQLconnect1.Open()
                         accessoryMLP1 = cmd1.ExecuteScalar
 

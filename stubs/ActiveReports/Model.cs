@@ -246,6 +246,7 @@ namespace GrapeCity.ActiveReports.Data
         public void Add(Field field) { items.Add(field); }
         public int Count { get { return items.Count; } }
         public Field this[int index] { get { return items[index]; } }
+        public Field this[string name] { get { return items.Find(f => f.Name == name); } }
         public IEnumerator GetEnumerator() { return items.GetEnumerator(); }
     }
 }

@@ -108,6 +108,8 @@ namespace GrapeCity.ActiveReports
         public SectionCollection Sections { get; } = new SectionCollection();
         public StyleSheet StyleSheet { get; } = new StyleSheet();
         public FieldCollection CalculatedFields { get; } = new FieldCollection();
+        /// <summary>The fields of the row being printed: its columns and the calculated fields.</summary>
+        public FieldCollection Fields { get; } = new FieldCollection();
         public object DataSource { get; set; }
         public string DataMember { get; set; } = "";
         public bool MasterReport { get; set; }
@@ -260,6 +262,12 @@ namespace GrapeCity.ActiveReports
         private void Bind(DataRow row)
         {
             foreach (Field f in CalculatedFields) f.Value = FieldValue(row, f.Name);
+            foreach (DataColumn c in row.Table.Columns)
+            {
+                Field f = Fields[c.ColumnName];
+                if (f == null) Fields.Add(f = new Field { Name = c.ColumnName });
+                f.Value = FieldValue(row, c.ColumnName);
+            }
             foreach (TextBox tb in AllControls().OfType<TextBox>())
                 if (tb.SummaryType == SummaryType.None && !string.IsNullOrEmpty(tb.DataField) && row.Table.Columns.Contains(tb.DataField))
                     tb.Value = FieldValue(row, tb.DataField);
