@@ -335,7 +335,7 @@ Partial Public Class rptDetailPerf
           txtCoolWarning.Visible = hasLTWCCoil
 
           lblHeating.Visible = hasHeating Or hasSteamOrElectricCoil Or hasElectricCoil Or hasFluidCoolingCoil
-          txtHeatFV.Visible = hasHeating Or hasSteamCoil
+          txtHeatFV.Visible = hasHeating Or hasSteamOrElectricCoil
           txtHeatEDB1.Visible = hasHeating Or hasSteamOrElectricCoil Or hasElectricCoil
           txtHeatEWT1.Visible = hasHeating Or hasFluidCoolingCoil
           txtHeatGPM1.Visible = hasHeating Or hasFluidCoolingCoil
