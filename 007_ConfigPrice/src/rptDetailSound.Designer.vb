@@ -401,7 +401,7 @@
 		Me.Label2.Left = 3.5!
 		Me.Label2.Name = "Label2"
 		Me.Label2.Style = "font-size: 9.75pt; font-weight: bold; text-align: center; ddo-char-set: 0"
-		Me.Label2.Text = "65"
+		Me.Label2.Text = "63"
 		Me.Label2.Top = 0.0!
 		Me.Label2.Width = 0.3125!
 		'

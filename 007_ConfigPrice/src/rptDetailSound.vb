@@ -24,7 +24,7 @@ Public Class rptDetailSound
 		Try
 
 			If tmpJobLineItem.DriveType = "Belt" Then
-				' Indexes 0 to 7 follow the eight band columns in the header, 65 Hz to 8K, and
+				' Indexes 0 to 7 follow the eight band columns in the header, 63 Hz to 8K, and
 				' index 8 feeds the Overall column.
 				Me.txtLw0.Text = tmpJobLineItem.Blower.SoundLw(0)
 				Me.txtLw1.Text = tmpJobLineItem.Blower.SoundLw(1)
