@@ -273,24 +273,24 @@ Public Class clsVoltage
             lcSTR = Mid(lcSTR, Len(lcPar) + Len(lcVal) + 3)
 
             ' Names must match exactly, but pairs may come in any order. A non-numeric value makes
-            ' CDbl or CLng throw.
+            ' CLng throw.
             Select Case lcPar
 
                 Case "mdblVoltage"
 
-                    mdblVoltage = CDbl(lcVal)
+                    mdblVoltage = Val(lcVal)
 
                 Case "mdblElecHeatFLA"
 
-                    mdblElecHeatFLA = CDbl(lcVal)
+                    mdblElecHeatFLA = Val(lcVal)
 
                 Case "mdblUnitMCA"
 
-                    mdblUnitMCA = CDbl(lcVal)
+                    mdblUnitMCA = Val(lcVal)
 
                 Case "mdblUnitMOPD"
 
-                    mdblUnitMOPD = CDbl(lcVal)
+                    mdblUnitMOPD = Val(lcVal)
 
                 Case "mNumCircuits"
 
@@ -298,47 +298,47 @@ Public Class clsVoltage
 
                 Case "mdblEHCapacity"
 
-                    mdblEHCapacity = CDbl(lcVal)
+                    mdblEHCapacity = Val(lcVal)
 
                 Case "mdblMFLA"
 
-                    mdblMFLA = CDbl(lcVal)
+                    mdblMFLA = Val(lcVal)
 
                 Case "mdblEHFLA1"
 
-                    mdblEHFLA1 = CDbl(lcVal)
+                    mdblEHFLA1 = Val(lcVal)
 
                 Case "mdblUFLA1"
 
-                    mdblUFLA1 = CDbl(lcVal)
+                    mdblUFLA1 = Val(lcVal)
 
                 Case "mdblMCA1"
 
-                    mdblMCA1 = CDbl(lcVal)
+                    mdblMCA1 = Val(lcVal)
 
                 Case "mdblMOPD1"
 
-                    mdblMOPD1 = CDbl(lcVal)
+                    mdblMOPD1 = Val(lcVal)
 
                 Case "mdblEHFLA2"
 
-                    mdblEHFLA2 = CDbl(lcVal)
+                    mdblEHFLA2 = Val(lcVal)
 
                 Case "mdblUFLA2"
 
-                    mdblUFLA2 = CDbl(lcVal)
+                    mdblUFLA2 = Val(lcVal)
 
                 Case "mdblMCA2"
 
-                    mdblMCA2 = CDbl(lcVal)
+                    mdblMCA2 = Val(lcVal)
 
                 Case "mdblMOPD2"
 
-                    mdblMOPD2 = CDbl(lcVal)
+                    mdblMOPD2 = Val(lcVal)
 
                 Case "mdblKW"
 
-                    mdblKW = CDbl(lcVal)
+                    mdblKW = Val(lcVal)
 
             End Select
         Loop
