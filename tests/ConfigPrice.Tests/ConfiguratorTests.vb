@@ -250,6 +250,20 @@ Namespace Tests
         End Sub
 
         <Fact>
+        Public Sub ElectricHeatWithNoEnteredDryBulbRisesFromTheJobsHeatingDefault()
+            ' A coil in the heating position with no EDB entered rates from the job's heating default.
+            gDHeatEDB = 60
+            Dim coil As New clsCoil()
+            coil.Position = 2
+            coil.Description = "5 KW ELECTRIC HEAT"
+            coil.CFM = 1000
+            coil.Execute()
+            ' 5 kW x 3412 Btu/h = 17060 over 1.09 x SCFM added to 60 F.
+            Assert.Equal(17060.0, coil.TLD)
+            Assert.Equal(60 + 17060 / (coil.SCFM * 1.09), coil.LDB, 1)
+        End Sub
+
+        <Fact>
         Public Sub TwoPipeOptionRatesTheHeatingOnTheChilledWaterCoilAndPrintsIt()
             gbAddByModelCode = True
             Try
@@ -261,6 +275,46 @@ Namespace Tests
                 End With
                 Assert.True(Val(cfg.txtHeatTLD.Text) > 0)
                 AcceptAndPrintHeatingRow(cfg)
+            Finally
+                gbAddByModelCode = False
+            End Try
+        End Sub
+
+        <Fact>
+        Public Sub FourPipeUnitWithItsCoolingRowsBoxClearedTakesAGlycolChange()
+            gbAddByModelCode = True
+            Try
+                Dim cfg = DVWithHeatAtPerformance("H")
+                Assert.Equal("4 Pipe", oSelectedLineItem.CoilConfig)
+                ' The user clears the cooling rows box, then types a cooling glycol percentage.
+                cfg.txtCoil1Rows.Text = ""
+                cfg.txtCoolGlycol.Text = "20"
+                Assert.Equal("", cfg.txtCoil1Rows.Text)
+                Run(cfg, "cmdCancel_Click", Nothing, EventArgs.Empty)
+            Finally
+                gbAddByModelCode = False
+            End Try
+        End Sub
+
+        <Fact>
+        Public Sub HeatingCoilChangedFromElectricToHotWaterLabelsItsFlowAndPressureDrop()
+            gbAddByModelCode = True
+            Try
+                Dim cfg = DVWithHeatAtPerformance("E")
+                ' The window stays hidden here, so a label's own Visible shows as its change.
+                Dim shown As New List(Of String)
+                AddHandler cfg.lblHeatGPM.VisibleChanged, Sub() shown.Add(cfg.lblHeatGPM.Text)
+                AddHandler cfg.lblHeatWPD.VisibleChanged, Sub() shown.Add(cfg.lblHeatWPD.Text)
+                ' Back on the Configure tab the user picks the hot water coil on the Heating Coil row and the later screens again.
+                cfg.tabConfPerf.SelectedTab = cfg.tabConfPerf.Tabs(0)
+                cfg.grdSelections.ActiveRow = cfg.grdSelections.Rows.Cast(Of UltraGridRow)().First(Function(r) r.Cells("Screen").Text = "Coil2")
+                For Each code In {"H", "T", "S", "1", "A", "N", "Acc"}
+                    Pick(cfg, code)
+                Next
+                cfg.tabConfPerf.SelectedTab = cfg.tabConfPerf.Tabs(1)
+                Run(cfg, "cmdRecalc_Click", Nothing, EventArgs.Empty)
+                Assert.Equal({"Flow Rate GPM (gallons/min):", "WPD (ft w.g.):"}, shown)
+                Run(cfg, "cmdCancel_Click", Nothing, EventArgs.Empty)
             Finally
                 gbAddByModelCode = False
             End Try
@@ -283,6 +337,45 @@ Namespace Tests
             Finally
                 gbAddByModelCode = False
             End Try
+        End Sub
+
+        <Fact>
+        Public Sub TypingTheLetterFMarksTheUnitChangedAndAFunctionKeyDoesNot()
+            gbAddByModelCode = True
+            Try
+                gLineItemID = 0
+                Dim cfg As dlgConfigurator = DefaultForm(Of dlgConfigurator)()
+                cfg.Show()
+                Pick(cfg, "BV")
+                Dim dirty = GetType(dlgConfigurator).GetField("bDirtyFlag", BindingFlags.Instance Or BindingFlags.NonPublic)
+                dirty.SetValue(cfg, False)
+                Run(cfg, "dlgConfigurator_KeyUp", cfg, New KeyEventArgs(Keys.F5))
+                Assert.False(CBool(dirty.GetValue(cfg)))
+                Run(cfg, "dlgConfigurator_KeyUp", cfg, New KeyEventArgs(Keys.F))
+                Assert.True(CBool(dirty.GetValue(cfg)))
+                Run(cfg, "cmdCancel_Click", Nothing, EventArgs.Empty)
+            Finally
+                gbAddByModelCode = False
+            End Try
+        End Sub
+
+        <Fact>
+        Public Sub PerformanceStoredAgainForTheSameItemSavesItsSecondCircuitAmps()
+            ' As reading a job file stores an item's performance, then stores it again with recomputed motor values.
+            Dim boxed As Object = New ModFileAccess.tLineItemPerformance()
+            For Each f In GetType(ModFileAccess.tLineItemPerformance).GetFields()
+                f.SetValue(boxed, "0")
+            Next
+            Dim perf = CType(boxed, ModFileAccess.tLineItemPerformance)
+            Dim cfg As dlgConfigurator = DefaultForm(Of dlgConfigurator)()
+            gLineItemID = 9001
+            Assert.Equal(1, cfg.FileSetLinePerformanceRecord(perf))
+            perf.MotorFLA2 = "3.2" : perf.EHFLA2 = "20.8"
+            Assert.Equal(1, cfg.FileSetLinePerformanceRecord(perf))
+            Dim row = New LineItemPerformanceTableAdapter().GetDataByLineItemID(9001)(0)
+            Assert.Equal(3.2, CDbl(row("MotorFLA2")))
+            Assert.Equal(20.8, CDbl(row("EHFLA2")))
+            Call New LineItemPerformanceTableAdapter().DeleteQuerybyLineItemID(9001)
         End Sub
 
     End Class

@@ -36,6 +36,34 @@ Namespace Tests
             Next
         End Sub
 
+        <Fact>
+        Public Sub ItemDetailReportOfEveryItemSplitsEachItemsUnitAndAccessorySubtotals()
+            ' Pricing shown, as the pricing key sets it in this process only; MyMsgBox shows no dialog.
+            gbShowPricing = True : gbAddByModelCode = True
+            Try
+                Dim items As New LineItemsTableAdapter(), details As New LineItemDetailsTableAdapter()
+                For Each unit In {"BVA20BFCWHTS1AN|1200|300", "DVA10CFCWHTS2BN|800|150"}
+                    Dim p = unit.Split("|"c)
+                    items.Insert("TAG", p(0), 1, 1000, 0.5, 500, "", 0, "", p(0).Substring(0, 2), 10, "", "", "", "", "", 0)
+                    Dim id As Integer = items.GetMaxLineItemId()
+                    details.Insert(id, 0, "I", "Unit Size", "SIZE", "10", "Unit size", CDbl(p(1)), 260, "", "BasicUnit")
+                    details.Insert(id, 1, "", "Accessories", "", "FLT", "Filter", CDbl(p(2)), 5, "", "Accessories")
+                Next
+                ' No item chosen: every line item is printed, each in its own group.
+                gLineItemID = 0
+                Dim rpt As New rptDetailItem()
+                rpt.Run()
+                Dim pdf = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".pdf")
+                Call New GrapeCity.ActiveReports.Export.Pdf.Section.PdfExport().Export(rpt.Document, pdf)
+                Dim text = File.ReadAllText(pdf, System.Text.Encoding.GetEncoding(28591))
+                File.Delete(pdf)
+                ' Each item shows its own unit/accessory split; its accessory amount prints on its detail row and again as its subtotal.
+                Assert.Equal({2, 2, 2, 2}, {"Unit Subtotal:", "Accessory Subtotal:", "$300.00", "$150.00"}.Select(Function(v) Regex.Matches(text, Regex.Escape("(" & v & ") Tj")).Count).ToArray())
+            Finally
+                gbShowPricing = False : gbAddByModelCode = False
+            End Try
+        End Sub
+
     End Class
 
 End Namespace

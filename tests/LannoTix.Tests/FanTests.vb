@@ -107,4 +107,55 @@ Public Class FanTests
         Assert.Equal({550.0, 1350.0, 530.0}, {s.SCFM1, s.SCFM, s.Watts})
         Assert.Equal(0, s.OutWarnings_Count)
     End Sub
+
+    <Fact>
+    Public Sub BeltBlowerFollowsANewAirflowAndModelCode()
+        Dim b = BlowerAt(1)
+        Dim rpm = b.RPM
+        b.CFM = 2400
+        b.Execute()
+        Assert.Equal(0.144, b.InternalSP, 6)                    ' filter: 4E-7 x (2400 / 4)^2
+        Assert.True(b.RPM > rpm)
+
+        ' A long code string the blower derived from its model code follows a new model code.
+        b = New clsBlower With {.DatabasePath = DataPath, .UnitType = "BV", .UnitSize = 20, .ESP = 1, .CFM = 2000, .Codestring = "BVA20BF"}
+        Assert.EndsWith("Filter:F:", b.LongCodestring)
+        b.Execute()
+        Assert.Equal(0.1, b.InternalSP, 6)
+        b.Codestring = "BVA20BN"                                ' the same blower without the filter
+        b.Execute()
+        Assert.EndsWith("Filter:N:", b.LongCodestring)
+        Assert.Equal(0.0, b.InternalSP, 6)
+    End Sub
+
+    <Fact>
+    Public Sub SelectorKeepsNothingFromAnEarlierRun()
+        Dim s As New FanSelector With {.DatabasePath = DataPath}
+        Assert.Equal(0, s.Accessories_Count)
+        Assert.False(s.Execute())                               ' no model code yet
+        s.ModelCode = "DVA10EF" : s.ACFM = 1000 : s.ESP = 0.25
+        Assert.True(s.Execute())
+        Assert.Equal(530.0, s.Watts5)
+        s.ModelCode = "BVA20BF" : s.ACFM = 2000 : s.ESP = 1
+        Assert.True(s.Execute())
+        Assert.Equal({-999.0, -999.0}, {s.Watts5, s.BHP5})
+    End Sub
+
+    <Fact>
+    Public Sub SavedFanStateReadsBackUnderACommaCulture()
+        Dim f = DuctFanAt("DVA10PF", 0.5)
+        Dim b = BlowerAt(0.5)
+        Dim fanState = f.Parameters, blowerState = b.Parameters
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Dim f2 As New DuctFanSelector With {.Parameters = fanState}
+            Dim b2 As New clsBlower With {.Parameters = blowerState}
+            Assert.Equal(0.5, f2.ESP)
+            Assert.Equal(b.BHP, b2.BHP, 6)
+            Assert.Equal(b.RPM, b2.RPM, 6)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+    End Sub
 End Class

@@ -41,7 +41,7 @@ Public Class CoilTests
         Dim wpd = v.WPD
         Assert.Equal(cv, v.Cv)
         If pct = 0 Then Assert.Equal(1.0, v.SG, 6) Else Assert.InRange(v.SG, 1.01, 1.1)
-        Assert.Equal((gpm * v.SG / cv) ^ 2 * 2.31, wpd, 6)
+        Assert.Equal((gpm / cv) ^ 2 * v.SG * 2.31, wpd, 6)
     End Sub
 
     <Fact>
@@ -65,5 +65,13 @@ Public Class CoilTests
         Assert.Equal(7.6 + ehfla, e.Voltage1.UFLA(1), 6)
         Assert.Equal(1.25 * (7.6 + ehfla), e.Voltage1.MCA(1), 6)
         Assert.Equal(70, e.Voltage1.MOPD(1))
+    End Sub
+
+    ' The same unit with its KW set before the unit type and code string keeps the 5 kW heat.
+    <Fact>
+    Public Sub ElectricDataKeepsAKWSetBeforeTheUnit()
+        Dim e As New clsElectricData With {.DatabasePath = DataPath, .KW = 5, .UnitType = "DV", .Codestring = "DVA10EFCWHTS1AN"}
+        Assert.Equal(5, e.KW)
+        Assert.Equal(5000 / 115, e.Voltage1.EHFLA(1), 6)
     End Sub
 End Class
