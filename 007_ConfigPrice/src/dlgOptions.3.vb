@@ -183,7 +183,7 @@ Partial Public Class dlgOptions
         '1st checks:
         CheckDialog = True
         If ErrorProvider1.GetError(Me.grdMultipliers) <> "" Then
-            MyMsgBox(ErrorProvider1.GetError(Me.grdMultipliers), 16 + 0, "Illegal Value")
+            MyMsgBox(ErrorProvider1.GetError(Me.grdMultipliers), MsgBoxStyle.Critical, "Illegal Value")
             tabOptions.SelectedTab = tabOptions.Tabs(2)
             CheckDialog = False
         End If
