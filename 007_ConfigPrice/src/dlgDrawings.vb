@@ -49,10 +49,9 @@ Public Class dlgDrawings
             bShowDebugText = Not bShowDebugText
             If bShowDebugText = True Then
                 If fntDebugText Is Nothing Then fntDebugText = New Font("Courier New", 9)
-                Dim FT As Font = fntDebugText
                 Me.strDebugText = Me.theJobLineItem.Drawings.FileSummary
                 Me.txtComments.Text = Me.strDebugText
-                Me.txtComments.Font = FT
+                Me.txtComments.Font = fntDebugText
                 Me.Width = 1000
             Else
                 Me.txtComments.Text = Me.strSavedComments
