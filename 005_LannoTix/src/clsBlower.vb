@@ -577,6 +577,7 @@ Public Class clsBlower
             Dim motoreff, theNomHP, theNomVFDHP, a, b, c, d, e, f, PartLoadRatio, rawPower, pc, Wnom As Double
 
             Dim useNoPC As Boolean
+            If mdblMotor_a = 0 Then GetBlowerWattsCoef()
             motoreff = mdblMotorEff
             theNomHP = mdblNomHP
             theNomVFDHP = mdblNomVFDHP
@@ -590,19 +591,6 @@ Public Class clsBlower
             ' Table codes 1 to 3 take a part-load ratio of 1 and the d, e, f correction. Code 4
             ' takes the part-load formula and no correction.
             useNoPC = mlngEffAdjTableCode < 4
-            If a = 0 Then
-                GetBlowerWattsCoef()
-                motoreff = mdblMotorEff
-                theNomHP = mdblNomHP
-                theNomVFDHP = mdblNomVFDHP
-                a = mdblMotor_a
-                b = mdblMotor_b
-                c = mdblMotor_c
-                d = mdblMotor_d
-                e = mdblMotor_e
-                f = mdblMotor_f
-                useNoPC = mlngEffAdjTableCode < 4
-            End If
 
             ' Motors under 1 HP bypass the coefficients. The result is BHP x 1.2 x 745.6 (0.5 BHP
             ' gives 447.36 W), or POWER_WATTS_SKIP when the fan has no BaseRPM.

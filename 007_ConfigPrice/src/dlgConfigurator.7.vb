@@ -24,6 +24,13 @@ Partial Public Class dlgConfigurator
         BuildSQLDefinitionQuery = ""
         'This part gets the bits that define data lookups:
         If IsNothing(theDefinitionRow) OrElse theDefinitionRow("TableName") <> tableName Then theDefinitionRow = FindTheDefinitionRow(tableName)
+        SqlString0 = ""
+        SqlString1 = ""
+        SqlString2 = ""
+        SqlString3 = ""
+        SqlString4 = ""
+        SqlString5 = ""
+        SqlString6 = ""
         If Not IsNothing(theDefinitionRow) Then
             Bit1 = ""
             Bit2 = ""
@@ -40,12 +47,6 @@ Partial Public Class dlgConfigurator
             Bit4Comma = InStr(Bit4, ",")
             Bit5 = theDefinitionRow("Bit5").ToString
             Bit5Comma = InStr(Bit5, ",")
-            SqlString1 = ""
-            SqlString2 = ""
-            SqlString3 = ""
-            SqlString4 = ""
-            SqlString5 = ""
-            SqlString6 = ""
             If tableName <> "Motor" Then
                 SqlString0 = "SELECT * FROM [" & tableName & "] WHERE ("
                 If Not IsDBNull(Bit1) And Bit1 <> "" Then
@@ -125,13 +126,6 @@ Partial Public Class dlgConfigurator
             End If
         Else
             'This table has no definition row
-            SqlString0 = ""
-            SqlString1 = ""
-            SqlString2 = ""
-            SqlString3 = ""
-            SqlString4 = ""
-            SqlString5 = ""
-            SqlString6 = ""
         End If
 
         ' Updated to add option code query to select statement with approved change
