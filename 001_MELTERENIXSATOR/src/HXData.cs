@@ -1280,7 +1280,7 @@ namespace MELTEREN.IXSATOR
                         // columns holding 2*nRows-1 tubes, because the even column has one tube
                         // fewer. ii is the column pair and jj is the position inside that pair.
                         // Example with nRows=3: tb=4 gives ii=1, jj=4, so column 2, row 1.
-                        int ii = tb / (2 * nRows) + 1;
+                        int ii = (tb - 1) / (2 * nRows - 1) + 1;
 						int jj = tb - (ii - 1) * (2 * nRows - 1);
 						columnArray[tb] = jj <= nRows
 							? (2*ii - 1)

@@ -279,9 +279,7 @@ namespace MELTEREN.IXSATOR
 				case FluidStateParameter.SaturatedTx:
 					Temperature=param1;
 					Quality=param2;
-					// Both saturated-quality modes record Pressure as the two-phase parameter,
-					// even though this one is set from temperature.
-					mTwoPhaseStateParameter=TwoPhaseStateParameter.Pressure;
+					mTwoPhaseStateParameter=TwoPhaseStateParameter.Temperature;
 					FluidState=FluidStates.TwoPhase;
 					break;
 				case FluidStateParameter.SaturatedPDelta:

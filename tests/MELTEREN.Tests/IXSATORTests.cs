@@ -67,6 +67,25 @@ namespace MELTEREN.Tests
         }
 
         [Fact]
+        public void AlternatingRowsTubeAfterAColumnPairStartsTheNextColumn()
+        {
+            // 3 rows by 5 columns: columns hold 3, 2, 3, 2, 3 tubes, so tube 11 is row 1 of column 5.
+            int[] rows = new int[14];
+            int[] columns = new int[14];
+            HXData.GetTFTubeRowsNColumns(3, 5, TubeConfiguration.StaggeredConvergentAlternatingRows, rows, columns);
+            Assert.Equal(5, columns[11]);
+            Assert.Equal(1, rows[11]);
+        }
+
+        [Fact]
+        public void SaturatedTemperatureQualityStateRecordsTemperature()
+        {
+            HXStreamState state = new HXStreamState();
+            state.SetFluidState(FluidStateParameter.SaturatedTx, 280.0, 0.3, 0.0);
+            Assert.Equal(TwoPhaseStateParameter.Temperature, state.TwoPhaseStateParameter);
+        }
+
+        [Fact]
         public void ValidatorFlagsCorrelationUsedOutOfRange()
         {
             HXData data = HXXmlDOMReader.LoadFromFile(Sample);
@@ -79,6 +98,17 @@ namespace MELTEREN.Tests
                 .Single(m => m.Source == "Refrigerant-TwoPhase HTC");
             Assert.Equal(SeverityLevel.Caution, flagged.Severity);
             Assert.Contains("out of range", flagged.Text);
+        }
+
+        [Fact]
+        public void TubeFinRecommendationUsesTheBuiltInTwoPhaseTable()
+        {
+            HXData data = HXXmlDOMReader.LoadFromFile(Sample);
+            string names = "", msg = "";
+            HXHTCDPData htc = new CorrelationRecommendation().RecommendHTCCorrelations(data, ref names, ref msg);
+            HXHTCDPData dp = new CorrelationRecommendation().RecommendDPCorrelations(data, ref names, ref msg);
+            Assert.Equal(MELTEREN.HX.HXCorrelationTypes.BuiltIn, htc.RTPCorrelationType);
+            Assert.Equal(MELTEREN.HX.HXCorrelationTypes.BuiltIn, dp.RTPCorrelationType);
         }
 
         [Fact]
@@ -183,6 +213,36 @@ namespace MELTEREN.Tests
             double low = LouverFinHTC(1.79);
             Assert.True(low > 0, "h = " + low);
             Assert.InRange(low / main, 0.95, 1.05);
+        }
+
+        static double StaggeredBareTubeHTC(double faceVelocity)
+        {
+            AirHTCDPInputs air = new AirHTCDPInputs();
+            air.FinType = (int)FinType.BareTube;
+            air.TubeConfiguration = (int)TubeConfiguration.StaggeredConvergent;
+            air.Columns = 1;
+            air.TubeVerticalSpacing = 0.025;
+            air.TubeHorizontalSpacing = 0.02;
+            air.TubeOD = 0.01;
+            air.AirDensity = 1.2;
+            air.AirViscosity = 1.8e-5;
+            air.AirSpecificHeat = 1006.0;
+            air.AirConductivity = 0.026;
+            double[,] velocity = new double[2, 2];
+            velocity[1, 1] = faceVelocity;
+            double[,] htc = new double[2, 2];
+            AHTCCorrelations.ZhukauskasBareTubesAirHTC(air, velocity, htc);
+            return htc[1, 1];
+        }
+
+        [Fact]
+        public void StaggeredBareTubeHTCMeetsThePowerLawAtRe1000()
+        {
+            // The gap velocity is 5/3 of face velocity, so 0.9 m/s gives Re = 1000; just below it
+            // the blend must end where the staggered power law starts.
+            double blend = StaggeredBareTubeHTC(0.8999);
+            double powerLaw = StaggeredBareTubeHTC(0.9001);
+            Assert.InRange(blend / powerLaw, 0.99, 1.01);
         }
 
         [Fact]

@@ -170,10 +170,10 @@ namespace MELTEREN.IXSATOR.Correlations
                             else
                             {
                                 // Assumes: Flow over a bank of 10 Rows: Table 7.7 from Incropera&Dewitt 3rd Edition
-                                double outputHTC1 = 0.9 * System.Math.Pow(100.0, 0.4) * System.Math.Pow(AirPr, 0.36) * GetC2Inline(Nl) * AirConductivity / OD;
+                                double outputHTC1 = 0.9 * System.Math.Pow(100.0, 0.4) * System.Math.Pow(AirPr, 0.36) * GetC2Stag(Nl) * AirConductivity / OD;
                                 // The upper endpoint repeats the staggered ST/SL < 2 form at Re =
                                 // 1000 whatever the actual pitch ratio is.
-                                double outputHTC2 = 0.35 * System.Math.Pow(ST / SL, 1.0 / 3.0) * System.Math.Pow(1000.0, 0.6) * System.Math.Pow(AirPr, 0.36) * GetC2Inline(Nl) * AirConductivity / OD;
+                                double outputHTC2 = 0.35 * System.Math.Pow(ST / SL, 1.0 / 3.0) * System.Math.Pow(1000.0, 0.6) * System.Math.Pow(AirPr, 0.36) * GetC2Stag(Nl) * AirConductivity / OD;
                                 HTC = outputHTC1 + (Re - 100) * (outputHTC2 - outputHTC1) / (1000 - 100);
                             }
                             break;

@@ -1310,7 +1310,7 @@ namespace MELTEREN.IXSATOR.Correlations
             TFRTPDPCorrelations tfRTP = TFRTPDPCorrelations.HomogeneousRTPDP;
             // The homogeneous start value is always replaced by the scored pick.
             tfRTP = CheckParametersRTPDP(hxData, condevaps, ref msg);
-            selectedDPD.RTPCorrelationType = HXCorrelationTypes.MicroChannel;
+            selectedDPD.RTPCorrelationType = HXCorrelationTypes.BuiltIn;
             selectedDPD.RTPCorrelation = (int)tfRTP;
             return selectedDPD;
         }
@@ -1341,7 +1341,7 @@ namespace MELTEREN.IXSATOR.Correlations
             condevaps = CheckCondEvapRTPHTC(hxData);
             TFRTPHTCCorrelations mcRTP = TFRTPHTCCorrelations.Kandlikar;
             mcRTP = CheckParametersRTPHTC(hxData, condevaps, ref msg);
-            selectedHTCD.RTPCorrelationType = HXCorrelationTypes.MicroChannel;
+            selectedHTCD.RTPCorrelationType = HXCorrelationTypes.BuiltIn;
             selectedHTCD.RTPCorrelation = (int)mcRTP;
             return selectedHTCD;
         }

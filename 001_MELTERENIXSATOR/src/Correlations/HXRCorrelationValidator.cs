@@ -374,10 +374,10 @@ namespace MELTEREN.IXSATOR.Correlations
                 case RCorrelationInputs.Quality:
                     return refInputs.Quality;
                 case RCorrelationInputs.TubeID:
-                // Re falls through and returns TubeID, not a Reynolds number, so a Re range is
-                // compared against the tube diameter.
-                case RCorrelationInputs.Re:
                     return refInputs.TubeID;
+                case RCorrelationInputs.Re:
+                    // Re = G * Dh / mu, with G as above.
+                    return refInputs.MassFlowRate / refInputs.TubePortCrossSectionArea * refInputs.TubePortHydraulicDiameter / refInputs.Viscosity;
                 case RCorrelationInputs.Refrigerant:
                     return refInputs.Refrigerant;
             }

@@ -73,7 +73,7 @@ namespace MELTEREN.IXSATOR.Correlations.WielandCorrelations
 
             double massflux =WielandCorrelationsHelper.GetMassFlux(refrigerantInputs);
 
-            double dpSI = this.mRTPDPPoly.EvaluateHTCCorrelationSI(massflux); 
+            double dpSI = this.mRTPDPPoly.EvaluateDPCorrelationSI(massflux); 
             // The per-length value is scaled by the segment length to give the segment's pressure
             // drop.
             return dpSI * refrigerantInputs.SegmentLength;

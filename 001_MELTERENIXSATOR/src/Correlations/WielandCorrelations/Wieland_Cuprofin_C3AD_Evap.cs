@@ -77,7 +77,7 @@ namespace MELTEREN.IXSATOR.Correlations.WielandCorrelations
 
             double massflux = WielandCorrelationsHelper.GetMassFlux(inputs);
 
-            double dpSI = this.mRTPDPPoly.EvaluateHTCCorrelationSI(massflux); ; ;
+            double dpSI = this.mRTPDPPoly.EvaluateDPCorrelationSI(massflux); ; ;
             // The per-length value is scaled by the segment length to give the segment's pressure
             // drop.
             return dpSI * inputs.SegmentLength;

@@ -86,7 +86,7 @@ namespace MELTEREN.IXSATOR.Correlations.WielandCorrelations
         {
             this.InitializeRTPDP(inputs);
             // The polynomial gives pressure drop per unit length at this mass flux.
-            double irreversibleDPAverage = mRTPDPPoly.EvaluateHTCCorrelationSI(WielandCorrelationsHelper.GetMassFlux(inputs));
+            double irreversibleDPAverage = mRTPDPPoly.EvaluateDPCorrelationSI(WielandCorrelationsHelper.GetMassFlux(inputs));
             // Multiplying by segment length turns it into the drop over the segment. For example,
             // 500 per metre over 0.2 m gives 100.
             return irreversibleDPAverage * inputs.SegmentLength;
