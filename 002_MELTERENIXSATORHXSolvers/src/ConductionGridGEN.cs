@@ -2917,10 +2917,10 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 {
                     for (int InitializeCols = 0; InitializeCols < Rows; InitializeCols++)
                     {
-                        hxData.TubeFinGeometryData.TubeLocations[tubeind + 1].X = xTube[tubeind];
-                        hxData.TubeFinGeometryData.TubeLocations[tubeind + 1].Y = yTube[tubeind];
                         xTube[tubeind] = hxData.TubeFinGeometryData.TubeLocations[tubeind + 1].X;
                         yTube[tubeind] = hxData.TubeFinGeometryData.TubeLocations[tubeind + 1].Y;
+                        hxData.TubeFinGeometryData.TubeLocations[tubeind + 1].X = xTube[tubeind];
+                        hxData.TubeFinGeometryData.TubeLocations[tubeind + 1].Y = yTube[tubeind];
                         tubeind++;
                     }
                 }

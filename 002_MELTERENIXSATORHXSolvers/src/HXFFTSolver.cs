@@ -248,12 +248,12 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			nHdrBranches[0] =  0;
 			nHdrBranches[1] = NInletStreams;
 			
-			// The inlet header state is taken from the stream at index 1, and its mass flow is
+			// The inlet header state is taken from the first inlet stream, and its mass flow is
 			// scaled by the number of inlet streams, so the inlet streams are assumed to be alike.
-			hdrData.Pressure = mTubes[mInletStreams[1].TubeNumber].PIn;
-			hdrData.Enthalpy = mTubes[mInletStreams[1].TubeNumber].hIn;
-			hdrData.Temperature = mTubes[mInletStreams[1].TubeNumber].TIn;
-			hdrData.MassFlowRate = mTubes[mInletStreams[1].TubeNumber].MassflowRate * NInletStreams;
+			hdrData.Pressure = mTubes[mInletStreams[0].TubeNumber].PIn;
+			hdrData.Enthalpy = mTubes[mInletStreams[0].TubeNumber].hIn;
+			hdrData.Temperature = mTubes[mInletStreams[0].TubeNumber].TIn;
+			hdrData.MassFlowRate = mTubes[mInletStreams[0].TubeNumber].MassflowRate * NInletStreams;
 			double headerID = 0d;
 			bool foundInHeader = false;
 			foreach(HXHeader h in mHXData.Headers)

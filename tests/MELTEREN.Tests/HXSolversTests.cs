@@ -76,6 +76,21 @@ namespace MELTEREN.Tests
             Assert.InRange(o.AvgAOutTemperature, 280.15, 300.15);
         }
 
+        // A staggered grid (type 1) of the general-layout conduction grid reads the tube positions
+        // it is given and leaves them in place.
+        [Fact]
+        public void GeneralConductionGridKeepsStaggeredTubePositions()
+        {
+            HXData data = Coil();
+            HXTFConductionHelper.PrepareHXDataForConduction(data);
+            HXTubeFinGeometryData g = data.TubeFinGeometryData;
+            for (int i = 1; i <= data.TotalTubes; i++)
+                g.TubeLocations[i] = new MELTEREN.Geometry.PointD(0.01 * i, 0.02 * i);
+            new ConductionGridGEN().CreateGrid(data, 1, 6, 6, 1, 0);
+            Assert.Equal(0.01 * data.TotalTubes, g.TubeLocations[data.TotalTubes].X, 9);
+            Assert.Equal(0.02 * data.TotalTubes, g.TubeLocations[data.TotalTubes].Y, 9);
+        }
+
         [Fact]
         public void CoilsSolvedInParallelShowMoreAirFlowGivingMoreCapacity()
         {
