@@ -132,6 +132,13 @@ namespace MELTEREN.Tests
         }
 
         [Fact]
+        public void InfinityNormIsTheLargestRowSum()
+        {
+            // rows of [[1,-2],[3,4]] sum to 3 and 7, columns to 4 and 6
+            Assert.Equal(7.0, new Matrix(new double[,] { { 1, -2 }, { 3, 4 } }).InfinityNorm(), 12);
+        }
+
+        [Fact]
         public void StatisticsOfAKnownSample()
         {
             Assert.Equal(4.0, Moments.Mean(new double[] { 2, 4, 6 }), 12);

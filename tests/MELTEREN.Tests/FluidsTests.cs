@@ -46,5 +46,14 @@ namespace MELTEREN.Tests
             Assert.InRange(k, 0.38, 0.46);
             Assert.InRange(mu, 2.5e-3, 4.5e-3);
         }
+
+        [Fact]
+        public void PropyleneGlycolConductivityAt20C()
+        {
+            double x = 0, rho = 0, mu = 0, cp = 0, k = 0;
+            GlycolProperties.PropyleneGlycol(101325.0, 293.15, 0.3, ref x, ref rho, ref cp, ref mu, ref k);
+            // 30 % propylene glycol at 20 °C conducts about 0.45 W/m K, less than water's 0.6
+            Assert.InRange(k, 0.40, 0.50);
+        }
     }
 }

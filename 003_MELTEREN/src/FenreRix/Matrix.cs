@@ -861,33 +861,33 @@ namespace MELTEREN.FenreRix
             return Math.Sqrt(sum);
         }
         /// <summary>
-        /// Returns the largest sum of absolute values over the columns. For [[1,-2],[3,4]], the
-        /// column sums are 4 and 6, so the result is 6. An empty matrix gives 0.
+        /// Returns the largest sum of absolute values over the rows. For [[1,-2],[3,4]], the
+        /// row sums are 3 and 7, so the result is 7. An empty matrix gives 0.
         /// </summary>
         public double InfinityNorm()
         {
             double[,] values = data;
             int row = 0;
             int column = 0;
-            double columnSum = 0;
+            double rowSum = 0;
             double maximum = 0;
 
             maximum = 0;
-            column = 0;
-            while (column < (values == null ? (0) : (values.GetUpperBound(1) + 1)))
+            row = 0;
+            while (row < (values == null ? (0) : (values.GetUpperBound(0) + 1)))
             {
-                columnSum = 0;
-                row = 0;
-                while (row < (values == null ? (0) : (values.GetUpperBound(0) + 1)))
+                rowSum = 0;
+                column = 0;
+                while (column < (values == null ? (0) : (values.GetUpperBound(1) + 1)))
                 {
-                    columnSum = Math.Abs(values[row, column]) + columnSum;
-                    row = row + 1;
+                    rowSum = Math.Abs(values[row, column]) + rowSum;
+                    column = column + 1;
                 }
-                if (columnSum > maximum)
+                if (rowSum > maximum)
                 {
-                    maximum = columnSum;
+                    maximum = rowSum;
                 }
-                column = column + 1;
+                row = row + 1;
             } // end while
             return maximum;
         }

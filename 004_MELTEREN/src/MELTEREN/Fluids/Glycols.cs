@@ -31,7 +31,7 @@ namespace MELTEREN.Fluids
 
         public static double kPropyleneGlycolTx(double T, double x)
         {
-            return (((((-991.29973300550272 - (x * 148.80785037005441)) * x) - 2343.5494716645481) * x) + ((((((T * 3.9812275639841858E-07) - 0.00045046812687121321) * T) + 1.2248445801749731) * T) + 3825.7536526985031) + ((((x * 0.0031559802287484346) + 5.5178306687391424) + (T * 0.0001211573721100717)) * (T * x))) / 1000.0;
+            return new PropyleneGlycolProperties().kPropyleneGlycol(x, T);
         }
 
         /// <summary>
