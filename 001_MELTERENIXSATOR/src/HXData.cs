@@ -1759,6 +1759,10 @@ namespace MELTEREN.IXSATOR
 				}
 			}
 			this.MicrochannelGeometryData.NJunctions = nIntHeaders;
+			if (this.HXType == HeatExchangerType.FlatTubeFin)
+			{
+				this.FlatTubeGeometryData.NJunctions = nIntHeaders;
+			}
 			// With no intermediate headers the matrix is 1 x (TotalTubes+1) and all zero, and the
 			// method returns success.
 			this.mJTA = new int[nIntHeaders+1, this.TotalTubes +1];

@@ -74,7 +74,7 @@ namespace MELTEREN.Tests
             const string all = "<tube>1</tube><tube>2</tube><tube>3</tube><tube>4</tube>";
             string file = Path.Combine(Path.GetTempPath(), "FlatTubeCoilOneInlet.xml");
             File.WriteAllText(file, File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data", "FlatTubeCoil.xml"))
-                .Replace("<ncolumns>1</ncolumns>", "<ncolumns>1</ncolumns><njunctions>1</njunctions>").Replace("<downstreamtubes>" + all, "<downstreamtubes><tube>1</tube>").Replace("<upstreamtubes>" + all, "<upstreamtubes><tube>2</tube><tube>3</tube><tube>4</tube>")
+                .Replace("<downstreamtubes>" + all, "<downstreamtubes><tube>1</tube>").Replace("<upstreamtubes>" + all, "<upstreamtubes><tube>2</tube><tube>3</tube><tube>4</tube>")
                 .Replace("<header headerid=\"2\">", "<header headerid=\"3\"><headerinnerdiameter>0.015</headerinnerdiameter><upstreamtubes><tube>1</tube></upstreamtubes>"
                     + "<downstreamtubes><tube>2</tube><tube>3</tube><tube>4</tube></downstreamtubes><streamproperties><streamtype>2</streamtype><headernumber>3</headernumber>"
                     + "<fluidstateparameter>4</fluidstateparameter></streamproperties></header><header headerid=\"2\">"));
