@@ -522,8 +522,8 @@ Public Class dlgMixedAir
         Param2 = theGrid.Rows(0).Cells(sParam2).Value
         If NewColumn = Param1 Then
             If Param2 <> "" Then
-                Param2 = Param1
-                Param1 = NewColumn
+                Param1 = Param2
+                Param2 = NewColumn
             End If
         ElseIf NewColumn <> Param2 Then
             If Param1 = "" Then

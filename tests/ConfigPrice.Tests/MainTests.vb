@@ -65,6 +65,21 @@ Namespace Tests
         End Sub
 
         <Fact>
+        Public Sub MixedAirKeepsBothKnownsWhenTheFirstIsEditedAgain()
+            ' Dry bulb, then wet bulb, then dry bulb once more: the knowns stay wet bulb and dry bulb, the newest second.
+            Using calculator As New dlgMixedAir()
+                Dim flag = GetType(dlgMixedAir).GetMethod("FlagColumn", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                With calculator.grdOutsideAir
+                    For Each key As String In {"DryBulbTemp", "WetBulbTemp", "DryBulbTemp"}
+                        flag.Invoke(calculator, {.DisplayLayout.Bands(0).Columns(key)})
+                    Next
+                    Assert.Equal("WetBulbTemp", .Rows(0).Cells("Param1").Value)
+                    Assert.Equal("DryBulbTemp", .Rows(0).Cells("Param2").Value)
+                End With
+            End Using
+        End Sub
+
+        <Fact>
         Public Sub OptionsFillsTheHeatingFluidAndStateLists()
             Using options As New dlgOptions()
                 GetType(dlgOptions).GetMethod("dlgOptions_Load", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(options, {options, EventArgs.Empty})
