@@ -282,6 +282,9 @@ Friend Class frmMail
                             ' string, which is then sent as the password.
                             Mail.Credentials = New System.Net.NetworkCredential(txtAccountName.Text, _
                                                 strPassword)
+                            ' The login goes out only over STARTTLS, so the account name and
+                            ' password are never sent in cleartext.
+                            Mail.EnableSsl = True
                         End If
 
                         Mail.Send(strMessage)

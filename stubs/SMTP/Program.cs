@@ -1,13 +1,16 @@
 // Stand-in for the SMTP server that frmMail (007) sends the job file through (System.Net.Mail.SmtpClient to the
 // host that the MailSettings\SMTPClient registry value names). Listens on 127.0.0.1, answers the commands
-// SmtpClient sends (EHLO/HELO, AUTH LOGIN/PLAIN, MAIL, RCPT, DATA, RSET, NOOP, QUIT) and saves each message whole
+// SmtpClient sends (EHLO/HELO, STARTTLS, AUTH LOGIN/PLAIN, MAIL, RCPT, DATA, RSET, NOOP, QUIT) and saves each message whole
 // (headers, body, MIME attachments) as <n>.eml in the given folder. (The netDumbster package fails under Mono on
 // messages with attachments, so this is written here.)
-// Run: mono SmtpServer.exe <folder> [port]   (port 25 by default, the port SmtpClient(host) uses).
+// Run: mono SmtpServer.exe <folder> [port] [certificate.pfx [password]]   (port 25 by default, the port SmtpClient(host)
+// uses). frmMail logs in only over STARTTLS; with a certificate (one the client trusts) the stand-in offers it.
 using System;
 using System.IO;
 using System.Net;
+using System.Net.Security;
 using System.Net.Sockets;
+using System.Security.Cryptography.X509Certificates;
 using System.Text;
 using System.Threading;
 
@@ -16,11 +19,13 @@ namespace SmtpServer
     public static class Program
     {
         static int count;
+        static X509Certificate2 certificate;
 
         public static void Main(string[] args)
         {
             string folder = Path.GetFullPath(args.Length > 0 ? args[0] : "mail");
             int port = args.Length > 1 ? int.Parse(args[1], System.Globalization.CultureInfo.InvariantCulture) : 25;
+            if (args.Length > 2) certificate = new X509Certificate2(args[2], args.Length > 3 ? args[3] : "");
             Directory.CreateDirectory(folder);
             TcpListener listener = new TcpListener(IPAddress.Loopback, port);
             listener.Start();
@@ -48,6 +53,7 @@ namespace SmtpServer
                     {
                         case "EHLO":
                             writer.WriteLine("250-localhost");
+                            if (certificate != null && !(reader.BaseStream is SslStream)) writer.WriteLine("250-STARTTLS");
                             writer.WriteLine("250 AUTH LOGIN PLAIN");
                             break;
                         case "AUTH":
@@ -70,6 +76,15 @@ namespace SmtpServer
                             File.WriteAllText(file, message.ToString(), Encoding.ASCII);
                             Console.WriteLine("saved {0}", file);
                             writer.WriteLine("250 OK: queued as " + count);
+                            break;
+                        case "STAR":
+                            // STARTTLS: the rest of the session runs over TLS with the given certificate.
+                            if (certificate == null) { writer.WriteLine("454 TLS not available"); break; }
+                            writer.WriteLine("220 Ready to start TLS");
+                            SslStream tls = new SslStream(stream);
+                            tls.AuthenticateAsServer(certificate);
+                            reader = new StreamReader(tls, Encoding.ASCII);
+                            writer = new StreamWriter(tls, Encoding.ASCII) { NewLine = "\r\n", AutoFlush = true };
                             break;
                         case "QUIT":
                             writer.WriteLine("221 Bye");
