@@ -701,15 +701,12 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     }
                 }
             }
-            // With the speed-up on, inlet tubes are not solved here. The IsCalculated check
-            // further on then requires them to have been marked elsewhere.
-            if (!mUseMCHXSpeedUp)
+            // Inlet tubes are solved here with or without the speed-up, because this header march
+            // has no copy step and the IsCalculated check further on needs every tube.
+            for (int i = 0; i < NInletStreams; i++)
             {
-                for (int i = 0; i < NInletStreams; i++)
-                {
-                    Tubes[mInletStreams[i].TubeNumber].Hydraulic();
-                    Tubes[mInletStreams[i].TubeNumber].IsCalculated = true;
-                }
+                Tubes[mInletStreams[i].TubeNumber].Hydraulic();
+                Tubes[mInletStreams[i].TubeNumber].IsCalculated = true;
             }
             //hydraulic for outlet tubes
             int nUnsolvedTubes = 0;
@@ -812,33 +809,30 @@ namespace MELTEREN.IXSATOR.HXSolvers
                             mHeader_Tube_ContractionDP.Add(hdr.HeaderNumber, contractionDP);
                             double dummyP = inletStreamState.Pressure - contractionDP;
                             double p_in = 0.0;
-                            if (!mUseMCHXSpeedUp)
+                            // Tubes with a ratio key get ratio times header flow. Downstream
+                            // tube 0 gets the remainder, so the header flow is split exactly.
+                            // For example, a header flow of 0.04 kg/s with ratios 0.3 and 0.3
+                            // leaves 0.016 kg/s for tube 0.
+                            foreach (int tubeNumber in hdr.DownStreamTubes)
                             {
-                                // Tubes with a ratio key get ratio times header flow. Downstream
-                                // tube 0 gets the remainder, so the header flow is split exactly.
-                                // For example, a header flow of 0.04 kg/s with ratios 0.3 and 0.3
-                                // leaves 0.016 kg/s for tube 0.
-                                foreach (int tubeNumber in hdr.DownStreamTubes)
+                                if (mTubeMdotRatio.ContainsKey(tubeNumber))
                                 {
-                                    if (mTubeMdotRatio.ContainsKey(tubeNumber))
-                                    {
-                                        Tubes[tubeNumber].PIn = dummyP;
-                                        Tubes[tubeNumber].TIn = sumO;
-                                        Tubes[tubeNumber].hIn = h1;
-                                        Tubes[tubeNumber].MassflowRate = mTubeMdotRatio[tubeNumber] * hdr.StreamState.MassFlowRate;
+                                    Tubes[tubeNumber].PIn = dummyP;
+                                    Tubes[tubeNumber].TIn = sumO;
+                                    Tubes[tubeNumber].hIn = h1;
+                                    Tubes[tubeNumber].MassflowRate = mTubeMdotRatio[tubeNumber] * hdr.StreamState.MassFlowRate;
 
-                                        p_in += Tubes[tubeNumber].MassflowRate;
-                                        Tubes[tubeNumber].Hydraulic();
-                                        Tubes[tubeNumber].IsCalculated = true;
-                                    }
+                                    p_in += Tubes[tubeNumber].MassflowRate;
+                                    Tubes[tubeNumber].Hydraulic();
+                                    Tubes[tubeNumber].IsCalculated = true;
                                 }
-                                Tubes[(int)hdr.DownStreamTubes[0]].PIn = dummyP;
-                                Tubes[(int)hdr.DownStreamTubes[0]].TIn = sumO;
-                                Tubes[(int)hdr.DownStreamTubes[0]].hIn = h1;
-                                Tubes[(int)hdr.DownStreamTubes[0]].MassflowRate = hdr.StreamState.MassFlowRate - p_in;
-                                Tubes[(int)hdr.DownStreamTubes[0]].Hydraulic();
-                                Tubes[(int)hdr.DownStreamTubes[0]].IsCalculated = true;
                             }
+                            Tubes[(int)hdr.DownStreamTubes[0]].PIn = dummyP;
+                            Tubes[(int)hdr.DownStreamTubes[0]].TIn = sumO;
+                            Tubes[(int)hdr.DownStreamTubes[0]].hIn = h1;
+                            Tubes[(int)hdr.DownStreamTubes[0]].MassflowRate = hdr.StreamState.MassFlowRate - p_in;
+                            Tubes[(int)hdr.DownStreamTubes[0]].Hydraulic();
+                            Tubes[(int)hdr.DownStreamTubes[0]].IsCalculated = true;
                             tubesDone.Add(nUnsolvedTubes, hdr.HeaderNumber);
                             nUnsolvedTubes--;
                         }
@@ -1060,15 +1054,12 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 }
             }
             
-            // With the speed-up off, every inlet tube is solved on its own before the intermediate
-            // headers.
-            if (!mUseMCHXSpeedUp)
+            // Every inlet tube is solved on its own before the intermediate headers, with or
+            // without the speed-up, because this header march has no copy step.
+            for (curTube = 0; curTube < NInletStreams; curTube++)
             {
-                for (curTube = 0; curTube < NInletStreams; curTube++)
-                {
-                    Tubes[mInletStreams[curTube].TubeNumber].Energy();
-                    Tubes[mInletStreams[curTube].TubeNumber].IsCalculated = true;
-                }
+                Tubes[mInletStreams[curTube].TubeNumber].Energy();
+                Tubes[mInletStreams[curTube].TubeNumber].IsCalculated = true;
             }
             int nUnsolvedTubes = 0;
             foreach (HXHeader hdr in mHXData.Headers)
@@ -1163,28 +1154,25 @@ namespace MELTEREN.IXSATOR.HXSolvers
                             mHeader_Tube_ContractionDP.Add(hdr.HeaderNumber, contractionDP);
                             double dummyP = inletStreamState.Pressure - contractionDP;
                             double p_in = 0.0;
-                            if (!mUseMCHXSpeedUp)
+                            foreach (int tubeNumber in hdr.DownStreamTubes)
                             {
-                                foreach (int tubeNumber in hdr.DownStreamTubes)
+                                if (mTubeMdotRatio.ContainsKey(tubeNumber))
                                 {
-                                    if (mTubeMdotRatio.ContainsKey(tubeNumber))
-                                    {
-                                        Tubes[tubeNumber].PIn = dummyP;
-                                        Tubes[tubeNumber].TIn = sumO;
-                                        Tubes[tubeNumber].hIn = h1;
-                                        Tubes[tubeNumber].MassflowRate = mTubeMdotRatio[tubeNumber] * hdr.StreamState.MassFlowRate;
-                                        p_in += Tubes[tubeNumber].MassflowRate;
-                                        Tubes[tubeNumber].Energy();
-                                        Tubes[tubeNumber].IsCalculated = true;
-                                    }
+                                    Tubes[tubeNumber].PIn = dummyP;
+                                    Tubes[tubeNumber].TIn = sumO;
+                                    Tubes[tubeNumber].hIn = h1;
+                                    Tubes[tubeNumber].MassflowRate = mTubeMdotRatio[tubeNumber] * hdr.StreamState.MassFlowRate;
+                                    p_in += Tubes[tubeNumber].MassflowRate;
+                                    Tubes[tubeNumber].Energy();
+                                    Tubes[tubeNumber].IsCalculated = true;
                                 }
-                                Tubes[(int)hdr.DownStreamTubes[0]].PIn = dummyP;
-                                Tubes[(int)hdr.DownStreamTubes[0]].TIn = sumO;
-                                Tubes[(int)hdr.DownStreamTubes[0]].hIn = h1;
-                                Tubes[(int)hdr.DownStreamTubes[0]].MassflowRate = hdr.StreamState.MassFlowRate - p_in;
-                                Tubes[(int)hdr.DownStreamTubes[0]].Energy();
-                                Tubes[(int)hdr.DownStreamTubes[0]].IsCalculated = true;
                             }
+                            Tubes[(int)hdr.DownStreamTubes[0]].PIn = dummyP;
+                            Tubes[(int)hdr.DownStreamTubes[0]].TIn = sumO;
+                            Tubes[(int)hdr.DownStreamTubes[0]].hIn = h1;
+                            Tubes[(int)hdr.DownStreamTubes[0]].MassflowRate = hdr.StreamState.MassFlowRate - p_in;
+                            Tubes[(int)hdr.DownStreamTubes[0]].Energy();
+                            Tubes[(int)hdr.DownStreamTubes[0]].IsCalculated = true;
                             tubesDone.Add(nUnsolvedTubes, hdr.HeaderNumber);
                             nUnsolvedTubes--;
                         }

@@ -452,9 +452,6 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 {
                     results.SetError(0, "");
                 }
-                // This overwrites the second-law failure code set just above, so a successful
-                // solve always ends with error 0.
-                results.SetError(0, "");
             }
             catch (BRITERIOPropsException exProps)
             {

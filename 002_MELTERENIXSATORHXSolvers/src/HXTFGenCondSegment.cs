@@ -1409,8 +1409,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 }				
                 else
                 {
-                    latentH = mBriterioProps.hTx(Twext, 1.0, Refrigerant.R134a) -
-                              mBriterioProps.hTx(Twext, 0.0, Refrigerant.R134a);
+                    latentH = mBriterioProps.hTx(Twext, 1.0, Refrigerant.Water) -
+                              mBriterioProps.hTx(Twext, 0.0, Refrigerant.Water);
                 }
 
                 LatentHeatLoad = Condensate * latentH;

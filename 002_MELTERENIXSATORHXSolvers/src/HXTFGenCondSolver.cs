@@ -437,8 +437,10 @@ namespace MELTEREN.IXSATOR.HXSolvers
             mCoilVolume = facearea;
             mCoilFaceArea = llength * NRows *  mTFGeometryData.TubeVerticalSpacing;
 
+            // Each tube's wall: tube length times mean-ID circumference times wall thickness.
+            mTubeMatlVolume = 0;
             for (int count = 1; count <= NTubes; count++)
-                mTubeMatlVolume += (mHXData.TotalTubes * avgtubeID * Math.PI * 0.5 * (mTFGeometryData.TubeODs[count] - mTFGeometryData.TubeIDs[count]));
+                mTubeMatlVolume += (llength * avgtubeID * Math.PI * 0.5 * (mTFGeometryData.TubeODs[count] - mTFGeometryData.TubeIDs[count]));
 
             // This is the fraction of the tube length taken by fins, times the coil's face area.
             mFinMatlVolume = mFinData.FinThickness * (1 / (mFinData.FinThickness + mFinData.FinSpacing)) * mTFGeometryData.TubeLength * mFinHeight * mFinDepth;

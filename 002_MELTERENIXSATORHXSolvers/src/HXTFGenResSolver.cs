@@ -454,9 +454,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
             double segmentFaceArea = mTFGeometryData.TubeVerticalSpacing * TubeLength / NSegs;
             mCoilFaceArea = TubeLength * NRows * mTFGeometryData.TubeVerticalSpacing;
 
+            // Each tube's wall: tube length times mean-ID circumference times wall thickness.
+            mTubeMatlVolume = 0;
             for (int l = 1; l <= NTubes; l++)
             {
-              mTubeMatlVolume = mTubeMatlVolume + mHXData.TotalTubes * eid * Math.PI * 0.5 *
+              mTubeMatlVolume = mTubeMatlVolume + TubeLength * eid * Math.PI * 0.5 *
                 (mTFGeometryData.TubeODs[l] - mTFGeometryData.TubeIDs[l]);
             }
 

@@ -2166,8 +2166,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
 				}
 				else
 				{
-					double hg = mBriterioProps.hgP(tWall, Fluids.Refrigerant.Water);
-					double hf = mBriterioProps.hfP(tWall, Fluids.Refrigerant.Water);
+					double hg = mBriterioProps.hgT(tWall, Fluids.Refrigerant.Water);
+					double hf = mBriterioProps.hfT(tWall, Fluids.Refrigerant.Water);
 					hfg = hg - hf;
 				}
 				HeatLoad = MassflowRate * (hOut - hIn);

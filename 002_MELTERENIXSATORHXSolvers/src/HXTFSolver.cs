@@ -496,8 +496,10 @@ namespace MELTEREN.IXSATOR.HXSolvers
             // face area
             mCoilFaceArea = l * NRows * mTFGeometryData.TubeVerticalSpacing;
 
+            // Each tube's wall: tube length times mean-ID circumference times wall thickness.
+            mTubeMatlVolume = 0;
             for (a = 1; a <= NTubes; a++)
-                mTubeMatlVolume += mHXData.TotalTubes * avgTubeID * Math.PI * 0.5 * (mTFGeometryData.TubeODs[a] - mTFGeometryData.TubeIDs[a]);
+                mTubeMatlVolume += l * avgTubeID * Math.PI * 0.5 * (mTFGeometryData.TubeODs[a] - mTFGeometryData.TubeIDs[a]);
 
             mFinMatlVolume = mFinData.FinThickness * (1.0 / (mFinData.FinThickness + mFinData.FinSpacing)) * mTFGeometryData.TubeLength * mFinHeight * mFinDepth;
 

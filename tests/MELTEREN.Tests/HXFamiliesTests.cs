@@ -81,6 +81,15 @@ namespace MELTEREN.Tests
             AssertAirSideBalances(RunBalanced(new HXFFTSolver(), Coil(file), 280.15));
         }
 
+        // The speed-up is a solver option; the header march still has to solve every tube.
+        [Fact]
+        public void MultiGridMicrochannelSolverRunsWithSpeedUp()
+        {
+            HXData data = Coil("MicrochannelCoil.xml");
+            data.SolverParameters.ImplementMCHXSpeedUp = true;
+            AssertAirSideBalances(RunBalanced(new HXMGMCSolver(), data, 280.15));
+        }
+
         [Fact]
         public void WireTubeCoilCondensesR410A()
         {

@@ -51,14 +51,8 @@ namespace MELTEREN.Tests
 
         // The 2-D fin conduction solvers take the per-tube tables, a coarse grid, and the tube
         // positions and fin sizes that the general-layout (GEN) variants read.
-        [Theory]
-        [InlineData(typeof(HXFTFCondSolver))]
-        [InlineData(typeof(HXFTFResSolver))]
-        [InlineData(typeof(HXFTFGenCondSolver))]
-        [InlineData(typeof(HXFTFGenResSolver))]
-        public void FinConductionSolversBalanceWaterAndAirSides(Type solverType)
+        static HXData ConductionCoil(HXData data)
         {
-            HXData data = Coil();
             HXTFConductionHelper.PrepareHXDataForConduction(data);
             HXTubeFinGeometryData g = data.TubeFinGeometryData;
             g.XGridPerSegment = g.YGridPerSegment = 6;
@@ -69,6 +63,17 @@ namespace MELTEREN.Tests
                 g.TubeLocations[i] = new MELTEREN.Geometry.PointD((column + 0.5) * g.TubeHorizontalSpacing, (data.NRows - row - 0.5) * g.TubeVerticalSpacing);
                 g.FinDimensions[i] = new MELTEREN.Geometry.PointD(g.TubeHorizontalSpacing, g.TubeVerticalSpacing);
             }
+            return data;
+        }
+
+        [Theory]
+        [InlineData(typeof(HXFTFCondSolver))]
+        [InlineData(typeof(HXFTFResSolver))]
+        [InlineData(typeof(HXFTFGenCondSolver))]
+        [InlineData(typeof(HXFTFGenResSolver))]
+        public void FinConductionSolversBalanceWaterAndAirSides(Type solverType)
+        {
+            HXData data = ConductionCoil(Coil());
             HXCoilResultsOverall o = Run((HXSolver)Activator.CreateInstance(solverType), data);
             Assert.True(o.HeatLoad > 100, o.HeatLoad.ToString());
             Assert.InRange(o.RefrigerantMassflowRate * (o.AvgROutEnthalpy - o.AvgRInEnthalpy), 0.99 * o.HeatLoad, 1.01 * o.HeatLoad);
@@ -89,6 +94,37 @@ namespace MELTEREN.Tests
             new ConductionGridGEN().CreateGrid(data, 1, 6, 6, 1, 0);
             Assert.Equal(0.01 * data.TotalTubes, g.TubeLocations[data.TotalTubes].X, 9);
             Assert.Equal(0.02 * data.TotalTubes, g.TubeLocations[data.TotalTubes].Y, 9);
+        }
+
+        // Tube material is each tube's wall once: length times the annulus between OD and ID.
+        [Theory]
+        [InlineData(typeof(HXFTFSolver))]
+        [InlineData(typeof(HXFTFGenCondSolver))]
+        [InlineData(typeof(HXFTFGenResSolver))]
+        public void TubeFinSolversCountEachTubeWallOnce(Type solverType)
+        {
+            HXData data = ConductionCoil(Coil());
+            HXCoilResultsOverall o = Run((HXSolver)Activator.CreateInstance(solverType), data);
+            HXTubeFinGeometryData g = data.TubeFinGeometryData;
+            double wall = 0;
+            for (int i = 1; i <= data.TotalTubes; i++)
+                wall += g.TubeLength * Math.PI / 4 * (g.TubeODs[i] * g.TubeODs[i] - g.TubeIDs[i] * g.TubeIDs[i]);
+            Assert.InRange(o.TubeMatlVolume, 0.9 * wall, wall);
+        }
+
+        // Air at 300.15 K and 60% RH (dew point near 291.5 K) wets the wall of the 280.15 K water
+        // coil, so the latent load is the condensate times the latent heat of water at the wall:
+        // 2.50 MJ/kg at 0 C down to 2.45 MJ/kg at 20 C.
+        [Theory]
+        [InlineData(typeof(HXFTFResSolver))]
+        [InlineData(typeof(HXFTFGenCondSolver))]
+        public void FinConductionSolversTakeTheLatentHeatOfWater(Type solverType)
+        {
+            HXData data = Coil();
+            data.AirSideData.SetAirSideData(300.15, 2.5, 60);
+            HXCoilResultsOverall o = Run((HXSolver)Activator.CreateInstance(solverType), ConductionCoil(data));
+            Assert.True(o.Condensate > 0, o.Condensate.ToString());
+            Assert.InRange(o.LatentHeatLoad / o.Condensate, 2.45e6, 2.5e6);
         }
 
         [Fact]
