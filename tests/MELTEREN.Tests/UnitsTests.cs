@@ -28,6 +28,17 @@ namespace MELTEREN.Tests
         }
 
         [Fact]
+        public void UnitSettingsKeepHeatCapacityRateThroughXml()
+        {
+            UnitSettings settings = new UnitSettings();
+            settings.HeatCapacityRate.Units = (int)HeatCapacityRateUnits.KiloWattPerK;
+            XmlNode node = UnitSettings.SaveToXmlNode(settings, new XmlDocument(), "Units");
+            Assert.NotNull(node.SelectSingleNode("physicalQuantity[@name='HeatCapacityRate']"));
+            UnitSettings loaded = UnitSettings.LoadFromXmlNode(node);
+            Assert.Equal((int)HeatCapacityRateUnits.KiloWattPerK, loaded.HeatCapacityRate.Units);
+        }
+
+        [Fact]
         public void DimensionedValueGivesItsValueInSI()
         {
             DimensionedValue value = new DimensionedValue("Tin", 77.0, PhysicalQuantity.Temperature, (int)TemperatureUnits.Fahrenheit);

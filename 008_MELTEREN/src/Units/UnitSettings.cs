@@ -224,8 +224,6 @@ namespace MELTEREN.Units {
         /// <param name="quantity"></param>
         /// <returns></returns>
         public PhysicalQuantityInfo GetPhysicalQuantityInfo(PhysicalQuantity quantity) {
-            // HeatCapacityRate has no case and throws. This in turn leaves it out of SaveToXmlNode
-            // and makes LoadFromXmlNode throw if it is named.
             switch (quantity) {
                 case PhysicalQuantity.Temperature:
                     return Temperature;
@@ -273,6 +271,8 @@ namespace MELTEREN.Units {
                     return MassFlux;
                 case PhysicalQuantity.Dimensionless:
                     return Dimensionless;
+                case PhysicalQuantity.HeatCapacityRate:
+                    return HeatCapacityRate;
                 default:
                     throw new ApplicationException("This physical quanitity is not supported.");
             }
