@@ -632,8 +632,7 @@ namespace MELTEREN.IXSATOR
 
         public object Clone()
         {
-            // The air-side resistances are not copied here, so the clone's list starts empty.
-            // Initialize copies them.
+            // Each resistance equation is cloned, as in Initialize.
             HXAirSideData clonedData = new HXAirSideData();
 
             clonedData.InitializeAirData(this.TubesPerRow, this.SegmentsPerTube);
@@ -659,6 +658,10 @@ namespace MELTEREN.IXSATOR
 
             clonedData.Pressure = this.Pressure;
             clonedData.IsNaturalConvection = this.IsNaturalConvection;
+            for(int i =0; i < this.AirSideResistances.Count; i++)
+            {
+                clonedData.AirSideResistances.Add((AirResistanceEquation) this.AirSideResistances[i].Clone());
+            }
 
             return clonedData;
         }

@@ -44,6 +44,7 @@ namespace MELTEREN.IXSATOR
         public HeatExchangerType HXType
         {
             get { return mHXType; }
+            set { mHXType = value; }
         }
 
         public HXCoilResults(HeatExchangerType t, int errorCode, string message)
@@ -85,11 +86,13 @@ namespace MELTEREN.IXSATOR
         public string ErrorMessage
         {
             get { return mErrorMessage; }
+            set { mErrorMessage = value; }
         }
 
         public int ErrorCode
         {
             get { return mErrorCode; }
+            set { mErrorCode = value; }
         }
 
         public HXCoilResultsOverall OverallResults

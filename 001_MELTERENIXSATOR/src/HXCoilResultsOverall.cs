@@ -767,19 +767,21 @@ namespace MELTEREN.IXSATOR
         }
 
         /// <summary>
-        /// Read-only from outside. The message can change only through the constructor or SetError.
+        /// Set through the constructor or SetError; the setter lets the XmlSerializer restore it.
         /// </summary>
         public string ErrorMessage
         {
+            set { mErrorMessage = value; }
             get { return mErrorMessage; }
         }
 
         /// <summary>
-        /// Read-only, so code outside the class sets the outcome only through SetError or the
-        /// constructor. Zero means success.
+        /// Set through SetError or the constructor; the setter lets the XmlSerializer restore it.
+        /// Zero means success.
         /// </summary>
         public int ErrorCode
         {
+            set { mErrorCode = value; }
             get { return mErrorCode; }
         }
 

@@ -440,8 +440,9 @@ namespace MELTEREN.IXSATOR
 			if (curSegmentCount == newSegmentCount)
 				return;
 			// All per-type segment counts are set together so that switching the type keeps them
-			// consistent. The flat-tube segment count is left unchanged.
+			// consistent.
 			this.TubeFinGeometryData.NSegments = newSegmentCount;
+			this.FlatTubeGeometryData.NSegments = newSegmentCount;
 			this.MicrochannelGeometryData.NSegments = newSegmentCount;
 			this.WireTubeGeometryData.NSegments = newSegmentCount;
 
@@ -470,7 +471,7 @@ namespace MELTEREN.IXSATOR
 						oldv[i, j] = curv[i, j];
 						oldr[i, j] = curr[i, j];
 					}
-					for (int j = curSegmentCount; j < newSegmentCount + 1; j++)
+					for (int j = curSegmentCount + 1; j < newSegmentCount + 1; j++)
 					{
 						oldT[i, j] = oldTAirIn;
 						oldv[i, j] = oldWAir;
@@ -2072,10 +2073,10 @@ namespace MELTEREN.IXSATOR
 			switch (field)
 			{
 				case HXDataFields.TubeBanks:
-					return hxData.NRows;
+					return hxData.NColumns;
 					
 				case HXDataFields.TubesPerBank:
-					return hxData.NColumns;
+					return hxData.NRows;
 					
 				case HXDataFields.TotalTubes:
 					return hxData.TotalTubes;

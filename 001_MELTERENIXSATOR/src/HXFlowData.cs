@@ -884,10 +884,10 @@ namespace MELTEREN.IXSATOR
 		#region Local Variables	
 
         /// <summary>
-        /// This field is readonly, so MemberwiseClone copies the reference. The clone and the
-        /// original then hold the same FluidMixture object.
+        /// MemberwiseClone copies the reference, so Clone gives the clone a FluidMixture of its
+        /// own.
         /// </summary>
-        public readonly FluidMixture FluidMixture =  new FluidMixture();	
+        public FluidMixture FluidMixture =  new FluidMixture();	
 
 		private int mNInletStreams;
 		private int mNOutletStreams;
@@ -1001,11 +1001,9 @@ namespace MELTEREN.IXSATOR
 		#endregion IO
 
         /// <summary>
-        /// The mixture copy is taken before anything else. The clone shares this object's
-        /// FluidMixture (see the field), so ClearComponents below also empties the original's
-        /// components. Cloning first keeps the component list so it can be restored through
-        /// SetComponents. Moving this line after ClearComponents would leave both objects with no
-        /// components.
+        /// The mixture copy is taken before anything else. The clone gets a new FluidMixture of
+        /// its own (MemberwiseClone copies the field's reference), which is filled with the copied
+        /// components through SetComponents.
         /// </summary>
         public Object Clone()
         {
@@ -1014,6 +1012,7 @@ namespace MELTEREN.IXSATOR
             // Copies every field shallowly. The tube refrigerant array, CapillaryDPData and
             // DistributorInletStream stay shared unless replaced below.
             HXFlowData clone = (HXFlowData)this.MemberwiseClone();
+            clone.FluidMixture = new FluidMixture();
 
             //Get rid of the old components
             clone.FluidMixture.ClearComponents();

@@ -246,6 +246,43 @@ namespace MELTEREN.Tests
         }
 
         [Fact]
+        public void StaggeredBareTubeHTCUsesTheFifthRootOfThePitchRatio()
+        {
+            // ST/SL = 1.25 below 2: Nu = C2 * 0.35 (ST/SL)^(1/5) Re^0.6 Pr^0.36, with one row
+            // (C2 = 0.683) and gap velocity 5/3 of face velocity: 3 m/s gives Re = 3333.
+            double Re = 1.2 * 3.0 * 5.0 / 3.0 * 0.01 / 1.8e-5;
+            double Pr = 1.8e-5 * 1006.0 / 0.026;
+            double expected = 0.6827714 * 0.35 * Math.Pow(1.25, 0.2) * Math.Pow(Re, 0.6) * Math.Pow(Pr, 0.36) * 0.026 / 0.01;
+            Assert.Equal(expected, StaggeredBareTubeHTC(3.0), 6);
+        }
+
+        [Fact]
+        public void MirthRamadhyaniHTCFollowsEachCellsVelocity()
+        {
+            AirHTCDPInputs air = new AirHTCDPInputs();
+            air.FinType = (int)FinType.WavyHerringbone;
+            air.Rows = 1;
+            air.Columns = 2;
+            air.AirConductivity = 0.026;
+            air.AirDensity = 1.2;
+            air.AirSpecificHeat = 1006.0;
+            air.AirViscosity = 1.8e-5;
+            air.FinSpacing = 0.0018;
+            air.FinThickness = 0.0001;
+            air.TubeVerticalSpacing = 0.0254;
+            air.TubeHorizontalSpacing = 0.022;
+            air.FinHeight = 0.0254;
+            air.TubeLength = 0.6;
+            air.TubeOD = 0.009525;
+            air.MinimumFreeFlowArea = 0.01;
+            air.AirAvgVelocity = 1.5;
+            double[,] velocity = { { 0, 0, 0 }, { 0, 1.0, 2.0 } };
+            double[,] htc = new double[2, 3];
+            AHTCCorrelations.MirthRamadhyaniWavyHerringboneHTC(air, velocity, htc);
+            Assert.True(htc[1, 1] > 0 && htc[1, 2] > htc[1, 1], htc[1, 1] + " " + htc[1, 2]);
+        }
+
+        [Fact]
         public void MicrochannelFinEfficiencyIsOneWhereTheAirHTCIsZero()
         {
             FinEfficiencyInputs fin = new FinEfficiencyInputs();
@@ -302,6 +339,58 @@ namespace MELTEREN.Tests
             File.Delete(saved);
             Assert.NotNull(second);
             Assert.Equal("Coils <A & B>", second.ApplicationData.ProjectName);
+        }
+
+        [Fact]
+        public void CoilCloneKeepsAirResistancesAndOwnsItsMixture()
+        {
+            HXData data = HXXmlDOMReader.LoadFromFile(Sample);
+            AirResistanceEquation filter = new AirResistanceEquation();
+            filter.PressureDropEquation = "0.01 * CFM ^ 2";
+            data.AirSideData.AirSideResistances.Add(filter);
+            data.FlowData.FluidMixture.AddComponent(MELTEREN.Fluids.Refrigerant.R22, 1.0);
+
+            HXData copy = (HXData)data.Clone();
+            Assert.Equal("0.01 * CFM ^ 2", copy.AirSideData.AirSideResistances.Single().PressureDropEquation);
+            copy.FlowData.FluidMixture.ClearComponents();
+            Assert.Equal(1, data.FlowData.FluidMixture.Count);
+        }
+
+        [Fact]
+        public void ErrorResultSurvivesToXmlAndFromXml()
+        {
+            HXCoilResults result = new HXCoilResults();
+            result.Initialize(HeatExchangerType.TubeFin);
+            result.InitializeResults(2, 2);
+            result.SetError(-5, "No convergence");
+
+            HXCoilResults back = HXCoilResults.FromXml(result.ToXml());
+            Assert.False(back.Success());
+            Assert.Equal(-5, back.ErrorCode);
+            Assert.Equal("No convergence", back.ErrorMessage);
+            Assert.Equal(HeatExchangerType.TubeFin, back.HXType);
+            Assert.False(back.OverallResults.Success());
+        }
+
+        [Fact]
+        public void MoreSegmentsKeepTheLastSegmentsAirAndNamedFieldsReadTheLayout()
+        {
+            HXData data = HXXmlDOMReader.LoadFromFile(Sample);   // 4 tubes per bank, 2 banks, 3 segments
+            double inlet = data.AirSideData.Temperature[1, 1];
+            data.AirSideData.Temperature[1, 3] = inlet + 5.0;
+            data.UpdateSegments(5);
+            Assert.Equal(inlet + 5.0, data.AirSideData.Temperature[1, 3]);
+            Assert.Equal(inlet, data.AirSideData.Temperature[1, 4]);
+            Assert.Equal(2.0, data.GetNamedField(HXDataFields.TubeBanks, data));
+            Assert.Equal(4.0, data.GetNamedField(HXDataFields.TubesPerBank, data));
+
+            HXData flat = new HXData(HeatExchangerType.FlatTubeFin);
+            flat.FlatTubeGeometryData.NRows = 2;
+            flat.FlatTubeGeometryData.NColumns = 1;
+            flat.FlatTubeGeometryData.NSegments = 2;
+            flat.AirSideData.InitializeAirData(2, 2);
+            flat.UpdateSegments(4);
+            Assert.Equal(4, flat.NSegments);
         }
     }
 }

@@ -141,11 +141,11 @@ namespace MELTEREN.IXSATOR.Correlations
                             else if (Re > 1000 && Re <= 200000)
                             {
                                 // The staggered constant depends on pitch ratio: for ST/SL below 2
-                                // it is 0.35 * (ST/SL)^(1/3), otherwise a fixed 0.4.
+                                // it is 0.35 * (ST/SL)^(1/5), otherwise a fixed 0.4.
                                 if (ST / SL < 2)
                                 {
                                     // Assumes: Flow over a bank of 10 Rows: Table 7.7 from Incropera&Dewitt 3rd Edition
-                                    A = 0.35 * System.Math.Pow(ST / SL, 1.0 / 3.0);
+                                    A = 0.35 * System.Math.Pow(ST / SL, 1.0 / 5.0);
                                     F2 = 0.6;
                                     C2 = GetC2Stag(Nl);
                                     HTC = C2 * A * System.Math.Pow(Re, F2) * System.Math.Pow(AirPr, 0.36) * AirConductivity / OD;
@@ -173,7 +173,7 @@ namespace MELTEREN.IXSATOR.Correlations
                                 double outputHTC1 = 0.9 * System.Math.Pow(100.0, 0.4) * System.Math.Pow(AirPr, 0.36) * GetC2Stag(Nl) * AirConductivity / OD;
                                 // The upper endpoint repeats the staggered ST/SL < 2 form at Re =
                                 // 1000 whatever the actual pitch ratio is.
-                                double outputHTC2 = 0.35 * System.Math.Pow(ST / SL, 1.0 / 3.0) * System.Math.Pow(1000.0, 0.6) * System.Math.Pow(AirPr, 0.36) * GetC2Stag(Nl) * AirConductivity / OD;
+                                double outputHTC2 = 0.35 * System.Math.Pow(ST / SL, 1.0 / 5.0) * System.Math.Pow(1000.0, 0.6) * System.Math.Pow(AirPr, 0.36) * GetC2Stag(Nl) * AirConductivity / OD;
                                 HTC = outputHTC1 + (Re - 100) * (outputHTC2 - outputHTC1) / (1000 - 100);
                             }
                             break;
@@ -901,9 +901,6 @@ namespace MELTEREN.IXSATOR.Correlations
                 for (int j = 1; j <= jmax; j++)
                 {
                     Umax = inputVAir[i, j];
-                    // The per-cell velocity read just above is replaced by AirAvgVelocity, so
-                    // every cell gets the same value whatever inputVAir holds.
-                    Umax = airinputs.AirAvgVelocity;
 
                     // Heat transfer parameters
                     Nt = Umax * Fa / FFA;
