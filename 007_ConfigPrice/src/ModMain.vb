@@ -231,8 +231,7 @@ Module ModMain
         If gbFirstRun = True Then
             dlgOptions.Show()
             dlgOptions.Hide()
-            dlgOptions.DoSaveSettings()
-            SaveSetting(My.Application.Info.Title, "Options", "FirstRun", CStr(False))
+            If dlgOptions.DoSaveSettings() Then SaveSetting(My.Application.Info.Title, "Options", "FirstRun", CStr(False))
         End If
 
         CurrentFilename = ""

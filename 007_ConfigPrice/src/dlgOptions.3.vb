@@ -160,7 +160,7 @@ Partial Public Class dlgOptions
         If IsInitializing Then Exit Sub
         If Not CheckDialog() Then Exit Sub
         Call UpdateFluidControls()
-        Call DoSaveSettings()
+        If Not DoSaveSettings() Then Exit Sub
         gbShowPricing = chkShowPricing.Checked And gbAllowPricing
         ' The sales order print preview menu follows the same rule as price display.
         If Not gbShowPricing Then
@@ -189,10 +189,10 @@ Partial Public Class dlgOptions
         End If
     End Function
 
-    Public Sub DoSaveSettings()
+    Public Function DoSaveSettings() As Boolean
         Dim strTest As String
-        ' Any exception ends the save without a message, and settings after the failing step are
-        ' neither copied to globals nor written to the registry.
+        ' Any exception ends the save with a message and False, and settings after the failing step
+        ' are neither copied to globals nor written to the registry.
         Try
             ' Company Setup
             gsCompanyName = txtCompanyName.Text
@@ -202,7 +202,7 @@ Partial Public Class dlgOptions
             gsState = cboState.Text
             gsZipCode = txtZipCode.Text
             gsFAXNumber = txtFaxNumber.Text
-            picBanner.Image.Save(gsImageFileName)
+            If picBanner.Image IsNot Nothing Then picBanner.Image.Save(gsImageFileName)
             gVersionpicBannerQuote = picBanner.Image
 
             gTheJob.QuickShipOption = gTheJob.QuickShipOption
@@ -225,8 +225,8 @@ Partial Public Class dlgOptions
             Call SaveSetting(My.Application.Info.Title, "Options", "JobSubmittalAddress", txtSubmittalEmail.Text)
 
             ' Defaults Setup
-            gDCoolPCT = CDbl(txtCoolGlycol.Text) * GetGlycolFactor(cmbCoolFluidType.Text)
-            gDHeatPCT = CDbl(txtHeatGlycol.Text) * GetGlycolFactor(cmbHeatFluidType.Text)
+            gDCoolPCT = Val(txtCoolGlycol.Text) * GetGlycolFactor(cmbCoolFluidType.Text)
+            gDHeatPCT = Val(txtHeatGlycol.Text) * GetGlycolFactor(cmbHeatFluidType.Text)
             gDCoolEWT = txtDCoolEWT.Text
             gDCoolEDB = txtDCoolEDB.Text
             gDCoolEWB = txtDCoolEWB.Text
@@ -257,10 +257,11 @@ Partial Public Class dlgOptions
             Call SaveSetting(My.Application.Info.Title, "Defaults", "GUID", strTest)
             If dlgJob.Visible Then Call dlgJob.SetSaveData(True)
             frmMain.RevertCaption()
+            DoSaveSettings = True
         Catch ex As Exception
-
+            MyMsgBox("DoSaveSettings - Error: " & ex.Message, MsgBoxStyle.Critical, "Illegal Value")
         End Try
-    End Sub
+    End Function
 
     Private Sub cmbCoolFluidType_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbCoolFluidType.ValueChanged
         If IsInitializing Then Exit Sub

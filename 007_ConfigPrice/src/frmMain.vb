@@ -122,7 +122,7 @@ Friend Class frmMain
         End
     End Sub
     Private Sub mnuCustomer_Click()
-        dlgJob.sstJob.SelectedTab.VisibleIndex = 3 'Customer tab
+        dlgJob.sstJob.SelectedTab = dlgJob.sstJob.Tabs(3) 'Customer tab
         dlgJob.Show()
 
     End Sub

@@ -835,7 +835,7 @@ L0:
 
             If InStr(1, DollarVal, ".", CompareMethod.Text) <> 0 Then
                 If CType(Right(DollarVal, 2), Double) > 0 Then
-                    DollarVal = CType(CInt(CType(DollarVal, Integer) + 0.5), String)
+                    DollarVal = CType(Math.Ceiling(CType(DollarVal, Double)), String)
                 End If
             End If
 

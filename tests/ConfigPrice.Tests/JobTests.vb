@@ -236,6 +236,34 @@ Namespace Tests
         End Sub
 
         <Fact>
+        Public Sub PricedUnitsNetsRoundUpToTheNextWholeDollar()
+            ' What the pricing key sets, in this process only.
+            gbAllowPricing = True : gbShowPricing = True
+            Try
+                ' List prices of $2,100.40 and $2,101.12 at the standard 0.5 multiplier: nets of $1,050.20 and $1,050.56.
+                Dim job As dlgJob = NewJob()
+                AddUnit("BVA20BFCWHTS1AN", "BV", 1, 1800.4)
+                AddUnit("DVA10CWS1", "DV", 1, 1801.12)
+                job.RefreshLineItemGrid()
+                gTheJob.MultiplierSOStd = 0.5 : gTheJob.QuickShipOption = 0
+                PriceJob(True)
+                Assert.Equal({1051.0, 1051.0}, job.grdLineItems.Rows.Cast(Of UltraGridRow)().Select(Function(r) GetDollarValueFromString(r.Cells("ItemNet").Text)).ToArray())
+            Finally
+                gbAllowPricing = False : gbShowPricing = False
+            End Try
+        End Sub
+
+        <Fact>
+        Public Sub CustomerToolbarButtonShowsTheJobOnItsCustomerTabInPlace()
+            Dim job As dlgJob = NewJob()
+            job.sstJob.SelectedTab = job.sstJob.Tabs(1)
+            Dim customer As New ToolStripButton("Customer")
+            GetType(frmMain).GetMethod("tbToolBar_ItemClicked", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(DefaultForm(Of frmMain)(), {Nothing, New ToolStripItemClickedEventArgs(customer)})
+            Assert.Equal("Customer", job.sstJob.SelectedTab.Text)
+            Assert.Equal({0, 1, 2, 3}, job.sstJob.Tabs.Cast(Of Infragistics.Win.UltraWinTabControl.UltraTab)().Select(Function(t) t.VisibleIndex).ToArray())
+        End Sub
+
+        <Fact>
         Public Sub FreightDialogSetsTheJobsRateFromTheShipToZone()
             JobForm().txtShipToZipCode.Text = "75001"
             gTheJob.ListPrice = 1000

@@ -121,6 +121,56 @@ Namespace Tests
         End Sub
 
         <Fact>
+        Public Sub OptionsOKSavesEverySettingWithWaterAndAClearedGlycolBoxOrNoBanner()
+            Dim title As String = My.MyProject.Application.Info.Title
+            Dim handler = Function(name As String) GetType(dlgOptions).GetMethod(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+            DBVersion_Lookup()
+            SaveSetting(title, "Options", "FirstRun", "False")
+            gbAddByModelCode = True     ' MyMsgBox shows no dialog
+            Try
+                InitializeMain()
+                ' Water's glycol box cleared (Ethylene, box emptied, back to Water), and no company logo: Cool EDB 81, OK.
+                For Each noBanner In {False, True}
+                    Using options As New dlgOptions()
+                        handler("dlgOptions_Load").Invoke(options, {options, EventArgs.Empty})
+                        options.txtCoolGlycol.Text = ""
+                        If noBanner Then options.picBanner.Image = Nothing
+                        options.txtDCoolEDB.Text = If(noBanner, "82", "81")
+                        handler("cmdApply_Click").Invoke(options, {options, EventArgs.Empty})
+                        Assert.Equal(Windows.Forms.DialogResult.OK, options.DialogResult)
+                    End Using
+                    Assert.Equal(If(noBanner, "82", "81"), GetSetting(title, "Defaults", "CoolEDB"))
+                Next
+            Finally
+                gbAddByModelCode = False
+                DeleteSetting(title)
+            End Try
+        End Sub
+
+        <Fact>
+        Public Sub OptionsOKWithABlankEnteringWaterTemperatureStaysOpenAndSavesNothingAfterIt()
+            Dim title As String = My.MyProject.Application.Info.Title
+            Dim handler = Function(name As String) GetType(dlgOptions).GetMethod(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+            DBVersion_Lookup()
+            SaveSetting(title, "Options", "FirstRun", "False")
+            gbAddByModelCode = True     ' MyMsgBox shows no dialog
+            Try
+                InitializeMain()
+                Using options As New dlgOptions()
+                    handler("dlgOptions_Load").Invoke(options, {options, EventArgs.Empty})
+                    options.txtDCoolEWT.Text = ""
+                    options.txtDCoolEDB.Text = "81"
+                    handler("cmdApply_Click").Invoke(options, {options, EventArgs.Empty})
+                    Assert.NotEqual(Windows.Forms.DialogResult.OK, options.DialogResult)
+                End Using
+                Assert.Equal("", GetSetting(title, "Defaults", "CoolEDB"))
+            Finally
+                gbAddByModelCode = False
+                DeleteSetting(title)
+            End Try
+        End Sub
+
+        <Fact>
         Public Sub SaturationHumidityRatioMatchesThePsychrometricTable()
             ' ASHRAE Fundamentals, moist air at 14.696 psia: Ws = 0.015832 lb/lb at 70 F (HDPsyTech answers in grains per lb).
             Assert.Equal(0.015832, HDSATHumidityRatio(70, 0) / 7000, 4)
