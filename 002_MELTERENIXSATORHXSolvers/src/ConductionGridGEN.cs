@@ -1071,7 +1071,6 @@ namespace MELTEREN.IXSATOR.HXSolvers
                                 h_air = tubes[tubeno].Segments[FinNum].AHTC;
                                 T_air = 0.5 * (tubes[tubeno].Segments[FinNum].TAirIn + tubes[tubeno].Segments[FinNum].TAirOut);
                             }
-                            h_air = 10;
                             // te is the convective term 2h/(k·t). The factor 2 counts both faces
                             // of the fin.
                             te = (2 * h_air) / (k_aluminum * FinThickness);
@@ -1132,6 +1131,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     }
                 }
 
+                // The last sort moved old changes into any slot, so c is cleared each sweep.
+                Array.Clear(c, 0, c.Length);
                 for (int j = 0; j < nrows; j++)
                 {
                     for (int k = 0; k < ncols; k++)

@@ -323,10 +323,10 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 double resid = 10;
                 double TOld = 0;
                 double TNew = 0;
+                int itt = 0;
 				
                 // Inner loop repeats the refrigerant pass until the mean absolute change of the
-                // summed wall temperatures is at or below 0.01 K per segment. It has no iteration
-                // cap.
+                // summed wall temperatures is at or below 0.01 K per segment, or after 51 passes.
                 do
                 {
                     resid = 0;
@@ -353,8 +353,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
 					// This compares sums, so rises and falls in different segments can cancel each
 					// other.
 					resid = Math.Abs(TNew - TOld)/(mHXData.NSegments * mHXData.TotalTubes);
-                    
-                } while(resid > 0.01);
+                    itt++;
+                } while((resid > 0.01) && (itt <= 50));
 
                 #region Check for user cancel
                 if (cancelHandle != null && cancelHandle())

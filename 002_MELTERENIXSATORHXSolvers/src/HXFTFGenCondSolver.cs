@@ -399,11 +399,12 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     sw2 = new StreamWriter("data_seg.txt");
                     sw2.Close();
                     double InitialEnergy, FinalEnergy, ConductionBalance;
+                    int itt = 0;
 
 
                     // Inner loop: repeat the refrigerant pass until the sum of all wall
-                    // temperatures changes by no more than 1 K between passes. This loop has no
-                    // iteration cap.
+                    // temperatures changes by no more than 1 K between passes, or after 51
+                    // passes.
                     do
                     {
                         ConductionBalance = 0;
@@ -427,7 +428,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
                             }
                         }
                         ConductionBalance = Math.Abs(FinalEnergy - InitialEnergy);
-                    } while (ConductionBalance > 1.0);
+                        itt++;
+                    } while ((ConductionBalance > 1.0) && (itt <= 50));
 
                     #endregion
 

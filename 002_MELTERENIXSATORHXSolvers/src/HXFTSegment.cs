@@ -517,14 +517,14 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 qair = MFR_air2 * (hairin2 - hairout2);
                 //*********** calculations for qevap **************
                 double hout_inres = qair / rMassFlowRate2 + hin2;
-                if (mRefrigerant == Refrigerant.DryAir)
+                if (mRefrigerant == Refrigerant.NH3H2O)
                 {
                     airin2[0] = hout_inres / 1000;
                     airin2[1] = Pout2 / 100000.0;
                     airin2[2] = NH3massfrac2;
                     TBulk = preoutout_1ph[CEEEAWMIX.BulkT];
                 }
-                else // Not Air
+                else // Not ammonia-water
                 {
                     TBulk = mBriterioProps.TPh(POut, hout_inres, mRefrigerant);
                 }
@@ -1006,7 +1006,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             // Note cannot use previous enthalpy because this
             // is also used for initial condtions and sometimes
             // there is no previous enthalpy available
-            if (mRefrigerant == Refrigerant.DryAir)
+            if (mRefrigerant == Refrigerant.NH3H2O)
             {
                 // pT is zero, so quality is zero and the middle viscosity branch (about 62.8e-6
                 // Pa-s) is the one taken.

@@ -563,7 +563,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 double hr_pout3 = localheattransfer / rMassFlowRate2 + hin2;
 
                 double outputRefTemp;
-                if (mRefrigerant == Refrigerant.Air)
+                if (mRefrigerant == Refrigerant.NH3H2O)
                 {
                     inputs[0] = hr_pout3 / 1000.0;
                     inputs[1] = Pout2 / 100000.0;
@@ -1212,7 +1212,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             DeltaP = System.Math.Abs(rPin - rPout);
             
 
-            if (mRefrigerant == Refrigerant.Air)
+            if (mRefrigerant == Refrigerant.NH3H2O)
             {
                 x = result[CEEEAWMIX.BulkQ];
                 rRho = result[CEEEAWMIX.BulkRHO];
@@ -1743,7 +1743,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             tmp = (1.0 - System.Math.Exp(-1.0 * effectiveness * (1.0 - C1))) / (1.0 - C1 * System.Math.Exp(-1.0 * effectiveness * (1.0 - C1)));
             tmp1 = tmp * MassflowRateAir * (hAirIn - mi_s_refin);
             mh_refout = tmp1 / MassflowRate + hIn;
-            if (mRefrigerant == Refrigerant.Air)
+            if (mRefrigerant == Refrigerant.NH3H2O)
             {
                 inputs[0] = mh_refout / 1000.0;
                 inputs[1] = POut / 100000.0;

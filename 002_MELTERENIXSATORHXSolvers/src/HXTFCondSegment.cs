@@ -345,7 +345,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 				double delXPrime = delX;
 				double nWall = (delXPrime - finThickness * nWallGiven) * Math.PI * mTubeOD;
 				double ntube_prime = delXPrime * Math.PI * mTubeID;
-				double nfin_prime = nWallGiven * 2 * 0.0004874528207519144;
+				double nfin_prime = nWallGiven * 2 * FinSegArea;
 				double reftWall = mU_ph * ntube_prime;   // Q = U*A(T_rf-Twallin) 
 				double convWall = 2 * Math.PI * WallCondRes * delXPrime / Math.Log(mTubeOD / mTubeID);	// Q = K * A(Tw1in-Tw2in)/L ==> K*l/L
 				double hgainAir = mAHTC * nWall + mAHTC * nfin_prime * feffWall;

@@ -598,7 +598,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             double aqOut = MFR_air2 * (hairin2 - (NTUairout));
             double nhout = aqOut / rMassFlowRate2 + hin2;
             double ngout = 0;
-            if (mRefrigerant == Refrigerant.R744)
+            if (mRefrigerant == Refrigerant.NH3H2O)
             {
                 x[0] = nhout / 1000.0; // BulkH
                 x[1] = Pout2 / 100000; // BulkP
@@ -1185,7 +1185,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             // The absolute value makes the estimate independent of flow direction.
             fluidDP = Math.Abs(rPin - rPout);
             MassFlow_t = 0;
-            if (this.mRefrigerant == Refrigerant.R744)
+            if (this.mRefrigerant == Refrigerant.NH3H2O)
             {
                 quality = n[(int)CEEEAWMIX.BulkQ];
                 rho = n[(int)CEEEAWMIX.BulkRHO];

@@ -581,7 +581,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             hairm2 = ((1.0 - 0.5 * C1_2) * hairin2 + C1_2 * HairAS) / (1.0 + 0.5 * C1_2);
             Qsw2 = MFR_air2 * (hairin2 - hairm2);
             hs2 = Qsw2 / rMassFlowRate2 + hin2;
-            if (this.mRefrigerant == Refrigerant.CO2)
+            if (this.mRefrigerant == Refrigerant.NH3H2O)
             {
                 houtside2 = HAir[MELTEREN.Fluids.CEEEAWMIX.BulkT];
             }
@@ -1128,7 +1128,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             double[] HAir = new double[15];
             double PHCal = 0.0;
 
-            if (this.mRefrigerant == Refrigerant.CO2)
+            if (this.mRefrigerant == Refrigerant.NH3H2O)
             {
                 qqIn = HAir[MELTEREN.Fluids.CEEEAWMIX.BulkQ];
                 rho_cal = HAir[MELTEREN.Fluids.CEEEAWMIX.BulkRHO];

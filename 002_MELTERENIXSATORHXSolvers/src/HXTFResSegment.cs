@@ -1280,7 +1280,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			{
 				TREFOW = Tin2 + TAirOut / (rMassFlowRate2 * mCpRef);
 			}
-			else if (mRefrigerant == Fluids.Refrigerant.CO2)
+			else if (mRefrigerant == Fluids.Refrigerant.NH3H2O)
 			{
 				inputs[0] = hOut / 1000.0;// REF stream condition, J/kg
 				inputs[1] = Pout2 / 100000.0;// Bar
@@ -1939,7 +1939,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
 			// Uses the magnitude only, so the pressures may be passed in either order.
 			deltaP = Math.Abs(rPin - rPout);
-			if (mRefrigerant == Fluids.Refrigerant.CO2)
+			if (mRefrigerant == Fluids.Refrigerant.NH3H2O)
 			{
 				quality = outputs[Fluids.CEEEAWMIX.BulkQ];
 				density = outputs[Fluids.CEEEAWMIX.BulkRHO];

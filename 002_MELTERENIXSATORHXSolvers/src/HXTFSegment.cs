@@ -664,7 +664,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             // by Q over its mass flow.
             hout2 = tWallHeat / rMassFlowRate2 + hin2; //8. hro
 
-            if (mRefrigerant == Refrigerant.R718)
+            if (mRefrigerant == Refrigerant.NH3H2O)
             {
                 t_AW2[0] = hout2 / 1e3;
                 t_AW2[1] = Pout2 / 1e5;
@@ -1304,7 +1304,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
             pressdrop = Math.Abs(rPin - rPout);
 
-            if (mRefrigerant == Refrigerant.R718) // no thermprops for mixture of NH3 and water
+            if (mRefrigerant == Refrigerant.NH3H2O) // no thermprops for mixture of NH3 and water
             {
                 x = t_hR22[CEEEAWMIX.BulkQ];
                 rRho = t_hR22[CEEEAWMIX.BulkRHO];
@@ -1519,7 +1519,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                         hOut = HeatLoad / MassflowRate + hIn;
 
-                        if (mRefrigerant != Refrigerant.R718)
+                        if (mRefrigerant != Refrigerant.NH3H2O)
                         {
                             if ((BRITERIOProps.IsGlycol(mRefrigerant)) || (BRITERIOProps.IsUserRefrigerant(mRefrigerant)) || (HXFluidPropertiesHelper.IsSinglePhaseNonRefpropFluid(mRefrigerant)))
                             {
@@ -1663,7 +1663,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             Qsen = EXELE * MassflowRateAir * (hAirIn - mi_s_refin);
             mh_refout = Qsen / MassflowRate + hIn;
 
-            if (mRefrigerant == Refrigerant.R718)
+            if (mRefrigerant == Refrigerant.NH3H2O)
             {
                 t_hR222[0] = mh_refout / 1e3;
                 t_hR222[1] = POut / 1e5;
@@ -1716,7 +1716,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             Qsen = EXELE * MassflowRateAir * (hAirIn - mi_s_refin);
             mh_refout = Qsen / MassflowRate + hIn;
 
-            if (mRefrigerant == Refrigerant.R718)
+            if (mRefrigerant == Refrigerant.NH3H2O)
             {
                 t_hR222[0] = mh_refout / 1e3;
                 t_hR222[1] = POut / 1e5;
@@ -1798,7 +1798,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
             HeatLoad = MassflowRate * (hOut - hIn);
             hAirOut = hAirIn - HeatLoad / MassflowRateAir;
 
-            if (mRefrigerant != Refrigerant.R718)
+            if (mRefrigerant != Refrigerant.NH3H2O)
             {
                 if ((BRITERIOProps.IsGlycol(mRefrigerant)) || (BRITERIOProps.IsUserRefrigerant(mRefrigerant)) || (HXFluidPropertiesHelper.IsSinglePhaseNonRefpropFluid(mRefrigerant)))
                 {

@@ -127,6 +127,93 @@ namespace MELTEREN.Tests
             Assert.InRange(o.LatentHeatLoad / o.Condensate, 2.45e6, 2.5e6);
         }
 
+        // The general-layout solver with its solved tubes in reach.
+        class GenCondProbe : HXFTFGenCondSolver
+        {
+            public TubeList AllTubes { get { return Tubes; } }
+        }
+
+        // Mean fin temperature of the first fin, tube walls at 280.15 K in 300.15 K air, with
+        // the given air-side coefficient on every segment.
+        static double MeanFinTemperature(HXData data, TubeList tubes, double airHTC)
+        {
+            for (int i = 1; i <= tubes.Count; i++)
+                foreach (IHXSegment seg in new[] { tubes[i].Segments[1], tubes[i].Segments[data.NSegments] })
+                {
+                    seg.AHTC = airHTC; seg.TWall = 280.15; seg.TAirIn = seg.TAirOut = 300.15;
+                }
+            ConductionGridGEN grid = new ConductionGridGEN();
+            grid.CreateGrid(data, 1, 6, 6, data.TubeFinGeometryData.Configuration, 1);
+            grid.GetFinSpecs(data, tubes, 6, 6, data.NSegments);
+            grid.AssignTWall(data, tubes, 1, 6, 6, data.NSegments);
+            grid.ConductionSolver(data, tubes, 6, 6, 1, "", data.NSegments);
+            grid.GetFinTemperature(data, tubes, 1, 6, 6, data.NSegments);
+            double sum = 0;
+            for (int i = 1; i <= tubes.Count; i++)
+                sum += (tubes[i].Direction == HXTubeDirection.InScreen ? tubes[i].Segments[data.NSegments] : tubes[i].Segments[1]).TFinConv;
+            return sum / tubes.Count;
+        }
+
+        // The fin sweep takes each segment's air-side coefficient: a stronger one draws the fin
+        // towards the air, and the sweep ends.
+        [Fact]
+        public void GeneralConductionSolverTakesTheSegmentAirCoefficient()
+        {
+            HXData data = ConductionCoil(Coil());
+            GenCondProbe solver = new GenCondProbe();
+            Run(solver, data);
+            double weak = 0, strong = 0;
+            Assert.True(System.Threading.Tasks.Task.Run(() =>
+            {
+                weak = MeanFinTemperature(data, solver.AllTubes, 20);
+                strong = MeanFinTemperature(data, solver.AllTubes, 2000);
+            }).Wait(60000), "the fin sweep did not end");
+            Assert.True(strong > weak + 1, weak + " " + strong);
+        }
+
+        // The single-phase conduction section takes each segment's fin area: with wider tube
+        // spacing than the sample's the FTF conduction solver still agrees with the resistance one.
+        [Fact]
+        public void ConductionSolverTakesTheFinAreaOfTheGeometry()
+        {
+            double[] q = new double[2];
+            Type[] solvers = { typeof(HXFTFCondSolver), typeof(HXFTFResSolver) };
+            for (int n = 0; n < 2; n++)
+            {
+                HXData data = Coil();
+                data.TubeFinGeometryData.TubeVerticalSpacing = 0.035;
+                q[n] = Run((HXSolver)Activator.CreateInstance(solvers[n]), ConductionCoil(data)).HeatLoad;
+            }
+            Assert.InRange(q[0], 0.99 * q[1], 1.01 * q[1]);
+        }
+
+        // Wet water coil (air at 60% RH): the wall film search and the effectiveness model take
+        // the water's own outlet temperature and agree on the load, and each segment's water
+        // outlet temperature follows its wet load to the coil outlet.
+        [Theory]
+        [InlineData(typeof(HXFTFSolver))]
+        [InlineData(typeof(HXMGTFSolver))]
+        public void WetWaterCoilFilmAndEffectivenessModelsAgree(Type solverType)
+        {
+            HXCoilResults[] r = new HXCoilResults[2];
+            int[] methods = { (int)DehumidificationMethod.NoWaterRetention, (int)DehumidificationMethod.EffectivenessModel };
+            for (int n = 0; n < 2; n++)
+            {
+                HXData data = Coil();
+                data.AirSideData.SetAirSideData(300.15, 2.5, 60);
+                data.DehumidificationData.DehumidificationMethod = methods[n];
+                HXSolver solver = (HXSolver)Activator.CreateInstance(solverType);
+                solver.SetCoilInputs(data);
+                r[n] = (HXCoilResults)solver.Run();
+                Assert.True(r[n].Success(), r[n].ErrorMessage ?? "");
+                // Outlet tubes 1 and 3 end the two like circuits.
+                double[,] t = r[n].RSegmentTemperature;
+                Assert.Equal(r[n].OverallResults.AvgROutTemperature, t[1, t.GetLength(1) - 1], 2);
+            }
+            Assert.True(r[0].OverallResults.LatentHeatLoad > 100, r[0].OverallResults.LatentHeatLoad.ToString());
+            Assert.InRange(r[0].OverallResults.HeatLoad, 0.95 * r[1].OverallResults.HeatLoad, 1.05 * r[1].OverallResults.HeatLoad);
+        }
+
         [Fact]
         public void CoilsSolvedInParallelShowMoreAirFlowGivingMoreCapacity()
         {
