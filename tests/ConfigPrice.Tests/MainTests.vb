@@ -120,35 +120,9 @@ Namespace Tests
             End Try
         End Sub
 
-        <Fact>
-        Public Sub OptionsOKSavesEverySettingWithWaterAndAClearedGlycolBoxOrNoBanner()
-            Dim title As String = My.MyProject.Application.Info.Title
-            Dim handler = Function(name As String) GetType(dlgOptions).GetMethod(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-            DBVersion_Lookup()
-            SaveSetting(title, "Options", "FirstRun", "False")
-            gbAddByModelCode = True     ' MyMsgBox shows no dialog
-            Try
-                InitializeMain()
-                ' Water's glycol box cleared (Ethylene, box emptied, back to Water), and no company logo: Cool EDB 81, OK.
-                For Each noBanner In {False, True}
-                    Using options As New dlgOptions()
-                        handler("dlgOptions_Load").Invoke(options, {options, EventArgs.Empty})
-                        options.txtCoolGlycol.Text = ""
-                        If noBanner Then options.picBanner.Image = Nothing
-                        options.txtDCoolEDB.Text = If(noBanner, "82", "81")
-                        handler("cmdApply_Click").Invoke(options, {options, EventArgs.Empty})
-                        Assert.Equal(Windows.Forms.DialogResult.OK, options.DialogResult)
-                    End Using
-                    Assert.Equal(If(noBanner, "82", "81"), GetSetting(title, "Defaults", "CoolEDB"))
-                Next
-            Finally
-                gbAddByModelCode = False
-                DeleteSetting(title)
-            End Try
-        End Sub
-
-        <Fact>
-        Public Sub OptionsOKWithABlankEnteringWaterTemperatureStaysOpenAndSavesNothingAfterIt()
+        ' Presses OK in the options dialog after the edit, on settings past the first run with MyMsgBox silent;
+        ' gives the dialog's result and the Cool EDB then saved, and clears the settings.
+        Private Shared Function ApplyOptions(edit As Action(Of dlgOptions)) As Tuple(Of Windows.Forms.DialogResult, String)
             Dim title As String = My.MyProject.Application.Info.Title
             Dim handler = Function(name As String) GetType(dlgOptions).GetMethod(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
             DBVersion_Lookup()
@@ -158,16 +132,38 @@ Namespace Tests
                 InitializeMain()
                 Using options As New dlgOptions()
                     handler("dlgOptions_Load").Invoke(options, {options, EventArgs.Empty})
-                    options.txtDCoolEWT.Text = ""
-                    options.txtDCoolEDB.Text = "81"
+                    edit(options)
                     handler("cmdApply_Click").Invoke(options, {options, EventArgs.Empty})
-                    Assert.NotEqual(Windows.Forms.DialogResult.OK, options.DialogResult)
+                    Return Tuple.Create(options.DialogResult, GetSetting(title, "Defaults", "CoolEDB"))
                 End Using
-                Assert.Equal("", GetSetting(title, "Defaults", "CoolEDB"))
             Finally
                 gbAddByModelCode = False
                 DeleteSetting(title)
             End Try
+        End Function
+
+        <Fact>
+        Public Sub OptionsOKSavesEverySettingWithWaterAndAClearedGlycolBoxOrNoBanner()
+            ' Water's glycol box cleared (Ethylene, box emptied, back to Water), and no company logo: Cool EDB 81, OK.
+            For Each noBanner In {False, True}
+                Dim result = ApplyOptions(Sub(options)
+                                              options.txtCoolGlycol.Text = ""
+                                              If noBanner Then options.picBanner.Image = Nothing
+                                              options.txtDCoolEDB.Text = If(noBanner, "82", "81")
+                                          End Sub)
+                Assert.Equal(Windows.Forms.DialogResult.OK, result.Item1)
+                Assert.Equal(If(noBanner, "82", "81"), result.Item2)
+            Next
+        End Sub
+
+        <Fact>
+        Public Sub OptionsOKWithABlankEnteringWaterTemperatureStaysOpenAndSavesNothingAfterIt()
+            Dim result = ApplyOptions(Sub(options)
+                                          options.txtDCoolEWT.Text = ""
+                                          options.txtDCoolEDB.Text = "81"
+                                      End Sub)
+            Assert.NotEqual(Windows.Forms.DialogResult.OK, result.Item1)
+            Assert.Equal("", result.Item2)
         End Sub
 
         <Fact>
