@@ -814,7 +814,7 @@ namespace MELTEREN.IXSATOR
 								throw new ApplicationException("LastBankStartTube: This type of configuration is not supported.");
 						}
 					case HeatExchangerType.WireFinTube:
-						return this.TotalTubes - this.TubeFinGeometryData.NRows + 1;
+						return this.TotalTubes - this.WireTubeGeometryData.NRows + 1;
 					case HeatExchangerType.MicroChannel :
 					case HeatExchangerType.MicroChannelSerpentine :
 						return this.TotalTubes - this.MicrochannelGeometryData.NTubesPerBank + 1;

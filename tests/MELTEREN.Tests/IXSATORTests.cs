@@ -282,6 +282,47 @@ namespace MELTEREN.Tests
             Assert.True(htc[1, 1] > 0 && htc[1, 2] > htc[1, 1], htc[1, 1] + " " + htc[1, 2]);
         }
 
+        static double ChangWangLouverHTC(double velocity, bool inputIsUMax)
+        {
+            AirHTCDPInputs air = new AirHTCDPInputs();
+            air.FinType = (int)FinType.Louvered;
+            air.Columns = 2;
+            air.LouverPitch = 0.0017;
+            air.LouverHeight = 0.001;
+            air.FinSpacing = 0.0018;
+            air.FinThickness = 0.0001;
+            air.TubeOD = 0.009525;
+            air.TubeVerticalSpacing = 0.0254;
+            air.TubeHorizontalSpacing = 0.022;
+            air.FinHeight = 0.0508;
+            air.TubeLength = 0.6;
+            air.MinimumFreeFlowArea = 0.018;
+            air.TubeArea = 0.1;
+            air.FinArea = 1.5;
+            air.AirDensity = 1.2;
+            air.AirViscosity = 1.8e-5;
+            air.AirSpecificHeat = 1006.0;
+            air.AirConductivity = 0.026;
+            double[,] v = new double[2, 2];
+            v[1, 1] = velocity;
+            double[,] htc = new double[2, 2];
+            if (inputIsUMax)
+                AHTCCorrelations.ChangWangLouverAirHTC_uMax(air, v, htc);
+            else
+                AHTCCorrelations.ChangWangLouverAirHTC(air, v, htc);
+            return htc[1, 1];
+        }
+
+        [Fact]
+        public void ChangWangLouverHTCGivesTheSameForFaceVelocityAndItsUMax()
+        {
+            // Face 2 m/s through 0.03048 m2 of face and 0.018 m2 of free area is UMax 3.3867 m/s.
+            double fromFace = ChangWangLouverHTC(2.0, false);
+            double fromUMax = ChangWangLouverHTC(2.0 * 0.0508 * 0.6 / 0.018, true);
+            Assert.True(fromFace > 0, "h = " + fromFace);
+            Assert.Equal(fromFace, fromUMax, 6);
+        }
+
         [Fact]
         public void MicrochannelFinEfficiencyIsOneWhereTheAirHTCIsZero()
         {
@@ -370,6 +411,29 @@ namespace MELTEREN.Tests
             Assert.Equal("No convergence", back.ErrorMessage);
             Assert.Equal(HeatExchangerType.TubeFin, back.HXType);
             Assert.False(back.OverallResults.Success());
+        }
+
+        [Fact]
+        public void WireTubeLastBankStartsFromItsOwnRows()
+        {
+            HXData wire = new HXData(HeatExchangerType.WireFinTube);
+            wire.TubeFinGeometryData.NRows = 4;
+            wire.WireTubeGeometryData.NRows = 3;
+            wire.WireTubeGeometryData.NColumns = 2;
+            Assert.Equal(4, wire.LastBankStartTube);
+        }
+
+        [Fact]
+        public void RefrigerantPropertiesAreNeededWhenOnlyTheDropsAreFixed()
+        {
+            HXTFMCCorrelations correlations = new HXTFMCCorrelations(HeatExchangerType.TubeFin);
+            HXHTCDPData htc = new HXHTCDPData();   // built-in refrigerant heat transfer
+            htc.AWetCorrelationType = MELTEREN.HX.HXCorrelationTypes.FixedValue;
+            Assert.True(correlations.InitializeHTC(htc), correlations.Message);
+            HXHTCDPData dp = new HXHTCDPData();
+            dp.SetFixedValues(10.0, 100.0, 100.0, 100.0, 0.0);
+            Assert.True(correlations.InitializeDP(dp), correlations.Message);
+            Assert.True(correlations.IsHTCDPRefpropsRequired());
         }
 
         [Fact]

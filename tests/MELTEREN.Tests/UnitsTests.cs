@@ -16,6 +16,12 @@ namespace MELTEREN.Tests
         }
 
         [Fact]
+        public void PressureUnitNameComesFromThePressureUnits()
+        {
+            Assert.Equal("Psi", UnitConverter.GetPressureUnits(PressureUnits.Psi));
+        }
+
+        [Fact]
         public void UnitSettingsRoundTripThroughXml()
         {
             UnitSettings settings = new UnitSettings();

@@ -1130,20 +1130,13 @@ namespace MELTEREN.IXSATOR.Correlations
                 for (int j = 1; j <= jmax; j++)
                 {
                     F22 = inputVAir[i, j];
-                    // Umax scales face velocity by frontal over free area and always feeds G.
-                    // useUMax only selects which velocity feeds ReDc.
-                    Umax = Fa * F22 / FFA;
+                    // Face velocity is scaled by frontal over free area to Umax; UMax inputs are
+                    // taken as they are. Umax feeds both G and ReDc.
+                    Umax = useUMax ? F22 : Fa * F22 / FFA;
                     G = Pra * Umax;
 
-                    if (useUMax)
-                    {
-                        // The 0.001 turns the millimetre diameter back to metres for Re.
-                        ReDc = Pra * Umax * OD * 0.001 / Phia;
-                    }
-                    else
-                    {
-                        ReDc = Pra * F22 * OD * 0.001 / Phia;
-                    }
+                    // The 0.001 turns the millimetre diameter back to metres for Re.
+                    ReDc = Pra * Umax * OD * 0.001 / Phia;
 
                     LC = System.Math.Log(ReDc);
                     // ReDc below 1000 uses the low-Re fit. Its exponent c2 has (ln Re - 3.2) in

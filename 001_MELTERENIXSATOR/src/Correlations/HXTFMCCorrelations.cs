@@ -571,11 +571,11 @@ namespace MELTEREN.IXSATOR.Correlations
             // Same test as for DP, applied to the three refrigerant HTC phases.
             bool htcRadioousOfRefrigModels = (htcRLFixedOrFactor && htcRTPFixedOrFactor && htcRVFixedOrFactor) ? true : false;
 
-            // Refrigerant property evaluations are needed only when both the DP models and the HTC
-            // models each include at least one phase that is neither a fixed value nor scaled by a
-            // zero factor. If every DP phase or every HTC phase is fixed or zeroed, this returns
+            // Refrigerant property evaluations are needed when the DP models or the HTC models
+            // include at least one phase that is neither a fixed value nor scaled by a zero factor.
+            // Only when every DP phase and every HTC phase is fixed or zeroed does this return
             // false.
-            return !dpRadioousOfRefrigModels && !htcRadioousOfRefrigModels; //refprops is needed only if neither the dp nor the htc models are all fixed or zero factor
+            return !dpRadioousOfRefrigModels || !htcRadioousOfRefrigModels; //refprops is needed unless both the dp and the htc models are all fixed or zero factor
         }
 
 

@@ -1132,7 +1132,7 @@ namespace MELTEREN.Units
         /// </summary>
         /// <param name="inUnits">pressure units of interest</param>
         /// <returns>pressure units abbreviation string</returns>
-        public static string GetPressureUnits (TemperatureUnits inUnits)
+        public static string GetPressureUnits (PressureUnits inUnits)
         {
             ResourceManager rm = new ResourceManager("MELTEREN.Common.UnitConverter",Assembly.GetExecutingAssembly());
             return rm.GetString(inUnits.ToString());
