@@ -681,8 +681,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         if (gmsatid == 1)
                         {
                             // We need to know the conductivity, etc. at a slightly higher temperature to calculate things
-                            mBriterioProps.TransPT(mPRef1, mTRef1 - 1.99, ref rhoTmp, ref muTmp, ref kTmp, mRefrigerant);
-                            double cpr = mBriterioProps.CpPT(mPRef1, mTRef1 - 1.99, mRefrigerant);
+                            mBriterioProps.TransPT(mPRef2, mTRef2 - 1.99, ref rhoTmp, ref muTmp, ref kTmp, mRefrigerant);
+                            double cpr = mBriterioProps.CpPT(mPRef2, mTRef2 - 1.99, mRefrigerant);
                             mCpRef = cpr;
 
                             mRefHTCInputs.ThermalConductivity = ( kTmp);

@@ -793,7 +793,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         inputNTU[3] = mhRef2;
                         if (azone == 1)
                         {
-                            mBriterioProps.ThermTransfP(mPRef1, ref vapor, ref rho, ref hvapor, ref cp, ref visc, ref cond, mRefrigerant);
+                            mBriterioProps.ThermTransfP(mPRef2, ref vapor, ref rho, ref hvapor, ref cp, ref visc, ref cond, mRefrigerant);
                             mCpRef = cp; //Careful, the correlations may need the Cp of the vapor
                             mRefHTCInputs.ThermalConductivity = cond;
                             mRefHTCInputs.Viscosity = visc;
@@ -1313,6 +1313,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     catch (BRITERIOPropsException cpe1)
                     {
                         Trace.WriteIf( TraceDetails.TraceError, cpe1.Message + System.Environment.NewLine+cpe1.GetDetailedMessage());
+                        throw;
                     }
                     qOut = qOutTemp;
                     TOut = temperatureTemp;

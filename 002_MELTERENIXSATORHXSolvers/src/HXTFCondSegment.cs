@@ -838,7 +838,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 						if (phaseConstant == 1)
 						{
 							// region 3 - subcooled liquid
-							mBriterioProps.TransPT(mPRef1, mTRef1 - 2, ref rhoLiquid, ref muLiquid, ref Pdif, ref ntube, mRefrigerant);
+							mBriterioProps.TransPT(mPRef2, mTRef2 - 2, ref rhoLiquid, ref muLiquid, ref Pdif, ref ntube, mRefrigerant);
 							mRefHTCInputs.ThermalConductivity = Pdif;
 							mRefHTCInputs.Viscosity = muLiquid;
 							mRefHTCInputs.Density = rhoLiquid;

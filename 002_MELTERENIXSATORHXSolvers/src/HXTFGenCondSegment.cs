@@ -831,7 +831,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
                         {
                             // Properties are taken 2 K below or above saturation so the
                             // single-phase correlations are evaluated off the saturation line.
-                            mBriterioProps.TransPT(this.mPRef1, this.mTRef1 - 2.0, ref density, ref viscosity, ref conductivity, ref specificHeat, mRefrigerant);
+                            mBriterioProps.TransPT(this.mPRef2, this.mTRef2 - 2.0, ref density, ref viscosity, ref conductivity, ref specificHeat, mRefrigerant);
                             mRefHTCInputs.ThermalConductivity = conductivity;
                             mRefHTCInputs.Viscosity = viscosity;
                             mRefHTCInputs.Density = density;

@@ -768,9 +768,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                         if (twotoOne == 1)
                         {
-                            // Properties are taken 2 K into the single-phase side of mTRef1 or
-                            // mTRef2 so the call does not sit on the saturation line.
-                            mBriterioProps.TransPT(mPRef1, mTRef1 - 2.0, ref lhrho_i, ref lhmu_i, ref lhtc_i, ref cp, mRefrigerant);
+                            // Properties are taken 2 K into the single-phase side of mTRef2 so the
+                            // call does not sit on the saturation line.
+                            mBriterioProps.TransPT(mPRef2, mTRef2 - 2.0, ref lhrho_i, ref lhmu_i, ref lhtc_i, ref cp, mRefrigerant);
                             mRefHTCInputs.ThermalConductivity = lhtc_i;
                             mRefHTCInputs.Viscosity = lhmu_i;
                             mRefHTCInputs.Density = lhrho_i;

@@ -1517,7 +1517,7 @@ namespace MELTEREN.IXSATOR.HXSolvers
 						{
 							// Single-phase properties are taken 2 K off saturation so that the
 							// liquid or vapor correlation is not fed a saturated state.
-							mBriterioProps.TransPT(mPRef1, mTRef1 - 2.0, ref rho, ref visc, ref thCond, ref cpRef, mRefrigerant);
+							mBriterioProps.TransPT(mPRef2, mTRef2 - 2.0, ref rho, ref visc, ref thCond, ref cpRef, mRefrigerant);
 							refInputs.ThermalConductivity = thCond;
 							refInputs.Viscosity = visc;
 							refInputs.Density = rho;

@@ -900,9 +900,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                         if (tSubFlag == 1)
                         {
-                            // Subcooled properties are taken 2 K below the first boundary
+                            // Subcooled properties are taken 2 K below the second boundary
                             // temperature, so they stay clear of saturation.
-                            mBriterioProps.TransPT(mBoundaryPressure1, mBoundaryTemperature1 - 2.0, ref tDensity, ref tViscosity, ref tConductivity, ref tSpecificHeat, mRefrigerant);
+                            mBriterioProps.TransPT(mBoundaryPressure2, mBoundaryTemperature2 - 2.0, ref tDensity, ref tViscosity, ref tConductivity, ref tSpecificHeat, mRefrigerant);
 
                             refHtcDpLoc.ThermalConductivity = tConductivity;
                             refHtcDpLoc.Viscosity = tViscosity;

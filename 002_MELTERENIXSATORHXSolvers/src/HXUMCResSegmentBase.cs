@@ -577,8 +577,9 @@ namespace MELTEREN.IXSATOR.HXSolvers
             ROutlet.P = p_out / MassflowRate;
             ROutlet.h = h_out / MassflowRate;
 
-            // For R134A the weighted temperature is kept and quality is left unchanged.
-            if (mRefrigerant == Refrigerant.R134A)
+            // For the microchannel placeholder fluid the weighted temperature is kept and quality
+            // is left unchanged.
+            if (mRefrigerant == Refrigerant.rfMICROCHANNEL)
             {
                 return;
             }
