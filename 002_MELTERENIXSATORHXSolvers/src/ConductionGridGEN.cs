@@ -420,10 +420,10 @@ namespace MELTEREN.IXSATOR.HXSolvers
                             ExtraAirSideNeighbors[i].Add(temp);
                         }
                     }
-                    for (int l1 = 0; l1 < ExtraAirSideNeighbors[i].Count; l1++)
-                    {
-                        AirSideNeighbors[i].Remove(ExtraAirSideNeighbors[i][l1]);
-                    }
+                }
+                for (int l1 = 0; l1 < ExtraAirSideNeighbors[i].Count; l1++)
+                {
+                    AirSideNeighbors[i].Remove(ExtraAirSideNeighbors[i][l1]);
                 }
             }
 
@@ -554,10 +554,10 @@ namespace MELTEREN.IXSATOR.HXSolvers
                             ExtraAirSideNeighbors[i].Add(temp);
                         }
                     }
-                    for (int l1 = 0; l1 < ExtraAirSideNeighbors[i].Count; l1++)
-                    {
-                        AirSideNeighbors[i].Remove(ExtraAirSideNeighbors[i][l1]);
-                    }
+                }
+                for (int l1 = 0; l1 < ExtraAirSideNeighbors[i].Count; l1++)
+                {
+                    AirSideNeighbors[i].Remove(ExtraAirSideNeighbors[i][l1]);
                 }
             }
 
@@ -3541,10 +3541,15 @@ namespace MELTEREN.IXSATOR.HXSolvers
                 {
                     if (State[j, k] >= 0)
                     {
-                        // Every State >= 0 point is read as a fin point of tube −TubeNum. A point
-                        // labelled 0 would map to tube 0.
+                        // A State >= 0 point is a fin point of tube −TubeNum, or a point outside
+                        // every fin (label 0), which has no fin face to the air.
                         tubeno = TubeNum[j, k] * (-1);
-                        if (tubes[tubeno].Direction == HXTubeDirection.InScreen)
+                        if (tubeno == 0)
+                        {
+                            h_air = 0;
+                            T_air = 0;
+                        }
+                        else if (tubes[tubeno].Direction == HXTubeDirection.InScreen)
                         {
                             h_air = tubes[tubeno].Segments[nSegs - FinNum + 1].AHTC;
                             T_air = 0.5 * (tubes[tubeno].Segments[nSegs - FinNum + 1].TAirIn + tubes[tubeno].Segments[nSegs - FinNum + 1].TAirOut);

@@ -229,10 +229,12 @@ namespace MELTEREN.IXSATOR.HXSolvers
 			}
 			
 			int GridConfig = mHXData.TubeFinGeometryData.Configuration;
-			// Only grid configurations 0 and 1 are handled; any other value makes Run return null
-			// instead of a results object.
+			// Only grid configurations 0 and 1 are handled; any other value is an error result.
 			if (GridConfig != 0 && GridConfig != 1) 
-				return null;
+			{
+				results.SetError(-999, "Only the inline and staggered tube configurations are supported.");
+				return results;
+			}
 			else
 			{
 				int SegNm = 0;

@@ -261,11 +261,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     }
                 }
                 int configuration = this.mHXData.TubeFinGeometryData.Configuration;
-                // Only configurations 0 and 1 are supported; for any other value Run returns null
-                // instead of a results object, so callers must handle a null result.
+                // Only configurations 0 and 1 are supported; any other value is an error result.
                 if ((configuration != 0) && (configuration != 1))
                 {
-                    return null;
+                    results.SetError(-999, "Only the inline and staggered tube configurations are supported.");
+                    return results;
                 }
 
                 int XLoc = 1;

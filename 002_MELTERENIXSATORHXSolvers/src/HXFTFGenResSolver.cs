@@ -247,12 +247,11 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     }
                 }
 
-                // Only configurations 0 and 1 are supported. For any other value this method
-                // returns null instead of an error result, so callers must check for null.
+                // Only configurations 0 and 1 are supported; any other value is an error result.
                 int FPIType = mHXData.TubeFinGeometryData.Configuration;
                 if (FPIType != 0 && FPIType != 1)
                 {
-                    results = null;
+                    results.SetError(-999, "Only the inline and staggered tube configurations are supported.");
                     return results;
                 }
                 int columnCount = 1; // for OneColumntoOutlet

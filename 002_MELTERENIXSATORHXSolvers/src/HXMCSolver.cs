@@ -1287,11 +1287,8 @@ namespace MELTEREN.IXSATOR.HXSolvers
                     }
                     headerMfr = totMfr;
                     avgP = mAvgRefrigerantInletPressure;
-                    // The enthalpy and temperature sums are divided by the inlet-stream count, not
-                    // by the number of downstream tubes, so they are true averages only when the
-                    // two counts match.
-                    avgh = totH / mInletStreams.Count;
-                    avgT = totT / mInletStreams.Count;
+                    avgh = totH / headr.DownStreamTubes.Count;
+                    avgT = totT / headr.DownStreamTubes.Count;
                 }
                 else
                 {

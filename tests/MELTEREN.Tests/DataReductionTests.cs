@@ -185,5 +185,24 @@ namespace MELTEREN.Tests
             Assert.Equal(outputs.T1, outputs.T3, 6);
             Assert.Equal(inputs.T2 - 2 * q, outputs.T2, 3);
         }
+
+        [Fact]
+        public void RMSErrorIsTheRootMeanSquareOfTheRelativeErrors()
+        {
+            // Points 5 % above and below a quadratic f-factor: the fit leaves errors near 5 %.
+            DRTResultsTubeFin[] points = SamplePoints();
+            for (int i = 0; i < points.Length; i++)
+            {
+                double re = points[i].Re_OD_Core;
+                points[i].RawData.OutputData.OverallResults.AvgAirfFactor = (0.02 - 2e-6 * re + 1e-10 * re * re) * (i % 2 == 0 ? 1.05 : 0.95);
+            }
+            CurveFitter fitter = new CurveFitter(new PowerSeries_fFactor { NTerms = 3 }, points);
+            fitter.FitData();
+            double sum = 0;
+            foreach (double e in fitter.Errors)
+                sum += e * e;
+            Assert.Equal(Math.Sqrt(sum / points.Length), fitter.RMSError, 12);
+            Assert.InRange(fitter.RMSError, 0.01, 0.1);
+        }
     }
 }

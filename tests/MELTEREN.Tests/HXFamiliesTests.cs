@@ -128,5 +128,36 @@ namespace MELTEREN.Tests
             g.TubeConfiguration = HXMCTubeConfiguration.ArbitraryLayout;
             RunBalanced((HXSolver)Activator.CreateInstance(solverType), data, 280.15);
         }
+
+        // The microchannel coil with hot water (340.15 K) through one inlet header of four tubes,
+        // then through two inlet headers of two tubes each: the two hold the same volume of the
+        // same water as the one.
+        [Fact]
+        public void MicrochannelInletHeadersHoldTheWaterTheyFeed()
+        {
+            const string all = "<downstreamtubes><tube>1</tube><tube>2</tube><tube>3</tube><tube>4</tube></downstreamtubes>";
+            string one = File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data", "MicrochannelCoil.xml"))
+                .Replace("<temperature>280.15</temperature>", "<temperature>340.15</temperature>");
+            string two = one.Replace(all, "<downstreamtubes><tube>1</tube><tube>2</tube></downstreamtubes>")
+                .Replace("<massflowrate>0.05</massflowrate>", "<massflowrate>0.025</massflowrate>")
+                .Replace("<header headerid=\"2\">", "<header headerid=\"3\"><headerinnerdiameter>0.015</headerinnerdiameter><upstreamtubes/>"
+                    + "<downstreamtubes><tube>3</tube><tube>4</tube></downstreamtubes><streamproperties><streamtype>0</streamtype><headernumber>3</headernumber>"
+                    + "<refrigerant>101</refrigerant><fluidstateparameter>4</fluidstateparameter><temperature>340.15</temperature><pressure>300000</pressure>"
+                    + "<massflowrate>0.025</massflowrate></streamproperties></header><header headerid=\"2\">");
+            double[] charge = new double[2];
+            string[] coils = { one, two };
+            for (int n = 0; n < 2; n++)
+            {
+                string file = Path.Combine(Path.GetTempPath(), "MicrochannelCoilInlets" + n + ".xml");
+                File.WriteAllText(file, coils[n]);
+                HXData data = Coil(file);
+                RunBalanced(new HXFMCSolver(), data, 340.15);
+                foreach (HXHeader header in data.Headers)
+                    if (header.UpStreamTubes.Count == 0)
+                        charge[n] += header.Charge;
+            }
+            Assert.True(charge[0] > 0, charge[0].ToString());
+            Assert.InRange(charge[1], 0.999 * charge[0], 1.001 * charge[0]);
+        }
     }
 }

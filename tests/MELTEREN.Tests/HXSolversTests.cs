@@ -320,5 +320,74 @@ namespace MELTEREN.Tests
             Assert.Equal(12, column4.Count);
             Assert.All(column4, p => { Assert.InRange(p.Second, 12, 14); Assert.InRange(p.First, 8, 11); });
         }
+
+        // A tube configuration that the fin conduction solvers do not take is an error result.
+        [Theory]
+        [InlineData(typeof(HXFTFCondSolver))]
+        [InlineData(typeof(HXFTFGenCondSolver))]
+        [InlineData(typeof(HXFTFGenResSolver))]
+        public void FinConductionSolversReportAnUnsupportedTubeConfiguration(Type solverType)
+        {
+            HXData data = ConductionCoil(Coil());
+            data.TubeFinGeometryData.Configuration = (int)TubeConfiguration.StaggeredDivergent;
+            HXSolver solver = (HXSolver)Activator.CreateInstance(solverType);
+            solver.SetCoilInputs(data);
+            HXCoilResults results = (HXCoilResults)solver.Run();
+            Assert.NotNull(results);
+            Assert.False(results.Success());
+            Assert.Contains("configurations", results.ErrorMessage);
+        }
+
+        // General layout on the grid's 70 mm by 130 mm domain (0.5 mm rows): tube 3's fin sits
+        // behind tubes 4, 1 and 2. The fins of 1 and 2 meet its bottom and top edges, so they are
+        // not upstream of it; tube 4's fin ends 0.2 mm short of it. Tubes 5-8 are small fins at
+        // the back.
+        [Fact]
+        public void GeneralConductionGridDropsEveryNeighbourMeetingInY()
+        {
+            HXData data = Coil();
+            HXTFConductionHelper.PrepareHXDataForConduction(data);
+            HXTubeFinGeometryData g = data.TubeFinGeometryData;
+            g.FinDimensions = new MELTEREN.Geometry.PointD[data.TotalTubes + 1];
+            double[] x = { 0, 0.020, 0.015, 0.045, 0.005, 0.065, 0.065, 0.065, 0.065 };
+            double[] y = { 0, 0.025, 0.105, 0.065, 0.025, 0.010, 0.025, 0.100, 0.120 };
+            double[] width = { 0, 0.02, 0.03, 0.03, 0.01, 0.008, 0.008, 0.008, 0.008 };
+            double[] height = { 0, 0.04, 0.04, 0.04, 0.0396, 0.008, 0.008, 0.008, 0.008 };
+            for (int i = 1; i <= data.TotalTubes; i++)
+            {
+                g.TubeLocations[i] = new MELTEREN.Geometry.PointD(x[i], y[i]);
+                g.FinDimensions[i] = new MELTEREN.Geometry.PointD(width[i], height[i]);
+                g.TubeODs[i] = 0.005;
+            }
+            ConductionGridGEN grid = new ConductionGridGEN();
+            grid.CreateGrid(data, 1, 35, 65, 1, 1);
+            Assert.Equal(new[] { 4 }, grid.GetAirSideNeighbors(data, null, 35, 65, data.NSegments)[3]);
+            // Tube 4 shares no row with tube 3; tube 3 takes the incoming air over its whole height.
+            Assert.Equal(new[] { 0.0, 1.0 }, grid.GetAirSideNeighbors_Fractions(data, null, 35, 65, data.NSegments)[3]);
+        }
+
+        // The direct fin solve with air convection: the sample's fins leave part of the grid's
+        // domain outside every fin, and the fin temperatures lie between wall and air.
+        [Fact]
+        public void GeneralConductionMatrixSolverTakesPointsOutsideEveryFin()
+        {
+            HXData data = ConductionCoil(Coil());
+            GenCondProbe solver = new GenCondProbe();
+            Run(solver, data);
+            TubeList tubes = solver.AllTubes;
+            for (int i = 1; i <= tubes.Count; i++)
+                foreach (IHXSegment seg in new[] { tubes[i].Segments[1], tubes[i].Segments[data.NSegments] })
+                {
+                    seg.AHTC = 50; seg.TWall = 280.15; seg.TAirIn = seg.TAirOut = 300.15;
+                }
+            ConductionGridGEN grid = new ConductionGridGEN();
+            grid.CreateGrid(data, 1, 6, 6, data.TubeFinGeometryData.Configuration, 1);
+            grid.GetFinSpecs(data, tubes, 6, 6, data.NSegments);
+            grid.AssignTWall(data, tubes, 1, 6, 6, data.NSegments);
+            grid.ConductionSolver_Matrix_TAir(data, tubes, 6, 6, 1, "", data.NSegments);
+            grid.GetFinTemperature(data, tubes, 1, 6, 6, data.NSegments);
+            for (int i = 1; i <= tubes.Count; i++)
+                Assert.InRange((tubes[i].Direction == HXTubeDirection.InScreen ? tubes[i].Segments[data.NSegments] : tubes[i].Segments[1]).TFinConv, 280.15, 300.15);
+        }
     }
 }

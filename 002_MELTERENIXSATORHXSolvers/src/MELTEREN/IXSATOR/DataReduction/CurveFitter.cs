@@ -150,8 +150,8 @@ namespace MELTEREN.IXSATOR.DataReduction
                     throw new Exception(errorMessage);
             }
  
-            // Both branches leave mCurvePars set. The statistics below read it through
-            // FitParameterResults, so they must come after the solve.
+            // Both branches leave mCurvePars set. The statistics below read it, so they must
+            // come after the solve.
             if (mCorrelation is ISLSCurve) // It is a Linear Least Squares Fit 
                 this.LLSSolve();
             else // Non-Linear Least Squares fit
@@ -383,8 +383,7 @@ namespace MELTEREN.IXSATOR.DataReduction
             }
         }
         /// <summary>
-        /// Square root of the sum of squared relative errors. It is not divided by the point count,
-        /// so it grows with the number of points.
+        /// Square root of the mean of the squared relative errors.
         /// </summary>
         private double GetRMSError()
         {
@@ -392,7 +391,7 @@ namespace MELTEREN.IXSATOR.DataReduction
             double sumErr = 0;
             for (int i = 0; i < error.Length; i++)
                 sumErr += Math.Pow(error[i], 2.0);
-            return Math.Sqrt(sumErr);
+            return Math.Sqrt(sumErr / error.Length);
         }
         private double[] GetErrors()
         {
@@ -524,7 +523,7 @@ namespace MELTEREN.IXSATOR.DataReduction
                 double sumErr = 0;
                 for (int i = 0; i < error.Length; i++)
                     sumErr += Math.Pow(error[i], 2.0);
-                return Math.Sqrt(sumErr);
+                return Math.Sqrt(sumErr / error.Length);
             }
         }
         #endregion
