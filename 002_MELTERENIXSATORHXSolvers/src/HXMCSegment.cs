@@ -371,7 +371,13 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
                     HXSegment.CalculateWallRefrigerantProperties(ref mRefHTCInputs, mBriterioProps, mRefrigerant, PIn, Twall);
                     mRefHTCInputs.HeatFlux = System.Math.Abs(Q_air_calc / mSegmentAi);
-                    mU_ph = mCorrelations.GetRVHTC(mRefHTCInputs);
+                    // The liquid or vapor correlation is chosen from the phase of this sub-length:
+                    // one starting below the segment inlet enthalpy is a liquid tail, one above it
+                    // a vapor tail, and one starting at the inlet has the inlet's phase.
+                    if (LocalRefOutP < hIn || (LocalRefOutP == hIn && qIn <= 0))
+                        mU_ph = mCorrelations.GetRLHTC(mRefHTCInputs);
+                    else
+                        mU_ph = mCorrelations.GetRVHTC(mRefHTCInputs);
                     Uai = GetOverallInnerU(mU_ph, mMaterialThermalR, mContactR, mFoulingR);
 
                     //Re-calc
@@ -1865,17 +1871,17 @@ namespace MELTEREN.IXSATOR.HXSolvers
 
 			double calcTsw;
 			double Twexp;
+			double cpRef = mCpRef;
 			if(mRefrigerant == Refrigerant.Ammonia)
 			{
 				double enth_tmp1 = mAirProperties.h_TPRH( TIn, PIn, 100.0, UnitSystem.SI);
 				double enth_tmp2 = mAirProperties.h_TPRH( TIn - 1.0, PIn, 100.0, UnitSystem.SI);
 				double Ffxh1 = mAirProperties.W_TPRH( TIn, PIn, 100.0, UnitSystem.SI);
 				double Ffxh2 = mAirProperties.W_TPRH(TIn - 1.0, PIn, 100.0, UnitSystem.SI);
-                mCpRef = (MassflowRate * mCpRef + System.Math.Abs(Ffxh2 - Ffxh1) * 2.256e6) / MassflowRate;
-                mCpRef = 21247.0;
+                cpRef = (MassflowRate * mCpRef + System.Math.Abs(Ffxh2 - Ffxh1) * 2.256e6) / MassflowRate;
 			}
 
-            Twexp = Qout / (MassflowRate * mCpRef) + TIn;
+            Twexp = Qout / (MassflowRate * cpRef) + TIn;
 			// Mean refrigerant temperature from the exponential profile, (Tout·e - Tin)/(e - 1).
 			// Example: Tin 280 K and Tout 290 K give about 295.8 K.
 			Tavg=(Twexp*System.Math.Exp(1.0)-TIn)/(System.Math.Exp(1.0)-1.0);
